@@ -1,0 +1,4 @@
+Partial Class CadutaMassi
+    Inherits System.Windows.Forms.Form
+
+End Class

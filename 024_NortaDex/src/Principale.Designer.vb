@@ -1,0 +1,55 @@
+Partial Class Principale
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents ToolStripContainer1 As System.Windows.Forms.ToolStripContainer
+    Friend WithEvents ToolStrip3 As System.Windows.Forms.ToolStrip
+    Friend WithEvents sgnaps As System.Windows.Forms.ToolStripButton
+    Friend WithEvents sgnaps_griglia As System.Windows.Forms.ToolStripButton
+    Friend WithEvents sgnaps_x0 As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents sgnaps_y0 As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents sgnaps_px As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents sgnaps_py As System.Windows.Forms.ToolStripTextBox
+    Friend WithEvents sgnaps_orto As System.Windows.Forms.ToolStripButton
+    Friend WithEvents sgnaps_inte As System.Windows.Forms.ToolStripButton
+    Friend WithEvents sgnaps_elenodi As System.Windows.Forms.ToolStripButton
+    Friend WithEvents StatusStrip1 As System.Windows.Forms.StatusStrip
+    Friend WithEvents sb_pan1 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents sb_pan2 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents sb_pan3 As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents m_minicad As MideVan.CtrMiniCad
+    Friend WithEvents MenuStrip1 As System.Windows.Forms.MenuStrip
+    Friend WithEvents FileToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NuovoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ApriToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SalvaConNomeToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SalvaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator13 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ColoreSfondoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator11 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents RelazioneToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EsportaInDXFToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EsportaInDXFToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator12 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents ChiudiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DatiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GeneraliToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents NormativaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents InserimentoStratiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents InserimentoFaldaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CoordinateStratiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ProprietàTerreniToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AssegnaProprietàToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents InserisciToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CarichiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EliminaCarichiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents InterventiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EliminaInterventiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ScaviRinterriToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents EliminaScaviRinterriToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CalcoloToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GeneraliCalcoloToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ElaboraToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StrumentiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ColoreMiniCadToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CopiaImmagineToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+End Class

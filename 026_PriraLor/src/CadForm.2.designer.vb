@@ -1,0 +1,63 @@
+Partial Class CadForm
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents c_status As System.Windows.Forms.StatusStrip
+    Friend WithEvents c_tscont As System.Windows.Forms.ToolStripContainer
+    Friend WithEvents c_status_pan_info As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents c_status_pan_dispix As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents c_status_pan_dismm As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents c_status_pan_foglio As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents c_status_pan_reale As System.Windows.Forms.ToolStripStatusLabel
+    Friend WithEvents c_spcont As System.Windows.Forms.SplitContainer
+    Friend WithEvents c_menu As System.Windows.Forms.MenuStrip
+    Friend WithEvents c_tool As System.Windows.Forms.ToolStrip
+    Friend WithEvents c_menu_file As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_menu_mod As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_menu_vis As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_menu_dis As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_menu_sel As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_menu_file_stampa As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents c_menu_file_opzioni As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_menu_mod_copia As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_menu_mod_copia_sel As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_menu_mod_copia_tutto As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_menu_mod_incolla As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_menu_mod_incolla_agg As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_menu_mod_incolla_sost As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_menu_vis_zoom As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_menu_vis_zoom_centra As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_menu_vis_zoom_ottimizza As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_menu_vis_zoom_finestrain As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_menu_vis_zoom_finestraout As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_menu_vis_trasla As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_menu_dis_seg As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_menu_dis_arco As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_menu_dis_cerchio As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_menu_op As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_menu_info As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_menu_dis_polilin As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_menu_dis_poligono As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_menu_dis_testo As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_menu_dis_quota As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_menu_dis_quota_all As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_menu_dis_quota_ori As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_menu_dis_quota_ver As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_menu_dis_vettore As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_menu_dis_scalagrad As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_menu_dis_retta As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_menu_sel_tutti As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_menu_sel_nessuno As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_menu_sel_inverti As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents c_menu_sel_fin As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_menu_sel_seg As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_menu_sel_dis As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_menu_op_trasla As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_menu_op_ruota As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_menu_op_copia As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_menu_op_elimina As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents c_tool_zdt As System.Windows.Forms.ToolStripButton
+    Friend WithEvents c_tool_zdz As System.Windows.Forms.ToolStripButton
+
+End Class

@@ -1,0 +1,4 @@
+Partial Public Class Principale
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,51 @@
+Partial Class Principale
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents CPTToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DPToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ManualeUntenteToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ContattiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VersioneDEMOToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BegemannToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SchmertmannToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DouglasEOlsenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents dd_dr As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents dd_fi As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents dd_e As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents dd_eu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents dd_g As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents dd_riep As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DensitàRelativaToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AngoloDiAttritoToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ModuloElasticoToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ResistenzaNonDrenataToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ModuloDiTaglioToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ModuloConfinatoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents OCRToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CoeffSpintaARiposoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RiepilogoToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents dd_su As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents dd_m As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents dd_ocr As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents dd_k0 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DensitàRelativaToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AngoloDiAttritoToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ModuloElasticoToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ModElasNonDrenatoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ModuloDiTaglioToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RiepilogoToolStripMenuItem2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents BToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SchmertmannToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DouglasEOlsenToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Robertson86ToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents Robertson90ToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents dd_Cu As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents dd_m_ed As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CoesioneNonDrenataToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ModuloDiDefEdometricoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents dd_fi_spt As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents dd_fi_1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents dd_fi_2 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents dd_fi_1e2 As System.Windows.Forms.ToolStripMenuItem
+End Class

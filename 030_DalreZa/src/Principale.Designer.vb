@@ -1,0 +1,60 @@
+Partial Class Principale
+    Inherits System.Windows.Forms.Form
+
+    Friend WithEvents SalvaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CreaRelazioneToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ChiudiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DatiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DatiSondaggioToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents StratigrafiaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SceltaProvaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DatiProvaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents FaldaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents InterpretazioniToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SceltaParametriToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ElaboraToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents VisualizzaGraficaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ClassificazioneCPTToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents HelpToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents tsb_nuovo As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_apri As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_salva As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator1 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_datigen As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_stratigrafia As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_sceltaprova As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_datiprova As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_falda As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator2 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_parametri As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_elabora As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_grafica As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents tsb_modello As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_classificazcpt As System.Windows.Forms.ToolStripSplitButton
+    Friend WithEvents tsb_presintcptu As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator3 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_crearelazione As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator4 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_manuale As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_contatti As System.Windows.Forms.ToolStripButton
+    Friend WithEvents ToolStripSeparator5 As System.Windows.Forms.ToolStripSeparator
+    Friend WithEvents tsb_verde As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_rosso As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_blu As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_giallo As System.Windows.Forms.ToolStripButton
+    Friend WithEvents tsb_bianco As System.Windows.Forms.ToolStripButton
+    Friend WithEvents PreToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ModelloToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SPTToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents CPTToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DPToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents GraficiToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents SPTToolStripMenuItem1 As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents DensitàRelativaToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents AngoloDiAttritoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ModuloElasticoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ModuloElasNonDrenToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents ModuloDiTaglioToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+    Friend WithEvents RiepilogoToolStripMenuItem As System.Windows.Forms.ToolStripMenuItem
+
+End Class

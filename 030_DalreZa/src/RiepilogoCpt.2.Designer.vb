@@ -1,0 +1,4 @@
+Partial Class RiepilogoCpt
+    Inherits System.Windows.Forms.Form
+
+End Class

@@ -1,0 +1,293 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
+Partial Class SPTdati2
+    Inherits System.Windows.Forms.Form
+
+    'Form esegue l'override del metodo Dispose per pulire l'elenco dei componenti.
+    <System.Diagnostics.DebuggerNonUserCode()> _
+    Protected Overrides Sub Dispose(ByVal disposing As Boolean)
+        If disposing AndAlso components IsNot Nothing Then
+            components.Dispose()
+        End If
+        MyBase.Dispose(disposing)
+    End Sub
+
+    'Richiesto da Progettazione Windows Form
+    Private components As System.ComponentModel.IContainer
+
+    'NOTA: la procedura che segue è richiesta da Progettazione Windows Form
+    'Può essere modificata in Progettazione Windows Form.  
+    'Non modificarla nell'editor del codice.
+    <System.Diagnostics.DebuggerStepThrough()> _
+    Private Sub InitializeComponent()
+        Me.components = New System.ComponentModel.Container()
+        Dim resources As System.ComponentModel.ComponentResourceManager = New System.ComponentModel.ComponentResourceManager(GetType(SPTdati2))
+        Me.bt_elipunto = New System.Windows.Forms.Button()
+        Me.bt_aggpunto = New System.Windows.Forms.Button()
+        Me.gri_spt = New MideVan.CtrGriStringhe()
+        Me.Annulla = New System.Windows.Forms.Button()
+        Me.Conferma = New System.Windows.Forms.Button()
+        Me.Incolla = New System.Windows.Forms.Button()
+        Me.NumeroDati = New System.Windows.Forms.Label()
+        Me.ToolTip1 = New System.Windows.Forms.ToolTip(Me.components)
+        Me.Correzione = New System.Windows.Forms.Button()
+        Me.EliminaTutto = New System.Windows.Forms.Button()
+        Me.GroupBox1 = New System.Windows.Forms.GroupBox()
+        Me.Ctr_AggiungiSondaggi = New MideVan.CtrTastoTondo()
+        Me.num_zultima = New MideVan.CtrNumero()
+        Me.Label1 = New System.Windows.Forms.Label()
+        Me.err_prov = New System.Windows.Forms.ErrorProvider(Me.components)
+        Me.cb_attivaFc = New System.Windows.Forms.CheckBox()
+        Me.cb_attivad50 = New System.Windows.Forms.CheckBox()
+        Me.GroupBox1.SuspendLayout()
+        CType(Me.err_prov, System.ComponentModel.ISupportInitialize).BeginInit()
+        Me.SuspendLayout()
+        '
+        'bt_elipunto
+        '
+        Me.bt_elipunto.BackColor = System.Drawing.Color.Salmon
+        Me.bt_elipunto.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.bt_elipunto.Location = New System.Drawing.Point(51, 107)
+        Me.bt_elipunto.Name = "bt_elipunto"
+        Me.bt_elipunto.Size = New System.Drawing.Size(30, 24)
+        Me.bt_elipunto.TabIndex = 105
+        Me.bt_elipunto.Text = "E"
+        Me.ToolTip1.SetToolTip(Me.bt_elipunto, "Elimina una prova")
+        Me.bt_elipunto.UseVisualStyleBackColor = False
+        '
+        'bt_aggpunto
+        '
+        Me.bt_aggpunto.BackColor = System.Drawing.Color.PaleGreen
+        Me.bt_aggpunto.Font = New System.Drawing.Font("Arial", 10.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.bt_aggpunto.Location = New System.Drawing.Point(21, 107)
+        Me.bt_aggpunto.Name = "bt_aggpunto"
+        Me.bt_aggpunto.Size = New System.Drawing.Size(30, 24)
+        Me.bt_aggpunto.TabIndex = 104
+        Me.bt_aggpunto.Text = "A"
+        Me.ToolTip1.SetToolTip(Me.bt_aggpunto, "Aggiunge una prova")
+        Me.bt_aggpunto.UseVisualStyleBackColor = False
+        '
+        'gri_spt
+        '
+        Me.gri_spt.Anchor = CType(((System.Windows.Forms.AnchorStyles.Top Or System.Windows.Forms.AnchorStyles.Bottom) _
+            Or System.Windows.Forms.AnchorStyles.Left) _
+            Or System.Windows.Forms.AnchorStyles.Right, System.Windows.Forms.AnchorStyles)
+        Me.gri_spt.AutoScroll = True
+        Me.gri_spt.AutoScrollMinSize = New System.Drawing.Size(41, 21)
+        Me.gri_spt.BackColor = System.Drawing.SystemColors.Window
+        Me.gri_spt.BorderStyle = System.Windows.Forms.BorderStyle.Fixed3D
+        Me.gri_spt.ForeColor = System.Drawing.SystemColors.WindowText
+        Me.gri_spt.GriBloccaIntestazione = True
+        Me.gri_spt.GriSelezioneMultipla = True
+        Me.gri_spt.Location = New System.Drawing.Point(19, 105)
+        Me.gri_spt.Name = "gri_spt"
+        Me.gri_spt.Size = New System.Drawing.Size(366, 288)
+        Me.gri_spt.TabIndex = 103
+        Me.ToolTip1.SetToolTip(Me.gri_spt, "I valori delle quote devono avere segno negativo!")
+        '
+        'Annulla
+        '
+        Me.Annulla.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Annulla.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.Annulla.Font = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Annulla.Image = CType(resources.GetObject("Annulla.Image"), System.Drawing.Image)
+        Me.Annulla.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.Annulla.Location = New System.Drawing.Point(297, 468)
+        Me.Annulla.Name = "Annulla"
+        Me.Annulla.Size = New System.Drawing.Size(90, 26)
+        Me.Annulla.TabIndex = 107
+        Me.Annulla.Text = "    Annulla"
+        Me.Annulla.UseVisualStyleBackColor = False
+        '
+        'Conferma
+        '
+        Me.Conferma.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Conferma.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.Conferma.Font = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Conferma.Image = CType(resources.GetObject("Conferma.Image"), System.Drawing.Image)
+        Me.Conferma.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.Conferma.Location = New System.Drawing.Point(157, 468)
+        Me.Conferma.Name = "Conferma"
+        Me.Conferma.Size = New System.Drawing.Size(90, 26)
+        Me.Conferma.TabIndex = 106
+        Me.Conferma.Text = "    Conferma"
+        Me.Conferma.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.Conferma.UseVisualStyleBackColor = False
+        '
+        'Incolla
+        '
+        Me.Incolla.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Incolla.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.Incolla.Font = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Incolla.Image = CType(resources.GetObject("Incolla.Image"), System.Drawing.Image)
+        Me.Incolla.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.Incolla.Location = New System.Drawing.Point(228, 436)
+        Me.Incolla.Name = "Incolla"
+        Me.Incolla.Size = New System.Drawing.Size(118, 26)
+        Me.Incolla.TabIndex = 108
+        Me.Incolla.Text = "     Incolla da Excel"
+        Me.Incolla.UseVisualStyleBackColor = False
+        '
+        'NumeroDati
+        '
+        Me.NumeroDati.BackColor = System.Drawing.Color.FromArgb(CType(CType(232, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(232, Byte), Integer))
+        Me.NumeroDati.Font = New System.Drawing.Font("Arial", 9.75!, System.Drawing.FontStyle.Bold, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.NumeroDati.ForeColor = System.Drawing.Color.DarkGreen
+        Me.NumeroDati.Location = New System.Drawing.Point(19, 17)
+        Me.NumeroDati.Name = "NumeroDati"
+        Me.NumeroDati.Size = New System.Drawing.Size(366, 24)
+        Me.NumeroDati.TabIndex = 109
+        Me.NumeroDati.TextAlign = System.Drawing.ContentAlignment.MiddleCenter
+        '
+        'Correzione
+        '
+        Me.Correzione.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.Correzione.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.Correzione.Font = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.Correzione.Image = CType(resources.GetObject("Correzione.Image"), System.Drawing.Image)
+        Me.Correzione.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.Correzione.Location = New System.Drawing.Point(22, 468)
+        Me.Correzione.Name = "Correzione"
+        Me.Correzione.Size = New System.Drawing.Size(90, 26)
+        Me.Correzione.TabIndex = 133
+        Me.Correzione.Text = "    Correzione"
+        Me.Correzione.TextAlign = System.Drawing.ContentAlignment.MiddleRight
+        Me.ToolTip1.SetToolTip(Me.Correzione, "Visualizzazione del valore" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "della correzione del numero" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "di colpi Nspt.")
+        Me.Correzione.UseVisualStyleBackColor = False
+        '
+        'EliminaTutto
+        '
+        Me.EliminaTutto.Anchor = CType((System.Windows.Forms.AnchorStyles.Bottom Or System.Windows.Forms.AnchorStyles.Right), System.Windows.Forms.AnchorStyles)
+        Me.EliminaTutto.BackColor = System.Drawing.Color.WhiteSmoke
+        Me.EliminaTutto.Font = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.EliminaTutto.Image = CType(resources.GetObject("EliminaTutto.Image"), System.Drawing.Image)
+        Me.EliminaTutto.ImageAlign = System.Drawing.ContentAlignment.MiddleLeft
+        Me.EliminaTutto.Location = New System.Drawing.Point(60, 436)
+        Me.EliminaTutto.Name = "EliminaTutto"
+        Me.EliminaTutto.Size = New System.Drawing.Size(118, 26)
+        Me.EliminaTutto.TabIndex = 110
+        Me.EliminaTutto.Text = "    Elimina tutti"
+        Me.EliminaTutto.UseVisualStyleBackColor = False
+        '
+        'GroupBox1
+        '
+        Me.GroupBox1.Anchor = System.Windows.Forms.AnchorStyles.Bottom
+        Me.GroupBox1.Controls.Add(Me.Ctr_AggiungiSondaggi)
+        Me.GroupBox1.Controls.Add(Me.num_zultima)
+        Me.GroupBox1.Controls.Add(Me.Label1)
+        Me.GroupBox1.Location = New System.Drawing.Point(60, 394)
+        Me.GroupBox1.Name = "GroupBox1"
+        Me.GroupBox1.Size = New System.Drawing.Size(286, 37)
+        Me.GroupBox1.TabIndex = 130
+        Me.GroupBox1.TabStop = False
+        '
+        'Ctr_AggiungiSondaggi
+        '
+        Me.Ctr_AggiungiSondaggi.AltezzaSmussatura = 2
+        Me.Ctr_AggiungiSondaggi.BackColor = System.Drawing.Color.FromArgb(CType(CType(206, Byte), Integer), CType(CType(255, Byte), Integer), CType(CType(206, Byte), Integer))
+        Me.Ctr_AggiungiSondaggi.Cupola = True
+        Me.Ctr_AggiungiSondaggi.Location = New System.Drawing.Point(240, 7)
+        Me.Ctr_AggiungiSondaggi.Name = "Ctr_AggiungiSondaggi"
+        Me.Ctr_AggiungiSondaggi.Nicchia = 0
+        Me.Ctr_AggiungiSondaggi.ProfonditaSmussatura = 2
+        Me.Ctr_AggiungiSondaggi.Size = New System.Drawing.Size(38, 28)
+        Me.Ctr_AggiungiSondaggi.TabIndex = 130
+        Me.Ctr_AggiungiSondaggi.Text = "OK"
+        Me.Ctr_AggiungiSondaggi.TextAlign = System.Drawing.ContentAlignment.BottomCenter
+        Me.Ctr_AggiungiSondaggi.UseVisualStyleBackColor = False
+        '
+        'num_zultima
+        '
+        Me.num_zultima.Font = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.num_zultima.Location = New System.Drawing.Point(152, 11)
+        Me.num_zultima.Name = "num_zultima"
+        Me.num_zultima.NumGrandezza = New MideVan.UMisGrandezza("", MideVan.UMis.Dimensione.Lunghezza, MideVan.UMis.TipoDimensione.Nessuno, 1.0R)
+        Me.num_zultima.NumOpzioni = New MideVan.UMis.OpzTestoNumero(MideVan.UMis.OpzTestoNumero.MetodoArrotondamento.Matematico, 2, 6, -1, 0)
+        Me.num_zultima.NumSegnala = MideVan.CtrNumero.NumTipoSegnalazione.NumValore
+        Me.num_zultima.Size = New System.Drawing.Size(82, 21)
+        Me.num_zultima.TabIndex = 133
+        '
+        'Label1
+        '
+        Me.Label1.AutoSize = True
+        Me.Label1.Location = New System.Drawing.Point(6, 14)
+        Me.Label1.Name = "Label1"
+        Me.Label1.Size = New System.Drawing.Size(140, 13)
+        Me.Label1.TabIndex = 132
+        Me.Label1.Text = "Aggiungi prove fino a quota:"
+        '
+        'err_prov
+        '
+        Me.err_prov.ContainerControl = Me
+        '
+        'cb_attivaFc
+        '
+        Me.cb_attivaFc.AutoSize = True
+        Me.cb_attivaFc.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cb_attivaFc.Location = New System.Drawing.Point(20, 81)
+        Me.cb_attivaFc.Name = "cb_attivaFc"
+        Me.cb_attivaFc.Size = New System.Drawing.Size(354, 18)
+        Me.cb_attivaFc.TabIndex = 131
+        Me.cb_attivaFc.Text = "Attiva Fc per calcolo potenziale Liq. con Tokimatsu - Yoshimi e Seed"
+        Me.cb_attivaFc.UseVisualStyleBackColor = True
+        '
+        'cb_attivad50
+        '
+        Me.cb_attivad50.AutoSize = True
+        Me.cb_attivad50.Font = New System.Drawing.Font("Arial", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
+        Me.cb_attivad50.Location = New System.Drawing.Point(20, 44)
+        Me.cb_attivad50.Name = "cb_attivad50"
+        Me.cb_attivad50.Size = New System.Drawing.Size(366, 32)
+        Me.cb_attivad50.TabIndex = 132
+        Me.cb_attivad50.Text = "Attiva d50 per calcolo Dr secondo Cubrinowski - Ischiara e per calcolo" & Global.Microsoft.VisualBasic.ChrW(13) & Global.Microsoft.VisualBasic.ChrW(10) & "potenziale Liq second Seed" & _
+            " - Idriss e secondo Iwasaki"
+        Me.cb_attivad50.UseVisualStyleBackColor = True
+        '
+        'SPTdati2
+        '
+        Me.AutoScaleMode = System.Windows.Forms.AutoScaleMode.None
+        Me.ClientSize = New System.Drawing.Size(407, 506)
+        Me.Controls.Add(Me.Correzione)
+        Me.Controls.Add(Me.cb_attivad50)
+        Me.Controls.Add(Me.cb_attivaFc)
+        Me.Controls.Add(Me.GroupBox1)
+        Me.Controls.Add(Me.EliminaTutto)
+        Me.Controls.Add(Me.NumeroDati)
+        Me.Controls.Add(Me.Incolla)
+        Me.Controls.Add(Me.Annulla)
+        Me.Controls.Add(Me.Conferma)
+        Me.Controls.Add(Me.bt_elipunto)
+        Me.Controls.Add(Me.bt_aggpunto)
+        Me.Controls.Add(Me.gri_spt)
+        Me.Icon = CType(resources.GetObject("$this.Icon"), System.Drawing.Icon)
+        Me.MaximizeBox = False
+        Me.MaximumSize = New System.Drawing.Size(415, 800)
+        Me.MinimizeBox = False
+        Me.MinimumSize = New System.Drawing.Size(415, 320)
+        Me.Name = "SPTdati2"
+        Me.ShowInTaskbar = False
+        Me.Text = "Dati prova SPT"
+        Me.GroupBox1.ResumeLayout(False)
+        Me.GroupBox1.PerformLayout()
+        CType(Me.err_prov, System.ComponentModel.ISupportInitialize).EndInit()
+        Me.ResumeLayout(False)
+        Me.PerformLayout()
+
+    End Sub
+    Friend WithEvents bt_elipunto As System.Windows.Forms.Button
+    Friend WithEvents bt_aggpunto As System.Windows.Forms.Button
+    Friend WithEvents gri_spt As MideVan.CtrGriStringhe
+    Friend WithEvents Annulla As System.Windows.Forms.Button
+    Friend WithEvents Conferma As System.Windows.Forms.Button
+    Friend WithEvents Incolla As System.Windows.Forms.Button
+    Friend WithEvents NumeroDati As System.Windows.Forms.Label
+    Friend WithEvents ToolTip1 As System.Windows.Forms.ToolTip
+    Friend WithEvents EliminaTutto As System.Windows.Forms.Button
+    Friend WithEvents GroupBox1 As System.Windows.Forms.GroupBox
+    Friend WithEvents Ctr_AggiungiSondaggi As MideVan.CtrTastoTondo
+    Friend WithEvents num_zultima As MideVan.CtrNumero
+    Friend WithEvents Label1 As System.Windows.Forms.Label
+    Friend WithEvents err_prov As System.Windows.Forms.ErrorProvider
+    Friend WithEvents cb_attivad50 As System.Windows.Forms.CheckBox
+    Friend WithEvents cb_attivaFc As System.Windows.Forms.CheckBox
+    Friend WithEvents Correzione As System.Windows.Forms.Button
+End Class
