@@ -7,7 +7,7 @@ Public Module Module1_grc
     Public Sub Main()
         ' Impostazione modulo IS-Core
         Dim ind(0) As MideVan03.Chiave.IndiceModulo
-        ind(0) = MideVan03.Chiave.IndiceModulo.GeoRocce
+        ind(0) = MideVan03.Chiave.IndiceModulo.CalroRia
 
         Const privilegiDemo As String = "0001"
 

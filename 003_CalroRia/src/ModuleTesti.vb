@@ -854,7 +854,7 @@ Module ModuleTesti
         ' passed explicitly because the extension says nothing about the content.
         nf = IO.Path.GetTempFileName
         SalvaDisegnoIntestazione(nf, 650)
-        im = New RelEImmagine(nf, RelImmagine.RelImgFormato.jpeg, RelStileImm.RelDimImmagine.Normale, 14, 10, rl)
+        im = New RelEImmagine(nf, RelImmagine.RelImgFormato.jpeg, RelStileImm.RelDimImmagine.Massime, 14, 10, rl)
 
         ' Created after the header image so the title follows it.
         Dim tl As New RelETitolo("- Relazione -", 1, rl)
@@ -1403,13 +1403,13 @@ Module ModuleTesti
 
             nf = IO.Path.GetTempFileName
             SalvaDisegnoGiaciture(nf, 600, 600)
-            im = New RelEImmagine(nf, RelImmagine.RelImgFormato.jpeg, RelStileImm.RelDimImmagine.Normale, 14, 10, rl)
+            im = New RelEImmagine(nf, RelImmagine.RelImgFormato.jpeg, RelStileImm.RelDimImmagine.Massime, 14, 10, rl)
             pg = New RelEParagrafo(rl)
             pg.Inserisci("( Figura 1 - stereogramma polare con piani e poli. )")
 
             nf = IO.Path.GetTempFileName
             SalvaDisegnoPoli(nf, 600, 600)
-            im = New RelEImmagine(nf, RelImmagine.RelImgFormato.jpeg, RelStileImm.RelDimImmagine.Normale, 14, 10, rl)
+            im = New RelEImmagine(nf, RelImmagine.RelImgFormato.jpeg, RelStileImm.RelDimImmagine.Massime, 14, 10, rl)
             pg = New RelEParagrafo(rl)
             pg.Inserisci("( Figura 2 - stereogramma polare con poli. )")
 
@@ -1420,7 +1420,7 @@ Module ModuleTesti
         If giac_densElab Then
             nf = IO.Path.GetTempFileName
             SalvaDisegnoDensita(nf, 600, 600)
-            im = New RelEImmagine(nf, RelImmagine.RelImgFormato.jpeg, RelStileImm.RelDimImmagine.Normale, 14, 10, rl)
+            im = New RelEImmagine(nf, RelImmagine.RelImgFormato.jpeg, RelStileImm.RelDimImmagine.Massime, 14, 10, rl)
             pg = New RelEParagrafo(rl)
             pg.Inserisci("( Figura 3 - rappresentazione poli in % di densità. )")
         End If
@@ -1454,7 +1454,7 @@ Module ModuleTesti
                 Dim tl As New RelETitolo("Test di Markland n° " + (I + 1).ToString, 2, rl)
                 nf = IO.Path.GetTempFileName
                 SalvaDisegnoMarkland(nf, 600, 600, I)
-                im = New RelEImmagine(nf, RelImmagine.RelImgFormato.jpeg, RelStileImm.RelDimImmagine.Normale, 14, 10, rl)
+                im = New RelEImmagine(nf, RelImmagine.RelImgFormato.jpeg, RelStileImm.RelDimImmagine.Massime, 14, 10, rl)
                 pg = New RelEParagrafo(rl)
                 ' Figures are numbered 4_1, 4_2 and so on, to match the "Fig.4" promised in the
                 ' orientation text.
@@ -1464,22 +1464,22 @@ Module ModuleTesti
                 pg.Inserisci("-")
                 ' Each legend line is a label in its own colour followed by the values it stands
                 ' for.
-                pg.Inserisci(" f", New RelStileTes(Color.Orange, RelStileTes.RelCarTipo.MathCorsivo, RelStileTes.RelPosTesto.Normale, False, True))
+                pg.Inserisci(" f", New RelStileTes(Color.Orange, RelStileTes.RelCarTipo.Greco, RelStileTes.RelPosTesto.Normale, False, True))
                 pg.Inserisci(":")
                 pg.Inserisci(String.Format(" - angolo di attrito medio fra le discontinuità meccaniche = {0}°", g_attrito_markI(I)))
                 pg = New RelEParagrafo(rl)
                 pg.Inserisci("-")
-                pg.Inserisci("Fr", New RelStileTes(Color.Black, RelStileTes.RelCarTipo.Normale, RelStileTes.RelPosTesto.Normale, False, True))
+                pg.Inserisci("Fr", New RelStileTes(Color.Black, RelStileTes.RelCarTipo.PreDef, RelStileTes.RelPosTesto.Normale, False, True))
                 pg.Inserisci(":")
                 pg.Inserisci(String.Format(" - Fronte: dip (inclinazione) = {0}° ; dipdir (immersione) = {1}°", g_dip_fronte, g_dipdir_fronte))
                 pg = New RelEParagrafo(rl)
                 pg.Inserisci("-")
-                pg.Inserisci("D1", New RelStileTes(Color.Red, RelStileTes.RelCarTipo.Normale, RelStileTes.RelPosTesto.Normale, False, True))
+                pg.Inserisci("D1", New RelStileTes(Color.Red, RelStileTes.RelCarTipo.PreDef, RelStileTes.RelPosTesto.Normale, False, True))
                 pg.Inserisci(":")
                 pg.Inserisci(String.Format(" - prima discontinuità: dip = {0}° ; dip-dir = {1}°", g_dip_markI_1(I), g_dipdir_markI_1(I)))
                 pg = New RelEParagrafo(rl)
                 pg.Inserisci("-")
-                pg.Inserisci("D2", New RelStileTes(Color.Blue, RelStileTes.RelCarTipo.Normale, RelStileTes.RelPosTesto.Normale, False, True))
+                pg.Inserisci("D2", New RelStileTes(Color.Blue, RelStileTes.RelCarTipo.PreDef, RelStileTes.RelPosTesto.Normale, False, True))
                 pg.Inserisci(":")
                 pg.Inserisci(String.Format(" - seconda discontinuità: dip = {0}° ; dipdir = {1}°", g_dip_markI_2(I), g_dipdir_markI_2(I)))
             Next ' ncicli 
@@ -1587,19 +1587,19 @@ Module ModuleTesti
             pg.Inserisci("")
             ' The four views are not drawn here. This method only points at these fixed names in
             ' the working directory.
-            im = New RelEImmagine(g_dp.DirLavoro + "\IS_Gr_3D.jpg.tmp", RelImmagine.RelImgFormato.jpeg, RelStileImm.RelDimImmagine.Normale, 14, 10, rl)
+            im = New RelEImmagine(g_dp.DirLavoro + "\IS_Gr_3D.jpg.tmp", RelImmagine.RelImgFormato.jpeg, RelStileImm.RelDimImmagine.Massime, 14, 10, rl)
             ' --> foto fronte
             pg = New RelEParagrafo(rl)
             pg.Inserisci("")
-            im = New RelEImmagine(g_dp.DirLavoro + "\IS_Gr_Fronte.jpg.tmp", RelImmagine.RelImgFormato.jpeg, RelStileImm.RelDimImmagine.Normale, 14, 10, rl)
+            im = New RelEImmagine(g_dp.DirLavoro + "\IS_Gr_Fronte.jpg.tmp", RelImmagine.RelImgFormato.jpeg, RelStileImm.RelDimImmagine.Massime, 14, 10, rl)
             ' --> foto lato
             pg = New RelEParagrafo(rl)
             pg.Inserisci("")
-            im = New RelEImmagine(g_dp.DirLavoro + "\IS_Gr_Lato.jpg.tmp", RelImmagine.RelImgFormato.jpeg, RelStileImm.RelDimImmagine.Normale, 14, 10, rl)
+            im = New RelEImmagine(g_dp.DirLavoro + "\IS_Gr_Lato.jpg.tmp", RelImmagine.RelImgFormato.jpeg, RelStileImm.RelDimImmagine.Massime, 14, 10, rl)
             ' --> foto sopra
             pg = New RelEParagrafo(rl)
             pg.Inserisci("")
-            im = New RelEImmagine(g_dp.DirLavoro + "\IS_Gr_Sopra.jpg.tmp", RelImmagine.RelImgFormato.jpeg, RelStileImm.RelDimImmagine.Normale, 14, 10, rl)
+            im = New RelEImmagine(g_dp.DirLavoro + "\IS_Gr_Sopra.jpg.tmp", RelImmagine.RelImgFormato.jpeg, RelStileImm.RelDimImmagine.Massime, 14, 10, rl)
 
             pg = New RelEParagrafo(rl)
             pg.Inserisci("resistenze :", New RelStileTes(True, False))
@@ -1714,19 +1714,19 @@ Module ModuleTesti
             '    --> stereo 3d
             pg = New RelEParagrafo(rl)
             pg.Inserisci("")
-            im = New RelEImmagine(g_dp.DirLavoro + "\IS_Gr_3D.jpg.tmp", RelImmagine.RelImgFormato.jpeg, RelStileImm.RelDimImmagine.Normale, 14, 10, rl)
+            im = New RelEImmagine(g_dp.DirLavoro + "\IS_Gr_3D.jpg.tmp", RelImmagine.RelImgFormato.jpeg, RelStileImm.RelDimImmagine.Massime, 14, 10, rl)
             ' --> foto fronte
             pg = New RelEParagrafo(rl)
             pg.Inserisci("")
-            im = New RelEImmagine(g_dp.DirLavoro + "\IS_Gr_Fronte.jpg.tmp", RelImmagine.RelImgFormato.jpeg, RelStileImm.RelDimImmagine.Normale, 14, 10, rl)
+            im = New RelEImmagine(g_dp.DirLavoro + "\IS_Gr_Fronte.jpg.tmp", RelImmagine.RelImgFormato.jpeg, RelStileImm.RelDimImmagine.Massime, 14, 10, rl)
             ' --> foto lato
             pg = New RelEParagrafo(rl)
             pg.Inserisci("")
-            im = New RelEImmagine(g_dp.DirLavoro + "\IS_Gr_Lato.jpg.tmp", RelImmagine.RelImgFormato.jpeg, RelStileImm.RelDimImmagine.Normale, 14, 10, rl)
+            im = New RelEImmagine(g_dp.DirLavoro + "\IS_Gr_Lato.jpg.tmp", RelImmagine.RelImgFormato.jpeg, RelStileImm.RelDimImmagine.Massime, 14, 10, rl)
             ' --> foto sopra
             pg = New RelEParagrafo(rl)
             pg.Inserisci("")
-            im = New RelEImmagine(g_dp.DirLavoro + "\IS_Gr_Sopra.jpg.tmp", RelImmagine.RelImgFormato.jpeg, RelStileImm.RelDimImmagine.Normale, 14, 10, rl)
+            im = New RelEImmagine(g_dp.DirLavoro + "\IS_Gr_Sopra.jpg.tmp", RelImmagine.RelImgFormato.jpeg, RelStileImm.RelDimImmagine.Massime, 14, 10, rl)
 
             pg = New RelEParagrafo(rl)
             pg.Inserisci("resistenze :", New RelStileTes(True, False))
@@ -2114,7 +2114,7 @@ Module ModuleTesti
         c.StileCrea()
         c.Stile.SfoColore = Color.LightGray
         c.Inserisci("Rn-")
-        c.Inserisci("s", RelStileTes.RelCarTipo.MathCorsivo)
+        c.Inserisci("s", RelStileTes.RelCarTipo.Greco)
         c = New RelTabCella(r)
         c.StileCrea()
         c.Stile.SfoColore = Color.LightGray
@@ -2123,7 +2123,7 @@ Module ModuleTesti
         c.StileCrea()
         c.Stile.SfoColore = Color.LightGray
         c.Inserisci("Rt-")
-        c.Inserisci("s", RelStileTes.RelCarTipo.MathCorsivo)
+        c.Inserisci("s", RelStileTes.RelCarTipo.Greco)
         c = New RelTabCella(r)
         c.StileCrea()
         c.Stile.SfoColore = Color.LightGray
@@ -2132,7 +2132,7 @@ Module ModuleTesti
         c.StileCrea()
         c.Stile.SfoColore = Color.LightGray
         c.Inserisci("Delta-")
-        c.Inserisci("s", RelStileTes.RelCarTipo.MathCorsivo)
+        c.Inserisci("s", RelStileTes.RelCarTipo.Greco)
         c.Inserisci(" [°]")
         ' Only soil types that the profile actually uses get a row.
         For I = 0 To cm_ter_Num - 1
@@ -2242,7 +2242,7 @@ Module ModuleTesti
         ' The diameter and its standard deviation are printed as stored, in centimetres.
         pg.Inserisci("- diametro = " & cm_mas_di_d.ToString & " ")
         pg.Inserisci(" (")
-        pg.Inserisci("s", RelStileTes.RelCarTipo.MathCorsivo)
+        pg.Inserisci("s", RelStileTes.RelCarTipo.Greco)
         pg.Inserisci(" = " & cm_mas_di_d_Sdev.ToString & ") cm")
         pg = New RelEParagrafo(rl)
         pg.Inserisci("- velocità iniziali :")
@@ -2250,12 +2250,12 @@ Module ModuleTesti
         ' Velocities are stored in cm/s and printed in m/s. For example, 150 prints 1.5.
         pg.Inserisci("    orizzontale = " & (cm_mas_di_velH / 100.0).ToString & " ")
         pg.Inserisci(" (")
-        pg.Inserisci("s", RelStileTes.RelCarTipo.MathCorsivo)
+        pg.Inserisci("s", RelStileTes.RelCarTipo.Greco)
         pg.Inserisci(" = " & (cm_mas_di_velH_Sdev / 100.0).ToString & ") m/s")
         pg = New RelEParagrafo(rl)
         pg.Inserisci("    verticale = " & (cm_mas_di_velV / 100.0).ToString & " ")
         pg.Inserisci(" (")
-        pg.Inserisci("s", RelStileTes.RelCarTipo.MathCorsivo)
+        pg.Inserisci("s", RelStileTes.RelCarTipo.Greco)
         pg.Inserisci(" = " & (cm_mas_di_velV_Sdev / 100.0).ToString & ") m/s")
 
         If cm_bar_num > 0 Then
@@ -2319,17 +2319,17 @@ Module ModuleTesti
             pg = New RelEParagrafo(rl)
             pg.Inserisci("- Rn = " & cm_bar_Rn.ToString)
             pg.Inserisci(" (")
-            pg.Inserisci("s", RelStileTes.RelCarTipo.MathCorsivo)
+            pg.Inserisci("s", RelStileTes.RelCarTipo.Greco)
             pg.Inserisci(" = " & cm_bar_Rn_Sdv.ToString & ")")
             pg = New RelEParagrafo(rl)
             pg.Inserisci("- Rt = " & cm_bar_Rt.ToString)
             pg.Inserisci(" (")
-            pg.Inserisci("s", RelStileTes.RelCarTipo.MathCorsivo)
+            pg.Inserisci("s", RelStileTes.RelCarTipo.Greco)
             pg.Inserisci(" = " & cm_bar_Rt_Sdv.ToString & ")")
             pg = New RelEParagrafo(rl)
             pg.Inserisci("- Delta = " & cm_bar_De.ToString)
             pg.Inserisci(" (")
-            pg.Inserisci("s", RelStileTes.RelCarTipo.MathCorsivo)
+            pg.Inserisci("s", RelStileTes.RelCarTipo.Greco)
             pg.Inserisci(" = " & cm_bar_De_Sdv.ToString & ") [°]")
 
         End If
@@ -2358,7 +2358,7 @@ Module ModuleTesti
             nfd = IO.Path.GetTempFileName
             ' The trajectory drawing is written to its own temp file before being embedded.
             SalvaDisegnoCadutaMassi(nfd, 3)
-            im = New RelEImmagine(nfd, RelImmagine.RelImgFormato.jpeg, RelStileImm.RelDimImmagine.Normale, 14, 10, rl)
+            im = New RelEImmagine(nfd, RelImmagine.RelImgFormato.jpeg, RelStileImm.RelDimImmagine.Massime, 14, 10, rl)
 
             '-- STAMPO ELENCO DEGLI EVENTI DI UNA TRAIETTORIA 
             cm_cin_rm.TraiettoriaDmax(t0, t1, dxm, t_0, t_1, tet)
@@ -2654,7 +2654,7 @@ Module ModuleTesti
                 ' Each chart call sets exactly one flag: energy here, velocity and height in the
                 ' next two blocks.
                 SalvaDisegnoGrafici(nfd, True, False, False, False)
-                im = New RelEImmagine(nfd, RelImmagine.RelImgFormato.jpeg, RelStileImm.RelDimImmagine.Normale, 14, 10, rl)
+                im = New RelEImmagine(nfd, RelImmagine.RelImgFormato.jpeg, RelStileImm.RelDimImmagine.Massime, 14, 10, rl)
 
             End If
             If cm_mas_di_num > 1 Then
@@ -2675,7 +2675,7 @@ Module ModuleTesti
 
                 nfd = IO.Path.GetTempFileName
                 SalvaDisegnoGrafici(nfd, False, True, False, False)
-                im = New RelEImmagine(nfd, RelImmagine.RelImgFormato.jpeg, RelStileImm.RelDimImmagine.Normale, 14, 10, rl)
+                im = New RelEImmagine(nfd, RelImmagine.RelImgFormato.jpeg, RelStileImm.RelDimImmagine.Massime, 14, 10, rl)
 
             End If
             If cm_mas_di_num > 1 Then
@@ -2696,7 +2696,7 @@ Module ModuleTesti
 
                 nfd = IO.Path.GetTempFileName
                 SalvaDisegnoGrafici(nfd, False, False, True, False)
-                im = New RelEImmagine(nfd, RelImmagine.RelImgFormato.jpeg, RelStileImm.RelDimImmagine.Normale, 14, 10, rl)
+                im = New RelEImmagine(nfd, RelImmagine.RelImgFormato.jpeg, RelStileImm.RelDimImmagine.Massime, 14, 10, rl)
 
             End If
         End If
@@ -2763,7 +2763,7 @@ Module ModuleTesti
         Dim nfd As String
         nfd = IO.Path.GetTempFileName
         SalvaDisegnoStabilita2D(nfd)
-        im = New RelEImmagine(nfd, RelImmagine.RelImgFormato.jpeg, RelStileImm.RelDimImmagine.Normale, 14, 10, rl)
+        im = New RelEImmagine(nfd, RelImmagine.RelImgFormato.jpeg, RelStileImm.RelDimImmagine.Massime, 14, 10, rl)
 
         pg = New RelEParagrafo(rl)
         pg.Inserisci("")

@@ -65,7 +65,7 @@ Public Class materiali08_dati
         m81_AcAEs = AcAEs
         m81_AccK(0) = 1.05
         m81_AccK(1) = 1.15
-        m81_AccK(2) = 1.15
+        m81_AccK(2) = AcAK
         m81_AcAEuk = AcAEuk
         m81_AcAomog = AcAomog
         m81_AcASammTA = AcASammTA
@@ -233,8 +233,8 @@ Public Class materiali08_dati
         Return rsp
     End Function
     Public Function m82_kacc_() As Double
-        ' Indexed by steel type, so a type outside 0..2 throws. The values are fixed in
-        ' m83_impostaMateriale: ftk = 1.05*fyk for type 0 and 1.15*fyk otherwise.
+        ' Indexed by steel type, so a type outside 0..2 throws. m83_impostaMateriale sets 1.05 for
+        ' type 0, 1.15 for type 1 and AcAK for the other steel.
         Dim rsp As Double = m81_AccK(m81_TipAcc)
         Return rsp
     End Function

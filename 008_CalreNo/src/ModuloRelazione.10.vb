@@ -93,49 +93,49 @@ Partial Module ModuloRelazione
             rtce.Inserisci("punto ", StileTc)
             rtce.StileCrea()
             rtce.Stile.RigaInf = False
-            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             rtce.Stile.SfoColore = Color.LightGray
             rtce = New MideVan.RelTabCella(rtri)
             rtce.Inserisci("caso-", StileTc)
             rtce.StileCrea()
             rtce.Stile.RigaInf = False
-            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             rtce.Stile.SfoColore = Color.LightGray
             rtce = New MideVan.RelTabCella(rtri)
             rtce.Inserisci("l cr.", StileTc)
             rtce.StileCrea()
             rtce.Stile.RigaInf = False
-            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             rtce.Stile.SfoColore = Color.LightGray
             rtce = New MideVan.RelTabCella(rtri)
             rtce.Inserisci("Area cr.", StileTc)
             rtce.StileCrea()
             rtce.Stile.RigaInf = False
-            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             rtce.Stile.SfoColore = Color.LightGray
             rtce = New MideVan.RelTabCella(rtri)
             rtce.Inserisci("Perim cr.", StileTc)
             rtce.StileCrea()
             rtce.Stile.RigaInf = False
-            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             rtce.Stile.SfoColore = Color.LightGray
             rtce = New MideVan.RelTabCella(rtri)
             rtce.Inserisci("Resist cls", StileTc)
             rtce.StileCrea()
             rtce.Stile.RigaInf = False
-            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             rtce.Stile.SfoColore = Color.LightGray
             rtce = New MideVan.RelTabCella(rtri)
             rtce.Inserisci("Forza agente", StileTc)
             rtce.StileCrea()
             rtce.Stile.RigaInf = False
-            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             rtce.Stile.SfoColore = Color.LightGray
             rtce = New MideVan.RelTabCella(rtri)
             rtce.Inserisci("FS", StileTc)
             rtce.StileCrea()
             rtce.Stile.RigaInf = False
-            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             rtce.Stile.SfoColore = Color.LightGray
 
             rtri = New MideVan.RelTabRiga(rtab)
@@ -143,49 +143,49 @@ Partial Module ModuloRelazione
             rtce.Inserisci("maglia", StileTc)
             rtce.StileCrea()
             rtce.Stile.RigaSup = False
-            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             rtce.Stile.SfoColore = Color.LightGray
             rtce = New MideVan.RelTabCella(rtri)
             rtce.Inserisci("sest.", StileTc)
             rtce.StileCrea()
             rtce.Stile.RigaSup = False
-            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             rtce.Stile.SfoColore = Color.LightGray
             rtce = New MideVan.RelTabCella(rtri)
             rtce.Inserisci("[cm]", StileT10)
             rtce.StileCrea()
             rtce.Stile.RigaSup = False
-            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             rtce.Stile.SfoColore = Color.LightGray
             rtce = New MideVan.RelTabCella(rtri)
             rtce.Inserisci("[cmq]", StileT10)
             rtce.StileCrea()
             rtce.Stile.RigaSup = False
-            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             rtce.Stile.SfoColore = Color.LightGray
             rtce = New MideVan.RelTabCella(rtri)
             rtce.Inserisci("[cm]", StileT10)
             rtce.StileCrea()
             rtce.Stile.RigaSup = False
-            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             rtce.Stile.SfoColore = Color.LightGray
             rtce = New MideVan.RelTabCella(rtri)
             rtce.Inserisci("[daN]", StileT10)
             rtce.StileCrea()
             rtce.Stile.RigaSup = False
-            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             rtce.Stile.SfoColore = Color.LightGray
             rtce = New MideVan.RelTabCella(rtri)
             rtce.Inserisci("[daN]", StileT10)
             rtce.StileCrea()
             rtce.Stile.RigaSup = False
-            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             rtce.Stile.SfoColore = Color.LightGray
             rtce = New MideVan.RelTabCella(rtri)
             rtce.Inserisci(" ", StileT10)
             rtce.StileCrea()
             rtce.Stile.RigaSup = False
-            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             rtce.Stile.SfoColore = Color.LightGray
 
             For i = 0 To PL1_n_plinti - 1
@@ -268,55 +268,55 @@ Partial Module ModuloRelazione
             rtce.Inserisci("punto", StileTc)
             rtce.StileCrea()
             rtce.Stile.RigaInf = False
-            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             rtce.Stile.SfoColore = Color.LightGray
             rtce = New MideVan.RelTabCella(rtri)
             rtce.Inserisci("caso-", StileTc)
             rtce.StileCrea()
             rtce.Stile.RigaInf = False
-            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             rtce.Stile.SfoColore = Color.LightGray
             rtce = New MideVan.RelTabCella(rtri)
             rtce.Inserisci("l cr.", StileTc)
             rtce.StileCrea()
             rtce.Stile.RigaInf = False
-            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             rtce.Stile.SfoColore = Color.LightGray
             rtce = New MideVan.RelTabCella(rtri)
             rtce.Inserisci("beta", StileTc)
             rtce.StileCrea()
             rtce.Stile.RigaInf = False
-            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             rtce.Stile.SfoColore = Color.LightGray
             rtce = New MideVan.RelTabCella(rtri)
             rtce.Inserisci("Area cr.", StileTc)
             rtce.StileCrea()
             rtce.Stile.RigaInf = False
-            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             rtce.Stile.SfoColore = Color.LightGray
             rtce = New MideVan.RelTabCella(rtri)
             rtce.Inserisci("Perim cr.", StileTc)
             rtce.StileCrea()
             rtce.Stile.RigaInf = False
-            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             rtce.Stile.SfoColore = Color.LightGray
             rtce = New MideVan.RelTabCella(rtri)
             rtce.Inserisci("Vpd", StileTc)
             rtce.StileCrea()
             rtce.Stile.RigaInf = False
-            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             rtce.Stile.SfoColore = Color.LightGray
             rtce = New MideVan.RelTabCella(rtri)
             rtce.Inserisci("Vpu", StileTc)
             rtce.StileCrea()
             rtce.Stile.RigaInf = False
-            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             rtce.Stile.SfoColore = Color.LightGray
             rtce = New MideVan.RelTabCella(rtri)
             rtce.Inserisci("FS", StileTc)
             rtce.StileCrea()
             rtce.Stile.RigaInf = False
-            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             rtce.Stile.SfoColore = Color.LightGray
 
             rtri = New MideVan.RelTabRiga(rtab)
@@ -324,55 +324,55 @@ Partial Module ModuloRelazione
             rtce.Inserisci("maglia", StileTc)
             rtce.StileCrea()
             rtce.Stile.RigaSup = False
-            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             rtce.Stile.SfoColore = Color.LightGray
             rtce = New MideVan.RelTabCella(rtri)
             rtce.Inserisci("sest.", StileTc)
             rtce.StileCrea()
             rtce.Stile.RigaSup = False
-            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             rtce.Stile.SfoColore = Color.LightGray
             rtce = New MideVan.RelTabCella(rtri)
             rtce.Inserisci("[cm]", StileT10)
             rtce.StileCrea()
             rtce.Stile.RigaSup = False
-            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             rtce.Stile.SfoColore = Color.LightGray
             rtce = New MideVan.RelTabCella(rtri)
             rtce.Inserisci(".", StileT10)
             rtce.StileCrea()
             rtce.Stile.RigaSup = False
-            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             rtce.Stile.SfoColore = Color.LightGray
             rtce = New MideVan.RelTabCella(rtri)
             rtce.Inserisci("[cmq]", StileT10)
             rtce.StileCrea()
             rtce.Stile.RigaSup = False
-            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             rtce.Stile.SfoColore = Color.LightGray
             rtce = New MideVan.RelTabCella(rtri)
             rtce.Inserisci("[cm]", StileT10)
             rtce.StileCrea()
             rtce.Stile.RigaSup = False
-            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             rtce.Stile.SfoColore = Color.LightGray
             rtce = New MideVan.RelTabCella(rtri)
             rtce.Inserisci("[daN]", StileT10)
             rtce.StileCrea()
             rtce.Stile.RigaSup = False
-            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             rtce.Stile.SfoColore = Color.LightGray
             rtce = New MideVan.RelTabCella(rtri)
             rtce.Inserisci("[daN]", StileT10)
             rtce.StileCrea()
             rtce.Stile.RigaSup = False
-            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             rtce.Stile.SfoColore = Color.LightGray
             rtce = New MideVan.RelTabCella(rtri)
             rtce.Inserisci(" ", StileT10)
             rtce.StileCrea()
             rtce.Stile.RigaSup = False
-            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            rtce.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             rtce.Stile.SfoColore = Color.LightGray
 
             For i = 0 To PL1_n_plinti - 1

@@ -57,7 +57,7 @@ Partial Module ModuloRelazione
         cella.Inserisci("punto", stile_nor)
         cella.StileCrea()
         cella.Stile.RigaInf = False
-        cella.Stile.Allineamento = RelStileCel.RelAllCella.Centrato
+        cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
         cella.Stile.SfoColore = Color.LightGray
 
         ' The headers are split over two rows, for example "caso-" here and "sest." below. RigaInf
@@ -67,7 +67,7 @@ Partial Module ModuloRelazione
         cella.Inserisci("caso-", stile_nor)
         cella.StileCrea()
         cella.Stile.RigaInf = False
-        cella.Stile.Allineamento = RelStileCel.RelAllCella.Centrato
+        cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
 
         ' The two moment columns are headed Msd/Mrd under the first group of settings and
         ' M.ag/M.res under the second. The data rows below fill these two columns the same way in
@@ -77,26 +77,26 @@ Partial Module ModuloRelazione
             cella.Inserisci("Msd", stile_nor)
             cella.StileCrea()
             cella.Stile.RigaInf = False
-            cella.Stile.Allineamento = RelStileCel.RelAllCella.Centrato
+            cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
             cella = New RelTabCella(riga)
             cella.Inserisci("Mrd", stile_nor)
             cella.StileCrea()
             cella.Stile.RigaInf = False
-            cella.Stile.Allineamento = RelStileCel.RelAllCella.Centrato
+            cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
         ElseIf PL5_DM_ok And PL4_DM_TA_ok Then
             cella = New RelTabCella(riga)
             cella.Inserisci("M.ag", stile_nor)
             cella.StileCrea()
             cella.Stile.RigaInf = False
-            cella.Stile.Allineamento = RelStileCel.RelAllCella.Centrato
+            cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
             cella = New RelTabCella(riga)
             cella.Inserisci("M.res", stile_nor)
             cella.StileCrea()
             cella.Stile.RigaInf = False
-            cella.Stile.Allineamento = RelStileCel.RelAllCella.Centrato
+            cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
         End If
 
@@ -104,19 +104,19 @@ Partial Module ModuloRelazione
         cella.Inserisci("Sezione", stile_nor)
         cella.StileCrea()
         cella.Stile.RigaInf = False
-        cella.Stile.Allineamento = RelStileCel.RelAllCella.Centrato
+        cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
         cella.Stile.SfoColore = Color.LightGray
         cella = New RelTabCella(riga)
         cella.Inserisci("Af inf", stile_nor)
         cella.StileCrea()
         cella.Stile.RigaInf = False
-        cella.Stile.Allineamento = RelStileCel.RelAllCella.Centrato
+        cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
         cella.Stile.SfoColore = Color.LightGray
         cella = New RelTabCella(riga)
         cella.Inserisci("FS", stile_nor)
         cella.StileCrea()
         cella.Stile.RigaInf = False
-        cella.Stile.Allineamento = RelStileCel.RelAllCella.Centrato
+        cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
         cella.Stile.SfoColore = Color.LightGray
 
         ' This second header row carries the units. Its cells must stay in the same column order
@@ -126,43 +126,43 @@ Partial Module ModuloRelazione
         cella.Inserisci("maglia", stile_nor)
         cella.StileCrea()
         cella.Stile.RigaSup = False
-        cella.Stile.Allineamento = RelStileCel.RelAllCella.Centrato
+        cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
         cella.Stile.SfoColore = Color.LightGray
         cella = New RelTabCella(riga)
         cella.Inserisci("sest.", stile_nor)
         cella.StileCrea()
         cella.Stile.RigaSup = False
-        cella.Stile.Allineamento = RelStileCel.RelAllCella.Centrato
+        cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
         cella.Stile.SfoColore = Color.LightGray
         cella = New RelTabCella(riga)
         cella.Inserisci("[daN*cm]", stile_nor_8)
         cella.StileCrea()
         cella.Stile.RigaSup = False
-        cella.Stile.Allineamento = RelStileCel.RelAllCella.Centrato
+        cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
         cella.Stile.SfoColore = Color.LightGray
         cella = New RelTabCella(riga)
         cella.Inserisci(" [daN*cm]", stile_nor_8)
         cella.StileCrea()
         cella.Stile.RigaSup = False
-        cella.Stile.Allineamento = RelStileCel.RelAllCella.Centrato
+        cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
         cella.Stile.SfoColore = Color.LightGray
         cella = New RelTabCella(riga)
         cella.Inserisci(" [cm]", stile_nor_8)
         cella.StileCrea()
         cella.Stile.RigaSup = False
-        cella.Stile.Allineamento = RelStileCel.RelAllCella.Centrato
+        cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
         cella.Stile.SfoColore = Color.LightGray
         cella = New RelTabCella(riga)
         cella.Inserisci(" [cm2]", stile_nor_8)
         cella.StileCrea()
         cella.Stile.RigaSup = False
-        cella.Stile.Allineamento = RelStileCel.RelAllCella.Centrato
+        cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
         cella.Stile.SfoColore = Color.LightGray
         cella = New RelTabCella(riga)
         cella.Inserisci("  ", stile_nor_8)
         cella.StileCrea()
         cella.Stile.RigaSup = False
-        cella.Stile.Allineamento = RelStileCel.RelAllCella.Centrato
+        cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
         cella.Stile.SfoColore = Color.LightGray
 
         ' The footing type picks which per-type flag array is read. That array is indexed through
@@ -285,14 +285,14 @@ Partial Module ModuloRelazione
         cella.Inserisci("punto", stile_nor)
         cella.StileCrea()
         cella.Stile.RigaInf = False
-        cella.Stile.Allineamento = RelStileCel.RelAllCella.Centrato
+        cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
         cella.Stile.SfoColore = Color.LightGray
 
         cella = New RelTabCella(riga)
         cella.Inserisci("caso-", stile_nor)
         cella.StileCrea()
         cella.Stile.RigaInf = False
-        cella.Stile.Allineamento = RelStileCel.RelAllCella.Centrato
+        cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
         cella.Stile.SfoColore = Color.LightGray
 
         ' This uses the same column-label choice as the X table.
@@ -301,26 +301,26 @@ Partial Module ModuloRelazione
             cella.Inserisci("Msd", stile_nor)
             cella.StileCrea()
             cella.Stile.RigaInf = False
-            cella.Stile.Allineamento = RelStileCel.RelAllCella.Centrato
+            cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
             cella = New RelTabCella(riga)
             cella.Inserisci("Mrd", stile_nor)
             cella.StileCrea()
             cella.Stile.RigaInf = False
-            cella.Stile.Allineamento = RelStileCel.RelAllCella.Centrato
+            cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
         ElseIf PL5_DM_ok And PL4_DM_TA_ok Then
             cella = New RelTabCella(riga)
             cella.Inserisci("M.ag", stile_nor)
             cella.StileCrea()
             cella.Stile.RigaInf = False
-            cella.Stile.Allineamento = RelStileCel.RelAllCella.Centrato
+            cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
             cella = New RelTabCella(riga)
             cella.Inserisci("M.res", stile_nor)
             cella.StileCrea()
             cella.Stile.RigaInf = False
-            cella.Stile.Allineamento = RelStileCel.RelAllCella.Centrato
+            cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
         End If
 
@@ -328,19 +328,19 @@ Partial Module ModuloRelazione
         cella.Inserisci("Sezione", stile_nor)
         cella.StileCrea()
         cella.Stile.RigaInf = False
-        cella.Stile.Allineamento = RelStileCel.RelAllCella.Centrato
+        cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
         cella.Stile.SfoColore = Color.LightGray
         cella = New RelTabCella(riga)
         cella.Inserisci("Af inf", stile_nor)
         cella.StileCrea()
         cella.Stile.RigaInf = False
-        cella.Stile.Allineamento = RelStileCel.RelAllCella.Centrato
+        cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
         cella.Stile.SfoColore = Color.LightGray
         cella = New RelTabCella(riga)
         cella.Inserisci("FS", stile_nor)
         cella.StileCrea()
         cella.Stile.RigaInf = False
-        cella.Stile.Allineamento = RelStileCel.RelAllCella.Centrato
+        cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
         cella.Stile.SfoColore = Color.LightGray
 
         riga = New RelTabRiga(tab)
@@ -348,43 +348,43 @@ Partial Module ModuloRelazione
         cella.Inserisci("maglia", stile_nor)
         cella.StileCrea()
         cella.Stile.RigaSup = False
-        cella.Stile.Allineamento = RelStileCel.RelAllCella.Centrato
+        cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
         cella.Stile.SfoColore = Color.LightGray
         cella = New RelTabCella(riga)
         cella.Inserisci("sest.", stile_nor)
         cella.StileCrea()
         cella.Stile.RigaSup = False
-        cella.Stile.Allineamento = RelStileCel.RelAllCella.Centrato
+        cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
         cella.Stile.SfoColore = Color.LightGray
         cella = New RelTabCella(riga)
         cella.Inserisci("[daN*cm]", stile_nor_8)
         cella.StileCrea()
         cella.Stile.RigaSup = False
-        cella.Stile.Allineamento = RelStileCel.RelAllCella.Centrato
+        cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
         cella.Stile.SfoColore = Color.LightGray
         cella = New RelTabCella(riga)
         cella.Inserisci(" [daN*cm]", stile_nor_8)
         cella.StileCrea()
         cella.Stile.RigaSup = False
-        cella.Stile.Allineamento = RelStileCel.RelAllCella.Centrato
+        cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
         cella.Stile.SfoColore = Color.LightGray
         cella = New RelTabCella(riga)
         cella.Inserisci(" [cm]", stile_nor_8)
         cella.StileCrea()
         cella.Stile.RigaSup = False
-        cella.Stile.Allineamento = RelStileCel.RelAllCella.Centrato
+        cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
         cella.Stile.SfoColore = Color.LightGray
         cella = New RelTabCella(riga)
         cella.Inserisci("[cm2]", stile_nor_8)
         cella.StileCrea()
         cella.Stile.RigaSup = False
-        cella.Stile.Allineamento = RelStileCel.RelAllCella.Centrato
+        cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
         cella.Stile.SfoColore = Color.LightGray
         cella = New RelTabCella(riga)
         cella.Inserisci("  ", stile_nor_8)
         cella.StileCrea()
         cella.Stile.RigaSup = False
-        cella.Stile.Allineamento = RelStileCel.RelAllCella.Centrato
+        cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
         cella.Stile.SfoColore = Color.LightGray
 
 

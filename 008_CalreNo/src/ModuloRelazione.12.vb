@@ -88,49 +88,49 @@ Partial Module ModuloRelazione
             r1_cl.Inserisci("punto", stl_norm_max)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaInf = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci("palo", stl_norm_max)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaInf = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci(" N ", stl_norm_max)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaInf = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci(" Mx ", stl_norm_max)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaInf = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci(" My ", stl_norm_max)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaInf = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci(" Tx ", stl_norm_max)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaInf = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci(" Ty ", stl_norm_max)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaInf = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             ' Units row. `max÷min` matches the two values written in each data cell.
@@ -140,49 +140,49 @@ Partial Module ModuloRelazione
             r1_cl.Inserisci("maglia", stl_norm_max)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaSup = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci("n°-tip.", stl_std_numeri)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaSup = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci("[daN](max÷min)", stl_std_numeri)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaSup = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci("[daN*cm](max÷min)", stl_std_numeri)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaSup = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci("[daN*cm](max÷min)", stl_std_numeri)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaSup = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci("[daN](max÷min)", stl_std_numeri)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaSup = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci("[daN](max÷min)", stl_std_numeri)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaSup = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
                 ' One row per pile of each square or rectangular footing. The pile count comes
@@ -401,70 +401,70 @@ Partial Module ModuloRelazione
             r1_cl.Inserisci("punto", stl_norm_max)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaInf = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci("tipo", stl_norm_max)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaInf = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci("ind.", stl_norm_max)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaInf = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci("tipo", stl_norm_max)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaInf = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci("caso-", stl_norm_max)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaInf = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci("N", stl_norm_max)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaInf = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci("Mx", stl_norm_max)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaInf = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci("My", stl_norm_max)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaInf = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci("Tx", stl_norm_max)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaInf = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci("Ty", stl_norm_max)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaInf = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_rg = New MideVan.RelTabRiga(tab_plt)
@@ -473,70 +473,70 @@ Partial Module ModuloRelazione
             r1_cl.Inserisci("maglia", stl_norm_max)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaSup = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci("plinto", stl_norm_max)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaSup = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci("palo", stl_norm_max)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaSup = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci("palo", stl_norm_max)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaSup = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci("sest.", stl_norm_max)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaSup = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci("[daN]", stl_std_numeri)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaSup = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci("[daN*cm]", stl_std_numeri)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaSup = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci("[daN*cm]", stl_std_numeri)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaSup = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci("[daN]", stl_std_numeri)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaSup = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci("[daN]", stl_std_numeri)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaSup = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             ' Only footings on piles appear in the detail table. The summary table above lists
@@ -571,7 +571,7 @@ Partial Module ModuloRelazione
                                     Else
                                         r1_cl.Inserisci("//", stl_norm_max)
                                         r1_cl.StileCrea()
-                                        r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+                                        r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                                     End If
                                     pla_cont = pla_cont + 1
 
@@ -650,7 +650,7 @@ Partial Module ModuloRelazione
                                         r1_cl.IntervalloColonne = 5
                                         r1_cl.Inserisci("non utilizzato!", stl_norm_max)
                                         r1_cl.StileCrea()
-                                        r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+                                        r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                                     End If
                                 Next
                             Next
@@ -673,7 +673,7 @@ Partial Module ModuloRelazione
                                     Else
                                         r1_cl.Inserisci("//", stl_norm_max)
                                         r1_cl.StileCrea()
-                                        r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+                                        r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                                     End If
                                     pla_cont = pla_cont + 1
 
@@ -734,7 +734,7 @@ Partial Module ModuloRelazione
                                         r1_cl.IntervalloColonne = 5
                                         r1_cl.Inserisci("non utilizzato!", stl_norm_max)
                                         r1_cl.StileCrea()
-                                        r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+                                        r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                                     End If
                                 Next
                             Next
@@ -869,70 +869,70 @@ Partial Module ModuloRelazione
                 r1_cl.Inserisci("Cosa", stl_norm_max)
                 r1_cl.StileCrea()
                 r1_cl.Stile.RigaInf = False
-                r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+                r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 r1_cl.Stile.SfoColore = Color.LightGray
 
                 r1_cl = New MideVan.RelTabCella(r1_rg)
                 r1_cl.Inserisci("Caso-", stl_norm_max)
                 r1_cl.StileCrea()
                 r1_cl.Stile.RigaInf = False
-                r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+                r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 r1_cl.Stile.SfoColore = Color.LightGray
 
                 r1_cl = New MideVan.RelTabCella(r1_rg)
                 r1_cl.Inserisci("punto", stl_norm_max)
                 r1_cl.StileCrea()
                 r1_cl.Stile.RigaInf = False
-                r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+                r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 r1_cl.Stile.SfoColore = Color.LightGray
 
                 r1_cl = New MideVan.RelTabCella(r1_rg)
                 r1_cl.Inserisci("ind.", stl_norm_max)
                 r1_cl.StileCrea()
                 r1_cl.Stile.RigaInf = False
-                r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+                r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 r1_cl.Stile.SfoColore = Color.LightGray
 
                 r1_cl = New MideVan.RelTabCella(r1_rg)
                 r1_cl.Inserisci("tipo", stl_norm_max)
                 r1_cl.StileCrea()
                 r1_cl.Stile.RigaInf = False
-                r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+                r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 r1_cl.Stile.SfoColore = Color.LightGray
 
                 r1_cl = New MideVan.RelTabCella(r1_rg)
                 r1_cl.Inserisci("N", stl_norm_max)
                 r1_cl.StileCrea()
                 r1_cl.Stile.RigaInf = False
-                r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+                r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 r1_cl.Stile.SfoColore = Color.LightGray
 
                 r1_cl = New MideVan.RelTabCella(r1_rg)
                 r1_cl.Inserisci("Mx", stl_norm_max)
                 r1_cl.StileCrea()
                 r1_cl.Stile.RigaInf = False
-                r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+                r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 r1_cl.Stile.SfoColore = Color.LightGray
 
                 r1_cl = New MideVan.RelTabCella(r1_rg)
                 r1_cl.Inserisci("My", stl_norm_max)
                 r1_cl.StileCrea()
                 r1_cl.Stile.RigaInf = False
-                r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+                r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 r1_cl.Stile.SfoColore = Color.LightGray
 
                 r1_cl = New MideVan.RelTabCella(r1_rg)
                 r1_cl.Inserisci("Tx", stl_norm_max)
                 r1_cl.StileCrea()
                 r1_cl.Stile.RigaInf = False
-                r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+                r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 r1_cl.Stile.SfoColore = Color.LightGray
 
                 r1_cl = New MideVan.RelTabCella(r1_rg)
                 r1_cl.Inserisci("Ty", stl_norm_max)
                 r1_cl.StileCrea()
                 r1_cl.Stile.RigaInf = False
-                r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+                r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 r1_cl.Stile.SfoColore = Color.LightGray
 
                 r1_rg = New MideVan.RelTabRiga(tab_plt)
@@ -941,70 +941,70 @@ Partial Module ModuloRelazione
                 r1_cl.Inserisci("", stl_norm_max)
                 r1_cl.StileCrea()
                 r1_cl.Stile.RigaSup = False
-                r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+                r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 r1_cl.Stile.SfoColore = Color.LightGray
 
                 r1_cl = New MideVan.RelTabCella(r1_rg)
                 r1_cl.Inserisci("sest.", stl_norm_max)
                 r1_cl.StileCrea()
                 r1_cl.Stile.RigaSup = False
-                r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+                r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 r1_cl.Stile.SfoColore = Color.LightGray
 
                 r1_cl = New MideVan.RelTabCella(r1_rg)
                 r1_cl.Inserisci("maglia", stl_norm_max)
                 r1_cl.StileCrea()
                 r1_cl.Stile.RigaSup = False
-                r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+                r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 r1_cl.Stile.SfoColore = Color.LightGray
 
                 r1_cl = New MideVan.RelTabCella(r1_rg)
                 r1_cl.Inserisci("palo", stl_norm_max)
                 r1_cl.StileCrea()
                 r1_cl.Stile.RigaSup = False
-                r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+                r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 r1_cl.Stile.SfoColore = Color.LightGray
 
                 r1_cl = New MideVan.RelTabCella(r1_rg)
                 r1_cl.Inserisci("plinto", stl_norm_max)
                 r1_cl.StileCrea()
                 r1_cl.Stile.RigaSup = False
-                r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+                r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 r1_cl.Stile.SfoColore = Color.LightGray
 
                 r1_cl = New MideVan.RelTabCella(r1_rg)
                 r1_cl.Inserisci("[daN]", stl_std_numeri)
                 r1_cl.StileCrea()
                 r1_cl.Stile.RigaSup = False
-                r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+                r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 r1_cl.Stile.SfoColore = Color.LightGray
 
                 r1_cl = New MideVan.RelTabCella(r1_rg)
                 r1_cl.Inserisci("[daN*cm]", stl_std_numeri)
                 r1_cl.StileCrea()
                 r1_cl.Stile.RigaSup = False
-                r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+                r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 r1_cl.Stile.SfoColore = Color.LightGray
 
                 r1_cl = New MideVan.RelTabCella(r1_rg)
                 r1_cl.Inserisci("[daN*cm]", stl_std_numeri)
                 r1_cl.StileCrea()
                 r1_cl.Stile.RigaSup = False
-                r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+                r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 r1_cl.Stile.SfoColore = Color.LightGray
 
                 r1_cl = New MideVan.RelTabCella(r1_rg)
                 r1_cl.Inserisci("[daN]", stl_std_numeri)
                 r1_cl.StileCrea()
                 r1_cl.Stile.RigaSup = False
-                r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+                r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 r1_cl.Stile.SfoColore = Color.LightGray
 
                 r1_cl = New MideVan.RelTabCella(r1_rg)
                 r1_cl.Inserisci("[daN]", stl_std_numeri)
                 r1_cl.StileCrea()
                 r1_cl.Stile.RigaSup = False
-                r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+                r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 r1_cl.Stile.SfoColore = Color.LightGray
 
                 ' Rows follow the sorted and merged order of the entries.
@@ -1129,42 +1129,42 @@ Partial Module ModuloRelazione
             r1_cl.Inserisci("punto", stl_norm_max)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaInf = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci("SZ", stl_norm_max)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaInf = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci("SX", stl_norm_max)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaInf = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci("SY", stl_norm_max)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaInf = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci("RX", stl_norm_max)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaInf = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci("RY", stl_norm_max)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaInf = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_rg = New MideVan.RelTabRiga(tab_plt)
@@ -1173,42 +1173,42 @@ Partial Module ModuloRelazione
             r1_cl.Inserisci("maglia", stl_norm_max)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaSup = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci("[cm]", stl_std_numeri)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaSup = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci("[cm]", stl_std_numeri)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaSup = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci("[cm]", stl_std_numeri)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaSup = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci("[°]", stl_std_numeri)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaSup = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci("[°]", stl_std_numeri)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaSup = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             ' The case indices of the footing's extremes. They are set again for every footing
@@ -1332,21 +1332,21 @@ Partial Module ModuloRelazione
             r1_cl.Inserisci("punto", stl_norm_max)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaInf = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci("vertice", stl_norm_max)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaInf = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci("SZ", stl_norm_max)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaInf = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_rg = New MideVan.RelTabRiga(tab_plt)
@@ -1355,21 +1355,21 @@ Partial Module ModuloRelazione
             r1_cl.Inserisci("maglia", stl_norm_max)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaSup = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci("(x,y)", stl_std_numeri)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaSup = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             r1_cl = New MideVan.RelTabCella(r1_rg)
             r1_cl.Inserisci("[cm]", stl_std_numeri)
             r1_cl.StileCrea()
             r1_cl.Stile.RigaSup = False
-            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+            r1_cl.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             r1_cl.Stile.SfoColore = Color.LightGray
 
             For i = 0 To PL1_n_plinti - 1

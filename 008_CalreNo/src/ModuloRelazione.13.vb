@@ -98,43 +98,43 @@ Partial Module ModuloRelazione
                 ' head reads as one cell. On every cell StileCrea is called before any Stile
                 ' property is changed.
                 cella.Stile.RigaInf = False
-                cella.Stile.Allineamento = RelStileCel.RelAllCella.Sinistra
+                cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New RelTabCella(riga)
                 Call cella.Inserisci("Max N (estremi)", StileNormale)
                 Call cella.StileCrea()
                 cella.Stile.RigaInf = False
-                cella.Stile.Allineamento = RelStileCel.RelAllCella.Sinistra
+                cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New RelTabCella(riga)
                 Call cella.Inserisci("Area eff. Long.", StileNormale)
                 Call cella.StileCrea()
                 cella.Stile.RigaInf = False
-                cella.Stile.Allineamento = RelStileCel.RelAllCella.Sinistra
+                cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New RelTabCella(riga)
                 Call cella.Inserisci("Area ric. Long.", StileNormale)
                 Call cella.StileCrea()
                 cella.Stile.RigaInf = False
-                cella.Stile.Allineamento = RelStileCel.RelAllCella.Sinistra
+                cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New RelTabCella(riga)
                 Call cella.Inserisci("Area eff. Staffe", StileNormale)
                 Call cella.StileCrea()
                 cella.Stile.RigaInf = False
-                cella.Stile.Allineamento = RelStileCel.RelAllCella.Sinistra
+                cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New RelTabCella(riga)
                 Call cella.Inserisci("Area ric. Staffe", StileNormale)
                 Call cella.StileCrea()
                 cella.Stile.RigaInf = False
-                cella.Stile.Allineamento = RelStileCel.RelAllCella.Sinistra
+                cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New RelTabCella(riga)
                 Call cella.Inserisci("Passo Staffe", StileNormale)
                 Call cella.StileCrea()
                 cella.Stile.RigaInf = False
-                cella.Stile.Allineamento = RelStileCel.RelAllCella.Sinistra
+                cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                 cella.Stile.SfoColore = Color.LightGray
 
                 ' Unit row. Its cells must stay in the same order and count as the label row
@@ -144,43 +144,43 @@ Partial Module ModuloRelazione
                 Call cella.Inserisci("(pi-pf)", StileNormale)
                 Call cella.StileCrea()
                 cella.Stile.RigaSup = False
-                cella.Stile.Allineamento = RelStileCel.RelAllCella.Sinistra
+                cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New RelTabCella(riga)
                 Call cella.Inserisci("[daN]", StileNormalePiccolo)
                 Call cella.StileCrea()
                 cella.Stile.RigaSup = False
-                cella.Stile.Allineamento = RelStileCel.RelAllCella.Sinistra
+                cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New RelTabCella(riga)
                 Call cella.Inserisci("[cmq]", StileNormalePiccolo)
                 Call cella.StileCrea()
                 cella.Stile.RigaSup = False
-                cella.Stile.Allineamento = RelStileCel.RelAllCella.Sinistra
+                cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New RelTabCella(riga)
                 Call cella.Inserisci("[cmq]", StileNormalePiccolo)
                 Call cella.StileCrea()
                 cella.Stile.RigaSup = False
-                cella.Stile.Allineamento = RelStileCel.RelAllCella.Sinistra
+                cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New RelTabCella(riga)
                 Call cella.Inserisci("[cmq/m]", StileNormalePiccolo)
                 Call cella.StileCrea()
                 cella.Stile.RigaSup = False
-                cella.Stile.Allineamento = RelStileCel.RelAllCella.Sinistra
+                cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New RelTabCella(riga)
                 Call cella.Inserisci("[cmq/m]", StileNormalePiccolo)
                 Call cella.StileCrea()
                 cella.Stile.RigaSup = False
-                cella.Stile.Allineamento = RelStileCel.RelAllCella.Sinistra
+                cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New RelTabCella(riga)
                 Call cella.Inserisci("[cm]", StileNormalePiccolo)
                 Call cella.StileCrea()
                 cella.Stile.RigaSup = False
-                cella.Stile.Allineamento = RelStileCel.RelAllCella.Sinistra
+                cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                 cella.Stile.SfoColore = Color.LightGray
 
                 ' Provided longitudinal area of the four bars, with the diameter in cm (it is
@@ -304,31 +304,31 @@ Partial Module ModuloRelazione
                 Call cella.Inserisci("trave", StileNormale)
                 Call cella.StileCrea()
                 cella.Stile.RigaInf = False
-                cella.Stile.Allineamento = RelStileCel.RelAllCella.Sinistra
+                cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New RelTabCella(riga)
                 Call cella.Inserisci("Max T (estremi)", StileNormale)
                 Call cella.StileCrea()
                 cella.Stile.RigaInf = False
-                cella.Stile.Allineamento = RelStileCel.RelAllCella.Sinistra
+                cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New RelTabCella(riga)
                 Call cella.Inserisci("Area Effettiva", StileNormale)
                 Call cella.StileCrea()
                 cella.Stile.RigaInf = False
-                cella.Stile.Allineamento = RelStileCel.RelAllCella.Sinistra
+                cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New RelTabCella(riga)
                 Call cella.Inserisci("Area Richiesta", StileNormale)
                 Call cella.StileCrea()
                 cella.Stile.RigaInf = False
-                cella.Stile.Allineamento = RelStileCel.RelAllCella.Sinistra
+                cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New RelTabCella(riga)
                 Call cella.Inserisci("Passo Staffe", StileNormale)
                 Call cella.StileCrea()
                 cella.Stile.RigaInf = False
-                cella.Stile.Allineamento = RelStileCel.RelAllCella.Sinistra
+                cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                 cella.Stile.SfoColore = Color.LightGray
 
                 ' Unit row for the five EC columns, in the same order as the labels above.
@@ -337,31 +337,31 @@ Partial Module ModuloRelazione
                 Call cella.Inserisci("(pi-pf)", StileNormale)
                 Call cella.StileCrea()
                 cella.Stile.RigaSup = False
-                cella.Stile.Allineamento = RelStileCel.RelAllCella.Sinistra
+                cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New RelTabCella(riga)
                 Call cella.Inserisci("[daN]", StileNormalePiccolo)
                 Call cella.StileCrea()
                 cella.Stile.RigaSup = False
-                cella.Stile.Allineamento = RelStileCel.RelAllCella.Sinistra
+                cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New RelTabCella(riga)
                 Call cella.Inserisci("[cmq]", StileNormalePiccolo)
                 Call cella.StileCrea()
                 cella.Stile.RigaSup = False
-                cella.Stile.Allineamento = RelStileCel.RelAllCella.Sinistra
+                cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New RelTabCella(riga)
                 Call cella.Inserisci("[cmq]", StileNormalePiccolo)
                 Call cella.StileCrea()
                 cella.Stile.RigaSup = False
-                cella.Stile.Allineamento = RelStileCel.RelAllCella.Sinistra
+                cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New RelTabCella(riga)
                 Call cella.Inserisci("[cm]", StileNormalePiccolo)
                 Call cella.StileCrea()
                 cella.Stile.RigaSup = False
-                cella.Stile.Allineamento = RelStileCel.RelAllCella.Sinistra
+                cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                 cella.Stile.SfoColore = Color.LightGray
 
                 ' Same four-bar area as in the DM branch. The EC table has no stirrup area
@@ -508,31 +508,31 @@ Partial Module ModuloRelazione
                 Call cella.Inserisci("trave", StileNormale)
                 Call cella.StileCrea()
                 cella.Stile.RigaInf = False
-                cella.Stile.Allineamento = RelStileCel.RelAllCella.Sinistra
+                cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New RelTabCella(riga)
                 Call cella.Inserisci("Norm", StileNormale)
                 Call cella.StileCrea()
                 cella.Stile.RigaInf = False
-                cella.Stile.Allineamento = RelStileCel.RelAllCella.Sinistra
+                cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New RelTabCella(riga)
                 Call cella.Inserisci("Area Acc Effettiva", StileNormale)
                 Call cella.StileCrea()
                 cella.Stile.RigaInf = False
-                cella.Stile.Allineamento = RelStileCel.RelAllCella.Sinistra
+                cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New RelTabCella(riga)
                 Call cella.Inserisci("Area Acc Richiesta", StileNormale)
                 Call cella.StileCrea()
                 cella.Stile.RigaInf = False
-                cella.Stile.Allineamento = RelStileCel.RelAllCella.Sinistra
+                cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New RelTabCella(riga)
                 Call cella.Inserisci("Passo Staffe", StileNormale)
                 Call cella.StileCrea()
                 cella.Stile.RigaInf = False
-                cella.Stile.Allineamento = RelStileCel.RelAllCella.Sinistra
+                cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                 cella.Stile.SfoColore = Color.LightGray
 
                 ' Unit row for the five NTC columns, in the same order as the labels above.
@@ -541,31 +541,31 @@ Partial Module ModuloRelazione
                 Call cella.Inserisci("(pi-pf)", StileNormale)
                 Call cella.StileCrea()
                 cella.Stile.RigaSup = False
-                cella.Stile.Allineamento = RelStileCel.RelAllCella.Sinistra
+                cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New RelTabCella(riga)
                 Call cella.Inserisci("[daN]", StileNormalePiccolo)
                 Call cella.StileCrea()
                 cella.Stile.RigaSup = False
-                cella.Stile.Allineamento = RelStileCel.RelAllCella.Sinistra
+                cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New RelTabCella(riga)
                 Call cella.Inserisci("[cmq]", StileNormalePiccolo)
                 Call cella.StileCrea()
                 cella.Stile.RigaSup = False
-                cella.Stile.Allineamento = RelStileCel.RelAllCella.Sinistra
+                cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New RelTabCella(riga)
                 Call cella.Inserisci("[cmq]", StileNormalePiccolo)
                 Call cella.StileCrea()
                 cella.Stile.RigaSup = False
-                cella.Stile.Allineamento = RelStileCel.RelAllCella.Sinistra
+                cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New RelTabCella(riga)
                 Call cella.Inserisci("[cm]", StileNormalePiccolo)
                 Call cella.StileCrea()
                 cella.Stile.RigaSup = False
-                cella.Stile.Allineamento = RelStileCel.RelAllCella.Sinistra
+                cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                 cella.Stile.SfoColore = Color.LightGray
 
                 Dim yyy As Double = (((PL6_tra_phi * 0.5) ^ 2) * PI) * 4

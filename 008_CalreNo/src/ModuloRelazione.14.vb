@@ -76,98 +76,98 @@ Partial Module ModuloRelazione
         cll1.Inserisci("punto", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("tipo", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("F'sd", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("F'rd", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("Fsd", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("Frd", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("Verificato", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("caso", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         rig1 = New RelTabRiga(tbl1)
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("maglia", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("bicch.", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci(" ", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci(" ", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci(" ", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci(" ", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("Si/No", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci(" ", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
 
         For c = 0 To PL1_n_plinti - 1
@@ -296,98 +296,98 @@ Partial Module ModuloRelazione
         cll1.Inserisci("punto", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("tipo", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("NsSd", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("NsRd", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("NcSd", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("NcRd", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("Verificato", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("caso-", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         rig1 = New RelTabRiga(tbl1)
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("maglia", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("bicch.", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci(" ", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci(" ", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci(" ", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci(" ", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("Si/No", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("sest.", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
 
         For c = 0 To PL1_n_plinti - 1
@@ -486,75 +486,75 @@ Partial Module ModuloRelazione
         cll1.Inserisci("punto", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("tipo", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("Af effettiva", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("Af richiesta", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("Verificato", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("caso-", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         rig1 = New RelTabRiga(tbl1)
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("maglia", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("bicch.", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         ' Unit row: the N3 areas below are in square centimetres for a single collar.
         cll1.Inserisci("[cmq](per singolo colletto)", stile1)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("[cmq](per singolo colletto)", stile1)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("Si/No", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("sest.", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
 
         For c = 0 To PL1_n_plinti - 1
@@ -618,50 +618,50 @@ Partial Module ModuloRelazione
         cll1.Inserisci("punto", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("tipo", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("Mom. agente", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("Mom. resist.", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("FS", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("caso", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         rig1 = New RelTabRiga(tbl1)
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("maglia", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("bicch.", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
 
         cll1 = New RelTabCella(rig1)
@@ -669,25 +669,25 @@ Partial Module ModuloRelazione
         cll1.Inserisci("[daN*cm](cerch.alta)", stile1)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("[daN*cm](cerch.alta)", stile1)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci(" ", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci(" ", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         For c = 0 To PL1_n_plinti - 1
 
@@ -763,98 +763,98 @@ Partial Module ModuloRelazione
         cll1.Inserisci("punto", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("tipo", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("F'sd", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("F'rd", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("Fsd", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("Frd", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("Verificato", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("caso-", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         rig1 = New RelTabRiga(tbl1)
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("maglia", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("bicch.", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci(" ", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci(" ", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci(" ", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci(" ", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("Si/No", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("sest.", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         For c = 0 To PL1_n_plinti - 1
 
@@ -949,98 +949,98 @@ Partial Module ModuloRelazione
         cll1.Inserisci("punto", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("tipo", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("NsSd", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("NsRd", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("NcSd", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("NcRd", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("Verificato", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("caso-", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         rig1 = New RelTabRiga(tbl1)
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("maglia", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("bicch.", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci(" ", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci(" ", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci(" ", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci(" ", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("Si/No", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("sest.", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
 
         For c = 0 To PL1_n_plinti - 1
@@ -1133,74 +1133,74 @@ Partial Module ModuloRelazione
         cll1.Inserisci("punto", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("tipo", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("Af effettiva", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("Af richiesta", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("Verificato", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("caso-", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         rig1 = New RelTabRiga(tbl1)
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("maglia", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("bicch.", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("[cmq](per singolo colletto)", stile1)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("[cmq](per singolo colletto)", stile1)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("Si/No", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("sest.", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         For c = 0 To PL1_n_plinti - 1
 
@@ -1255,75 +1255,75 @@ Partial Module ModuloRelazione
         cll1.Inserisci("punto", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("tipo", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("Mom. agente", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("Mom. resis.", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("FS", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("caso-", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         rig1 = New RelTabRiga(tbl1)
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("maglia", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("bicch.", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
 
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("[daN*cm](cerch.alta)", stile1)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("[daN*cm](cerch.alta)", stile1)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci(" ", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("sest.", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         For c = 0 To PL1_n_plinti - 1
 
@@ -1388,31 +1388,31 @@ Partial Module ModuloRelazione
         cll1.Inserisci("punto", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("Area ferri pil.", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("Area ferri pil.", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("caso -  ", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("verificato", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaInf = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         '------------------ TITOLO
         rig1 = New RelTabRiga(tbl1)
@@ -1420,31 +1420,31 @@ Partial Module ModuloRelazione
         cll1.Inserisci("maglia", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("presente", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("richiesta", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("sestetto", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
         cll1 = New RelTabCella(rig1)
         cll1.Inserisci("Si/No", stilegiallo)
         cll1.StileCrea()
             cll1.Stile.RigaSup = False
-            cll1.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            cll1.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             cll1.Stile.SfoColore = Color.LightGray
 
         For c = 0 To PL1_n_plinti - 1

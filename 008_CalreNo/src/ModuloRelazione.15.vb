@@ -225,7 +225,7 @@ Partial Module ModuloRelazione
                 SalvaImmagineArmaturaPLinto(e, tipo_plinto.quadrato, i, t1, nb)
                 '---------
 
-                im = New MideVan.RelEImmagine(e, MideVan.RelImmagine.RelImgFormato.JPG, MideVan.RelStileImm.RelDimImmagine.ScalaOrigSuPagina, CSng(g_dp.ParGlo(1).ParDouble(0)), CSng(g_dp.ParGlo(1).ParDouble(1)), rl)
+                im = New MideVan.RelEImmagine(e, MideVan.RelImmagine.RelImgFormato.Jpeg, MideVan.RelStileImm.RelDimImmagine.NonSpecificate, CSng(g_dp.ParGlo(1).ParDouble(0)), CSng(g_dp.ParGlo(1).ParDouble(1)), rl)
                 ' The caption is the footing label, matching the heading written above.
                 im.DidInserisci(EtichettaPlinto(tipo_plinto.quadrato, i))
 
@@ -389,7 +389,7 @@ Partial Module ModuloRelazione
                 SalvaImmagineArmaturaPLinto(e, tipo_plinto.rettangolare, i, t2, nb)
                 '---------
 
-                im = New MideVan.RelEImmagine(e, MideVan.RelImmagine.RelImgFormato.JPG, MideVan.RelStileImm.RelDimImmagine.ScalaOrigSuPagina, CSng(g_dp.ParGlo(1).ParDouble(0)), CSng(g_dp.ParGlo(1).ParDouble(1)), rl)
+                im = New MideVan.RelEImmagine(e, MideVan.RelImmagine.RelImgFormato.Jpeg, MideVan.RelStileImm.RelDimImmagine.NonSpecificate, CSng(g_dp.ParGlo(1).ParDouble(0)), CSng(g_dp.ParGlo(1).ParDouble(1)), rl)
                 im.DidInserisci(EtichettaPlinto(tipo_plinto.rettangolare, i))
 
                 pr = New MideVan.RelEParagrafo(rl)

@@ -621,7 +621,7 @@ Partial Module ModuloRelazione
 
         tc.StileCrea()
         tc.Stile.RigaDes = False
-        tc.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.DesUgu
+        tc.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHDestra
         tc.Stile.SfoColore = Color.LightGray
 
         tc = New MideVan.RelTabCella(tbr)
@@ -629,7 +629,7 @@ Partial Module ModuloRelazione
 
         tc.StileCrea()
         tc.Stile.RigaSin = False
-        tc.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.SinUgu
+        tc.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
         tc.Stile.SfoColore = Color.LightGray
 
 

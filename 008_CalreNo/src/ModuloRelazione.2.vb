@@ -66,7 +66,7 @@ Partial Module ModuloRelazione
 
             ' The format is given as JPG explicitly because the temp file name carries no image
             ' extension. Size arguments come from global parameters and are converted to Single.
-            Dim rImg As New RelEImmagine(percorso, RelImmagine.RelImgFormato.JPG, RelStileImm.RelDimImmagine.DimensioniOrig, Convert.ToSingle(g_dp.ParGlo(1).ParDouble(0)), Convert.ToSingle(g_dp.ParGlo(1).ParDouble(1)), rl)
+            Dim rImg As New RelEImmagine(percorso, RelImmagine.RelImgFormato.Jpeg, RelStileImm.RelDimImmagine.NonSpecificate, Convert.ToSingle(g_dp.ParGlo(1).ParDouble(0)), Convert.ToSingle(g_dp.ParGlo(1).ParDouble(1)), rl)
             rImg.DidInserisci(" Schema pianta.")
 
             rpar = New RelEParagrafo(rl)
@@ -180,7 +180,7 @@ Partial Module ModuloRelazione
 
                     SalvaImmaginePlintoQuad(percorso, i)
 
-                    rImg = New RelEImmagine(percorso, RelImmagine.RelImgFormato.JPG, RelStileImm.RelDimImmagine.DimensioniOrig, Convert.ToSingle(g_dp.ParGlo(1).ParDouble(0)), Convert.ToSingle(g_dp.ParGlo(1).ParDouble(1)), rl)
+                    rImg = New RelEImmagine(percorso, RelImmagine.RelImgFormato.Jpeg, RelStileImm.RelDimImmagine.NonSpecificate, Convert.ToSingle(g_dp.ParGlo(1).ParDouble(0)), Convert.ToSingle(g_dp.ParGlo(1).ParDouble(1)), rl)
                     rImg.DidInserisci(EtichettaPlinto(tipo_plinto.quadrato, i))
 
                     rpar = New RelEParagrafo(rl)
@@ -251,7 +251,7 @@ Partial Module ModuloRelazione
 
                             SalvaImmaginePaloCirc(percorso, j)
 
-                            rImg = New RelEImmagine(percorso, RelImmagine.RelImgFormato.JPG, RelStileImm.RelDimImmagine.DimensioniOrig, Convert.ToSingle(g_dp.ParGlo(1).ParDouble(0)), Convert.ToSingle(g_dp.ParGlo(1).ParDouble(1)), rl)
+                            rImg = New RelEImmagine(percorso, RelImmagine.RelImgFormato.Jpeg, RelStileImm.RelDimImmagine.NonSpecificate, Convert.ToSingle(g_dp.ParGlo(1).ParDouble(0)), Convert.ToSingle(g_dp.ParGlo(1).ParDouble(1)), rl)
                             rImg.DidInserisci(" Palo tipo " & (j + 1).ToString)
 
                             rpar = New RelEParagrafo(rl)
@@ -349,7 +349,7 @@ Partial Module ModuloRelazione
 
                     SalvaImmaginePlintoRett(percorso, i)
 
-                    rImg = New RelEImmagine(percorso, RelImmagine.RelImgFormato.JPG, RelStileImm.RelDimImmagine.DimensioniOrig, Convert.ToSingle(g_dp.ParGlo(1).ParDouble(0)), Convert.ToSingle(g_dp.ParGlo(1).ParDouble(1)), rl)
+                    rImg = New RelEImmagine(percorso, RelImmagine.RelImgFormato.Jpeg, RelStileImm.RelDimImmagine.NonSpecificate, Convert.ToSingle(g_dp.ParGlo(1).ParDouble(0)), Convert.ToSingle(g_dp.ParGlo(1).ParDouble(1)), rl)
                     rImg.DidInserisci(EtichettaPlinto(tipo_plinto.rettangolare, i))
 
                     rpar = New RelEParagrafo(rl)
@@ -410,7 +410,7 @@ Partial Module ModuloRelazione
 
                             SalvaImmaginePaloCirc(percorso, j)
 
-                            rImg = New RelEImmagine(percorso, RelImmagine.RelImgFormato.JPG, RelStileImm.RelDimImmagine.DimensioniOrig, Convert.ToSingle(g_dp.ParGlo(1).ParDouble(0)), Convert.ToSingle(g_dp.ParGlo(1).ParDouble(1)), rl)
+                            rImg = New RelEImmagine(percorso, RelImmagine.RelImgFormato.Jpeg, RelStileImm.RelDimImmagine.NonSpecificate, Convert.ToSingle(g_dp.ParGlo(1).ParDouble(0)), Convert.ToSingle(g_dp.ParGlo(1).ParDouble(1)), rl)
                             rImg.DidInserisci(" Palo tipo " & (j + 1).ToString)
 
                             rpar = New RelEParagrafo(rl)
@@ -481,7 +481,7 @@ Partial Module ModuloRelazione
 
                     SalvaImmaginePilastroQuad(percorso, i)
 
-                    rImg = New RelEImmagine(percorso, RelImmagine.RelImgFormato.JPG, RelStileImm.RelDimImmagine.DimensioniOrig, Convert.ToSingle(g_dp.ParGlo(1).ParDouble(0)), Convert.ToSingle(g_dp.ParGlo(1).ParDouble(1)), rl)
+                    rImg = New RelEImmagine(percorso, RelImmagine.RelImgFormato.Jpeg, RelStileImm.RelDimImmagine.NonSpecificate, Convert.ToSingle(g_dp.ParGlo(1).ParDouble(0)), Convert.ToSingle(g_dp.ParGlo(1).ParDouble(1)), rl)
                     rImg.DidInserisci(EtichettaBicchiere(tipo_bicch.pil_quadrato, i))
 
                     rpar = New RelEParagrafo(rl)
@@ -525,7 +525,7 @@ Partial Module ModuloRelazione
 
                     SalvaImmaginePilastroRett(percorso, i)
 
-                    rImg = New RelEImmagine(percorso, RelImmagine.RelImgFormato.JPG, RelStileImm.RelDimImmagine.DimensioniOrig, Convert.ToSingle(g_dp.ParGlo(1).ParDouble(0)), Convert.ToSingle(g_dp.ParGlo(1).ParDouble(1)), rl)
+                    rImg = New RelEImmagine(percorso, RelImmagine.RelImgFormato.Jpeg, RelStileImm.RelDimImmagine.NonSpecificate, Convert.ToSingle(g_dp.ParGlo(1).ParDouble(0)), Convert.ToSingle(g_dp.ParGlo(1).ParDouble(1)), rl)
                     rImg.DidInserisci(EtichettaBicchiere(tipo_bicch.pil_rettangolare, i))
 
                     rpar = New RelEParagrafo(rl)
@@ -568,7 +568,7 @@ Partial Module ModuloRelazione
 
                     SalvaImmaginePilastroCirc(percorso, i)
 
-                    rImg = New RelEImmagine(percorso, RelImmagine.RelImgFormato.JPG, RelStileImm.RelDimImmagine.DimensioniOrig, Convert.ToSingle(g_dp.ParGlo(1).ParDouble(0)), Convert.ToSingle(g_dp.ParGlo(1).ParDouble(1)), rl)
+                    rImg = New RelEImmagine(percorso, RelImmagine.RelImgFormato.Jpeg, RelStileImm.RelDimImmagine.NonSpecificate, Convert.ToSingle(g_dp.ParGlo(1).ParDouble(0)), Convert.ToSingle(g_dp.ParGlo(1).ParDouble(1)), rl)
                     rImg.DidInserisci(EtichettaBicchiere(tipo_bicch.pil_circolare, i))
 
                     rpar = New RelEParagrafo(rl)
@@ -638,7 +638,7 @@ Partial Module ModuloRelazione
 
                     SalvaImmaginePilastroBichQ(percorso, i)
 
-                    rImg = New RelEImmagine(percorso, RelImmagine.RelImgFormato.JPG, RelStileImm.RelDimImmagine.DimensioniOrig, Convert.ToSingle(g_dp.ParGlo(1).ParDouble(0)), Convert.ToSingle(g_dp.ParGlo(1).ParDouble(1)), rl)
+                    rImg = New RelEImmagine(percorso, RelImmagine.RelImgFormato.Jpeg, RelStileImm.RelDimImmagine.NonSpecificate, Convert.ToSingle(g_dp.ParGlo(1).ParDouble(0)), Convert.ToSingle(g_dp.ParGlo(1).ParDouble(1)), rl)
                     rImg.DidInserisci(EtichettaBicchiere(tipo_bicch.rastremato, i))
 
                     rpar = New RelEParagrafo(rl)
@@ -704,7 +704,7 @@ Partial Module ModuloRelazione
 
                     SalvaImmaginePilastroFlibera(percorso, i)
 
-                    rImg = New RelEImmagine(percorso, RelImmagine.RelImgFormato.JPG, RelStileImm.RelDimImmagine.DimensioniOrig, Convert.ToSingle(g_dp.ParGlo(1).ParDouble(0)), Convert.ToSingle(g_dp.ParGlo(1).ParDouble(1)), rl)
+                    rImg = New RelEImmagine(percorso, RelImmagine.RelImgFormato.Jpeg, RelStileImm.RelDimImmagine.NonSpecificate, Convert.ToSingle(g_dp.ParGlo(1).ParDouble(0)), Convert.ToSingle(g_dp.ParGlo(1).ParDouble(1)), rl)
                     rImg.DidInserisci(EtichettaBicchiere(tipo_bicch.pil_formaLibera, i))
 
                     rpar = New RelEParagrafo(rl)
@@ -777,7 +777,7 @@ Partial Module ModuloRelazione
 
                     SalvaImmagineTraveRett(percorso, i)
 
-                    rImg = New RelEImmagine(percorso, RelImmagine.RelImgFormato.JPG, RelStileImm.RelDimImmagine.DimensioniOrig, Convert.ToSingle(g_dp.ParGlo(1).ParDouble(0)), Convert.ToSingle(g_dp.ParGlo(1).ParDouble(1)), rl)
+                    rImg = New RelEImmagine(percorso, RelImmagine.RelImgFormato.Jpeg, RelStileImm.RelDimImmagine.NonSpecificate, Convert.ToSingle(g_dp.ParGlo(1).ParDouble(0)), Convert.ToSingle(g_dp.ParGlo(1).ParDouble(1)), rl)
                     rImg.DidInserisci(EtichettaTrave(tipo_trave.rettangolare, i))
 
                     rpar = New RelEParagrafo(rl)
@@ -815,7 +815,7 @@ Partial Module ModuloRelazione
 
                     SalvaImmagineTraveAt(percorso, i)
 
-                    rImg = New RelEImmagine(percorso, RelImmagine.RelImgFormato.JPG, RelStileImm.RelDimImmagine.DimensioniOrig, Convert.ToSingle(g_dp.ParGlo(1).ParDouble(0)), Convert.ToSingle(g_dp.ParGlo(1).ParDouble(1)), rl)
+                    rImg = New RelEImmagine(percorso, RelImmagine.RelImgFormato.Jpeg, RelStileImm.RelDimImmagine.NonSpecificate, Convert.ToSingle(g_dp.ParGlo(1).ParDouble(0)), Convert.ToSingle(g_dp.ParGlo(1).ParDouble(1)), rl)
                     rImg.DidInserisci(EtichettaTrave(tipo_trave.aT, i))
 
                     rpar = New RelEParagrafo(rl)

@@ -83,7 +83,7 @@ Partial Module ModuloRelazione
         SalvaImmaginePiantaStratigr(ImmPlanim)
             ' Every image in this chapter uses the same ParGlo(1) sizing values, so all of them
             ' come out at the same size.
-            Immagine = New MideVan.RelEImmagine(ImmPlanim, MideVan.RelImmagine.RelImgFormato.jpeg, MideVan.RelStileImm.RelDimImmagine.MedioAltezza, g_dp.ParGlo(1).ParDouble(0), g_dp.ParGlo(1).ParDouble(1), rl)
+            Immagine = New MideVan.RelEImmagine(ImmPlanim, MideVan.RelImmagine.RelImgFormato.jpeg, MideVan.RelStileImm.RelDimImmagine.Massime, g_dp.ParGlo(1).ParDouble(0), g_dp.ParGlo(1).ParDouble(1), rl)
             Immagine.DidInserisci("Figura " & num_csf & ".1: Distribuzione stratigrafie in pianta.")
             paragr = New MideVan.RelEParagrafo(rl)
         paragr.Inserisci("")
@@ -130,7 +130,7 @@ Partial Module ModuloRelazione
             ' Each profile gets its own temporary file, so every image has a separate path.
             ImmPlanim = IO.Path.GetTempFileName
             SalvaImmagineStratigrafia(ImmPlanim, ii)
-            Immagine = New MideVan.RelEImmagine(ImmPlanim, MideVan.RelImmagine.RelImgFormato.jpeg, MideVan.RelStileImm.RelDimImmagine.MedioAltezza, g_dp.ParGlo(1).ParDouble(0), g_dp.ParGlo(1).ParDouble(1), rl)
+            Immagine = New MideVan.RelEImmagine(ImmPlanim, MideVan.RelImmagine.RelImgFormato.jpeg, MideVan.RelStileImm.RelDimImmagine.Massime, g_dp.ParGlo(1).ParDouble(0), g_dp.ParGlo(1).ParDouble(1), rl)
             Immagine.DidInserisci("- Stratigrafia " & (ii + 1) & " :")
             paragr = New MideVan.RelEParagrafo(rl)
             paragr.Inserisci("")
@@ -144,25 +144,25 @@ Partial Module ModuloRelazione
             cell.Inserisci("ind.", stile_1)
             cell.StileCrea()
             cell.Stile.RigaInf = False
-            cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.AllineatoACentro
+            cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cell.Stile.SfoColore = System.Drawing.Color.LightGray
             cell = New MideVan.RelTabCella(riga)
             cell.Inserisci("quota iniziale", stile_1)
             cell.StileCrea()
             cell.Stile.RigaInf = False
-            cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.AllineatoACentro
+            cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cell.Stile.SfoColore = System.Drawing.Color.LightGray
             cell = New MideVan.RelTabCella(riga)
             cell.Inserisci("descrizione", stile_1)
             cell.StileCrea()
             cell.Stile.RigaInf = False
-            cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.AllineatoACentro
+            cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cell.Stile.SfoColore = System.Drawing.Color.LightGray
             cell = New MideVan.RelTabCella(riga)
             cell.Inserisci("tipo terreno", stile_1)
             cell.StileCrea()
             cell.Stile.RigaInf = False
-            cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.AllineatoACentro
+            cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cell.Stile.SfoColore = System.Drawing.Color.LightGray
 
 
@@ -172,25 +172,25 @@ Partial Module ModuloRelazione
             cell.Inserisci("strato", stile_1)
             cell.StileCrea()
             cell.Stile.RigaSup = False
-            cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.AllineatoACentro
+            cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cell.Stile.SfoColore = System.Drawing.Color.LightGray
             cell = New MideVan.RelTabCella(riga)
             cell.Inserisci("[cm]", stl_myTes)
             cell.StileCrea()
             cell.Stile.RigaSup = False
-            cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.AllineatoACentro
+            cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cell.Stile.SfoColore = System.Drawing.Color.LightGray
             cell = New MideVan.RelTabCella(riga)
             cell.Inserisci("strato", stile_1)
             cell.StileCrea()
             cell.Stile.RigaSup = False
-            cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.AllineatoACentro
+            cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cell.Stile.SfoColore = System.Drawing.Color.LightGray
             cell = New MideVan.RelTabCella(riga)
             cell.Inserisci("(coesivo/non coesivo/roccia)", stl_myTes)
             cell.StileCrea()
             cell.Stile.RigaSup = False
-            cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.AllineatoACentro
+            cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cell.Stile.SfoColore = System.Drawing.Color.LightGray
             ' PL3_str_punter(layer, profile) gives the soil index of each layer. PL3_str_quota and
             ' PL3_str_nome are indexed the same way, with the layer first and the profile second.
@@ -422,7 +422,7 @@ ProxCicloStra:
 
                     ImmPlanim = IO.Path.GetTempFileName
                     SalvaImmagineSPT(ImmPlanim, ii)
-                    Immagine = New MideVan.RelEImmagine(ImmPlanim, MideVan.RelImmagine.RelImgFormato.jpeg, MideVan.RelStileImm.RelDimImmagine.MedioAltezza, g_dp.ParGlo(1).ParDouble(0), g_dp.ParGlo(1).ParDouble(1), rl)
+                    Immagine = New MideVan.RelEImmagine(ImmPlanim, MideVan.RelImmagine.RelImgFormato.jpeg, MideVan.RelStileImm.RelDimImmagine.Massime, g_dp.ParGlo(1).ParDouble(0), g_dp.ParGlo(1).ParDouble(1), rl)
                     Immagine.DidInserisci(PL3_spt_nome(ii))
                     paragr = New MideVan.RelEParagrafo(rl)
                     paragr.Inserisci("")
@@ -434,19 +434,19 @@ ProxCicloStra:
                     cell.Inserisci("  ", stile_1)
                     cell.StileCrea()
                     cell.Stile.RigaInf = False
-                    cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.AllineatoACentro
+                    cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                     cell.Stile.SfoColore = System.Drawing.Color.LightGray
                     cell = New MideVan.RelTabCella(riga)
                     cell.Inserisci("quota", stile_1)
                     cell.StileCrea()
                     cell.Stile.RigaInf = False
-                    cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.AllineatoACentro
+                    cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                     cell.Stile.SfoColore = System.Drawing.Color.LightGray
                     cell = New MideVan.RelTabCella(riga)
                     cell.Inserisci("Nspt", stile_1)
                     cell.StileCrea()
                     cell.Stile.RigaInf = False
-                    cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.AllineatoACentro
+                    cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                     cell.Stile.SfoColore = System.Drawing.Color.LightGray
 
                     riga = New MideVan.RelTabRiga(tabel)
@@ -454,19 +454,19 @@ ProxCicloStra:
                     cell.Inserisci("  ", stl_myTes)
                     cell.StileCrea()
                     cell.Stile.RigaSup = False
-                    cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.AllineatoACentro
+                    cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                     cell.Stile.SfoColore = System.Drawing.Color.LightGray
                     cell = New MideVan.RelTabCella(riga)
                     cell.Inserisci("[cm]", stl_myTes)
                     cell.StileCrea()
                     cell.Stile.RigaSup = False
-                    cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.AllineatoACentro
+                    cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                     cell.Stile.SfoColore = System.Drawing.Color.LightGray
                     cell = New MideVan.RelTabCella(riga)
                     cell.Inserisci("(n° colpi)", stl_myTes)
                     cell.StileCrea()
                     cell.Stile.RigaSup = False
-                    cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.AllineatoACentro
+                    cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                     cell.Stile.SfoColore = System.Drawing.Color.LightGray
 
 
@@ -523,7 +523,7 @@ ProxCicloStra:
 
                     ImmPlanim = IO.Path.GetTempFileName
                     SalvaImmagineCPT(ImmPlanim, ii)
-                    Immagine = New MideVan.RelEImmagine(ImmPlanim, MideVan.RelImmagine.RelImgFormato.jpeg, MideVan.RelStileImm.RelDimImmagine.MedioAltezza, g_dp.ParGlo(1).ParDouble(0), g_dp.ParGlo(1).ParDouble(1), rl)
+                    Immagine = New MideVan.RelEImmagine(ImmPlanim, MideVan.RelImmagine.RelImgFormato.jpeg, MideVan.RelStileImm.RelDimImmagine.Massime, g_dp.ParGlo(1).ParDouble(0), g_dp.ParGlo(1).ParDouble(1), rl)
                     Immagine.DidInserisci(PL3_cpt_nome(ii))
                     paragr = New MideVan.RelEParagrafo(rl)
                     paragr.Inserisci("")
@@ -535,25 +535,25 @@ ProxCicloStra:
                     cell.Inserisci("  ", stile_1)
                     cell.StileCrea()
                     cell.Stile.RigaInf = False
-                    cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.AllineatoACentro
+                    cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                     cell.Stile.SfoColore = System.Drawing.Color.LightGray
                     cell = New MideVan.RelTabCella(riga)
                     cell.Inserisci("quota", stile_1)
                     cell.StileCrea()
                     cell.Stile.RigaInf = False
-                    cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.AllineatoACentro
+                    cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                     cell.Stile.SfoColore = System.Drawing.Color.LightGray
                     cell = New MideVan.RelTabCella(riga)
                     cell.Inserisci("qc", stile_1)
                     cell.StileCrea()
                     cell.Stile.RigaInf = False
-                    cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.AllineatoACentro
+                    cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                     cell.Stile.SfoColore = System.Drawing.Color.LightGray
                     cell = New MideVan.RelTabCella(riga)
                     cell.Inserisci("fs", stile_1)
                     cell.StileCrea()
                     cell.Stile.RigaInf = False
-                    cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.AllineatoACentro
+                    cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                     cell.Stile.SfoColore = System.Drawing.Color.LightGray
 
                     riga = New MideVan.RelTabRiga(tabel)
@@ -561,25 +561,25 @@ ProxCicloStra:
                     cell.Inserisci("  ", stl_myTes)
                     cell.StileCrea()
                     cell.Stile.RigaSup = False
-                    cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.AllineatoACentro
+                    cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                     cell.Stile.SfoColore = System.Drawing.Color.LightGray
                     cell = New MideVan.RelTabCella(riga)
                     cell.Inserisci("[cm]", stl_myTes)
                     cell.StileCrea()
                     cell.Stile.RigaSup = False
-                    cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.AllineatoACentro
+                    cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                     cell.Stile.SfoColore = System.Drawing.Color.LightGray
                     cell = New MideVan.RelTabCella(riga)
                     cell.Inserisci("[daN/cmq]", stl_myTes)
                     cell.StileCrea()
                     cell.Stile.RigaSup = False
-                    cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.AllineatoACentro
+                    cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                     cell.Stile.SfoColore = System.Drawing.Color.LightGray
                     cell = New MideVan.RelTabCella(riga)
                     cell.Inserisci("[daN/cmq]", stl_myTes)
                     cell.StileCrea()
                     cell.Stile.RigaSup = False
-                    cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.AllineatoACentro
+                    cell.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                     cell.Stile.SfoColore = System.Drawing.Color.LightGray
 
 

@@ -105,49 +105,49 @@ Partial Module ModuloRelazione
             ' and text in this method. Plain data cells never call it and keep the default look.
             cella.StileCrea()
             cella.Stile.RigaInf = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             cella.Stile.SfoColore = Color.LightGray
 
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("sestetto", stile)
             cella.StileCrea()
             cella.Stile.RigaInf = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             cella.Stile.SfoColore = Color.LightGray
 
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("N", stile)
             cella.StileCrea()
             cella.Stile.RigaInf = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             cella.Stile.SfoColore = Color.LightGray
 
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("Mx", stile)
             cella.StileCrea()
             cella.Stile.RigaInf = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             cella.Stile.SfoColore = Color.LightGray
 
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("My", stile)
             cella.StileCrea()
             cella.Stile.RigaInf = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             cella.Stile.SfoColore = Color.LightGray
 
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("Tx", stile)
             cella.StileCrea()
             cella.Stile.RigaInf = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             cella.Stile.SfoColore = Color.LightGray
 
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("Ty", stile)
             cella.StileCrea()
             cella.Stile.RigaInf = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             cella.Stile.SfoColore = Color.LightGray
 
             riga = New MideVan.RelTabRiga(tabella)
@@ -156,49 +156,49 @@ Partial Module ModuloRelazione
             cella.Inserisci("maglia", stile)
             cella.StileCrea()
             cella.Stile.RigaSup = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             cella.Stile.SfoColore = Color.LightGray
 
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("", stile)
             cella.StileCrea()
             cella.Stile.RigaSup = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             cella.Stile.SfoColore = Color.LightGray
 
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("[daN]", tab_StiTes_tab)
             cella.StileCrea()
             cella.Stile.RigaSup = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             cella.Stile.SfoColore = Color.LightGray
 
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("[daN*cm]", tab_StiTes_tab)
             cella.StileCrea()
             cella.Stile.RigaSup = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             cella.Stile.SfoColore = Color.LightGray
 
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("[daN*cm]", tab_StiTes_tab)
             cella.StileCrea()
             cella.Stile.RigaSup = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             cella.Stile.SfoColore = Color.LightGray
 
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("[daN]", tab_StiTes_tab)
             cella.StileCrea()
             cella.Stile.RigaSup = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             cella.Stile.SfoColore = Color.LightGray
 
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("[daN]", tab_StiTes_tab)
             cella.StileCrea()
             cella.Stile.RigaSup = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             cella.Stile.SfoColore = Color.LightGray
 
             ' When PL1_n_plinti is zero, each table keeps only its two header rows and its two
@@ -291,42 +291,42 @@ Partial Module ModuloRelazione
             cella.Inserisci("punto", stile)
             cella.StileCrea()
             cella.Stile.RigaInf = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             cella.Stile.SfoColore = Color.LightGray
 
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("N", stile)
             cella.StileCrea()
             cella.Stile.RigaInf = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             cella.Stile.SfoColore = Color.LightGray
 
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("Mx", stile)
             cella.StileCrea()
             cella.Stile.RigaInf = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             cella.Stile.SfoColore = Color.LightGray
 
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("My", stile)
             cella.StileCrea()
             cella.Stile.RigaInf = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             cella.Stile.SfoColore = Color.LightGray
 
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("Tx", stile)
             cella.StileCrea()
             cella.Stile.RigaInf = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             cella.Stile.SfoColore = Color.LightGray
 
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("Ty", stile)
             cella.StileCrea()
             cella.Stile.RigaInf = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             cella.Stile.SfoColore = Color.LightGray
 
             riga = New MideVan.RelTabRiga(tabella)
@@ -335,42 +335,42 @@ Partial Module ModuloRelazione
             cella.Inserisci("maglia", stile)
             cella.StileCrea()
             cella.Stile.RigaSup = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             cella.Stile.SfoColore = Color.LightGray
 
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("[daN]", tab_StiTes_tab)
             cella.StileCrea()
             cella.Stile.RigaSup = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             cella.Stile.SfoColore = Color.LightGray
 
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("[daN*cm]", tab_StiTes_tab)
             cella.StileCrea()
             cella.Stile.RigaSup = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             cella.Stile.SfoColore = Color.LightGray
 
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("[daN*cm]", tab_StiTes_tab)
             cella.StileCrea()
             cella.Stile.RigaSup = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             cella.Stile.SfoColore = Color.LightGray
 
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("[daN]", tab_StiTes_tab)
             cella.StileCrea()
             cella.Stile.RigaSup = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             cella.Stile.SfoColore = Color.LightGray
 
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("[daN]", tab_StiTes_tab)
             cella.StileCrea()
             cella.Stile.RigaSup = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             cella.Stile.SfoColore = Color.LightGray
 
             ' The infill loads are indexed by footing only, so the table has one row per footing

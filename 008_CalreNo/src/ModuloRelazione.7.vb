@@ -119,31 +119,31 @@ Partial Module ModuloRelazione
                 cella.Inserisci("punto", str_stile)
                 cella.StileCrea()
                 cella.Stile.RigaInf = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New MideVan.RelTabCella(riga)
                 cella.Inserisci("ind.", str_stile)
                 cella.StileCrea()
                 cella.Stile.RigaInf = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New MideVan.RelTabCella(riga)
                 cella.Inserisci("caso-", str_stile)
                 cella.StileCrea()
                 cella.Stile.RigaInf = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New MideVan.RelTabCella(riga)
                 cella.Inserisci("area", str_stile)
                 cella.StileCrea()
                 cella.Stile.RigaInf = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New MideVan.RelTabCella(riga)
                 cella.Inserisci("q app", str_stile)
                 cella.StileCrea()
                 cella.Stile.RigaInf = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
                 ' This second header row holds the units and sub-labels under the first row's
                 ' titles.
@@ -152,32 +152,32 @@ Partial Module ModuloRelazione
                 cella.Inserisci("maglia", str_stile)
                 cella.StileCrea()
                 cella.Stile.RigaSup = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New MideVan.RelTabCella(riga)
                 cella.Inserisci("stratig.", str_stile)
                 cella.StileCrea()
                 cella.Stile.RigaSup = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New MideVan.RelTabCella(riga)
                 cella.Inserisci("sest.", str_stile)
                 cella.StileCrea()
                 cella.Stile.RigaSup = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New MideVan.RelTabCella(riga)
                 cella.Inserisci("ridotta [mq]", str_stile)
                 cella.StileCrea()
                 cella.Stile.RigaSup = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New MideVan.RelTabCella(riga)
                 ' Units use the 8-point style so they fit under the column titles.
                 cella.Inserisci("[daN/cmq]", str_stile_piccolo)
                 cella.StileCrea()
                 cella.Stile.RigaSup = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
 
                 'Dati
@@ -262,55 +262,55 @@ Partial Module ModuloRelazione
                 cella.Inserisci("punto", str_stile)
                 cella.StileCrea()
                 cella.Stile.RigaInf = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New MideVan.RelTabCella(riga)
                 cella.Inserisci("ind.", str_stile)
                 cella.StileCrea()
                 cella.Stile.RigaInf = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New MideVan.RelTabCella(riga)
                 cella.Inserisci("caso-", str_stile)
                 cella.StileCrea()
                 cella.Stile.RigaInf = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New MideVan.RelTabCella(riga)
                 cella.Inserisci("area", str_stile)
                 cella.StileCrea()
                 cella.Stile.RigaInf = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New MideVan.RelTabCella(riga)
                 cella.Inserisci("area", str_stile)
                 cella.StileCrea()
                 cella.Stile.RigaInf = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New MideVan.RelTabCella(riga)
                 cella.Inserisci("q app", str_stile)
                 cella.StileCrea()
                 cella.Stile.RigaInf = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New MideVan.RelTabCella(riga)
                 cella.Inserisci("qlim dr", str_stile)
                 cella.StileCrea()
                 cella.Stile.RigaInf = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New MideVan.RelTabCella(riga)
                 cella.Inserisci("qlim non dr", str_stile)
                 cella.StileCrea()
                 cella.Stile.RigaInf = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New MideVan.RelTabCella(riga)
                 cella.Inserisci("FS", str_stile)
                 cella.StileCrea()
                 cella.Stile.RigaInf = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
 
                 ' The sliding header cells are added only with rel_cb_13. The same flag gates the
@@ -321,31 +321,31 @@ Partial Module ModuloRelazione
                     cella.Inserisci("*", str_stile)
                     cella.StileCrea()
                     cella.Stile.RigaInf = False
-                    cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                    cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                     cella.Stile.SfoColore = Color.LightGray
                     cella = New MideVan.RelTabCella(riga)
                     cella.Inserisci("caso-", str_stile)
                     cella.StileCrea()
                     cella.Stile.RigaInf = False
-                    cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                    cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                     cella.Stile.SfoColore = Color.LightGray
                     cella = New MideVan.RelTabCella(riga)
                     cella.Inserisci("H appl.", str_stile)
                     cella.StileCrea()
                     cella.Stile.RigaInf = False
-                    cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                    cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                     cella.Stile.SfoColore = Color.LightGray
                     cella = New MideVan.RelTabCella(riga)
                     cella.Inserisci("H lim.", str_stile)
                     cella.StileCrea()
                     cella.Stile.RigaInf = False
-                    cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                    cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                     cella.Stile.SfoColore = Color.LightGray
                     cella = New MideVan.RelTabCella(riga)
                     cella.Inserisci("FS", str_stile)
                     cella.StileCrea()
                     cella.Stile.RigaInf = False
-                    cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                    cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                     cella.Stile.SfoColore = Color.LightGray
                 End If
 
@@ -354,55 +354,55 @@ Partial Module ModuloRelazione
                 cella.Inserisci("maglia", str_stile)
                 cella.StileCrea()
                 cella.Stile.RigaSup = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New MideVan.RelTabCella(riga)
                 cella.Inserisci("stratig.", str_stile)
                 cella.StileCrea()
                 cella.Stile.RigaSup = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New MideVan.RelTabCella(riga)
                 cella.Inserisci("sest.", str_stile)
                 cella.StileCrea()
                 cella.Stile.RigaSup = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New MideVan.RelTabCella(riga)
                 cella.Inserisci("eff.[mq]", str_stile)
                 cella.StileCrea()
                 cella.Stile.RigaSup = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New MideVan.RelTabCella(riga)
                 cella.Inserisci("rid.[mq]", str_stile)
                 cella.StileCrea()
                 cella.Stile.RigaSup = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New MideVan.RelTabCella(riga)
                 cella.Inserisci("[daN/cmq]", str_stile_piccolo)
                 cella.StileCrea()
                 cella.Stile.RigaSup = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New MideVan.RelTabCella(riga)
                 cella.Inserisci("[daN/cmq]", str_stile_piccolo)
                 cella.StileCrea()
                 cella.Stile.RigaSup = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New MideVan.RelTabCella(riga)
                 cella.Inserisci("[daN/cmq]", str_stile_piccolo)
                 cella.StileCrea()
                 cella.Stile.RigaSup = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New MideVan.RelTabCella(riga)
                 cella.Inserisci("", str_stile)
                 cella.StileCrea()
                 cella.Stile.RigaSup = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
 
                 If rel_cb_13 Then
@@ -410,31 +410,31 @@ Partial Module ModuloRelazione
                     cella.Inserisci("*", str_stile)
                     cella.StileCrea()
                     cella.Stile.RigaSup = False
-                    cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                    cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                     cella.Stile.SfoColore = Color.LightGray
                     cella = New MideVan.RelTabCella(riga)
                     cella.Inserisci("sest.", str_stile)
                     cella.StileCrea()
                     cella.Stile.RigaSup = False
-                    cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                    cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                     cella.Stile.SfoColore = Color.LightGray
                     cella = New MideVan.RelTabCella(riga)
                     cella.Inserisci("daN", str_stile)
                     cella.StileCrea()
                     cella.Stile.RigaSup = False
-                    cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                    cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                     cella.Stile.SfoColore = Color.LightGray
                     cella = New MideVan.RelTabCella(riga)
                     cella.Inserisci("daN", str_stile)
                     cella.StileCrea()
                     cella.Stile.RigaSup = False
-                    cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                    cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                     cella.Stile.SfoColore = Color.LightGray
                     cella = New MideVan.RelTabCella(riga)
                     cella.Inserisci("", str_stile)
                     cella.StileCrea()
                     cella.Stile.RigaSup = False
-                    cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                    cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                     cella.Stile.SfoColore = Color.LightGray
                 End If
 
@@ -523,7 +523,7 @@ Partial Module ModuloRelazione
                         ' sliding block.
                         cella.Inserisci(String.Format("*"), str_stile)
                         cella.StileCrea()
-                        cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                        cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                         cella = New MideVan.RelTabCella(riga)
                         cella.Inserisci((PL9_ver(ind_pl).sc_ic + 1).ToString & "-" & (PL9_ver(ind_pl).sc_is + 1).ToString, str_stile)
                         cella = New MideVan.RelTabCella(riga)
@@ -594,43 +594,43 @@ Partial Module ModuloRelazione
                 cella.Inserisci("punto", str_stile)
                 cella.StileCrea()
                 cella.Stile.RigaInf = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New MideVan.RelTabCella(riga)
                 cella.Inserisci("ind.", str_stile)
                 cella.StileCrea()
                 cella.Stile.RigaInf = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New MideVan.RelTabCella(riga)
                 cella.Inserisci("caso-", str_stile)
                 cella.StileCrea()
                 cella.Stile.RigaInf = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New MideVan.RelTabCella(riga)
                 cella.Inserisci("palo", str_stile)
                 cella.StileCrea()
                 cella.Stile.RigaInf = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New MideVan.RelTabCella(riga)
                 cella.Inserisci("Qtc", str_stile)
                 cella.StileCrea()
                 cella.Stile.RigaInf = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New MideVan.RelTabCella(riga)
                 cella.Inserisci("Qtt", str_stile)
                 cella.StileCrea()
                 cella.Stile.RigaInf = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New MideVan.RelTabCella(riga)
                 cella.Inserisci("N", str_stile)
                 cella.StileCrea()
                 cella.Stile.RigaInf = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New MideVan.RelTabCella(riga)
                 cella.Inserisci("FS", str_stile)
@@ -642,49 +642,49 @@ Partial Module ModuloRelazione
                 cella.Inserisci("maglia", str_stile)
                 cella.StileCrea()
                 cella.Stile.RigaSup = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New MideVan.RelTabCella(riga)
                 cella.Inserisci("stratig.", str_stile)
                 cella.StileCrea()
                 cella.Stile.RigaSup = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New MideVan.RelTabCella(riga)
                 cella.Inserisci("sest.", str_stile)
                 cella.StileCrea()
                 cella.Stile.RigaSup = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New MideVan.RelTabCella(riga)
                 cella.Inserisci("n°", str_stile)
                 cella.StileCrea()
                 cella.Stile.RigaSup = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New MideVan.RelTabCella(riga)
                 cella.Inserisci("[daN]", str_stile_piccolo)
                 cella.StileCrea()
                 cella.Stile.RigaSup = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New MideVan.RelTabCella(riga)
                 cella.Inserisci("[daN]", str_stile_piccolo)
                 cella.StileCrea()
                 cella.Stile.RigaSup = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New MideVan.RelTabCella(riga)
                 cella.Inserisci("[daN]", str_stile_piccolo)
                 cella.StileCrea()
                 cella.Stile.RigaSup = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
                 cella = New MideVan.RelTabCella(riga)
                 cella.Inserisci("", str_stile)
                 cella.StileCrea()
                 cella.Stile.RigaSup = False
-                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cella.Stile.SfoColore = Color.LightGray
 
                 For ind_pl = 0 To PL1_n_plinti - 1
@@ -855,27 +855,27 @@ Partial Module ModuloRelazione
             cella.Inserisci("punto", str_stile)
             cella.StileCrea()
             cella.Stile.RigaInf = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("area equivalente", str_stile)
             cella.StileCrea()
             cella.Stile.RigaInf = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
 
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("ced. breve term.", str_stile)
             cella.StileCrea()
             cella.Stile.RigaInf = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
 
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("ced. lungo term.", str_stile)
             cella.StileCrea()
             cella.Stile.RigaInf = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
 
             riga = New MideVan.RelTabRiga(tab)
@@ -883,27 +883,27 @@ Partial Module ModuloRelazione
             cella.Inserisci("maglia", str_stile)
             cella.StileCrea()
             cella.Stile.RigaSup = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("[cm]", str_stile_piccolo)
             cella.StileCrea()
             cella.Stile.RigaSup = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
-            cella.Stile.SfoColore = Color.LightGray
-
-            cella = New MideVan.RelTabCella(riga)
-            cella.Inserisci("[cm]", str_stile_piccolo)
-            cella.StileCrea()
-            cella.Stile.RigaSup = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
 
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("[cm]", str_stile_piccolo)
             cella.StileCrea()
             cella.Stile.RigaSup = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
+            cella.Stile.SfoColore = Color.LightGray
+
+            cella = New MideVan.RelTabCella(riga)
+            cella.Inserisci("[cm]", str_stile_piccolo)
+            cella.StileCrea()
+            cella.Stile.RigaSup = False
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
 
             'Dati
@@ -999,28 +999,28 @@ Partial Module ModuloRelazione
             cella.Inserisci("punto", str_stile)
             cella.StileCrea()
             cella.Stile.RigaInf = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
 
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("vertice", str_stile)
             cella.StileCrea()
             cella.Stile.RigaInf = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
 
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("Sigma", str_stile)
             cella.StileCrea()
             cella.Stile.RigaInf = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
 
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("caso-", str_stile)
             cella.StileCrea()
             cella.Stile.RigaInf = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
 
             riga = New MideVan.RelTabRiga(tab)
@@ -1028,26 +1028,26 @@ Partial Module ModuloRelazione
             cella.Inserisci("maglia", str_stile)
             cella.StileCrea()
             cella.Stile.RigaSup = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
 
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("(x,y)", str_stile)
             cella.StileCrea()
             cella.Stile.RigaSup = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("[daN/cm2]", str_stile_piccolo)
             cella.StileCrea()
             cella.Stile.RigaSup = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("sest.", str_stile)
             cella.StileCrea()
             cella.Stile.RigaSup = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
 
 
@@ -1173,35 +1173,35 @@ Partial Module ModuloRelazione
             cella.Inserisci("punto", str_stile)
             cella.StileCrea()
             cella.Stile.RigaInf = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
 
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("vertice", str_stile)
             cella.StileCrea()
             cella.Stile.RigaInf = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
 
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("Sigma", str_stile)
             cella.StileCrea()
             cella.Stile.RigaInf = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
 
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("caso-", str_stile)
             cella.StileCrea()
             cella.Stile.RigaInf = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
 
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("tipo", str_stile)
             cella.StileCrea()
             cella.Stile.RigaInf = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
 
 
@@ -1210,33 +1210,33 @@ Partial Module ModuloRelazione
             cella.Inserisci("maglia", str_stile)
             cella.StileCrea()
             cella.Stile.RigaSup = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
 
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("(x,y)", str_stile)
             cella.StileCrea()
             cella.Stile.RigaSup = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("[daN/cm2]", str_stile_piccolo)
             cella.StileCrea()
             cella.Stile.RigaSup = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("sest.", str_stile)
             cella.StileCrea()
             cella.Stile.RigaSup = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
 
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("caso", str_stile)
             cella.StileCrea()
             cella.Stile.RigaSup = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
 
 
@@ -1385,35 +1385,35 @@ Partial Module ModuloRelazione
             cella.Inserisci("punto", str_stile)
             cella.StileCrea()
             cella.Stile.RigaInf = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
 
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("vertice", str_stile)
             cella.StileCrea()
             cella.Stile.RigaInf = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
 
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("Sigma", str_stile)
             cella.StileCrea()
             cella.Stile.RigaInf = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
 
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("caso-", str_stile)
             cella.StileCrea()
             cella.Stile.RigaInf = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
 
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("tipo", str_stile)
             cella.StileCrea()
             cella.Stile.RigaInf = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
 
 
@@ -1422,33 +1422,33 @@ Partial Module ModuloRelazione
             cella.Inserisci("maglia", str_stile)
             cella.StileCrea()
             cella.Stile.RigaSup = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
 
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("(x,y)", str_stile)
             cella.StileCrea()
             cella.Stile.RigaSup = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("[daN/cm2]", str_stile_piccolo)
             cella.StileCrea()
             cella.Stile.RigaSup = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("sest.", str_stile)
             cella.StileCrea()
             cella.Stile.RigaSup = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
 
             cella = New MideVan.RelTabCella(riga)
             cella.Inserisci("caso", str_stile)
             cella.StileCrea()
             cella.Stile.RigaSup = False
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.allcentrato
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             cella.Stile.SfoColore = Color.LightGray
 
 

@@ -76,14 +76,14 @@ Partial Module ModuloRelazione
             el.Inserisci("punto", st_tes)
             el.StileCrea()
             el.Stile.RigaInf = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("caso-", st_tes)
             el.StileCrea()
             el.Stile.RigaInf = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             If (PL5_DM_ok And PL4_DM_SLU_ok) Or PL5_EC_ok Or PL5_NTC_ok Then
@@ -91,21 +91,21 @@ Partial Module ModuloRelazione
                 el.Inserisci("Msd", st_tes)
                 el.StileCrea()
                 el.Stile.RigaInf = False
-                el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+                el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
                 el.Stile.SfoColore = Color.LightGray
                 '
                 el = New RelTabCella(rig)
                 el.Inserisci("Mrd pos.", st_tes)
                 el.StileCrea()
                 el.Stile.RigaInf = False
-                el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+                el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
                 el.Stile.SfoColore = Color.LightGray
                 '
                 el = New RelTabCella(rig)
                 el.Inserisci("Mrd neg.", st_tes)
                 el.StileCrea()
                 el.Stile.RigaInf = False
-                el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+                el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
                 el.Stile.SfoColore = Color.LightGray
 
             ElseIf PL5_DM_ok And PL4_DM_TA_ok Then
@@ -113,21 +113,21 @@ Partial Module ModuloRelazione
                 el.Inserisci("M.ag", st_tes)
                 el.StileCrea()
                 el.Stile.RigaInf = False
-                el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+                el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
                 el.Stile.SfoColore = Color.LightGray
                 '
                 el = New RelTabCella(rig)
                 el.Inserisci("M.res pos.", st_tes)
                 el.StileCrea()
                 el.Stile.RigaInf = False
-                el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+                el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
                 el.Stile.SfoColore = Color.LightGray
                 '
                 el = New RelTabCella(rig)
                 el.Inserisci("M.res neg.", st_tes)
                 el.StileCrea()
                 el.Stile.RigaInf = False
-                el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+                el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
                 el.Stile.SfoColore = Color.LightGray
             End If
             '
@@ -135,35 +135,35 @@ Partial Module ModuloRelazione
             el.Inserisci("Sezione", st_tes)
             el.StileCrea()
             el.Stile.RigaInf = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
 
             el = New RelTabCella(rig)
             el.Inserisci("Af sup", st_tes)
             el.StileCrea()
             el.Stile.RigaInf = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("Af inf", st_tes)
             el.StileCrea()
             el.Stile.RigaInf = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("FS", st_tes)
             el.StileCrea()
             el.Stile.RigaInf = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("X sez.", st_tes)
             el.StileCrea()
             el.Stile.RigaInf = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             rig = New RelTabRiga(tab)
@@ -171,70 +171,70 @@ Partial Module ModuloRelazione
             el.Inserisci("maglia", st_tes)
             el.StileCrea()
             el.Stile.RigaSup = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("sest.", st_tes)
             el.StileCrea()
             el.Stile.RigaSup = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("[daN*cm]", st_num)
             el.StileCrea()
             el.Stile.RigaSup = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("[daN*cm]", st_num)
             el.StileCrea()
             el.Stile.RigaSup = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("[daN*cm]", st_num)
             el.StileCrea()
             el.Stile.RigaSup = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("[cm]", st_num)
             el.StileCrea()
             el.Stile.RigaSup = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("[cm2]", st_num)
             el.StileCrea()
             el.Stile.RigaSup = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("[cm2]", st_num)
             el.StileCrea()
             el.Stile.RigaSup = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("  ", st_num)
             el.StileCrea()
             el.Stile.RigaSup = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("[cm]", st_num)
             el.StileCrea()
             el.Stile.RigaSup = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
 
             ' Runs once per footing up to PL1_n_plinti. With no footings, the table holds only its
@@ -406,14 +406,14 @@ Partial Module ModuloRelazione
             el.Inserisci("punto", st_tes)
             el.StileCrea()
             el.Stile.RigaInf = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("caso-", st_tes)
             el.StileCrea()
             el.Stile.RigaInf = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             If (PL5_DM_ok And PL4_DM_SLU_ok) Or PL5_EC_ok Then
@@ -421,7 +421,7 @@ Partial Module ModuloRelazione
                 el.Inserisci("vsd", st_tes)
                 el.StileCrea()
                 el.Stile.RigaInf = False
-                el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+                el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
                 el.Stile.SfoColore = Color.LightGray
                 el.Stile.SfoColore = Color.LightGray
 
@@ -429,7 +429,7 @@ Partial Module ModuloRelazione
                 el.Inserisci("vrd1", st_tes)
                 el.StileCrea()
                 el.Stile.RigaInf = False
-                el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+                el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
                 el.Stile.SfoColore = Color.LightGray
 
             ElseIf PL5_DM_ok And PL4_DM_TA_ok Then
@@ -437,42 +437,42 @@ Partial Module ModuloRelazione
                 el.Inserisci("Tau", st_tes)
                 el.StileCrea()
                 el.Stile.RigaInf = False
-                el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+                el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
                 el.Stile.SfoColore = Color.LightGray
 
                 el = New RelTabCella(rig)
                 el.Inserisci("Tau c0", st_tes)
                 el.StileCrea()
                 el.Stile.RigaInf = False
-                el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+                el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
                 el.Stile.SfoColore = Color.LightGray
             ElseIf PL5_NTC_ok Then
                 el = New RelTabCella(rig)
                 el.Inserisci("Vsd", st_tes)
                 el.StileCrea()
                 el.Stile.RigaInf = False
-                el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+                el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
                 el.Stile.SfoColore = Color.LightGray
 
                 el = New RelTabCella(rig)
                 el.Inserisci("Vrd", st_tes)
                 el.StileCrea()
                 el.Stile.RigaInf = False
-                el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+                el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
                 el.Stile.SfoColore = Color.LightGray
                 '
                 el = New RelTabCella(rig)
                 el.Inserisci("Vsd non rid.", st_tes)
                 el.StileCrea()
                 el.Stile.RigaInf = False
-                el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+                el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
                 el.Stile.SfoColore = Color.LightGray
                 '
                 el = New RelTabCella(rig)
                 el.Inserisci("Vrd non rid.", st_tes)
                 el.StileCrea()
                 el.Stile.RigaInf = False
-                el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+                el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
                 el.Stile.SfoColore = Color.LightGray
             End If
             '
@@ -480,35 +480,35 @@ Partial Module ModuloRelazione
             el.Inserisci("Sezione", st_tes)
             el.StileCrea()
             el.Stile.RigaInf = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
 
             el = New RelTabCella(rig)
             el.Inserisci("Af sup", st_tes)
             el.StileCrea()
             el.Stile.RigaInf = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("Af inf", st_tes)
             el.StileCrea()
             el.Stile.RigaInf = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("FS", st_tes)
             el.StileCrea()
             el.Stile.RigaInf = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("X sez.", st_tes)
             el.StileCrea()
             el.Stile.RigaInf = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             rig = New RelTabRiga(tab)
@@ -516,28 +516,28 @@ Partial Module ModuloRelazione
             el.Inserisci("maglia", st_tes)
             el.StileCrea()
             el.Stile.RigaSup = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("sest.", st_tes)
             el.StileCrea()
             el.Stile.RigaSup = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("[daN]", st_num)
             el.StileCrea()
             el.Stile.RigaSup = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("[daN]", st_num)
             el.StileCrea()
             el.Stile.RigaSup = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             ' The two extra [daN] unit cells line up under the "non rid." columns that the NTC
             ' header adds. This condition must stay in step with the NTC branch of the header
@@ -547,14 +547,14 @@ Partial Module ModuloRelazione
                 el.Inserisci("[daN]", st_num)
                 el.StileCrea()
                 el.Stile.RigaSup = False
-                el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+                el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
                 el.Stile.SfoColore = Color.LightGray
                 '
                 el = New RelTabCella(rig)
                 el.Inserisci("[daN]", st_num)
                 el.StileCrea()
                 el.Stile.RigaSup = False
-                el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+                el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
                 el.Stile.SfoColore = Color.LightGray
             End If
             '
@@ -562,35 +562,35 @@ Partial Module ModuloRelazione
             el.Inserisci("[cm]", st_num)
             el.StileCrea()
             el.Stile.RigaSup = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("[cm2]", st_num)
             el.StileCrea()
             el.Stile.RigaSup = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("[cm2]", st_num)
             el.StileCrea()
             el.Stile.RigaSup = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("  ", st_num)
             el.StileCrea()
             el.Stile.RigaSup = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("[cm]", st_num)
             el.StileCrea()
             el.Stile.RigaSup = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
 
             Dim ss1 As String
@@ -818,14 +818,14 @@ Partial Module ModuloRelazione
             el.Inserisci("punto", st_tes)
             el.StileCrea()
             el.Stile.RigaInf = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("caso-", st_tes)
             el.StileCrea()
             el.Stile.RigaInf = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             If (PL5_DM_ok And PL4_DM_SLU_ok) Or PL5_EC_ok Or PL5_NTC_ok Then
@@ -833,21 +833,21 @@ Partial Module ModuloRelazione
                 el.Inserisci("Msd", st_tes)
                 el.StileCrea()
                 el.Stile.RigaInf = False
-                el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+                el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
                 el.Stile.SfoColore = Color.LightGray
                 '
                 el = New RelTabCella(rig)
                 el.Inserisci("Mrd pos.", st_tes)
                 el.StileCrea()
                 el.Stile.RigaInf = False
-                el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+                el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
                 el.Stile.SfoColore = Color.LightGray
                 '
                 el = New RelTabCella(rig)
                 el.Inserisci("Mrd neg.", st_tes)
                 el.StileCrea()
                 el.Stile.RigaInf = False
-                el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+                el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
                 el.Stile.SfoColore = Color.LightGray
 
             ElseIf PL5_DM_ok And PL4_DM_TA_ok Then
@@ -855,21 +855,21 @@ Partial Module ModuloRelazione
                 el.Inserisci("M.ag", st_tes)
                 el.StileCrea()
                 el.Stile.RigaInf = False
-                el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+                el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
                 el.Stile.SfoColore = Color.LightGray
                 '
                 el = New RelTabCella(rig)
                 el.Inserisci("M.res pos.", st_tes)
                 el.StileCrea()
                 el.Stile.RigaInf = False
-                el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+                el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
                 el.Stile.SfoColore = Color.LightGray
                 '
                 el = New RelTabCella(rig)
                 el.Inserisci("M.res neg.", st_tes)
                 el.StileCrea()
                 el.Stile.RigaInf = False
-                el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+                el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
                 el.Stile.SfoColore = Color.LightGray
             End If
             '
@@ -877,35 +877,35 @@ Partial Module ModuloRelazione
             el.Inserisci("Sezione", st_tes)
             el.StileCrea()
             el.Stile.RigaInf = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
 
             el = New RelTabCella(rig)
             el.Inserisci("Af sup", st_tes)
             el.StileCrea()
             el.Stile.RigaInf = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("Af inf", st_tes)
             el.StileCrea()
             el.Stile.RigaInf = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("FS", st_tes)
             el.StileCrea()
             el.Stile.RigaInf = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("Y sez.", st_tes)
             el.StileCrea()
             el.Stile.RigaInf = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             rig = New RelTabRiga(tab)
@@ -913,70 +913,70 @@ Partial Module ModuloRelazione
             el.Inserisci("maglia", st_tes)
             el.StileCrea()
             el.Stile.RigaSup = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("sest.", st_tes)
             el.StileCrea()
             el.Stile.RigaSup = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("[daN*cm]", st_num)
             el.StileCrea()
             el.Stile.RigaSup = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci(" [daN*cm]", st_num)
             el.StileCrea()
             el.Stile.RigaSup = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci(" [daN*cm]", st_num)
             el.StileCrea()
             el.Stile.RigaSup = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci(" [cm]", st_num)
             el.StileCrea()
             el.Stile.RigaSup = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci(" [cm2]", st_num)
             el.StileCrea()
             el.Stile.RigaSup = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("[cm2]", st_num)
             el.StileCrea()
             el.Stile.RigaSup = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("  ", st_num)
             el.StileCrea()
             el.Stile.RigaSup = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("[cm]", st_num)
             el.StileCrea()
             el.Stile.RigaSup = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
 
             ' Same layout as the X moment table. The Y rows take their safety factor, colour and
@@ -1116,14 +1116,14 @@ Partial Module ModuloRelazione
             el.Inserisci("punto", st_tes)
             el.StileCrea()
             el.Stile.RigaInf = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("caso-", st_tes)
             el.StileCrea()
             el.Stile.RigaInf = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             If (PL5_DM_ok And PL4_DM_SLU_ok) Or PL5_EC_ok Then
@@ -1131,14 +1131,14 @@ Partial Module ModuloRelazione
                 el.Inserisci("vsd", st_tes)
                 el.StileCrea()
                 el.Stile.RigaInf = False
-                el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+                el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
                 el.Stile.SfoColore = Color.LightGray
                 '
                 el = New RelTabCella(rig)
                 el.Inserisci("vrd1", st_tes)
                 el.StileCrea()
                 el.Stile.RigaInf = False
-                el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+                el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
                 el.Stile.SfoColore = Color.LightGray
 
             ElseIf PL5_DM_ok And PL4_DM_TA_ok Then
@@ -1146,42 +1146,42 @@ Partial Module ModuloRelazione
                 el.Inserisci("Tau", st_tes)
                 el.StileCrea()
                 el.Stile.RigaInf = False
-                el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+                el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
                 el.Stile.SfoColore = Color.LightGray
 
                 el = New RelTabCella(rig)
                 el.Inserisci("Tau c0", st_tes)
                 el.StileCrea()
                 el.Stile.RigaInf = False
-                el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+                el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
                 el.Stile.SfoColore = Color.LightGray
             ElseIf PL5_NTC_ok Then
                 el = New RelTabCella(rig)
                 el.Inserisci("Vsd", st_tes)
                 el.StileCrea()
                 el.Stile.RigaInf = False
-                el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+                el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
                 el.Stile.SfoColore = Color.LightGray
 
                 el = New RelTabCella(rig)
                 el.Inserisci("Vrd", st_tes)
                 el.StileCrea()
                 el.Stile.RigaInf = False
-                el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+                el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
                 el.Stile.SfoColore = Color.LightGray
                 '
                 el = New RelTabCella(rig)
                 el.Inserisci("Vsd non rid.", st_tes)
                 el.StileCrea()
                 el.Stile.RigaInf = False
-                el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+                el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
                 el.Stile.SfoColore = Color.LightGray
                 '
                 el = New RelTabCella(rig)
                 el.Inserisci("Vrd non rid.", st_tes)
                 el.StileCrea()
                 el.Stile.RigaInf = False
-                el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+                el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
                 el.Stile.SfoColore = Color.LightGray
             End If
             '
@@ -1189,35 +1189,35 @@ Partial Module ModuloRelazione
             el.Inserisci("Sezione", st_tes)
             el.StileCrea()
             el.Stile.RigaInf = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
 
             el = New RelTabCella(rig)
             el.Inserisci("Af sup", st_tes)
             el.StileCrea()
             el.Stile.RigaInf = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("Af inf", st_tes)
             el.StileCrea()
             el.Stile.RigaInf = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("FS", st_tes)
             el.StileCrea()
             el.Stile.RigaInf = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("Y sez.", st_tes)
             el.StileCrea()
             el.Stile.RigaInf = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             rig = New RelTabRiga(tab)
@@ -1225,28 +1225,28 @@ Partial Module ModuloRelazione
             el.Inserisci("maglia", st_tes)
             el.StileCrea()
             el.Stile.RigaSup = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("sest.", st_tes)
             el.StileCrea()
             el.Stile.RigaSup = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("[daN]", st_num)
             el.StileCrea()
             el.Stile.RigaSup = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("[daN]", st_num)
             el.StileCrea()
             el.Stile.RigaSup = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             If PL5_NTC_ok Then
 
@@ -1254,14 +1254,14 @@ Partial Module ModuloRelazione
                 el.Inserisci("[daN]", st_num)
                 el.StileCrea()
                 el.Stile.RigaSup = False
-                el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+                el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
                 el.Stile.SfoColore = Color.LightGray
                 '
                 el = New RelTabCella(rig)
                 el.Inserisci("[daN]", st_num)
                 el.StileCrea()
                 el.Stile.RigaSup = False
-                el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+                el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
                 el.Stile.SfoColore = Color.LightGray
             End If
             '
@@ -1269,35 +1269,35 @@ Partial Module ModuloRelazione
             el.Inserisci("[cm]", st_num)
             el.StileCrea()
             el.Stile.RigaSup = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("[cm2]", st_num)
             el.StileCrea()
             el.Stile.RigaSup = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("[cm2]", st_num)
             el.StileCrea()
             el.Stile.RigaSup = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("  ", st_num)
             el.StileCrea()
             el.Stile.RigaSup = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
             '
             el = New RelTabCella(rig)
             el.Inserisci("[cm]", st_num)
             el.StileCrea()
             el.Stile.RigaSup = False
-            el.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+            el.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             el.Stile.SfoColore = Color.LightGray
 
 

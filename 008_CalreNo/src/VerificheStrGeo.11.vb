@@ -527,7 +527,7 @@ Partial Module VerificheStrGeo
         End Try
 
         'Metodo che apre IS_pali col file
-        g_dp.AvviaModuloProtetto("IS_Pali.exe", MideVan03.Chiave.IndiceModulo.IS_Pali, "is_pali_pt.tmp")
+        g_dp.AvviaModuloProtetto("IS_Pali.exe", MideVan03.Chiave.IndiceModulo.ISPali, "is_pali_pt.tmp")
 
     End Sub
 
@@ -564,7 +564,7 @@ Partial Module VerificheStrGeo
         End Try
 
         'Metodo che apre IS_pali col file
-        g_dp.AvviaModuloProtetto("IS_Palificate.exe", MideVan03.Chiave.IndiceModulo.IS_Pali, "is_palificate_pt.tmp")
+        g_dp.AvviaModuloProtetto("IS_Palificate.exe", MideVan03.Chiave.IndiceModulo.ISPali, "is_palificate_pt.tmp")
 
     End Sub
 

@@ -9,7 +9,7 @@ Partial Module Module1_mur
 
     <STAThread()>
     Public Sub Main()
-        Dim indmod() As MideVan03.Chiave.IndiceModulo = New Chiave.IndiceModulo() {Chiave.IndiceModulo.Muri}
+        Dim indmod() As MideVan03.Chiave.IndiceModulo = New Chiave.IndiceModulo() {Chiave.IndiceModulo.TorreVik}
         Dim cbcrea As App.GeneraParametriDefault = New App.GeneraParametriDefault(AddressOf CreaParametriDefault)
         Dim nomicat() As String = New String() {"Generali", "Relazione"}
         Dim bf As App.GeneraParametriDefault = Nothing

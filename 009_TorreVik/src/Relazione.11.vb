@@ -130,7 +130,7 @@ Partial Module Relazione
                 rg = New RelTabRiga(tb)
                 cl = New RelTabCella(rg)
                 cl.StileCrea()
-                cl.Stile.Allineamento = RelStileCel.RelAllCella.SinCM
+                cl.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                 ' Case numbers in the report are 1-based.
                 cl.Inserisci((i + 1).ToString & " - " & CAS1_nome(i), st1)
                 cl.ACapo()
@@ -139,7 +139,7 @@ Partial Module Relazione
 
                 cl = New RelTabCella(rg)
                 cl.StileCrea()
-                cl.Stile.Allineamento = RelStileCel.RelAllCella.SinCM
+                cl.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
 
                 '*******
                 'verifiche geotecniche fondazione
@@ -246,7 +246,7 @@ Partial Module Relazione
                 ' mode.
                 cl = New RelTabCella(rg)
                 cl.StileCrea()
-                cl.Stile.Allineamento = RelStileCel.RelAllCella.SinCM
+                cl.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                 If ESG1_pali_si AndAlso g_dp.ParGlo(0).ParIndiceStringa(3) = 1 Then
                     'verifica in Nrid
                     'Nz
@@ -348,7 +348,7 @@ Partial Module Relazione
                 'ribaltamento
                 cl = New RelTabCella(rg)
                 cl.StileCrea()
-                cl.Stile.Allineamento = RelStileCel.RelAllCella.SinCM
+                cl.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                 cl.Inserisci(lin_txt_("- Ribaltamento - ", "- Overturning - ", lc), st2)
                 cl.ACapo()
                 ' Overturning is not reported with piles or with VINC1_Si. The overturning detail
@@ -566,27 +566,27 @@ Partial Module Relazione
                     rg = New RelTabRiga(tb)
                     cl = New RelTabCella(rg)
                     cl.StileCrea()
-                    cl.Stile.Allineamento = RelStileCel.RelAllCella.SinCM
+                    cl.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                     cl.Inserisci((ic + 1).ToString & " - " & CAS1_nome(ic), st1)
                     cl.Inserisci("(" & CAS1_tipo(ic).ToString & ")", st1)
                     cl = New RelTabCella(rg)
                     cl.StileCrea()
-                    cl.Stile.Allineamento = RelStileCel.RelAllCella.SinCM
+                    cl.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                     cl.Inserisci((ip + 1).ToString, st1)
                     'nz
                     cl = New RelTabCella(rg)
                     cl.StileCrea()
-                    cl.Stile.Allineamento = RelStileCel.RelAllCella.SinCM
+                    cl.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                     cl.Inserisci(Math.Round(RIS_Cp_pal_N(ic, ip), 1).ToString, st1)
                     'portata
                     cl = New RelTabCella(rg)
                     cl.StileCrea()
-                    cl.Stile.Allineamento = RelStileCel.RelAllCella.SinCM
+                    cl.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                     cl.Inserisci(Math.Round(RIS_Cp_pal_Qc(ic, ip), 1).ToString, st1)
                     'fs
                     cl = New RelTabCella(rg)
                     cl.StileCrea()
-                    cl.Stile.Allineamento = RelStileCel.RelAllCella.SinCM
+                    cl.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                     ris_ver = RisultatiPerCaso(TipoVerificaMuro.PaloResistenzaCompressione, ic, ip, _VerFs, _VerSl)
                     Select Case ris_ver
                         Case RisultatoVerificaMuro.NonSuperata
@@ -599,14 +599,14 @@ Partial Module Relazione
                     'tr
                     cl = New RelTabCella(rg)
                     cl.StileCrea()
-                    cl.Stile.Allineamento = RelStileCel.RelAllCella.SinCM
+                    cl.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                     ' The stored tension capacity is printed with its sign reversed. Example: a
                     ' stored -1200.04 prints as 1200 after rounding to one decimal.
                     cl.Inserisci(Math.Round(-RIS_Cp_pal_Qt(ic, ip), 1).ToString, st1)
                     'fs
                     cl = New RelTabCella(rg)
                     cl.StileCrea()
-                    cl.Stile.Allineamento = RelStileCel.RelAllCella.SinCM
+                    cl.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                     ris_ver = RisultatiPerCaso(TipoVerificaMuro.PaloResistenzaTrazione, ic, ip, _VerFs, _VerSl)
                     Select Case ris_ver
                         Case RisultatoVerificaMuro.NonSuperata
@@ -620,17 +620,17 @@ Partial Module Relazione
                     'traz. trasv
                     cl = New RelTabCella(rg)
                     cl.StileCrea()
-                    cl.Stile.Allineamento = RelStileCel.RelAllCella.SinCM
+                    cl.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                     cl.Inserisci(Math.Round(RIS_Cp_pal_T(ic, ip), 1).ToString, st1)
                     'tr trasv
                     cl = New RelTabCella(rg)
                     cl.StileCrea()
-                    cl.Stile.Allineamento = RelStileCel.RelAllCella.SinCM
+                    cl.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                     cl.Inserisci(Math.Round(RIS_Cp_pal_Tr(ic, ip), 1).ToString, st1)
                     'fs
                     cl = New RelTabCella(rg)
                     cl.StileCrea()
-                    cl.Stile.Allineamento = RelStileCel.RelAllCella.SinCM
+                    cl.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                     ris_ver = RisultatiPerCaso(TipoVerificaMuro.PaloResistenzaLaterale, ic, ip, _VerFs, _VerSl)
                     ' This column has no dash case. Any result other than NonSuperata is printed
                     ' in green with its factor, unlike the compression and tension columns.
@@ -873,7 +873,7 @@ Partial Module Relazione
             ' Two header rows, one row per load case and two trailer rows give at least four rows,
             ' so more than four means at least one case row exists. With CAS1_num = 0 the table is
             ' dropped and only the spacer paragraph above it remains.
-            If tb.NumeroRighe > 4 Then rl.EleInserisci(tb)
+            If tb.NumeroRighe > 4 Then rl.Aggiungi(tb)
         End If
         'RIBALTAMENTO FINE
         '****
@@ -927,14 +927,14 @@ Partial Module Relazione
             If STB1_Ctr_met_fel <> 0 Then
                 cl = New RelTabCella(rg)
                 cl.StileCrea()
-                cl.Stile.Allineamento = RelStileCel.RelAllCella.SinSin
+                cl.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                 ' GetTempFileName creates an empty, uniquely named file in the temp folder and
                 ' returns its path, and Img_StabilitaPendio writes the Felenius picture there.
                 ' When it returns False the cell shows ERROR, so the row keeps its column.
                 Dim _fp As String = System.IO.Path.GetTempFileName
                 If Img_StabilitaPendio(_fp, i, MCalPendioEquLimite.Felenius, lc) Then
                     ' The Bishop cell uses the same 8.5 and 8 sizes, so the two pictures match.
-                    cl.Immagine(_fp, RelImmagine.RelImgFormato.PNG, RelStileImm.RelDimImmagine.ProporzCM, 8.5, 8)
+                    cl.Immagine(_fp, RelImmagine.RelImgFormato.PNG, RelStileImm.RelDimImmagine.Massime, 8.5, 8)
                 Else
                     cl.Inserisci(lin_txt_("ERRORE", "ERROR", lc))
                 End If
@@ -942,11 +942,11 @@ Partial Module Relazione
             If STB1_Ctr_met_bis <> 0 Then
                 cl = New RelTabCella(rg)
                 cl.StileCrea()
-                cl.Stile.Allineamento = RelStileCel.RelAllCella.SinSin
+                cl.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
                 'immagine
                 Dim _fp As String = System.IO.Path.GetTempFileName
                 If Img_StabilitaPendio(_fp, i, MCalPendioEquLimite.Bishop, lc) Then
-                    cl.Immagine(_fp, RelImmagine.RelImgFormato.PNG, RelStileImm.RelDimImmagine.ProporzCM, 8.5, 8)
+                    cl.Immagine(_fp, RelImmagine.RelImgFormato.PNG, RelStileImm.RelDimImmagine.Massime, 8.5, 8)
                 Else
                     cl.Inserisci(lin_txt_("ERRORE", "ERROR", lc))
                 End If
@@ -970,7 +970,7 @@ Partial Module Relazione
         ' The two trailer rows always exist, so more than two rows means at least one case reached
         ' pass or fail. When every case is skipped nothing is inserted, though the blank paragraph
         ' above is still written.
-        If tb.NumeroRighe > 2 Then rl.EleInserisci(tb)
+        If tb.NumeroRighe > 2 Then rl.Aggiungi(tb)
         'STABILITà GLOBALE FINE
         '****
 

@@ -346,7 +346,7 @@ Partial Module Relazione
             ce.StileCrea()
             ' Prec alignment and no upper border make this cell continue the label of the cell
             ' above it.
-            ce.Stile.Allineamento = RelAllCella.Prec
+            ce.Stile.Allineamento = RelAllCella.VCentroHCentro
             ce.Stile.RigaInf = False
             ce.Stile.RigaSup = False
             ce.Stile.SfoColore = Color.LightGray
@@ -360,7 +360,7 @@ Partial Module Relazione
                 ce.Inserisci(lin_txt_(" assiale ", " (axial) ", lc), tesCar12)
             End If
             ce.StileCrea()
-            ce.Stile.Allineamento = RelAllCella.Prec
+            ce.Stile.Allineamento = RelAllCella.VCentroHCentro
             ce.Stile.RigaInf = False
             ce.Stile.RigaSup = False
             ce.Stile.SfoColore = Color.LightGray
@@ -374,7 +374,7 @@ Partial Module Relazione
                 ce.Inserisci(lin_txt_(" trasversale ", " (transversal) ", lc), tesCar12)
             End If
             ce.StileCrea()
-            ce.Stile.Allineamento = RelAllCella.Prec
+            ce.Stile.Allineamento = RelAllCella.VCentroHCentro
             ce.Stile.RigaInf = False
             ce.Stile.RigaSup = False
             ce.Stile.SfoColore = Color.LightGray
@@ -385,7 +385,7 @@ Partial Module Relazione
                 ' though the label needs no second line.
                 ce.Inserisci(lin_txt_(" . ", " . ", lc), tesCar12)
                 ce.StileCrea()
-                ce.Stile.Allineamento = RelAllCella.Prec
+                ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                 ce.Stile.RigaInf = False
                 ce.Stile.RigaSup = False
                 ce.Stile.SfoColore = Color.LightGray
@@ -394,7 +394,7 @@ Partial Module Relazione
             ce = New RelTabCella(ri)
             ce.Inserisci(lin_txt_(" globale ", " stability ", lc), tesCar12)
             ce.StileCrea()
-            ce.Stile.Allineamento = RelAllCella.Prec
+            ce.Stile.Allineamento = RelAllCella.VCentroHCentro
             ce.Stile.RigaInf = False
             ce.Stile.RigaSup = False
             ce.Stile.SfoColore = Color.LightGray
@@ -405,7 +405,7 @@ Partial Module Relazione
             ' wall type. This matches the unconditional cells in the data loop.
             ce.Inserisci(lin_txt_(" Fusto(presso-flessione) ", " Stem (bending in compression) ", lc), tesCar12)
             ce.StileCrea()
-            ce.Stile.Allineamento = RelAllCella.Prec
+            ce.Stile.Allineamento = RelAllCella.VCentroHCentro
             ce.Stile.RigaInf = False
             ce.Stile.RigaSup = False
             ce.Stile.SfoColore = Color.LightGray
@@ -414,7 +414,7 @@ Partial Module Relazione
             ce = New RelTabCella(ri)
             ce.Inserisci(lin_txt_(" Fusto(taglio)", " Stem (shear) ", lc), tesCar12)
             ce.StileCrea()
-            ce.Stile.Allineamento = RelAllCella.Prec
+            ce.Stile.Allineamento = RelAllCella.VCentroHCentro
             ce.Stile.RigaInf = False
             ce.Stile.RigaSup = False
             ce.Stile.SfoColore = Color.LightGray
@@ -423,7 +423,7 @@ Partial Module Relazione
                 ce = New RelTabCella(ri)
                 ce.Inserisci(lin_txt_(" Fusto(tensione cls)", " conc. stress limit ", lc), tesCar12)
                 ce.StileCrea()
-                ce.Stile.Allineamento = RelAllCella.Prec
+                ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                 ce.Stile.RigaInf = False
                 ce.Stile.RigaSup = False
                 ce.Stile.SfoColore = Color.LightGray
@@ -433,7 +433,7 @@ Partial Module Relazione
                 ce = New RelTabCella(ri)
                 ce.Inserisci(lin_txt_(" Fusto(tensione acciaio)", " steel stress limit ", lc), tesCar12)
                 ce.StileCrea()
-                ce.Stile.Allineamento = RelAllCella.Prec
+                ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                 ce.Stile.RigaInf = False
                 ce.Stile.RigaSup = False
                 ce.Stile.SfoColore = Color.LightGray
@@ -444,7 +444,7 @@ Partial Module Relazione
                 ce = New RelTabCella(ri)
                 ce.Inserisci(lin_txt_(" Fusto(apertura fessure)", " crack opening ", lc), tesCar12)
                 ce.StileCrea()
-                ce.Stile.Allineamento = RelAllCella.Prec
+                ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                 ce.Stile.RigaInf = False
                 ce.Stile.RigaSup = False
                 ce.Stile.SfoColore = Color.LightGray
@@ -455,7 +455,7 @@ Partial Module Relazione
                 ce = New RelTabCella(ri)
                 ce.Inserisci(lin_txt_(" Fondazione(flessione) ", " Footing (bending) ", lc), tesCar12)
                 ce.StileCrea()
-                ce.Stile.Allineamento = RelAllCella.Prec
+                ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                 ce.Stile.RigaInf = False
                 ce.Stile.RigaSup = False
                 ce.Stile.SfoColore = Color.LightGray
@@ -467,7 +467,7 @@ Partial Module Relazione
                 ce = New RelTabCella(ri)
                 ce.Inserisci(lin_txt_(" Fondazione(taglio) ", " Footing (shear) ", lc), tesCar12)
                 ce.StileCrea()
-                ce.Stile.Allineamento = RelAllCella.Prec
+                ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                 ce.Stile.RigaInf = False
                 ce.Stile.RigaSup = False
                 ce.Stile.SfoColore = Color.LightGray
@@ -478,7 +478,7 @@ Partial Module Relazione
                 ce = New RelTabCella(ri)
                 ce.Inserisci(lin_txt_(" Fondazione(tensione cls)", " conc. stress limit ", lc), tesCar12)
                 ce.StileCrea()
-                ce.Stile.Allineamento = RelAllCella.Prec
+                ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                 ce.Stile.RigaInf = False
                 ce.Stile.RigaSup = False
                 ce.Stile.SfoColore = Color.LightGray
@@ -489,7 +489,7 @@ Partial Module Relazione
                 ce = New RelTabCella(ri)
                 ce.Inserisci(lin_txt_(" Fondazione(tensione acciaio)", " steel stress limit ", lc), tesCar12)
                 ce.StileCrea()
-                ce.Stile.Allineamento = RelAllCella.Prec
+                ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                 ce.Stile.RigaInf = False
                 ce.Stile.RigaSup = False
                 ce.Stile.SfoColore = Color.LightGray
@@ -501,7 +501,7 @@ Partial Module Relazione
                     ce = New RelTabCella(ri)
                     ce.Inserisci(lin_txt_(" Fondazione(apertura fessure)", " crack opening ", lc), tesCar12)
                     ce.StileCrea()
-                    ce.Stile.Allineamento = RelAllCella.Prec
+                    ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                     ce.Stile.RigaInf = False
                     ce.Stile.RigaSup = False
                     ce.Stile.SfoColore = Color.LightGray
@@ -512,7 +512,7 @@ Partial Module Relazione
                 ce = New RelTabCella(ri)
                 ce.Inserisci(lin_txt_(" (acciaio) ", " (steel) ", lc), tesCar12)
                 ce.StileCrea()
-                ce.Stile.Allineamento = RelAllCella.Prec
+                ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                 ce.Stile.RigaInf = False
                 ce.Stile.RigaSup = False
                 ce.Stile.SfoColore = Color.LightGray
@@ -520,7 +520,7 @@ Partial Module Relazione
                 ce = New RelTabCella(ri)
                 ce.Inserisci(lin_txt_(" (ancoraggio) ", " (anchor) ", lc), tesCar12)
                 ce.StileCrea()
-                ce.Stile.Allineamento = RelAllCella.Prec
+                ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                 ce.Stile.RigaInf = False
                 ce.Stile.RigaSup = False
                 ce.Stile.SfoColore = Color.LightGray
@@ -530,7 +530,7 @@ Partial Module Relazione
                 ' A filler cell that keeps the key column aligned.
                 ce.Inserisci(lin_txt_(" . ", " . ", lc), tesCar12)
                 ce.StileCrea()
-                ce.Stile.Allineamento = RelAllCella.Prec
+                ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                 ce.Stile.RigaInf = False
                 ce.Stile.RigaSup = False
                 ce.Stile.SfoColore = Color.LightGray
@@ -555,7 +555,7 @@ Partial Module Relazione
             '------
             ce = New RelTabCella(ri)
             ce.StileCrea()
-            ce.Stile.Allineamento = RelAllCella.RigaCorr
+            ce.Stile.Allineamento = RelAllCella.VCentroHCentro
             ' Cases are numbered from 1 in the report, while the arrays are indexed from 0. The
             ' same t + 1 is what goes into vetVerif.
             ce.Inserisci((t + 1).ToString & " - " & CAS1_nome(t), tesCar08)
@@ -565,7 +565,7 @@ Partial Module Relazione
             '------
             ce = New RelTabCella(ri)
             ce.StileCrea()
-            ce.Stile.Allineamento = RelAllCella.RigaCorr
+            ce.Stile.Allineamento = RelAllCella.VCentroHCentro
             ' Bearing capacity merges the drained and undrained checks. Pile mode merges
             ' compression and tension resistance. The cell shows the single smaller factor.
             If ESG1_pali_si = False OrElse (ESG1_pali_si = True AndAlso g_dp.ParGlo(0).ParIndiceStringa(3) = 1) Then
@@ -634,7 +634,7 @@ Partial Module Relazione
             If ESG1_pali_si = False Then
                 ce = New RelTabCella(ri)
                 ce.StileCrea()
-                ce.Stile.Allineamento = RelAllCella.RigaCorr
+                ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                 ' When the footing is constrained, the sliding cell shows a text note instead of a
                 ' factor. verifTot is set to Nessuno, and vetVerif is not touched, so sliding can
                 ' never fail a case in this mode.
@@ -669,7 +669,7 @@ Partial Module Relazione
             Else     'e' palo
                 ce = New RelTabCella(ri)
                 ce.StileCrea()
-                ce.Stile.Allineamento = RelAllCella.RigaCorr
+                ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                 ' The same constrained-footing note applies to the pile transversal column. No
                 ' lateral resistance factor is shown or counted here.
                 If FEM_temp_fndbloc = True Then
@@ -699,7 +699,7 @@ Partial Module Relazione
                 verifGeo = RisultatiPerCaso(GeoRibaltamento, t, , sic, cor)
                 ce = New RelTabCella(ri)
                 ce.StileCrea()
-                ce.Stile.Allineamento = RelAllCella.RigaCorr
+                ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                 Select Case verifGeo
                     Case RisultatoVerificaMuro.Superata
                         ' The running maximum starts at 0. If the model has no nodes, the cell
@@ -737,7 +737,7 @@ Partial Module Relazione
             '------
             ce = New RelTabCella(ri)
             ce.StileCrea()
-            ce.Stile.Allineamento = RelAllCella.RigaCorr
+            ce.Stile.Allineamento = RelAllCella.VCentroHCentro
             ' Global stability is shown for every wall type and has no cap on the printed value.
             verifGeo = RisultatiPerCaso(GeoStabilitaGlobale, t, , sic, cor)
             Select Case verifGeo
@@ -752,7 +752,7 @@ Partial Module Relazione
             '------
             ce = New RelTabCella(ri)
             ce.StileCrea()
-            ce.Stile.Allineamento = RelAllCella.RigaCorr
+            ce.Stile.Allineamento = RelAllCella.VCentroHCentro
             verifStr = RisultatiPerCaso(FustoPressoFlessione, t, , sic, cor)
             Select Case verifStr
                 Case RisultatoVerificaMuro.Superata
@@ -781,7 +781,7 @@ Partial Module Relazione
             '------
             ce = New RelTabCella(ri)
             ce.StileCrea()
-            ce.Stile.Allineamento = RelAllCella.RigaCorr
+            ce.Stile.Allineamento = RelAllCella.VCentroHCentro
             verifStr = RisultatiPerCaso(FustoTaglio, t, , sic, cor)
             Select Case verifStr
                 Case RisultatoVerificaMuro.Superata
@@ -804,7 +804,7 @@ Partial Module Relazione
             If ESG1_tipo = Tipo_Muro.a_ca Then
                 ce = New RelTabCella(ri)
                 ce.StileCrea()
-                ce.Stile.Allineamento = RelAllCella.RigaCorr
+                ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                 verifTot = RisultatiPerCaso(FustoTensioneLimCls, t, , sic, cor)
                 Select Case verifTot
                     Case RisultatoVerificaMuro.Superata
@@ -828,7 +828,7 @@ Partial Module Relazione
             If ESG1_tipo = Tipo_Muro.a_ca Then
                 ce = New RelTabCella(ri)
                 ce.StileCrea()
-                ce.Stile.Allineamento = RelAllCella.RigaCorr
+                ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                 verifTot = RisultatiPerCaso(FustoTensioneLimAcciaio, t, , sic, cor)
                 Select Case verifTot
                     Case RisultatoVerificaMuro.Superata
@@ -855,7 +855,7 @@ Partial Module Relazione
                 ' either test shifts all later columns.
                 ce = New RelTabCella(ri)
                 ce.StileCrea()
-                ce.Stile.Allineamento = RelAllCella.RigaCorr
+                ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                 verifGeo = RisultatiPerCaso(FustoFessure, t, , sic, cor)
                 Select Case verifGeo
                     Case RisultatoVerificaMuro.Superata
@@ -880,7 +880,7 @@ Partial Module Relazione
                 ESG1_tipo = Tipo_Muro.a_fusmur_fonca Then
                 ce = New RelTabCella(ri)
                 ce.StileCrea()
-                ce.Stile.Allineamento = RelAllCella.RigaCorr
+                ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                 ' Footing bending checks for a_ca and a_fusmur_fonca walls.
                 verifStr = RisultatiPerCaso(FondPressoFlessione, t, , sic, cor)
                 Select Case verifStr
@@ -909,7 +909,7 @@ Partial Module Relazione
                 ' cells.
                 ce = New RelTabCella(ri)
                 ce.StileCrea()
-                ce.Stile.Allineamento = RelAllCella.RigaCorr
+                ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                 verifStr = RisultatiPerCaso(FondTaglio, t, , sic, cor)
                 Select Case verifStr
                     Case RisultatoVerificaMuro.Superata
@@ -934,7 +934,7 @@ Partial Module Relazione
                 ESG1_tipo = Tipo_Muro.a_fusmur_fonca Then
                 ce = New RelTabCella(ri)
                 ce.StileCrea()
-                ce.Stile.Allineamento = RelAllCella.RigaCorr
+                ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                 verifTot = RisultatiPerCaso(FondTensioneLimCls, t, , sic, cor)
                 Select Case verifTot
                     Case RisultatoVerificaMuro.Superata
@@ -959,7 +959,7 @@ Partial Module Relazione
                 ESG1_tipo = Tipo_Muro.a_fusmur_fonca Then
                 ce = New RelTabCella(ri)
                 ce.StileCrea()
-                ce.Stile.Allineamento = RelAllCella.RigaCorr
+                ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                 verifTot = RisultatiPerCaso(FondTensioneLimAcciaio, t, , sic, cor)
                 Select Case verifTot
                     Case RisultatoVerificaMuro.Superata
@@ -986,7 +986,7 @@ Partial Module Relazione
                 If g_dp.ParGlo(0).ParBoolean(26) = True Then
                     ce = New RelTabCella(ri)
                     ce.StileCrea()
-                    ce.Stile.Allineamento = RelAllCella.RigaCorr
+                    ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                     verifGeo = RisultatiPerCaso(FondFessure, t, , sic, cor)
                     Select Case verifGeo
                         Case RisultatoVerificaMuro.Superata
@@ -1011,7 +1011,7 @@ Partial Module Relazione
             If ESG1_tirt_si Then
                 ce = New RelTabCella(ri)
                 ce.StileCrea()
-                ce.Stile.Allineamento = RelAllCella.RigaCorr
+                ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                 ' The tie steel factor is read into sic.
                 verifGeo = RisultatiPerCaso(TiranteAcciaio, t, , sic, cor)
                 Select Case verifGeo
@@ -1026,7 +1026,7 @@ Partial Module Relazione
                 '------
                 ce = New RelTabCella(ri)
                 ce.StileCrea()
-                ce.Stile.Allineamento = RelAllCella.RigaCorr
+                ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                 ' The anchor result is read into sicCls. This cell prints sicCls, so sic still
                 ' holds the steel factor from the previous call.
                 verifStr = RisultatiPerCaso(TiranteBulbo, t, , sicCls, cor)
@@ -1044,7 +1044,7 @@ Partial Module Relazione
             If ESG1_dent_si Then
                 ce = New RelTabCella(ri)
                 ce.StileCrea()
-                ce.Stile.Allineamento = RelAllCella.RigaCorr
+                ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                 ' The key check is the last data cell of the row, matching the last header column.
                 verifTot = RisultatiPerCaso(Dente, t, , sic, cor)
                 Select Case verifTot
@@ -1140,7 +1140,7 @@ Partial Module Relazione
                 ce = New RelTabCella(ri)
                 ce.Inserisci(lin_txt_(" carico ", " case ", lc), tesCar10)
                 ce.StileCrea()
-                ce.Stile.Allineamento = RelAllCella.Prec
+                ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                 ce.Stile.RigaInf = False
                 ce.Stile.RigaSup = False
                 ce.Stile.SfoColore = Color.LightGray
@@ -1148,7 +1148,7 @@ Partial Module Relazione
                 ce = New RelTabCella(ri)
                 ce.Inserisci(lin_txt_(" Ali(flessione) ", " Flange (bending) ", lc), tesCar10)
                 ce.StileCrea()
-                ce.Stile.Allineamento = RelAllCella.Prec
+                ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                 ce.Stile.RigaInf = False
                 ce.Stile.RigaSup = False
                 ce.Stile.SfoColore = Color.LightGray
@@ -1156,7 +1156,7 @@ Partial Module Relazione
                 ce = New RelTabCella(ri)
                 ce.Inserisci(lin_txt_(" Ali(taglio)", " Flange (shear) ", lc), tesCar10)
                 ce.StileCrea()
-                ce.Stile.Allineamento = RelAllCella.Prec
+                ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                 ce.Stile.RigaInf = False
                 ce.Stile.RigaSup = False
                 ce.Stile.SfoColore = Color.LightGray
@@ -1164,7 +1164,7 @@ Partial Module Relazione
                 ce = New RelTabCella(ri)
                 ce.Inserisci(lin_txt_(" Tensione(cls)", " conc. stress limit ", lc), tesCar10)
                 ce.StileCrea()
-                ce.Stile.Allineamento = RelAllCella.Prec
+                ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                 ce.Stile.RigaInf = False
                 ce.Stile.RigaSup = False
                 ce.Stile.SfoColore = Color.LightGray
@@ -1172,7 +1172,7 @@ Partial Module Relazione
                 ce = New RelTabCella(ri)
                 ce.Inserisci(lin_txt_(" Tensione(acciaio)", " steel stress limit ", lc), tesCar10)
                 ce.StileCrea()
-                ce.Stile.Allineamento = RelAllCella.Prec
+                ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                 ce.Stile.RigaInf = False
                 ce.Stile.RigaSup = False
                 ce.Stile.SfoColore = Color.LightGray
@@ -1181,7 +1181,7 @@ Partial Module Relazione
                     ce = New RelTabCella(ri)
                     ce.Inserisci(lin_txt_(" apertura Fessure", " crack opening ", lc), tesCar10)
                     ce.StileCrea()
-                    ce.Stile.Allineamento = RelAllCella.Prec
+                    ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                     ce.Stile.RigaInf = False
                     ce.Stile.RigaSup = False
                     ce.Stile.SfoColore = Color.LightGray
@@ -1201,14 +1201,14 @@ Partial Module Relazione
                     '------
                     ce = New RelTabCella(ri)
                     ce.StileCrea()
-                    ce.Stile.Allineamento = RelAllCella.RigaCorr
+                    ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                     ' The same 1-based case label as in the main table.
                     ce.Inserisci((t + 1).ToString & " - " & CAS1_nome(t), tesCar08)
                     ce.Inserisci("(" & CAS1_tipo(t).ToString & ")", tesCar08)
                     '------
                     ce = New RelTabCella(ri)
                     ce.StileCrea()
-                    ce.Stile.Allineamento = RelAllCella.RigaCorr
+                    ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                     ' Panel bending factor. It uses the same ±100 caps and colours as the
                     ' structural columns of the main table.
                     verifStr = RisultatiPerCaso(AliCAPPressoFlessione, t, , sic, cor)
@@ -1234,7 +1234,7 @@ Partial Module Relazione
                     '------
                     ce = New RelTabCella(ri)
                     ce.StileCrea()
-                    ce.Stile.Allineamento = RelAllCella.RigaCorr
+                    ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                     verifTot = RisultatiPerCaso(AliCAPTaglio, t, , sic, cor)
                     Select Case verifTot
                         Case RisultatoVerificaMuro.Superata
@@ -1256,7 +1256,7 @@ Partial Module Relazione
                     '------
                     ce = New RelTabCella(ri)
                     ce.StileCrea()
-                    ce.Stile.Allineamento = RelAllCella.RigaCorr
+                    ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                     verifStr = RisultatiPerCaso(AliCAPTensioneLimCls, t, , sic, cor)
                     Select Case verifStr
                         Case RisultatoVerificaMuro.Superata
@@ -1279,7 +1279,7 @@ Partial Module Relazione
                     '------
                     ce = New RelTabCella(ri)
                     ce.StileCrea()
-                    ce.Stile.Allineamento = RelAllCella.RigaCorr
+                    ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                     verifStr = RisultatiPerCaso(AliCAPTensioneLimAcciaio, t, , sic, cor)
                     Select Case verifStr
                         Case RisultatoVerificaMuro.Superata
@@ -1302,7 +1302,7 @@ Partial Module Relazione
                     If g_dp.ParGlo(0).ParBoolean(27) Then
                         ce = New RelTabCella(ri)
                         ce.StileCrea()
-                        ce.Stile.Allineamento = RelAllCella.RigaCorr
+                        ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                         verifGeo = RisultatiPerCaso(AliCAPFessure, t, , sic, cor)
                         Select Case verifGeo
                             Case RisultatoVerificaMuro.Superata
@@ -1418,7 +1418,7 @@ Partial Module Relazione
                 ce = New RelTabCella(ri)
                 ce.Inserisci(lin_txt_(" carico ", " case ", lc), tesCar10)
                 ce.StileCrea()
-                ce.Stile.Allineamento = RelAllCella.Prec
+                ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                 ce.Stile.RigaInf = False
                 ce.Stile.RigaSup = False
                 ce.Stile.SfoColore = Color.LightGray
@@ -1431,7 +1431,7 @@ Partial Module Relazione
                             ce = New RelTabCella(ri)
                             ce.Inserisci(lin_txt_(" tiro (spinotto) ", " tension (splitting) ", lc), tesCar10)
                             ce.StileCrea()
-                            ce.Stile.Allineamento = RelAllCella.Prec
+                            ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                             ce.Stile.RigaInf = False
                             ce.Stile.RigaSup = False
                             ce.Stile.SfoColore = Color.LightGray
@@ -1439,7 +1439,7 @@ Partial Module Relazione
                             ce = New RelTabCella(ri)
                             ce.Inserisci(lin_txt_(" tiro (barre) ", " tension (rebar) ", lc), tesCar10)
                             ce.StileCrea()
-                            ce.Stile.Allineamento = RelAllCella.Prec
+                            ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                             ce.Stile.RigaInf = False
                             ce.Stile.RigaSup = False
                             ce.Stile.SfoColore = Color.LightGray
@@ -1447,7 +1447,7 @@ Partial Module Relazione
                             ce = New RelTabCella(ri)
                             ce.Inserisci(lin_txt_(" tiro ", " tension ", lc), tesCar10)
                             ce.StileCrea()
-                            ce.Stile.Allineamento = RelAllCella.Prec
+                            ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                             ce.Stile.RigaInf = False
                             ce.Stile.RigaSup = False
                             ce.Stile.SfoColore = Color.LightGray
@@ -1458,7 +1458,7 @@ Partial Module Relazione
                     ce = New RelTabCella(ri)
                     ce.Inserisci(lin_txt_(" taglio (staffe) ", " shear (stirrup) ", lc), tesCar10)
                     ce.StileCrea()
-                    ce.Stile.Allineamento = RelAllCella.Prec
+                    ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                     ce.Stile.RigaInf = False
                     ce.Stile.RigaSup = False
                     ce.Stile.SfoColore = Color.LightGray
@@ -1466,7 +1466,7 @@ Partial Module Relazione
                     ce = New RelTabCella(ri)
                     ce.Inserisci(lin_txt_(" taglio (barre) ", " shear (rebar) ", lc), tesCar10)
                     ce.StileCrea()
-                    ce.Stile.Allineamento = RelAllCella.Prec
+                    ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                     ce.Stile.RigaInf = False
                     ce.Stile.RigaSup = False
                     ce.Stile.SfoColore = Color.LightGray
@@ -1482,7 +1482,7 @@ Partial Module Relazione
                     '------
                     ce = New RelTabCella(ri)
                     ce.StileCrea()
-                    ce.Stile.Allineamento = RelAllCella.RigaCorr
+                    ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                     ce.Inserisci((t + 1).ToString & " - " & CAS1_nome(t), tesCar08)
                     ce.Inserisci("(" & CAS1_tipo(t).ToString & ")", tesCar08)
                     ' The cell layout below must follow exactly the alfa/beta branching used for
@@ -1496,7 +1496,7 @@ Partial Module Relazione
                                 '------
                                 ce = New RelTabCella(ri)
                                 ce.StileCrea()
-                                ce.Stile.Allineamento = RelAllCella.RigaCorr
+                                ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                                 ' The third argument selects which result of the tension check to
                                 ' show: 0 for the splitting column and 1 for the rebar column, in
                                 ' the header order.
@@ -1521,7 +1521,7 @@ Partial Module Relazione
                                 '------
                                 ce = New RelTabCella(ri)
                                 ce.StileCrea()
-                                ce.Stile.Allineamento = RelAllCella.RigaCorr
+                                ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                                 verifStr = RisultatiPerCaso(ArmaturaFissaggioTiro, t, 1, sic, cor)
                                 Select Case verifStr
                                     Case RisultatoVerificaMuro.Superata
@@ -1545,7 +1545,7 @@ Partial Module Relazione
                                 ' without the third argument and fills one column.
                                 ce = New RelTabCella(ri)
                                 ce.StileCrea()
-                                ce.Stile.Allineamento = RelAllCella.RigaCorr
+                                ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                                 verifGeo = RisultatiPerCaso(ArmaturaFissaggioTiro, t, , sic, cor)
                                 Select Case verifGeo
                                     Case RisultatoVerificaMuro.Superata
@@ -1573,7 +1573,7 @@ Partial Module Relazione
                         '------
                         ce = New RelTabCella(ri)
                         ce.StileCrea()
-                        ce.Stile.Allineamento = RelAllCella.RigaCorr
+                        ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                         ' Result 0 fills the stirrup column and result 1 fills the rebar column,
                         ' in the header order.
                         Select Case RisultatiPerCaso(ArmaturaFissaggioTaglio, t, 0, sic, cor)
@@ -1596,7 +1596,7 @@ Partial Module Relazione
                         '------
                         ce = New RelTabCella(ri)
                         ce.StileCrea()
-                        ce.Stile.Allineamento = RelAllCella.RigaCorr
+                        ce.Stile.Allineamento = RelAllCella.VCentroHCentro
                         Select Case RisultatiPerCaso(ArmaturaFissaggioTaglio, t, 1, sic, cor)
                             Case RisultatoVerificaMuro.Superata
                                 If sic > 100 Then

@@ -44,7 +44,7 @@ Partial Module Relazione
             Img_Geometria(tmp_f_name, op, lc)
             img = New RelEImmagine(tmp_f_name,
                                    RelImmagine.RelImgFormato.PNG,
-                                   RelStileImm.RelDimImmagine.Larghezza,
+                                   RelStileImm.RelDimImmagine.BaseEsatta,
                                    CSng(g_dp.ParGlo(1).ParDouble(0)),
                                    CSng(g_dp.ParGlo(1).ParDouble(1)),
                                    rl)
@@ -66,7 +66,7 @@ Partial Module Relazione
                         par.Inserisci(txt)
                         img = New RelEImmagine(tmp_f_name,
                                                RelImmagine.RelImgFormato.PNG,
-                                               RelStileImm.RelDimImmagine.Larghezza,
+                                               RelStileImm.RelDimImmagine.BaseEsatta,
                                                CSng(g_dp.ParGlo(1).ParDouble(0)),
                                                CSng(g_dp.ParGlo(1).ParDouble(1)),
                                                rl)
@@ -99,7 +99,7 @@ Partial Module Relazione
             opz_h_txt_str = dep
             img = New RelEImmagine(tmp_f_name,
                                    RelImmagine.RelImgFormato.PNG,
-                                   RelStileImm.RelDimImmagine.Larghezza,
+                                   RelStileImm.RelDimImmagine.BaseEsatta,
                                    CSng(g_dp.ParGlo(1).ParDouble(0)),
                                    CSng(g_dp.ParGlo(1).ParDouble(1)),
                                    rl)
@@ -144,7 +144,7 @@ Partial Module Relazione
             Img_Geometria(tmp_f_name, op, lc)
             img = New RelEImmagine(tmp_f_name,
                                    RelImmagine.RelImgFormato.PNG,
-                                   RelStileImm.RelDimImmagine.Larghezza,
+                                   RelStileImm.RelDimImmagine.BaseEsatta,
                                    CSng(g_dp.ParGlo(1).ParDouble(0)),
                                    CSng(g_dp.ParGlo(1).ParDouble(1)),
                                    rl)
@@ -161,7 +161,7 @@ Partial Module Relazione
             Img_Geometria(tmp_f_name, op, lc)
             img = New RelEImmagine(tmp_f_name,
                                    RelImmagine.RelImgFormato.PNG,
-                                   RelStileImm.RelDimImmagine.Larghezza,
+                                   RelStileImm.RelDimImmagine.BaseEsatta,
                                    CSng(g_dp.ParGlo(1).ParDouble(0)),
                                    CSng(g_dp.ParGlo(1).ParDouble(1)),
                                    rl)

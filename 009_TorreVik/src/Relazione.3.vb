@@ -70,7 +70,7 @@ Partial Module Relazione
 
         ' The image size comes from the global parameters ParGlo(1), converted to Single as the
         ' constructor expects.
-        rel_img = New MideVan.RelEImmagine(myStringa, MideVan.RelImmagine.RelImgFormato.WMF, MideVan.RelStileImm.RelDimImmagine.ProRapp, CSng(g_dp.ParGlo(1).ParDouble(0)), CSng(g_dp.ParGlo(1).ParDouble(1)), rl)
+        rel_img = New MideVan.RelEImmagine(myStringa, MideVan.RelImmagine.RelImgFormato.WMF, MideVan.RelStileImm.RelDimImmagine.Massime, CSng(g_dp.ParGlo(1).ParDouble(0)), CSng(g_dp.ParGlo(1).ParDouble(1)), rl)
 
         ' ---------------------------
         '  tabella indicazioni ferri
@@ -147,7 +147,7 @@ Partial Module Relazione
 
                 rel_cel = New MideVan.RelTabCella(rel_rig)
                 rel_cel.StileCrea()
-                rel_cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.sinistra
+                rel_cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
 
                 ' Each bar needs its own temporary file because each thumbnail is a separate image
                 ' embedded in its own cell.
@@ -162,11 +162,11 @@ Partial Module Relazione
                 Img_Geometria(myStringa, Opz_dis, lc)
                 ' Thumbnails use a fixed cell size of 5 by 7 with proportional scaling,
                 ' independent of the global image size used for the overall drawing.
-                rel_cel.Immagine(myStringa, MideVan.RelImmagine.RelImgFormato.WMF, MideVan.RelStileImm.RelDimImmagine.ProRapp, 5, 7)
+                rel_cel.Immagine(myStringa, MideVan.RelImmagine.RelImgFormato.WMF, MideVan.RelStileImm.RelDimImmagine.Massime, 5, 7)
 
                 rel_cel = New MideVan.RelTabCella(rel_rig)
                 rel_cel.StileCrea()
-                rel_cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+                rel_cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 rel_cel.Inserisci("- " + (iFer + 1).ToString + " -", StileCar_ap)
                 rel_cel.ACapo()
                 rel_cel.Inserisci(lin_txt_("gruppo = ", "group = ", lc) + fe1_gruppo(iFer).ToString, StileCar_ap)
@@ -187,7 +187,7 @@ Partial Module Relazione
 
                 rel_cel = New MideVan.RelTabCella(rel_rig)
                 rel_cel.StileCrea()
-                rel_cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.centro
+                rel_cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
 
                 ' Each vertex gets its own line, numbered from 1. A line break is added only
                 ' between entries, so there is no trailing empty line. If a bar has no vertices,

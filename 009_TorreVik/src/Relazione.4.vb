@@ -245,13 +245,13 @@ Partial Module Relazione
         rlTC.Inserisci(lin_txt_("costo Totale =", "total Price =", lc), sT_B)
         rlTC.StileCrea()
         rlTC.Stile.RigaDes = False
-        rlTC.Stile.Allineamento = RelStileCel.RelAllCella.SX
+        rlTC.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
 
         rlTC = New RelTabCella(rlTR)
         rlTC.Inserisci(RIS_C_muro & " €", sT_B)
         rlTC.StileCrea()
         rlTC.Stile.RigaSin = False
-        rlTC.Stile.Allineamento = RelStileCel.RelAllCella.DX
+        rlTC.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHDestra
 
         rlep = New RelEParagrafo(rl)
         Rtes = New RelTesto(lin_txt_("(costi unitari: cls = ", "(unit price: conc = ", lc) & RIS_C_u_cls & _

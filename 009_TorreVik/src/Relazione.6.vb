@@ -159,7 +159,7 @@ Partial Module Relazione
             ' A symbol is built from pieces: the base letter in stl_nrm, then the suffix in the
             ' ApiceAPiede position. For example, "f" followed by "k" gives the fk label. The value
             ' and unit are appended as a third piece.
-            tbc.Inserisci("k", MideVan.RelStileTes.RelPosTesto.ApiceAPiede)
+            tbc.Inserisci("k", MideVan.RelStileTes.RelPosTesto.Pedice)
             If NOR_nor = NormativaUsata.EC Then
                 ' Numbers joined with & are turned into text with the current culture. For
                 ' example, 1.5 prints as "1,5" under an Italian locale, whatever the language
@@ -172,7 +172,7 @@ Partial Module Relazione
             tbc.ACapo()
             tbc.Inserisci("- f", stl_nrm)
             ' The stem masonry lists two shear strengths, i and e, each followed by its own mu.
-            tbc.Inserisci("vk0,i", MideVan.RelStileTes.RelPosTesto.ApiceAPiede)
+            tbc.Inserisci("vk0,i", MideVan.RelStileTes.RelPosTesto.Pedice)
             If NOR_nor = NormativaUsata.EC Then
                 tbc.Inserisci(" = " & MAT1_EC_pie_fvk0i & " daN/cmq", stl_nrm)
             Else
@@ -184,8 +184,8 @@ Partial Module Relazione
             ' The "m" labels the mu value printed after it and uses the SottoLineato character
             ' type instead of stl_nrm. The same pattern is used for "g", "a" and "e" before gamma,
             ' alpha and epsilon values.
-            tbc.Inserisci("m", MideVan.RelStileTes.RelCarTipo.SottoLineato)
-            tbc.Inserisci("i", MideVan.RelStileTes.RelPosTesto.ApiceAPiede)
+            tbc.Inserisci("m", MideVan.RelStileTes.RelCarTipo.Greco)
+            tbc.Inserisci("i", MideVan.RelStileTes.RelPosTesto.Pedice)
             If NOR_nor = NormativaUsata.EC Then
                 tbc.Inserisci(" = " & MAT1_EC_pie_mui, stl_nrm)
             Else
@@ -194,7 +194,7 @@ Partial Module Relazione
 
             tbc.ACapo()
             tbc.Inserisci("- f", stl_nrm)
-            tbc.Inserisci("vk0,e", MideVan.RelStileTes.RelPosTesto.ApiceAPiede)
+            tbc.Inserisci("vk0,e", MideVan.RelStileTes.RelPosTesto.Pedice)
             If NOR_nor = NormativaUsata.EC Then
                 tbc.Inserisci(" = " & MAT1_EC_pie_fvk0e & " daN/cmq", stl_nrm)
             Else
@@ -203,8 +203,8 @@ Partial Module Relazione
 
             tbc.ACapo()
             tbc.Inserisci("- ", stl_nrm)
-            tbc.Inserisci("m", MideVan.RelStileTes.RelCarTipo.SottoLineato)
-            tbc.Inserisci("e", MideVan.RelStileTes.RelPosTesto.ApiceAPiede)
+            tbc.Inserisci("m", MideVan.RelStileTes.RelCarTipo.Greco)
+            tbc.Inserisci("e", MideVan.RelStileTes.RelPosTesto.Pedice)
             If NOR_nor = NormativaUsata.EC Then
                 tbc.Inserisci(" = " & MAT1_EC_pie_mue, stl_nrm)
             Else
@@ -222,7 +222,7 @@ Partial Module Relazione
 
             tbc.ACapo()
             tbc.Inserisci("- ", stl_nrm)
-            tbc.Inserisci("g", MideVan.RelStileTes.RelCarTipo.SottoLineato)
+            tbc.Inserisci("g", MideVan.RelStileTes.RelCarTipo.Greco)
             If NOR_nor = NormativaUsata.EC Then
                 ' Here the "m" of gamma M is plain text in stl_nrm, not a suffix in the
                 ' ApiceAPiede position, so it reads as g followed by "m (static)".
@@ -233,7 +233,7 @@ Partial Module Relazione
 
             tbc.ACapo()
             tbc.Inserisci("- ", stl_nrm)
-            tbc.Inserisci("g", MideVan.RelStileTes.RelCarTipo.SottoLineato)
+            tbc.Inserisci("g", MideVan.RelStileTes.RelCarTipo.Greco)
             If NOR_nor = NormativaUsata.EC Then
                 tbc.Inserisci(lin_txt_("m (sismico) = ", "m (seismic) = ", lc) & MAT1_EC_pie_gammaMs, stl_nrm)
             Else
@@ -242,7 +242,7 @@ Partial Module Relazione
 
             tbc.ACapo()
             tbc.Inserisci("- ", stl_nrm)
-            tbc.Inserisci("g", MideVan.RelStileTes.RelCarTipo.SottoLineato)
+            tbc.Inserisci("g", MideVan.RelStileTes.RelCarTipo.Greco)
             If NOR_nor = NormativaUsata.EC Then
                 tbc.Inserisci(lin_txt_(" (p.vol.) = ", " (unit wt.) = ", lc) & MAT1_EC_pie_gamma & " daN/cmc", stl_nrm)
             Else
@@ -278,7 +278,7 @@ Partial Module Relazione
 
                 tbc.ACapo()
                 tbc.Inserisci("- f", stl_nrm)
-                tbc.Inserisci("k", MideVan.RelStileTes.RelPosTesto.ApiceAPiede)
+                tbc.Inserisci("k", MideVan.RelStileTes.RelPosTesto.Pedice)
                 If NOR_nor = NormativaUsata.EC Then
                     tbc.Inserisci(" = " & MAT1_EC_pie_fk_fnd & " daN/cmq", stl_nrm)
                 Else
@@ -287,7 +287,7 @@ Partial Module Relazione
 
                 tbc.ACapo()
                 tbc.Inserisci("- f", stl_nrm)
-                tbc.Inserisci("vk0", MideVan.RelStileTes.RelPosTesto.ApiceAPiede)
+                tbc.Inserisci("vk0", MideVan.RelStileTes.RelPosTesto.Pedice)
                 If NOR_nor = NormativaUsata.EC Then
                     tbc.Inserisci(" = " & MAT1_EC_pie_fvk0_fnd & " daN/cmq", stl_nrm)
                 Else
@@ -296,7 +296,7 @@ Partial Module Relazione
 
                 tbc.ACapo()
                 tbc.Inserisci("- ", stl_nrm)
-                tbc.Inserisci("m", MideVan.RelStileTes.RelCarTipo.SottoLineato)
+                tbc.Inserisci("m", MideVan.RelStileTes.RelCarTipo.Greco)
                 If NOR_nor = NormativaUsata.EC Then
                     tbc.Inserisci(" = " & MAT1_EC_pie_mu_fnd, stl_nrm)
                 Else
@@ -312,7 +312,7 @@ Partial Module Relazione
 
                 tbc.ACapo()
                 tbc.Inserisci("- ", stl_nrm)
-                tbc.Inserisci("g", MideVan.RelStileTes.RelCarTipo.SottoLineato)
+                tbc.Inserisci("g", MideVan.RelStileTes.RelCarTipo.Greco)
                 If NOR_nor = NormativaUsata.EC Then
                     tbc.Inserisci(lin_txt_("m (statico) = ", "m (static) = ", lc) & MAT1_EC_pie_gammaM_fnd, stl_nrm)
                 Else
@@ -321,7 +321,7 @@ Partial Module Relazione
 
                 tbc.ACapo()
                 tbc.Inserisci("- ", stl_nrm)
-                tbc.Inserisci("g", MideVan.RelStileTes.RelCarTipo.SottoLineato)
+                tbc.Inserisci("g", MideVan.RelStileTes.RelCarTipo.Greco)
                 If NOR_nor = NormativaUsata.EC Then
                     tbc.Inserisci(lin_txt_("m (sismico) = ", "m (seismic) = ", lc) & MAT1_EC_pie_gammaMs_fnd, stl_nrm)
                 Else
@@ -330,7 +330,7 @@ Partial Module Relazione
 
                 tbc.ACapo()
                 tbc.Inserisci("- ", stl_nrm)
-                tbc.Inserisci("g", MideVan.RelStileTes.RelCarTipo.SottoLineato)
+                tbc.Inserisci("g", MideVan.RelStileTes.RelCarTipo.Greco)
                 If NOR_nor = NormativaUsata.EC Then
                     tbc.Inserisci(lin_txt_(" (p.vol.) = ", " (unit wt.) = ", lc) & MAT1_EC_pie_gamma_fnd & " daN/cmc", stl_nrm)
                 Else
@@ -365,7 +365,7 @@ Partial Module Relazione
 
             tbc.ACapo()
             tbc.Inserisci("- f", stl_nrm)
-            tbc.Inserisci("ck", MideVan.RelStileTes.RelPosTesto.ApiceAPiede)
+            tbc.Inserisci("ck", MideVan.RelStileTes.RelPosTesto.Pedice)
             If NOR_nor = NormativaUsata.EC Then
                 tbc.Inserisci(" = " & MAT1_EC_cls_fck & " daN/cmq", stl_nrm)
             Else
@@ -374,8 +374,8 @@ Partial Module Relazione
 
             tbc.ACapo()
             tbc.Inserisci("- ", stl_nrm)
-            tbc.Inserisci("g", MideVan.RelStileTes.RelCarTipo.SottoLineato)
-            tbc.Inserisci("c", MideVan.RelStileTes.RelPosTesto.ApiceAPiede)
+            tbc.Inserisci("g", MideVan.RelStileTes.RelCarTipo.Greco)
+            tbc.Inserisci("c", MideVan.RelStileTes.RelPosTesto.Pedice)
             If NOR_nor = NormativaUsata.EC Then
                 tbc.Inserisci(" = " & MAT1_EC_cls_gammac, stl_nrm)
             Else
@@ -384,7 +384,7 @@ Partial Module Relazione
 
             tbc.ACapo()
             tbc.Inserisci("- f", stl_nrm)
-            tbc.Inserisci("cd", MideVan.RelStileTes.RelPosTesto.ApiceAPiede)
+            tbc.Inserisci("cd", MideVan.RelStileTes.RelPosTesto.Pedice)
             If NOR_nor = NormativaUsata.EC Then
                 tbc.Inserisci(" = " & String.Format("{0:0.0}", MAT1_EC_cls_fcd) & " daN/cmq", stl_nrm)
             Else
@@ -393,7 +393,7 @@ Partial Module Relazione
 
             tbc.ACapo()
             tbc.Inserisci("- E", stl_nrm)
-            tbc.Inserisci("cm", MideVan.RelStileTes.RelPosTesto.ApiceAPiede)
+            tbc.Inserisci("cm", MideVan.RelStileTes.RelPosTesto.Pedice)
             If NOR_nor = NormativaUsata.EC Then
                 tbc.Inserisci(" = " & String.Format("{0:0.0}", MAT1_EC_cls_E) & " daN/cmq", stl_nrm)
             Else
@@ -403,8 +403,8 @@ Partial Module Relazione
 
             tbc.ACapo()
             tbc.Inserisci("- ", stl_nrm)
-            tbc.Inserisci("a", MideVan.RelStileTes.RelCarTipo.SottoLineato)
-            tbc.Inserisci("cc", MideVan.RelStileTes.RelPosTesto.ApiceAPiede)
+            tbc.Inserisci("a", MideVan.RelStileTes.RelCarTipo.Greco)
+            tbc.Inserisci("cc", MideVan.RelStileTes.RelPosTesto.Pedice)
             If NOR_nor = NormativaUsata.EC Then
                 tbc.Inserisci(" = " & MAT1_EC_cls_alfacc, stl_nrm)
             Else
@@ -413,8 +413,8 @@ Partial Module Relazione
 
             tbc.ACapo()
             tbc.Inserisci("- ", stl_nrm)
-            tbc.Inserisci("e", MideVan.RelStileTes.RelCarTipo.SottoLineato)
-            tbc.Inserisci("c2", MideVan.RelStileTes.RelPosTesto.ApiceAPiede)
+            tbc.Inserisci("e", MideVan.RelStileTes.RelCarTipo.Greco)
+            tbc.Inserisci("c2", MideVan.RelStileTes.RelPosTesto.Pedice)
             If NOR_nor = NormativaUsata.EC Then
                 ' "{0:N4}" shows four decimals plus culture group separators. The value is printed
                 ' as stored with " %" appended, with no scaling. For example, 0.002 prints as
@@ -426,8 +426,8 @@ Partial Module Relazione
 
             tbc.ACapo()
             tbc.Inserisci("- ", stl_nrm)
-            tbc.Inserisci("e", MideVan.RelStileTes.RelCarTipo.SottoLineato)
-            tbc.Inserisci("cu2", MideVan.RelStileTes.RelPosTesto.ApiceAPiede)
+            tbc.Inserisci("e", MideVan.RelStileTes.RelCarTipo.Greco)
+            tbc.Inserisci("cu2", MideVan.RelStileTes.RelPosTesto.Pedice)
             If NOR_nor = NormativaUsata.EC Then
                 tbc.Inserisci(" = " & String.Format("{0:N4}", MAT1_EC_cls_epsilonCu2) & " %", stl_nrm)
             Else
@@ -436,7 +436,7 @@ Partial Module Relazione
 
             tbc.ACapo()
             tbc.Inserisci("- ", stl_nrm)
-            tbc.Inserisci("g", MideVan.RelStileTes.RelCarTipo.SottoLineato)
+            tbc.Inserisci("g", MideVan.RelStileTes.RelCarTipo.Greco)
             If NOR_nor = NormativaUsata.EC Then
                 tbc.Inserisci(lin_txt_(" (p.vol.) = ", " (unit wt.) = ", lc) & MAT1_EC_cls_gamma & " daN/cmc", stl_nrm)
             Else
@@ -470,7 +470,7 @@ Partial Module Relazione
 
                 tbc.ACapo()
                 tbc.Inserisci("- f", stl_nrm)
-                tbc.Inserisci("ck", MideVan.RelStileTes.RelPosTesto.ApiceAPiede)
+                tbc.Inserisci("ck", MideVan.RelStileTes.RelPosTesto.Pedice)
                 If NOR_nor = NormativaUsata.EC Then
                     tbc.Inserisci(" = " & MAT1_EC_cls_fck_fnd & " daN/cmq", stl_nrm)
                 Else
@@ -479,8 +479,8 @@ Partial Module Relazione
 
                 tbc.ACapo()
                 tbc.Inserisci("- ", stl_nrm)
-                tbc.Inserisci("g", MideVan.RelStileTes.RelCarTipo.SottoLineato)
-                tbc.Inserisci("c", MideVan.RelStileTes.RelPosTesto.ApiceAPiede)
+                tbc.Inserisci("g", MideVan.RelStileTes.RelCarTipo.Greco)
+                tbc.Inserisci("c", MideVan.RelStileTes.RelPosTesto.Pedice)
                 If NOR_nor = NormativaUsata.EC Then
                     tbc.Inserisci(" = " & MAT1_EC_cls_gammac_fnd, stl_nrm)
                 Else
@@ -489,7 +489,7 @@ Partial Module Relazione
 
                 tbc.ACapo()
                 tbc.Inserisci("- f", stl_nrm)
-                tbc.Inserisci("cd", MideVan.RelStileTes.RelPosTesto.ApiceAPiede)
+                tbc.Inserisci("cd", MideVan.RelStileTes.RelPosTesto.Pedice)
                 If NOR_nor = NormativaUsata.EC Then
                     tbc.Inserisci(" = " & String.Format("{0:0.0}", MAT1_EC_cls_fcd_fnd) & " daN/cmq", stl_nrm)
                 Else
@@ -498,7 +498,7 @@ Partial Module Relazione
 
                 tbc.ACapo()
                 tbc.Inserisci("- E", stl_nrm)
-                tbc.Inserisci("cm", MideVan.RelStileTes.RelPosTesto.ApiceAPiede)
+                tbc.Inserisci("cm", MideVan.RelStileTes.RelPosTesto.Pedice)
                 If NOR_nor = NormativaUsata.EC Then
                     tbc.Inserisci(" = " & String.Format("{0:0.0}", MAT1_EC_cls_E_fnd) & " daN/cmq", stl_nrm)
                 Else
@@ -507,8 +507,8 @@ Partial Module Relazione
 
                 tbc.ACapo()
                 tbc.Inserisci("- ", stl_nrm)
-                tbc.Inserisci("a", MideVan.RelStileTes.RelCarTipo.SottoLineato)
-                tbc.Inserisci("cc", MideVan.RelStileTes.RelPosTesto.ApiceAPiede)
+                tbc.Inserisci("a", MideVan.RelStileTes.RelCarTipo.Greco)
+                tbc.Inserisci("cc", MideVan.RelStileTes.RelPosTesto.Pedice)
                 If NOR_nor = NormativaUsata.EC Then
                     tbc.Inserisci(" = " & MAT1_EC_cls_alfacc_fnd, stl_nrm)
                 Else
@@ -517,8 +517,8 @@ Partial Module Relazione
 
                 tbc.ACapo()
                 tbc.Inserisci("- ", stl_nrm)
-                tbc.Inserisci("e", MideVan.RelStileTes.RelCarTipo.SottoLineato)
-                tbc.Inserisci("c2", MideVan.RelStileTes.RelPosTesto.ApiceAPiede)
+                tbc.Inserisci("e", MideVan.RelStileTes.RelCarTipo.Greco)
+                tbc.Inserisci("c2", MideVan.RelStileTes.RelPosTesto.Pedice)
                 If NOR_nor = NormativaUsata.EC Then
                     tbc.Inserisci(" = " & String.Format("{0:N4}", MAT1_EC_cls_epsilonC2_fnd) & " %", stl_nrm)
                 Else
@@ -527,8 +527,8 @@ Partial Module Relazione
 
                 tbc.ACapo()
                 tbc.Inserisci("- ", stl_nrm)
-                tbc.Inserisci("e", MideVan.RelStileTes.RelCarTipo.SottoLineato)
-                tbc.Inserisci("cu2", MideVan.RelStileTes.RelPosTesto.ApiceAPiede)
+                tbc.Inserisci("e", MideVan.RelStileTes.RelCarTipo.Greco)
+                tbc.Inserisci("cu2", MideVan.RelStileTes.RelPosTesto.Pedice)
                 If NOR_nor = NormativaUsata.EC Then
                     tbc.Inserisci(" = " & String.Format("{0:N4}", MAT1_EC_cls_epsilonCu2_fnd) & " %", stl_nrm)
                 Else
@@ -537,7 +537,7 @@ Partial Module Relazione
 
                 tbc.ACapo()
                 tbc.Inserisci("- ", stl_nrm)
-                tbc.Inserisci("g", MideVan.RelStileTes.RelCarTipo.SottoLineato)
+                tbc.Inserisci("g", MideVan.RelStileTes.RelCarTipo.Greco)
                 If NOR_nor = NormativaUsata.EC Then
                     tbc.Inserisci(lin_txt_(" (p.vol.) = ", " (unit wt.) = ", lc) & MAT1_EC_cls_gamma_fnd & " daN/cmc", stl_nrm)
                 Else
@@ -564,7 +564,7 @@ Partial Module Relazione
 
             tbc.ACapo()
             tbc.Inserisci("- f", stl_nrm)
-            tbc.Inserisci("yk", MideVan.RelStileTes.RelPosTesto.ApiceAPiede)
+            tbc.Inserisci("yk", MideVan.RelStileTes.RelPosTesto.Pedice)
             If NOR_nor = NormativaUsata.EC Then
                 tbc.Inserisci(" = " & MAT1_EC_acc_fyk & " daN/cmq", stl_nrm)
             Else
@@ -573,7 +573,7 @@ Partial Module Relazione
 
             tbc.ACapo()
             tbc.Inserisci("- f", stl_nrm)
-            tbc.Inserisci("tk", MideVan.RelStileTes.RelPosTesto.ApiceAPiede)
+            tbc.Inserisci("tk", MideVan.RelStileTes.RelPosTesto.Pedice)
             If NOR_nor = NormativaUsata.EC Then
                 tbc.Inserisci(" = " & MAT1_EC_acc_ftk & " daN/cmq", stl_nrm)
             Else
@@ -582,8 +582,8 @@ Partial Module Relazione
 
             tbc.ACapo()
             tbc.Inserisci("- ", stl_nrm)
-            tbc.Inserisci("e", MideVan.RelStileTes.RelCarTipo.SottoLineato)
-            tbc.Inserisci("yd", MideVan.RelStileTes.RelPosTesto.ApiceAPiede)
+            tbc.Inserisci("e", MideVan.RelStileTes.RelCarTipo.Greco)
+            tbc.Inserisci("yd", MideVan.RelStileTes.RelPosTesto.Pedice)
             If NOR_nor = NormativaUsata.EC Then
                 tbc.Inserisci(" = " & String.Format("{0:N4}", MAT1_EC_acc_epsilonYD) & " %", stl_nrm)
             Else
@@ -592,8 +592,8 @@ Partial Module Relazione
 
             tbc.ACapo()
             tbc.Inserisci("- ", stl_nrm)
-            tbc.Inserisci("e", MideVan.RelStileTes.RelCarTipo.SottoLineato)
-            tbc.Inserisci("ud", MideVan.RelStileTes.RelPosTesto.ApiceAPiede)
+            tbc.Inserisci("e", MideVan.RelStileTes.RelCarTipo.Greco)
+            tbc.Inserisci("ud", MideVan.RelStileTes.RelPosTesto.Pedice)
             If NOR_nor = NormativaUsata.EC Then
                 tbc.Inserisci(" = " & String.Format("{0:N4}", MAT1_EC_acc_epsilonUD) & " %", stl_nrm)
             Else
@@ -602,8 +602,8 @@ Partial Module Relazione
 
             tbc.ACapo()
             tbc.Inserisci("- ", stl_nrm)
-            tbc.Inserisci("g", MideVan.RelStileTes.RelCarTipo.SottoLineato)
-            tbc.Inserisci("s", MideVan.RelStileTes.RelPosTesto.ApiceAPiede)
+            tbc.Inserisci("g", MideVan.RelStileTes.RelCarTipo.Greco)
+            tbc.Inserisci("s", MideVan.RelStileTes.RelPosTesto.Pedice)
             If NOR_nor = NormativaUsata.EC Then
                 tbc.Inserisci(" = " & MAT1_EC_acc_gammaS, stl_nrm)
             Else
@@ -613,7 +613,7 @@ Partial Module Relazione
 
             tbc.ACapo()
             tbc.Inserisci("- f", stl_nrm)
-            tbc.Inserisci("yd", MideVan.RelStileTes.RelPosTesto.ApiceAPiede)
+            tbc.Inserisci("yd", MideVan.RelStileTes.RelPosTesto.Pedice)
             If NOR_nor = NormativaUsata.EC Then
                 ' "{0:N1}" gives one decimal with group separators. For example, 3913.04 prints as
                 ' "3,913.0" under an English culture.
@@ -624,7 +624,7 @@ Partial Module Relazione
 
             tbc.ACapo()
             tbc.Inserisci("- f", stl_nrm)
-            tbc.Inserisci("ud", MideVan.RelStileTes.RelPosTesto.ApiceAPiede)
+            tbc.Inserisci("ud", MideVan.RelStileTes.RelPosTesto.Pedice)
             If NOR_nor = NormativaUsata.EC Then
                 tbc.Inserisci(" = " & String.Format("{0:N1}", MAT1_EC_acc_fud) & " daN/cmq", stl_nrm)
             Else

@@ -151,7 +151,7 @@ Partial Module Relazione
             r3 = New RelTabRiga(r2)
             c2 = New RelTabCella(r3)
             c2.StileCrea()
-            c2.Stile.Allineamento = RelAllCella.Centrato
+            c2.Stile.Allineamento = RelAllCella.VCentroHCentro
             ' Path.GetTempFileName creates an empty file with a unique name and returns its path.
             ' Every picture gets its own name, so no drawing overwrites a file that an earlier
             ' cell already points to.
@@ -159,16 +159,16 @@ Partial Module Relazione
             ' When the picture cannot be produced, the cell still exists and holds an error word.
             ' The row keeps two cells and the grid stays aligned.
             If Img_SpintaTerreno(nt_nomefile1, 0, True, -0.25 * a2, lc) Then
-                c2.Immagine(nt_nomefile1, RelImgFormato.Senzaproporzioni, RelStileImm.RelDimImmagine.AutoRidimensiona, 8.0F, 6.0F)
+                c2.Immagine(nt_nomefile1, RelImgFormato.Jpeg, RelStileImm.RelDimImmagine.Massime, 8.0F, 6.0F)
             Else
                 c2.Inserisci(lin_txt_("ERRORE", "ERROR", lc))
             End If
             c2 = New RelTabCella(r3)
             c2.StileCrea()
-            c2.Stile.Allineamento = RelAllCella.Centrato
+            c2.Stile.Allineamento = RelAllCella.VCentroHCentro
             nt_nomefile1 = System.IO.Path.GetTempFileName()
             If Img_SpintaTerreno(nt_nomefile1, 0, True, -0.5 * a2, lc) Then
-                c2.Immagine(nt_nomefile1, RelImgFormato.Senzaproporzioni, RelStileImm.RelDimImmagine.AutoRidimensiona, 8.0F, 6.0F)
+                c2.Immagine(nt_nomefile1, RelImgFormato.Jpeg, RelStileImm.RelDimImmagine.Massime, 8.0F, 6.0F)
             Else
                 c2.Inserisci(lin_txt_("ERRORE", "ERROR", lc))
             End If
@@ -190,19 +190,19 @@ Partial Module Relazione
             r3 = New RelTabRiga(r2)
             c2 = New RelTabCella(r3)
             c2.StileCrea()
-            c2.Stile.Allineamento = RelAllCella.Centrato
+            c2.Stile.Allineamento = RelAllCella.VCentroHCentro
             nt_nomefile1 = System.IO.Path.GetTempFileName()
             If Img_SpintaTerreno(nt_nomefile1, 0, True, -0.75 * a2, lc) Then
-                c2.Immagine(nt_nomefile1, RelImgFormato.Senzaproporzioni, RelStileImm.RelDimImmagine.AutoRidimensiona, 8.0F, 6.0F)
+                c2.Immagine(nt_nomefile1, RelImgFormato.Jpeg, RelStileImm.RelDimImmagine.Massime, 8.0F, 6.0F)
             Else
                 c2.Inserisci(lin_txt_("ERRORE", "ERROR", lc))
             End If
             c2 = New RelTabCella(r3)
             c2.StileCrea()
-            c2.Stile.Allineamento = RelAllCella.Centrato
+            c2.Stile.Allineamento = RelAllCella.VCentroHCentro
             nt_nomefile1 = System.IO.Path.GetTempFileName()
             If Img_SpintaTerreno(nt_nomefile1, 0, True, -1 * a2, lc) Then
-                c2.Immagine(nt_nomefile1, RelImgFormato.Senzaproporzioni, RelStileImm.RelDimImmagine.AutoRidimensiona, 8.0F, 6.0F)
+                c2.Immagine(nt_nomefile1, RelImgFormato.Jpeg, RelStileImm.RelDimImmagine.Massime, 8.0F, 6.0F)
             Else
                 c2.Inserisci(lin_txt_("ERRORE", "ERROR", lc))
             End If
@@ -369,11 +369,11 @@ Partial Module Relazione
         r3 = New RelTabRiga(r2)
         c2 = New RelTabCella(r3)
         c2.StileCrea()
-        c2.Stile.Allineamento = RelAllCella.Centrato
+        c2.Stile.Allineamento = RelAllCella.VCentroHCentro
 
         Dim nt_nomefile = System.IO.Path.GetTempFileName()
         If Img_SezioneFusto(nt_nomefile, 0, -0.5 * a3_1) Then
-            c2.Immagine(nt_nomefile, RelImgFormato.Senzaproporzioni, RelStileImm.RelDimImmagine.AutoRidimensiona, 16.0F, 8.0F)
+            c2.Immagine(nt_nomefile, RelImgFormato.Jpeg, RelStileImm.RelDimImmagine.Massime, 16.0F, 8.0F)
         Else
             c2.Inserisci(lin_txt_("ERRORE", "ERROR", lc))
         End If
@@ -397,11 +397,11 @@ Partial Module Relazione
         r3 = New RelTabRiga(r2)
         c2 = New RelTabCella(r3)
         c2.StileCrea()
-        c2.Stile.Allineamento = RelAllCella.Centrato
+        c2.Stile.Allineamento = RelAllCella.VCentroHCentro
 
         nt_nomefile = System.IO.Path.GetTempFileName()
         If Img_SezioneFusto(nt_nomefile, 0, -1 * a3_1) Then
-            c2.Immagine(nt_nomefile, RelImgFormato.Senzaproporzioni, RelStileImm.RelDimImmagine.AutoRidimensiona, 16.0F, 8.0F)
+            c2.Immagine(nt_nomefile, RelImgFormato.Jpeg, RelStileImm.RelDimImmagine.Massime, 16.0F, 8.0F)
         Else
             c2.Inserisci(lin_txt_("ERRORE", "ERROR", lc))
         End If

@@ -253,7 +253,7 @@ Partial Module Relazione
                 riga = New MideVan.RelTabRiga(tab)
                 cella = New MideVan.RelTabCella(riga)
                 cella.StileCrea()
-                cella.Stile.Allineamento = RelAllCella.AllCella_CentroCentro
+                cella.Stile.Allineamento = RelAllCella.VCentroHCentro
                 cella.Inserisci("- " & (h_i + 1).ToString & " -", stile_n)
                 cella.ACapo()
 
@@ -270,10 +270,10 @@ Partial Module Relazione
                 cella.ACapo()
                 ' The two symbol letters use the car_corpo2 character type, not stile_n. The fill
                 ' rows below spell out "gamma" and "Ø" as plain text instead.
-                cella.Inserisci("g", MideVan.RelStileTes.RelCarTipo.car_corpo2)
+                cella.Inserisci("g", MideVan.RelStileTes.RelCarTipo.Greco)
                 cella.Inserisci(" = " & Module1_mur.TRF1_ter_g_d(punter).ToString & " daN/cm3", stile_n)
                 cella.ACapo()
-                cella.Inserisci("j", MideVan.RelStileTes.RelCarTipo.car_corpo2)
+                cella.Inserisci("j", MideVan.RelStileTes.RelCarTipo.Greco)
                 cella.Inserisci(" = " & Module1_mur.TRF1_ter_phi(punter).ToString & " °", stile_n)
                 ' Only cohesive soils add cu (from TRF1_ter_su), and only rock adds qu. Other
                 ' types show just c', gamma and phi.
@@ -291,7 +291,7 @@ Partial Module Relazione
 
                 cella = New MideVan.RelTabCella(riga)
                 cella.StileCrea()
-                cella.Stile.Allineamento = RelAllCella.AllCella_CentroCentro
+                cella.Stile.Allineamento = RelAllCella.VCentroHCentro
                 cella.Inserisci("h = " & Module1_mur.TRF1_str_h(h_i).ToString, stile_n)
                 cella.ACapo()
                 ' A single inclination is printed when back and front values are equal. Otherwise
@@ -306,7 +306,7 @@ Partial Module Relazione
 
                 cella = New MideVan.RelTabCella(riga)
                 cella.StileCrea()
-                cella.Stile.Allineamento = RelAllCella.AllCella_SinistraCentro
+                cella.Stile.Allineamento = RelAllCella.VCentroHSinistra
                 ' GetTempFileName returns a new unique path for each call, so every drawing in the
                 ' table has its own file.
                 temp = System.IO.Path.GetTempFileName()
@@ -318,11 +318,11 @@ Partial Module Relazione
                 opzionidisegno.dis_ter_zon = False
                 opzionidisegno.dis_ter_fld = False
                 Call Img_Geometria(temp, opzionidisegno, lc)
-                cella.Immagine(temp, MideVan.RelImmagine.RelImgFormato.ImgJpg, MideVan.RelStileImm.RelDimImmagine.DimImm_Medium, 4.5, 8)
+                cella.Immagine(temp, MideVan.RelImmagine.RelImgFormato.Jpeg, MideVan.RelStileImm.RelDimImmagine.Massime, 4.5, 8)
 
                 cella = New MideVan.RelTabCella(riga)
                 cella.StileCrea()
-                cella.Stile.Allineamento = RelAllCella.AllCella_CentroCentro
+                cella.Stile.Allineamento = RelAllCella.VCentroHCentro
                 ' A horizon can have several polygons (first index k, second index the horizon).
                 ' Vertex numbers restart at 1 for each polygon.
                 For k = 0 To Module1_mur.poldb_str_n(h_i) - 1
@@ -346,7 +346,7 @@ Partial Module Relazione
                 riga = New MideVan.RelTabRiga(tab)
                 cella = New MideVan.RelTabCella(riga)
                 cella.StileCrea()
-                cella.Stile.Allineamento = RelAllCella.AllCella_CentroCentro
+                cella.Stile.Allineamento = RelAllCella.VCentroHCentro
                 punter = Module1_mur.TRF1_zona1_punter
                 cella.Inserisci(lin_txt_("Riempimento", "Fill", lc), stile_n)
                 cella.ACapo()
@@ -370,11 +370,11 @@ Partial Module Relazione
                 ' still needed to keep the row at four columns.
                 cella = New MideVan.RelTabCella(riga)
                 cella.StileCrea()
-                cella.Stile.Allineamento = RelAllCella.AllCella_CentroCentro
+                cella.Stile.Allineamento = RelAllCella.VCentroHCentro
 
                 cella = New MideVan.RelTabCella(riga)
                 cella.StileCrea()
-                cella.Stile.Allineamento = RelAllCella.AllCella_SinistraCentro
+                cella.Stile.Allineamento = RelAllCella.VCentroHSinistra
                 temp = System.IO.Path.GetTempFileName()
                 opzionidisegno = New OpzioniDisegno
                 opzionidisegno.ImpostaDefault_Strato()
@@ -384,10 +384,10 @@ Partial Module Relazione
                 opzionidisegno.dis_ter_zon = True
                 opzionidisegno.dis_ter_fld = False
                 Call Img_Geometria(temp, opzionidisegno, lc)
-                cella.Immagine(temp, MideVan.RelImmagine.RelImgFormato.ImgJpg, MideVan.RelStileImm.RelDimImmagine.DimImm_Medium, 5, 21)
+                cella.Immagine(temp, MideVan.RelImmagine.RelImgFormato.Jpeg, MideVan.RelStileImm.RelDimImmagine.Massime, 5, 21)
                 cella = New MideVan.RelTabCella(riga)
                 cella.StileCrea()
-                cella.Stile.Allineamento = RelAllCella.AllCella_CentroCentro
+                cella.Stile.Allineamento = RelAllCella.VCentroHCentro
 
                 ' A fill zone is listed by only its two stored points, p1 and p2, not by a
                 ' polygon.
@@ -402,7 +402,7 @@ Partial Module Relazione
                 riga = New MideVan.RelTabRiga(tab)
                 cella = New MideVan.RelTabCella(riga)
                 cella.StileCrea()
-                cella.Stile.Allineamento = RelAllCella.AllCella_CentroCentro
+                cella.Stile.Allineamento = RelAllCella.VCentroHCentro
                 punter = Module1_mur.TRF1_zona2_punter
                 cella.Inserisci(lin_txt_("Riempimento", "Fill", lc), stile_n)
                 cella.ACapo()
@@ -425,11 +425,11 @@ Partial Module Relazione
 
                 cella = New MideVan.RelTabCella(riga)
                 cella.StileCrea()
-                cella.Stile.Allineamento = RelAllCella.AllCella_CentroCentro
+                cella.Stile.Allineamento = RelAllCella.VCentroHCentro
 
                 cella = New MideVan.RelTabCella(riga)
                 cella.StileCrea()
-                cella.Stile.Allineamento = RelAllCella.AllCella_SinistraCentro
+                cella.Stile.Allineamento = RelAllCella.VCentroHSinistra
                 temp = System.IO.Path.GetTempFileName()
                 opzionidisegno = New OpzioniDisegno
                 opzionidisegno.ImpostaDefault_Strato()
@@ -437,10 +437,10 @@ Partial Module Relazione
                 opzionidisegno.dis_ter_zon = True
                 opzionidisegno.dis_ter_fld = False
                 Call Img_Geometria(temp, opzionidisegno, lc)
-                cella.Immagine(temp, MideVan.RelImmagine.RelImgFormato.ImgJpg, MideVan.RelStileImm.RelDimImmagine.DimImm_Medium, 5, 21)
+                cella.Immagine(temp, MideVan.RelImmagine.RelImgFormato.Jpeg, MideVan.RelStileImm.RelDimImmagine.Massime, 5, 21)
                 cella = New MideVan.RelTabCella(riga)
                 cella.StileCrea()
-                cella.Stile.Allineamento = RelAllCella.AllCella_CentroCentro
+                cella.Stile.Allineamento = RelAllCella.VCentroHCentro
 
                 cella.Inserisci("1 (" & Math.Round(Module1_mur.TRF1_zona2_p1.x, 0).ToString & ";" & Math.Round(Module1_mur.TRF1_zona2_p1.y, 0).ToString & ")", stile_p)
                 cella.ACapo()
@@ -453,13 +453,13 @@ Partial Module Relazione
                 riga = New MideVan.RelTabRiga(tab)
                 cella = New MideVan.RelTabCella(riga)
                 cella.StileCrea()
-                cella.Stile.Allineamento = RelAllCella.AllCella_CentroCentro
+                cella.Stile.Allineamento = RelAllCella.VCentroHCentro
 
                 cella.Inserisci(lin_txt_("- falda -", "- ground water -", lc), stile_n)
                 cella.ACapo()
                 cella = New MideVan.RelTabCella(riga)
                 cella.StileCrea()
-                cella.Stile.Allineamento = RelAllCella.AllCella_CentroCentro
+                cella.Stile.Allineamento = RelAllCella.VCentroHCentro
 
                 cella.Inserisci("hV = " & Module1_mur.TRF1_fld_h_V.ToString, stile_n)
                 cella.ACapo()
@@ -469,7 +469,7 @@ Partial Module Relazione
 
                 cella = New MideVan.RelTabCella(riga)
                 cella.StileCrea()
-                cella.Stile.Allineamento = RelAllCella.AllCella_SinistraCentro
+                cella.Stile.Allineamento = RelAllCella.VCentroHSinistra
                 temp = System.IO.Path.GetTempFileName()
                 opzionidisegno = New OpzioniDisegno
                 opzionidisegno.ImpostaDefault_Strato()
@@ -479,10 +479,10 @@ Partial Module Relazione
                 opzionidisegno.dis_ter_zon = False
                 opzionidisegno.dis_ter_fld = True
                 Call Img_Geometria(temp, opzionidisegno, lc)
-                cella.Immagine(temp, MideVan.RelImmagine.RelImgFormato.ImgJpg, MideVan.RelStileImm.RelDimImmagine.DimImm_Medium, 5, 21)
+                cella.Immagine(temp, MideVan.RelImmagine.RelImgFormato.Jpeg, MideVan.RelStileImm.RelDimImmagine.Massime, 5, 21)
                 cella = New MideVan.RelTabCella(riga)
                 cella.StileCrea()
-                cella.Stile.Allineamento = RelAllCella.AllCella_CentroCentro
+                cella.Stile.Allineamento = RelAllCella.VCentroHCentro
 
                 For i = 0 To Module1_mur.poldb_falda.NumVertici - 1
                     cella.Inserisci((i + 1).ToString & " (" & Math.Round(Module1_mur.poldb_falda.Vertice(i).x, 0).ToString & ";" & Math.Round(Module1_mur.poldb_falda.Vertice(i).y, 0).ToString & ")", stile_p)

@@ -85,14 +85,14 @@ Partial Module Relazione
 
 		' Standard styles are assigned after every chapter has been added. All three styles
 		' receive the same ParString(0).
-		rl.AssegnaStileParagrafoStandard( _
-		 g_dp.ParGlo(1).ParInteger(0), g_dp.ParGlo(1).ParString(0), RelStilePar.RelAllTesto.Tutto, "MideVan Paragrafo")
+		Rel.AssegnaStileParagrafoStandard(rl, _
+		 g_dp.ParGlo(1).ParInteger(0), g_dp.ParGlo(1).ParString(0), RelStilePar.RelAllTesto.Giustificato, "MideVan Paragrafo")
 
-		rl.AssegnaStileTabellaStandard( _
-		 g_dp.ParGlo(1).ParInteger(1), g_dp.ParGlo(1).ParString(0), RelStileTab.RelAllTabella.GrigliaEsternaeOrizzontaleInterna, "MideVan Tabella")
+		Rel.AssegnaStileTabellaStandard(rl, _
+		 g_dp.ParGlo(1).ParInteger(1), g_dp.ParGlo(1).ParString(0), RelStileTab.RelAllTabella.Centro, "MideVan Tabella")
 
-		rl.AssegnaStileImmagineStandard( _
-		 g_dp.ParGlo(1).ParInteger(2), g_dp.ParGlo(1).ParString(0), RelStileImg.RelAllImmagine.JPeggioAlta, "MideVan Immagine")
+		Rel.AssegnaStileImmagineStandard(rl, _
+		 g_dp.ParGlo(1).ParInteger(2), g_dp.ParGlo(1).ParString(0), RelStileImg.RelAllImmagine.Centro, "MideVan Immagine")
 
 		Return rl
 
@@ -268,8 +268,8 @@ Partial Module Relazione
 
 			SalvaDisegnoIntestazione(fn, 650)
 
-			ri = New RelEImmagine(fn, RelImmagine.RelImgFormato.Tutto,
-				 RelStileImm.RelDimImmagine.Autom_Larghezza_e_Altezza,
+			ri = New RelEImmagine(fn, RelImmagine.RelImgFormato.Jpeg,
+				 RelStileImm.RelDimImmagine.Massime,
 				 g_dp.ParGlo(1).ParDouble(0), g_dp.ParGlo(1).ParDouble(1), rl
 				)
 
@@ -293,8 +293,8 @@ Partial Module Relazione
 			og1.ImpostaDefault_Copertina()
 			Img_Geometria(fn, og1, lc)
 
-			ri = New RelEImmagine(fn, RelImmagine.RelImgFormato.Tutto,
-				 RelStileImm.RelDimImmagine.Autom_Larghezza_e_Altezza,
+			ri = New RelEImmagine(fn, RelImmagine.RelImgFormato.Jpeg,
+				 RelStileImm.RelDimImmagine.Massime,
 				 g_dp.ParGlo(1).ParDouble(0), g_dp.ParGlo(1).ParDouble(1), rl
 				)
 
@@ -306,7 +306,7 @@ Partial Module Relazione
 				rc = New RelTabCella(rr)
 				rc.Inserisci(lin_txt_("pianta", "top view", lc))
 				rc.StileCrea()
-				rc.Stile.Allineamento = RelStileCel.RelAllCella.Centrato
+				rc.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
 				rc.Stile.RigaInf = False
 				rc.Stile.RigaDes = False
 				rc.Stile.RigaSin = False
@@ -325,7 +325,7 @@ Partial Module Relazione
 				rc = New RelTabCella(rr)
 				rc.Inserisci(lin_txt_("prospetto", "front view", lc))
 				rc.StileCrea()
-				rc.Stile.Allineamento = RelStileCel.RelAllCella.Centrato
+				rc.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
 				rc.Stile.RigaInf = False
 				rc.Stile.RigaDes = False
 				rc.Stile.RigaSin = False
@@ -346,10 +346,10 @@ Partial Module Relazione
 				rc.Stile.RigaDes = False
 				rc.Stile.RigaSin = False
 				rc.Stile.RigaSup = False
-				rc.Stile.Allineamento = RelStileCel.RelAllCella.Centrato
+				rc.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
 				fn = IO.Path.GetTempFileName
 				TorreVik.Img_Geometria_Pianta(fn)
-				rc.Immagine(fn, RelImmagine.RelImgFormato.Tutto, RelStileImm.RelDimImmagine.Autom_Larghezza_e_Altezza, 8, 6)
+				rc.Immagine(fn, RelImmagine.RelImgFormato.Jpeg, RelStileImm.RelDimImmagine.Massime, 8, 6)
 			Else
 				rc = New RelTabCella(rr)
 				rc.Inserisci("")
@@ -362,10 +362,10 @@ Partial Module Relazione
 				rc.Stile.RigaDes = False
 				rc.Stile.RigaSin = False
 				rc.Stile.RigaSup = False
-				rc.Stile.Allineamento = RelStileCel.RelAllCella.Centrato
+				rc.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
 				fn = IO.Path.GetTempFileName
 				TorreVik.Img_Geometria_Prospetto(fn)
-				rc.Immagine(fn, RelImmagine.RelImgFormato.Tutto, RelStileImm.RelDimImmagine.Autom_Larghezza_e_Altezza, 8, 6)
+				rc.Immagine(fn, RelImmagine.RelImgFormato.Jpeg, RelStileImm.RelDimImmagine.Massime, 8, 6)
 			Else
 				rc = New RelTabCella(rr)
 				rc.Inserisci("")
@@ -395,15 +395,15 @@ Partial Module Relazione
 				"Di seguito viene riportata la tabella riassuntiva con i fattori di sicurezza minimi (= rapporto ",
 				"The following table contains the minimum safety factors (= ", lc))
 		rp.Inserisci("R")
-		rp.Inserisci("d", RelStileTes.RelPosTesto.TuttoPiuAlto)
+		rp.Inserisci("d", RelStileTes.RelPosTesto.Pedice)
 		rp.Inserisci("/")
 		rp.Inserisci("E")
-		rp.Inserisci("d", RelStileTes.RelPosTesto.TuttoPiuAlto)
+		rp.Inserisci("d", RelStileTes.RelPosTesto.Pedice)
 		rp.Inserisci(lin_txt_(" o C", " or C", lc))
-		rp.Inserisci("d", RelStileTes.RelPosTesto.TuttoPiuAlto)
+		rp.Inserisci("d", RelStileTes.RelPosTesto.Pedice)
 		rp.Inserisci("/")
 		rp.Inserisci("E")
-		rp.Inserisci("d", RelStileTes.RelPosTesto.TuttoPiuAlto)
+		rp.Inserisci("d", RelStileTes.RelPosTesto.Pedice)
 		rp.Inserisci(
 			lin_txt_(
 				") calcolati per tutte le verifiche.",

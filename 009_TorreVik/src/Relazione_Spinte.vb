@@ -106,7 +106,7 @@ Partial Module Relazione
                 cel = New MideVan.RelTabCella(ril)
                 cel.Inserisci("•") : cel.StileCrea()
                 cel.Stile.RigaInf = False : cel.Stile.SfoColore = Drawing.Color.LightGray
-                cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Centro
+                cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cel = New MideVan.RelTabCella(ril)
                 cel.Inserisci(lin_txt_("Fondazione", "Footing", lc), sdt2)
                 cel.IntervalloColonne = 2 : cel.StileCrea()
@@ -138,7 +138,7 @@ Partial Module Relazione
                 cel = New MideVan.RelTabCella(ril)
                 cel.Inserisci("•") : cel.StileCrea()
                 cel.Stile.RigaInf = False : cel.Stile.SfoColore = Drawing.Color.LightGray
-                cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Centro
+                cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cel = New MideVan.RelTabCella(ril)
                 cel.Inserisci(lin_txt_("quota", "level", lc)) : cel.StileCrea()
                 cel.Stile.RigaInf = False : cel.Stile.SfoColore = Drawing.Color.LightGray
@@ -172,7 +172,7 @@ Partial Module Relazione
                 cel = New MideVan.RelTabCella(ril)
                 cel.Inserisci("•", std9) : cel.StileCrea()
                 cel.Stile.RigaSup = False : cel.Stile.SfoColore = Drawing.Color.LightGray
-                cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Centro
+                cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cel = New MideVan.RelTabCella(ril)
                 cel.Inserisci("[cm]", std9) : cel.StileCrea()
                 cel.Stile.RigaSup = False : cel.Stile.SfoColore = Drawing.Color.LightGray
@@ -224,7 +224,7 @@ Partial Module Relazione
 
                     cel = New MideVan.RelTabCella(ril)
                     cel.Inserisci("•", std) : cel.StileCrea()
-                    cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Centro
+                    cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                     ' Rows past the end of the footing list get empty cells for the same column
                     ' alignment.
                     If i <= RIS_num_fnd - 1 Then
@@ -324,8 +324,8 @@ Partial Module Relazione
                 Img_Pressioni(txt, s, True, True, lc)
                 ' All charts pass the same g_dp(1) values 0 and 1, so one setting controls the
                 ' image placement of every chart.
-                img = New MideVan.RelEImmagine(txt, MideVan.RelImmagine.RelImgFormato.BitmapWMF, _
-                                               MideVan.RelStileImm.RelDimImmagine.Adattata, _
+                img = New MideVan.RelEImmagine(txt, MideVan.RelImmagine.RelImgFormato.Jpeg, _
+                                               MideVan.RelStileImm.RelDimImmagine.Massime, _
                                                g_dp(1).ParDouble(0), g_dp(1).ParDouble(1), rl)
                 img.DidInserisci(lin_txt_("Forze (totali) e Pressioni lungo il fusto, ", _
                                           "Overall force and pressure along the wall stem, ", lc) & _
@@ -344,8 +344,8 @@ Partial Module Relazione
                         lin.Inserisci(" ")
                         txt = IO.Path.GetTempFileName()
                         Img_Pressioni(txt, s, False, False, lc)
-                        img = New MideVan.RelEImmagine(txt, MideVan.RelImmagine.RelImgFormato.BitmapWMF, _
-                                                       MideVan.RelStileImm.RelDimImmagine.Adattata, _
+                        img = New MideVan.RelEImmagine(txt, MideVan.RelImmagine.RelImgFormato.Jpeg, _
+                                                       MideVan.RelStileImm.RelDimImmagine.Massime, _
                                                        g_dp(1).ParDouble(0), g_dp(1).ParDouble(1), rl)
                         img.DidInserisci(lin_txt_("Pressioni sul terreno, ", _
                                                   "Contact pressure between the foundation and the soil, ", lc) & _
@@ -363,8 +363,8 @@ Partial Module Relazione
                     lin.Inserisci(" ")
                     txt = IO.Path.GetTempFileName()
                     Img_SottoPressioni(txt, s, lc)
-                    img = New MideVan.RelEImmagine(txt, MideVan.RelImmagine.RelImgFormato.BitmapWMF, _
-                                                   MideVan.RelStileImm.RelDimImmagine.Adattata, _
+                    img = New MideVan.RelEImmagine(txt, MideVan.RelImmagine.RelImgFormato.Jpeg, _
+                                                   MideVan.RelStileImm.RelDimImmagine.Massime, _
                                                    g_dp(1).ParDouble(0), g_dp(1).ParDouble(1), rl)
                     img.DidInserisci(lin_txt_("Sottopressioni idrauliche, ", _
                                               "Hydraulic upward seepage pressure, ", lc) & _
@@ -382,8 +382,8 @@ Partial Module Relazione
                         lin.Inserisci(" ")
                         txt = IO.Path.GetTempFileName()
                         Img_Pressioni(txt, s, False, True, lc)
-                        img = New MideVan.RelEImmagine(txt, MideVan.RelImmagine.RelImgFormato.BitmapWMF, _
-                                                       MideVan.RelStileImm.RelDimImmagine.Adattata, _
+                        img = New MideVan.RelEImmagine(txt, MideVan.RelImmagine.RelImgFormato.Jpeg, _
+                                                       MideVan.RelStileImm.RelDimImmagine.Massime, _
                                                        g_dp(1).ParDouble(0), g_dp(1).ParDouble(1), rl)
                         img.DidInserisci(lin_txt_("Pressioni sul terreno, ", _
                                                   "Contact pressure between the foundation and the soil, ", lc) & _
@@ -494,7 +494,7 @@ salta_sollecitazioni:
                 cel = New MideVan.RelTabCella(ril)
                 cel.Inserisci("•") : cel.StileCrea()
                 cel.Stile.RigaInf = False : cel.Stile.SfoColore = Drawing.Color.LightGray
-                cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Centro
+                cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cel = New MideVan.RelTabCella(ril)
                 ' For masonry walls, and walls with a masonry stem on a concrete footing, the two
                 ' resistance columns hold stresses. The first holds the min and max stress and the
@@ -505,7 +505,7 @@ salta_sollecitazioni:
                                            "Min•Max stress", lc))
                     cel.Inserisci(" (")
                     ' The letter is drawn in the symbol face next to the heading text.
-                    cel.Inserisci("s", MideVan.RelStileTes.RelCarTipo.Simbolo)
+                    cel.Inserisci("s", MideVan.RelStileTes.RelCarTipo.Greco)
                     cel.Inserisci(")")
                 Else
                     cel.Inserisci(lin_txt_("Mom.Res.POS", "Ben.Res.POS", lc))
@@ -543,7 +543,7 @@ salta_sollecitazioni:
                 cel = New MideVan.RelTabCella(ril)
                 cel.Inserisci("•", std9) : cel.StileCrea()
                 cel.Stile.RigaSup = False : cel.Stile.SfoColore = Drawing.Color.LightGray
-                cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Centro
+                cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cel = New MideVan.RelTabCella(ril)
                 If ESG1_tipo = Tipo_Muro.a_muratura Or ESG1_tipo = Tipo_Muro.a_fusmur_fonca Then
                     cel.Inserisci("[daN/cm2]", std9)
@@ -581,7 +581,7 @@ salta_sollecitazioni:
                     cel.Inserisci(Math.Round(RIS_sol_elv_Mom(i, s), 1).ToString, std)
                     cel = New MideVan.RelTabCella(ril)
                     cel.Inserisci("•", std) : cel.StileCrea()
-                    cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Centro
+                    cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                     cel = New MideVan.RelTabCella(ril)
 
                     If ESG1_tipo = Tipo_Muro.a_muratura Or ESG1_tipo = Tipo_Muro.a_fusmur_fonca Then
@@ -711,7 +711,7 @@ salta_sollecitazioni:
                 cel = New MideVan.RelTabCella(ril)
                 cel.Inserisci("•") : cel.StileCrea()
                 cel.Stile.RigaInf = False : cel.Stile.SfoColore = Drawing.Color.LightGray
-                cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Centro
+                cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 If fe_stf_si = True Then
                     cel = New MideVan.RelTabCella(ril)
                     ' The same two values are labelled with Eurocode symbols when NOR_nor is EC,
@@ -764,7 +764,7 @@ salta_sollecitazioni:
                 cel = New MideVan.RelTabCella(ril)
                 cel.Inserisci("•", std9) : cel.StileCrea()
                 cel.Stile.RigaSup = False : cel.Stile.SfoColore = Drawing.Color.LightGray
-                cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Centro
+                cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 If fe_stf_si = True Then
                     cel = New MideVan.RelTabCella(ril)
                     cel.Inserisci("[daN]", std9) : cel.StileCrea()
@@ -802,7 +802,7 @@ salta_sollecitazioni:
                     cel.Inserisci(Math.Round(RIS_sol_elv_Mom(i, s), 1).ToString, std)
                     cel = New MideVan.RelTabCella(ril)
                     cel.Inserisci("•", std) : cel.StileCrea()
-                    cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Centro
+                    cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                     If fe_stf_si = True Then
                         cel = New MideVan.RelTabCella(ril)
                         cel.Inserisci(Math.Round(RIS_sol_elv_STagVrcd(i, s), 1).ToString, std)
@@ -1124,7 +1124,7 @@ salta_sollecitazioni:
                     cel = New MideVan.RelTabCella(ril)
                     cel.Inserisci("•") : cel.StileCrea()
                     cel.Stile.RigaInf = False : cel.Stile.SfoColore = Drawing.Color.LightGray
-                    cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Centro
+                    cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                     cel = New MideVan.RelTabCella(ril)
                     cel.Inserisci(lin_txt_("Mom.Res.int", "Res.Mom.int", lc)) : cel.StileCrea()
                     cel.Stile.RigaInf = False : cel.Stile.SfoColore = Drawing.Color.LightGray
@@ -1151,7 +1151,7 @@ salta_sollecitazioni:
                     cel = New MideVan.RelTabCella(ril)
                     cel.Inserisci("•", std9) : cel.StileCrea()
                     cel.Stile.RigaSup = False : cel.Stile.SfoColore = Drawing.Color.LightGray
-                    cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Centro
+                    cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                     cel = New MideVan.RelTabCella(ril)
                     cel.Inserisci("[daN*cm]", std9) : cel.StileCrea()
                     cel.Stile.RigaSup = False : cel.Stile.SfoColore = Drawing.Color.LightGray
@@ -1176,7 +1176,7 @@ salta_sollecitazioni:
                         cel.Inserisci(Math.Round(RIS_sol_Ali_Ma_est(i, s), 1).ToString, std)
                         cel = New MideVan.RelTabCella(ril)
                         cel.Inserisci("•", std) : cel.StileCrea()
-                        cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Centro
+                        cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                         cel = New MideVan.RelTabCella(ril)
                         cel.Inserisci(Math.Round(RIS_sol_Ali_Mr_int(i, s), 1).ToString, std)
                         cel = New MideVan.RelTabCella(ril)
@@ -1242,7 +1242,7 @@ salta_sollecitazioni:
                     cel = New MideVan.RelTabCella(ril)
                     cel.Inserisci("•") : cel.StileCrea()
                     cel.Stile.RigaInf = False : cel.Stile.SfoColore = Drawing.Color.LightGray
-                    cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Centro
+                    cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                     cel = New MideVan.RelTabCella(ril)
                     cel.Inserisci(lin_txt_("Tag.Res.", "She.Res.", lc)) : cel.StileCrea()
                     cel.Stile.RigaInf = False : cel.Stile.SfoColore = Drawing.Color.LightGray
@@ -1263,7 +1263,7 @@ salta_sollecitazioni:
                     cel = New MideVan.RelTabCella(ril)
                     cel.Inserisci("•", std9) : cel.StileCrea()
                     cel.Stile.RigaSup = False : cel.Stile.SfoColore = Drawing.Color.LightGray
-                    cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Centro
+                    cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                     cel = New MideVan.RelTabCella(ril)
                     cel.Inserisci("[daN]", std9) : cel.StileCrea()
                     cel.Stile.RigaSup = False : cel.Stile.SfoColore = Drawing.Color.LightGray
@@ -1283,7 +1283,7 @@ salta_sollecitazioni:
                         cel.Inserisci(Math.Round(RIS_sol_Ali_Tag_ag(i, s), 1).ToString, std)
                         cel = New MideVan.RelTabCella(ril)
                         cel.Inserisci("•", std) : cel.StileCrea()
-                        cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Centro
+                        cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                         cel = New MideVan.RelTabCella(ril)
                         cel.Inserisci(Math.Round(RIS_sol_Ali_Tag_res(i, s), 1).ToString, std)
                         cel = New MideVan.RelTabCella(ril)
@@ -1531,8 +1531,8 @@ salta_sollecitazioni:
                     txt = IO.Path.GetTempFileName()
                     Img_Sollecitazioni(txt, s, True, lc)
                     img = New MideVan.RelEImmagine(txt, _
-                                                   MideVan.RelImmagine.RelImgFormato.BitmapWMF, _
-                                                   MideVan.RelStileImm.RelDimImmagine.Adattata, _
+                                                   MideVan.RelImmagine.RelImgFormato.Jpeg, _
+                                                   MideVan.RelStileImm.RelDimImmagine.Massime, _
                                                    g_dp(1).ParDouble(0), _
                                                    g_dp(1).ParDouble(1), rl)
                     img.DidInserisci(lin_txt_("Sollecitazioni lungo il fusto, ", _
@@ -1672,7 +1672,7 @@ salta_sollecitazioni:
                 cel = New MideVan.RelTabCella(ril)
                 cel.Inserisci("•") : cel.StileCrea()
                 cel.Stile.RigaInf = False : cel.Stile.SfoColore = Drawing.Color.LightGray
-                cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Centro
+                cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cel = New MideVan.RelTabCella(ril)
                 cel.Inserisci(lin_txt_("Mom.Res.POS", "Ben.Res.POS", lc)) : cel.StileCrea()
                 cel.Stile.RigaInf = False : cel.Stile.SfoColore = Drawing.Color.LightGray
@@ -1699,7 +1699,7 @@ salta_sollecitazioni:
                 cel = New MideVan.RelTabCella(ril)
                 cel.Inserisci("•", std9) : cel.StileCrea()
                 cel.Stile.RigaInf = False : cel.Stile.SfoColore = Drawing.Color.LightGray
-                cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Centro
+                cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cel = New MideVan.RelTabCella(ril)
                 cel.Inserisci("[daN*cm]", std9) : cel.StileCrea()
                 cel.Stile.RigaInf = False : cel.Stile.SfoColore = Drawing.Color.LightGray
@@ -1733,7 +1733,7 @@ salta_sollecitazioni:
                     cel.Inserisci(Math.Round(RIS_sol_fnd_Mom(i, s), 1).ToString, std)
                     cel = New MideVan.RelTabCella(ril)
                     cel.Inserisci("•", std) : cel.StileCrea()
-                    cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Centro
+                    cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                     cel = New MideVan.RelTabCella(ril)
                     cel.Inserisci(Math.Round(RIS_sol_fnd_SMomResPos(i, s), 1).ToString, std)
                     cel = New MideVan.RelTabCella(ril)
@@ -1814,7 +1814,7 @@ fine_ciclo_nodi:
                 cel = New MideVan.RelTabCella(ril)
                 cel.Inserisci("•") : cel.StileCrea()
                 cel.Stile.RigaInf = False : cel.Stile.SfoColore = Drawing.Color.LightGray
-                cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Centro
+                cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cel = New MideVan.RelTabCella(ril)
                 cel.Inserisci(lin_txt_("Tag.Res.", "She.Res.", lc)) : cel.StileCrea()
                 cel.Stile.RigaInf = False : cel.Stile.SfoColore = Drawing.Color.LightGray
@@ -1838,7 +1838,7 @@ fine_ciclo_nodi:
                 cel = New MideVan.RelTabCella(ril)
                 cel.Inserisci("•", std9) : cel.StileCrea()
                 cel.Stile.RigaInf = False : cel.Stile.SfoColore = Drawing.Color.LightGray
-                cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Centro
+                cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                 cel = New MideVan.RelTabCella(ril)
                 cel.Inserisci("[daN]", std9) : cel.StileCrea()
                 cel.Stile.RigaInf = False : cel.Stile.SfoColore = Drawing.Color.LightGray
@@ -1866,7 +1866,7 @@ fine_ciclo_nodi:
                     cel.Inserisci(Math.Round(RIS_sol_fnd_Mom(i, s), 1).ToString, std)
                     cel = New MideVan.RelTabCella(ril)
                     cel.Inserisci("•", std) : cel.StileCrea()
-                    cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Centro
+                    cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
                     cel = New MideVan.RelTabCella(ril)
                     cel.Inserisci(Math.Round(RIS_sol_fnd_STagRes(i, s), 1).ToString, std)
                     cel = New MideVan.RelTabCella(ril)
@@ -2156,8 +2156,8 @@ fine3_ciclo_nodi:
                     txt = IO.Path.GetTempFileName()
                     Img_Sollecitazioni(txt, s, False, lc)
                     img = New MideVan.RelEImmagine(txt, _
-                                                   MideVan.RelImmagine.RelImgFormato.BitmapWMF, _
-                                                   MideVan.RelStileImm.RelDimImmagine.Adattata, _
+                                                   MideVan.RelImmagine.RelImgFormato.Jpeg, _
+                                                   MideVan.RelStileImm.RelDimImmagine.Massime, _
                                                    g_dp(1).ParDouble(0), _
                                                    g_dp(1).ParDouble(1), rl)
                     img.DidInserisci(lin_txt_("Sollecitazioni in fondazione, ", _
@@ -2415,7 +2415,7 @@ salta_spostamenti_deformazioni:
                     lin.Inserisci(lin_txt_("Coeff. di sicurezza adottati:", "Applied safety factors:", lc))
                     lin = New MideVan.RelEParagrafo(rl)
                     lin.Inserisci(lin_txt_("- coeff. ", "- factor ", lc))
-                    lin.Inserisci("g", MideVan.RelStileTes.RelCarTipo.Simbolo)
+                    lin.Inserisci("g", MideVan.RelStileTes.RelCarTipo.Greco)
                     lin.Inserisci(lin_txt_(" R = ", " R = ", lc))
                     ' The R factor shown depends on the bulb's service life: temporary and
                     ' permanent anchors each have their own value.
@@ -2443,11 +2443,11 @@ salta_spostamenti_deformazioni:
                     End If
                     lin = New MideVan.RelEParagrafo(rl)
                     lin.Inserisci(lin_txt_("- coeff. ", "- factor ", lc))
-                    lin.Inserisci("z", MideVan.RelStileTes.RelCarTipo.Simbolo)
+                    lin.Inserisci("z", MideVan.RelStileTes.RelCarTipo.Greco)
                     lin.Inserisci("a3 = " & a3.ToString)
                     lin = New MideVan.RelEParagrafo(rl)
                     lin.Inserisci(lin_txt_("- coeff. ", "- factor ", lc))
-                    lin.Inserisci("z", MideVan.RelStileTes.RelCarTipo.Simbolo)
+                    lin.Inserisci("z", MideVan.RelStileTes.RelCarTipo.Greco)
                     lin.Inserisci("a4 = " & a4.ToString)
 
                     lin = New MideVan.RelEParagrafo(rl)
@@ -2548,16 +2548,16 @@ exit_verifica_tira:
             ' decimal.
             For i = 0 To ESG1_pali_num - 1
                 ril = New MideVan.RelTabRiga(tab)
-                cel = New MideVan.RelTabCella(ril) : cel.StileCrea() : cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Destra
+                cel = New MideVan.RelTabCella(ril) : cel.StileCrea() : cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHDestra
                 cel.Inserisci((i + 1).ToString, std)
-                cel = New MideVan.RelTabCella(ril) : cel.StileCrea() : cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Destra
+                cel = New MideVan.RelTabCella(ril) : cel.StileCrea() : cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHDestra
                 ' Pile actions use the same scaling as the tiebacks: each per-module value is
                 ' multiplied by ESG1_pali_dst_P(i) / ESG1_intmod_val. For example, N = 2000 with
                 ' 300 / 100 prints 6000.0.
                 cel.Inserisci(Math.Round(RIS_Pal_N(i, s) * ESG1_pali_dst_P(i) / ESG1_intmod_val, 1).ToString, std)
-                cel = New MideVan.RelTabCella(ril) : cel.StileCrea() : cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Destra
+                cel = New MideVan.RelTabCella(ril) : cel.StileCrea() : cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHDestra
                 cel.Inserisci(Math.Round(RIS_Pal_T(i, s) * ESG1_pali_dst_P(i) / ESG1_intmod_val, 1).ToString, std)
-                cel = New MideVan.RelTabCella(ril) : cel.StileCrea() : cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Destra
+                cel = New MideVan.RelTabCella(ril) : cel.StileCrea() : cel.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHDestra
                 cel.Inserisci(Math.Round(RIS_Pal_M(i, s) * ESG1_pali_dst_P(i) / ESG1_intmod_val, 1).ToString, std)
             Next
 

@@ -52,7 +52,7 @@ Public Class Principale
         Me.c_nav.NavIndicazioniRelazione.MaxAltezzaImmagini = NaviGeo.g_dp.ParGlo(1).ParDouble(1)
 
         ' Image alignment is always centred and is not read from the stored parameters.
-        Me.c_nav.NavIndicazioniRelazione.StiImgAllineamento = MideVan.RelStileImg.RelAllImmagine.relimgAll_Centrato
+        Me.c_nav.NavIndicazioniRelazione.StiImgAllineamento = MideVan.RelStileImg.RelAllImmagine.Centro
         Me.c_nav.NavIndicazioniRelazione.StiImgAltezzaTesto = NaviGeo.g_dp.ParGlo(1).ParInteger(1)
         Me.c_nav.NavIndicazioniRelazione.StiImgNomeFont = NaviGeo.g_dp.ParGlo(1).ParString(0)
 

@@ -202,8 +202,8 @@ namespace MideVan {
                 sr.Dispose();
                 return false;
             }
-            if(lx==OriginLocation.Center) XllCorner=XllCorner-0.5*(NCols)*CellSize;
-            if(ly==OriginLocation.Center) YllCorner=YllCorner-0.5*(NRows)*CellSize;
+            if(lx==OriginLocation.Center) XllCorner=XllCorner-0.5*CellSize;
+            if(ly==OriginLocation.Center) YllCorner=YllCorner-0.5*CellSize;
             // NODATA_VALUE: ATTENZIONE: OPZIONALE PER SURFER!!!
             ln=sr.ReadLine();
             ln=ln.Trim();

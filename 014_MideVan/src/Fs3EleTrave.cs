@@ -606,7 +606,7 @@ namespace MideVan
             q1 = 0d;
             // q0 and q1 are always zero here, so the torsional result depends only on the end
             // twists rx0 and rx1.
-            som.MomX = Sdc.MomentoTorcenteTrave(len, this.m_Ax, this.m_E, rx0, rx1, q0, q1, x);
+            som.MomX = Sdc.MomentoTorcenteTrave(len, this.m_Jx, this.m_G, rx0, rx1, q0, q1, x);
             return som;
         }
 
@@ -953,8 +953,8 @@ namespace MideVan
         /// <summary>
         /// Crea la matrice di trasformazione delle coordinate asta dell'elemento.
         /// </summary>
-        /// <param name="dalag">True se la matrice deve trasformare vettori da sistema di riferimento globale 
-        /// a sistema di riferimento locale, False viceversa</param>
+        /// <param name="dalag">True se la matrice deve trasformare vettori da sistema di riferimento locale 
+        /// a sistema di riferimento globale, False viceversa</param>
         private MatMatrice MatriceTrasformazione(bool dalag)
         {
             G3dVettore vi = this.VersoreAsseX();

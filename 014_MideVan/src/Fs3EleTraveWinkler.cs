@@ -796,7 +796,7 @@ namespace MideVan
             vflxou = 0d;
             // The torsion input loads are fixed at zero, so the torque depends only on the end
             // rotations r0 and r1.
-            s.MomX = Sdc.MomentoTorcenteTrave(lun, m_Ax, m_E, r0, r1, vflxein, vflxou, x);
+            s.MomX = Sdc.MomentoTorcenteTrave(lun, m_Jx, m_G, r0, r1, vflxein, vflxou, x);
             // NorY and NorZ receive the shears of the xy and xz planes respectively.
             s.NorY = vflyein;
             s.NorZ = vflzei;

@@ -382,10 +382,10 @@ namespace MideVan
                 // Frame rectangle of the plot area, counterclockwise from the origin; it also
                 // bounds the fallback text box.
                 G2dPoligono q = new G2dPoligono(4);
-                q.set_Vertice(0, g.Origine);
-                q.set_Vertice(1, g.Origine + g.AsseX);
-                q.set_Vertice(2, g.Origine + g.AsseX + g.AsseY);
-                q.set_Vertice(3, g.Origine + g.AsseY);
+                q[0] = g.Origine;
+                q[1] = g.Origine + g.AsseX;
+                q[2] = g.Origine + g.AsseX + g.AsseY;
+                q[3] = g.Origine + g.AsseY;
                 dis.AggiungiPoligono(q, string.Empty, Color.Black, esfondo, estre);
                 if (!string.IsNullOrEmpty(g.Titolo))
                 {
@@ -400,8 +400,8 @@ namespace MideVan
                     G2dPunto cp = g.Origine + (0.5 * g.AsseX);
                     // The X title is pushed below the axis by one text height, converted from the
                     // style's paper units to drawing length.
-                    double alt = dis.Stili.get_StileTesto(esttx).Testo.Altezza;
-                    alt = dis.LunghezzaRealeDaStile(alt, dis.Stili.get_StileTesto(esttx).DimensioniStile);
+                    double alt = dis.Stili.StileTesto(esttx).Testo.Altezza;
+                    alt = dis.LunghezzaRealeDaStile(alt, dis.Stili.StileTesto(esttx).DimensioniStile);
                     G2dVettore vs = -1.0 * g.AsseY;
                     vs.Versore();
                     cp = cp + (alt * vs);
@@ -417,7 +417,7 @@ namespace MideVan
                 sb.AppendLine("il valore");
                 // The single value is shown scaled and rounded like the X axis labels.
                 sb.Append(string.Format("{0}", Math.Round(xminv * opz.CoefValoriX, g.NumeroDecimaliX)));
-                dis.AggiungiCasellaTesto(q.get_Vertice(0), q.get_Vertice(1).x - q.get_Vertice(0).x, q.get_Vertice(3).y - q.get_Vertice(0).y, sb.ToString(), 0.0, G2d.Allineamento.Centrato, Cad.MCAdattamento.Riduci, G2d.MarginiRett.Zero, string.Empty, Color.Black, esttt);
+                dis.AggiungiCasellaTesto(q[0], q[1].x - q[0].x, q[3].y - q[0].y, sb.ToString(), 0.0, G2d.Allineamento.Centrato, Cad.MCAdattamento.Riduci, G2d.MarginiRett.Zero, string.Empty, Color.Black, esttt);
             }
             else
             {
@@ -553,7 +553,7 @@ namespace MideVan
             if (!dis.Stili.ContieneStileTratto(nomest))
                 sta = dis.Stili.AggiungiStileTratto(nomest, 1.0f, false);
             else
-                sta = dis.Stili.get_StileTratto(nomest);
+                sta = dis.Stili.StileTratto(nomest);
             // Widths and heights are kept at least 0.001 so a zero or negative coefficient never
             // yields an invisible or invalid style.
             s = Math.Max(Convert.ToSingle(opz.SpessoreLineaGrafico()), 0.001f);
@@ -570,7 +570,7 @@ namespace MideVan
             if (!dis.Stili.ContieneStileTesto(nomest))
                 sta = dis.Stili.AggiungiStileTesto(nomest, 1.0f, "Arial", false);
             else
-                sta = dis.Stili.get_StileTesto(nomest);
+                sta = dis.Stili.StileTesto(nomest);
             h = Math.Max(Convert.ToSingle(opz.AltezzaTestoGrafico()), 0.001f);
             sta.DimensioniStile = Cad.DimensioniStile.Paper;
             sta.Testo.Altezza = h;
@@ -586,7 +586,7 @@ namespace MideVan
             if (!dis.Stili.ContieneStileTratto(nomest))
                 sta = dis.Stili.AggiungiStileTratto(nomest, 1.0f, false);
             else
-                sta = dis.Stili.get_StileTratto(nomest);
+                sta = dis.Stili.StileTratto(nomest);
             s = Math.Max(Convert.ToSingle(opz.SpessoreLinea0()), 0.001f);
             sta.Tratto.Spessore = s;
             // The dash pattern scales with the line width: 5 widths drawn, 2.5 widths blank.
@@ -603,7 +603,7 @@ namespace MideVan
             if (!dis.Stili.ContieneStileTratto(nomest))
                 sta = dis.Stili.AggiungiStileTratto(nomest, 1.0f, false);
             else
-                sta = dis.Stili.get_StileTratto(nomest);
+                sta = dis.Stili.StileTratto(nomest);
             s = Math.Max(Convert.ToSingle(opz.SpessoreLineaI()), 0.001f);
             sta.Tratto.Spessore = s;
             sta.Tratto.Tratteggio = new float[] { 5.0f * s, 2.5f * s };
@@ -619,7 +619,7 @@ namespace MideVan
             if (!dis.Stili.ContieneStileTesto(nomest))
                 sta = dis.Stili.AggiungiStileTesto(nomest, 1.0f, "Arial", false);
             else
-                sta = dis.Stili.get_StileTesto(nomest);
+                sta = dis.Stili.StileTesto(nomest);
             h = Math.Max(Convert.ToSingle(opz.AltezzaTesto1()), 0.001f);
             sta.DimensioniStile = Cad.DimensioniStile.Paper;
             sta.Testo.Altezza = h;
@@ -635,7 +635,7 @@ namespace MideVan
             if (!dis.Stili.ContieneStileTesto(nomest))
                 sta = dis.Stili.AggiungiStileTesto(nomest, 1.0f, "Arial", false);
             else
-                sta = dis.Stili.get_StileTesto(nomest);
+                sta = dis.Stili.StileTesto(nomest);
             h = Math.Max(Convert.ToSingle(opz.AltezzaTesto2()), 0.001f);
             sta.DimensioniStile = Cad.DimensioniStile.Paper;
             sta.Testo.Altezza = h;
@@ -651,7 +651,7 @@ namespace MideVan
             if (!dis.Stili.ContieneStileTesto(nomest))
                 sta = dis.Stili.AggiungiStileTesto(nomest, 1.0f, "Arial", false);
             else
-                sta = dis.Stili.get_StileTesto(nomest);
+                sta = dis.Stili.StileTesto(nomest);
             h = Math.Max(Convert.ToSingle(opz.AltezzaTesto3()), 0.001f);
             sta.DimensioniStile = Cad.DimensioniStile.Paper;
             sta.Testo.Altezza = h;
@@ -667,7 +667,7 @@ namespace MideVan
             if (!dis.Stili.ContieneStileTratto(nomest))
                 sta = dis.Stili.AggiungiStileTratto(nomest, 1.0f, false);
             else
-                sta = dis.Stili.get_StileTratto(nomest);
+                sta = dis.Stili.StileTratto(nomest);
             s = Math.Max(Convert.ToSingle(opz.SpessoreLineaSfondo()), 0.001f);
             sta.Tratto.Spessore = s;
             sta.DimensioniStile = Cad.DimensioniStile.Paper;
@@ -683,7 +683,7 @@ namespace MideVan
             if (!dis.Stili.ContieneStileRetino(nomest))
                 sta = dis.Stili.AggiungiStileRetino(nomest, false);
             else
-                sta = dis.Stili.get_StileRetino(nomest);
+                sta = dis.Stili.StileRetino(nomest);
             sta.DimensioniStile = Cad.DimensioniStile.Paper;
             sta.UsaRiempimento = true;
             sta.Riempimento.Tipo = CadDatiTinta.TipoRetino.Pieno;

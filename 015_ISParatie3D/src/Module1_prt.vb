@@ -5,7 +5,7 @@ Module Module1_prt
     Friend g_dp As EstDatiProgramma
 
     Public Sub Main()
-        g_dp = New EstDatiProgramma("", Est.LivelloProtezione.Demo, "IS Paratie 3D", "vp", "prt", "12", {MideVan03.Chiave.IndiceModulo.PARATIE}, "0001", Nothing, { _
+        g_dp = New EstDatiProgramma("", Est.LivelloProtezione.Demo, "IS Paratie 3D", "vp", "prt", "12", {MideVan03.Chiave.IndiceModulo.ISParatie}, "0001", Nothing, { _
                                              "Generali"}, Nothing, Nothing)
         ' When AvvioProgramma reports False, Main returns at once: nothing is imported and no
         ' window opens.

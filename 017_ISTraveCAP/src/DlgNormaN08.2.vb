@@ -4,12 +4,6 @@ Imports p_calsez
 Partial Public Class DlgNormaN08
     Inherits System.Windows.Forms.Form
 
-    ''' <summary>
-    ''' Stored values are fractions and are shown multiplied by this; e.g. a stored 0.05 appears as
-    ''' 5.
-    ''' </summary>
-    Private Const MOLEPS As Double = 100.0
-
     '''
     ''' Pannello di impostazione dei dati dipendenti NON da db1
     '''
@@ -90,7 +84,7 @@ Partial Public Class DlgNormaN08
         ' Index order follows the items added in PannelloImposta: Ordinarie, Aggressive, Molto
         ' aggressive.
         c_ambiente.SelectedIndex = g_db.nr2_N08_ambiente(db1)
-        c_parzializzazione.Checked = vb1_booleanoDaIntero_(g_db.nr2_N08_parzializzazione(db1))
+        c_parzializzazione.Checked = BooleanoDaIntero_(g_db.nr2_N08_parzializzazione(db1))
         c_perditeCome.SelectedIndex = g_db.sp2_perdite(db1) '0=totali, 1=distinte, 2=automatiche
 
         c_epsCS.Text = CStr(g_db.pe2_epsCS(db1) * MOLEPS)
@@ -122,19 +116,19 @@ Partial Public Class DlgNormaN08
 
         c_clstra_classe.SelectedIndex = g_db.nr2_N08_ClT_Classe(db1)
         c_clstra_gc.Text = CStr(g_db.nr2_N08_ClT_Gammac(db1))
-        c_clstra_SpeMin5cm.Checked = vb1_booleanoDaIntero_(g_db.nr2_N08_SpeMin5cm(db1))
-        c_clstra_Ecome.Checked = vb1_booleanoDaIntero_(g_db.nr2_N08_clT_Ecome(db1))
+        c_clstra_SpeMin5cm.Checked = BooleanoDaIntero_(g_db.nr2_N08_SpeMin5cm(db1))
+        c_clstra_Ecome.Checked = BooleanoDaIntero_(g_db.nr2_N08_clT_Ecome(db1))
         c_clstra_Eute.Text = CStr(g_db.nr2_N08_clT_Eute(db1))
-        c_rckvariabile.Checked = vb1_booleanoDaIntero_(g_db.nr2_RckRid(db1))
+        c_rckvariabile.Checked = BooleanoDaIntero_(g_db.nr2_RckRid(db1))
         ' Same scaling as the losses: a stored 0.1 is shown as 10.
         c_rckmol.Text = CStr(g_db.nr2_RckMol(db1) * MOLEPS)
-        c_clstra_EtaglioCome.Checked = vb1_booleanoDaIntero_(g_db.nr2_N08_clT_EtaglioCome(db1))
+        c_clstra_EtaglioCome.Checked = BooleanoDaIntero_(g_db.nr2_N08_clT_EtaglioCome(db1))
         c_clstra_EtaglioUte.Text = CStr(g_db.nr2_N08_clT_EtaglioUte(db1))
 
         c_fer_tip.SelectedIndex = g_db.nr2_N08_Fer_Tipo(db1)
         c_fer_gs.Text = CStr(g_db.nr2_N08_Fer_Gammas(db1))
         c_fer_k.Text = CStr(g_db.nr2_N08_Fer_Kappa(db1))
-        c_fer_nute.Checked = vb1_booleanoDaIntero_(g_db.nr2_N08_Fer_UsaN(db1))
+        c_fer_nute.Checked = BooleanoDaIntero_(g_db.nr2_N08_Fer_UsaN(db1))
         c_fer_omogen.Text = CStr(g_db.nr2_N08_Fer_Omogen(db1))
 
         c_cav_tip.SelectedIndex = g_db.nr2_N08_Cav_Tipo(db1)
@@ -142,10 +136,10 @@ Partial Public Class DlgNormaN08
         c_cav_moltDc.Text = CStr(g_db.nr2_N08_Cav_moltDc(db1))
         c_cav_fptk.Text = CStr(g_db.nr2_N08_Cav_fptk(db1))
         c_cav_fyk.Text = CStr(g_db.nr2_N08_Cav_fyk(db1))
-        c_cav_incl.Checked = vb1_booleanoDaIntero_(g_db.nr2_N08_Cav_DiaIncl(db1))
-        c_cav_usaSvr.Checked = vb1_booleanoDaIntero_(g_db.nr2_N08_Cav_usaSvr(db1))
+        c_cav_incl.Checked = BooleanoDaIntero_(g_db.nr2_N08_Cav_DiaIncl(db1))
+        c_cav_usaSvr.Checked = BooleanoDaIntero_(g_db.nr2_N08_Cav_usaSvr(db1))
 
-        c_anc_automatico.Checked = vb1_booleanoDaIntero_(g_db.nr2_N08_Anc_automatico(db1))
+        c_anc_automatico.Checked = BooleanoDaIntero_(g_db.nr2_N08_Anc_automatico(db1))
 
         c_coprsup.Text = CStr(g_db.nr2_N08_coprsup(db1))
         c_coprinf.Text = CStr(g_db.nr2_N08_coprinf(db1))

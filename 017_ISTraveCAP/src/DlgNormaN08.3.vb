@@ -12,7 +12,7 @@ Partial Public Class DlgNormaN08
       Dim i_spe5cm As Integer
       Dim m_disattivaEventoSave As Boolean
       '------------------------------------------------------------------------
-      i_spe5cm = vb1_interoDaBooleano_(c_clstra_SpeMin5cm.Checked)
+      i_spe5cm = InteroDaBooleano_(c_clstra_SpeMin5cm.Checked)
       '------------------------------------------------------------------------
       m_disattivaEventoSave = m_DisattivaEvento
       ' Raise the flag so the control writes below do not fire the handlers, which would store
@@ -325,26 +325,26 @@ Partial Public Class DlgNormaN08
    End Sub
 
 
-   Private Sub c_bt_ok_Click(sender As Object, e As EventArgs)
+   Private Sub c_bt_ok_Click(sender As Object, e As EventArgs) Handles c_bt_ok.Click
       copiaDatabaseMateriali(1, 0)
       Me.DialogResult = DialogResult.OK
       Me.Close()
    End Sub
 
-   Private Sub c_bt_canc_Click(sender As Object, e As EventArgs)
+   Private Sub c_bt_canc_Click(sender As Object, e As EventArgs) Handles c_bt_canc.Click
       Me.DialogResult = DialogResult.Cancel
       Me.Close()
    End Sub
 
 
-   Private Sub aiuto_tabClassi_c_Click(sender As Object, e As EventArgs)
+   Private Sub aiuto_tabClassi_c_Click(sender As Object, e As EventArgs) Handles aiuto_tabClassi_c.Click
       DlgImmagini.Im2_form_imm_formtext = "EC2 - [8.10.2] - Figura 8.17"
       DlgImmagini.Im2_form_imm_PBattivo = 1
       DlgImmagini.Im2_form_imm_nomfil = ""
       DlgImmagini.ShowDialog()
    End Sub
 
-   Private Sub c_ambiente_SelectedIndexChanged(sender As Object, e As EventArgs)
+   Private Sub c_ambiente_SelectedIndexChanged(sender As Object, e As EventArgs) Handles c_ambiente.SelectedIndexChanged
       ' Every handler returns early while the flag is set, so programmatic updates never write
       ' back to g_db.
       If m_DisattivaEvento Then Return
@@ -352,9 +352,9 @@ Partial Public Class DlgNormaN08
       PannelloDipendenzeFisse()
    End Sub
 
-   Private Sub c_clstra_SpeMin5cm_CheckedChanged(sender As Object, e As EventArgs)
+   Private Sub c_clstra_SpeMin5cm_CheckedChanged(sender As Object, e As EventArgs) Handles c_clstra_SpeMin5cm.CheckedChanged
       If m_DisattivaEvento Then Return
-      g_db.nr2_N08_SpeMin5cm(1) = vb1_interoDaBooleano_(c_clstra_SpeMin5cm.Checked)
+      g_db.nr2_N08_SpeMin5cm(1) = InteroDaBooleano_(c_clstra_SpeMin5cm.Checked)
       PannelloDipendenzeFisse()
    End Sub
 
@@ -381,27 +381,27 @@ Partial Public Class DlgNormaN08
       PannelloDipendenzeFisse()
    End Sub
 
-   Private Sub c_fer_tip_SelectedIndexChanged(sender As Object, e As EventArgs)
+   Private Sub c_fer_tip_SelectedIndexChanged(sender As Object, e As EventArgs) Handles c_fer_tip.SelectedIndexChanged
       If m_DisattivaEvento Then Return
       g_db.nr2_N08_Fer_Tipo(1) = CType(c_fer_tip.SelectedIndex, TipoFerri_N08)
       PannelloDipendenzeFisse()
    End Sub
 
 
-   Private Sub c_cav_incl_CheckedChanged(sender As Object, e As EventArgs)
+   Private Sub c_cav_incl_CheckedChanged(sender As Object, e As EventArgs) Handles c_cav_incl.CheckedChanged
       If m_DisattivaEvento Then Return
-      g_db.nr2_N08_Cav_DiaIncl(1) = vb1_interoDaBooleano_(c_cav_incl.Checked)
+      g_db.nr2_N08_Cav_DiaIncl(1) = InteroDaBooleano_(c_cav_incl.Checked)
 
       PannelloDipendenzeFisse()
    End Sub
 
-   Private Sub c_anc_automatico_CheckedChanged(sender As Object, e As EventArgs)
+   Private Sub c_anc_automatico_CheckedChanged(sender As Object, e As EventArgs) Handles c_anc_automatico.CheckedChanged
       If m_DisattivaEvento Then Return
-      g_db.nr2_N08_Anc_automatico(1) = vb1_interoDaBooleano_(c_anc_automatico.Checked)
+      g_db.nr2_N08_Anc_automatico(1) = InteroDaBooleano_(c_anc_automatico.Checked)
       PannelloDipendenzeFisse()
    End Sub
 
-   Private Sub c_cav_tip_SelectedIndexChanged(sender As Object, e As EventArgs)
+   Private Sub c_cav_tip_SelectedIndexChanged(sender As Object, e As EventArgs) Handles c_cav_tip.SelectedIndexChanged
       If m_DisattivaEvento Then Return
       g_db.nr2_N08_Cav_Tipo(1) = CType(c_cav_tip.SelectedIndex, TipoCavi_N08)
 
@@ -423,7 +423,7 @@ Partial Public Class DlgNormaN08
       PannelloDipendenzeFisse()
    End Sub
 
-   Private Sub c_perditeCome_SelectedIndexChanged(sender As Object, e As EventArgs)
+   Private Sub c_perditeCome_SelectedIndexChanged(sender As Object, e As EventArgs) Handles c_perditeCome.SelectedIndexChanged
       If m_DisattivaEvento Then Return
       g_db.sp2_perdite(1) = c_perditeCome.SelectedIndex
       PannelloDipendenzeFisse()
@@ -433,7 +433,7 @@ Partial Public Class DlgNormaN08
    ''' This handler has no m_DisattivaEvento guard. Grid cells show stored values times MOLEPS, so
    ''' each cell is divided back. Only columns 0 to 3 are stored; column 4 is not written here.
    ''' </summary>
-   Private Sub c_CtrGriPerdite_ISGriTextChanged(sender As Object, e As CtrGriStringhe.ISGriIndexEventArgs)
+   Private Sub c_CtrGriPerdite_ISGriTextChanged(sender As Object, e As CtrGriStringhe.ISGriIndexEventArgs) Handles c_CtrGriPerdite.ISGriTextChanged
       For i As Integer = 0 To g_db.sp2_numero - 1
          g_db.sp2_ritiro(1, i) = c_CtrGriPerdite.GriValoreNumero(i, 0) / MOLEPS
          g_db.sp2_fluage(1, i) = c_CtrGriPerdite.GriValoreNumero(i, 1) / MOLEPS
@@ -442,7 +442,7 @@ Partial Public Class DlgNormaN08
       Next
    End Sub
 
-   Private Sub c_CtrGriPerdite_ISGriTextChanging(sender As Object, e As CtrGriStringhe.ISGriTextChangingEventArgs)
+   Private Sub c_CtrGriPerdite_ISGriTextChanging(sender As Object, e As CtrGriStringhe.ISGriTextChangingEventArgs) Handles c_CtrGriPerdite.ISGriTextChanging
       ' Edits are always allowed here. Which columns are editable is governed by SolaLettura.
       e.ConsentiModifica = True
 
@@ -467,9 +467,9 @@ Partial Public Class DlgNormaN08
       e.ConsentiModifica = True
    End Sub
 
-   Private Sub c_clstra_Ecome_CheckedChanged(sender As Object, e As EventArgs)
+   Private Sub c_clstra_Ecome_CheckedChanged(sender As Object, e As EventArgs) Handles c_clstra_Ecome.CheckedChanged
       If m_DisattivaEvento Then Return
-      g_db.nr2_N08_clT_Ecome(1) = vb1_interoDaBooleano_(c_clstra_Ecome.Checked)
+      g_db.nr2_N08_clT_Ecome(1) = InteroDaBooleano_(c_clstra_Ecome.Checked)
 
       PannelloDipendenzeFisse()
    End Sub
@@ -479,9 +479,9 @@ Partial Public Class DlgNormaN08
    ''' Unlike c_rckvariabile_CheckedChanged, this handler also stores the option in nr2_RckRid
    ''' before refreshing.
    ''' </summary>
-   Private Sub c_rckvariabile_CheckedChanged_1(sender As Object, e As EventArgs)
+   Private Sub c_rckvariabile_CheckedChanged_1(sender As Object, e As EventArgs) Handles c_rckvariabile.CheckedChanged
       If m_DisattivaEvento Then Return
-      g_db.nr2_RckRid(1) = vb1_interoDaBooleano_(c_rckvariabile.Checked)
+      g_db.nr2_RckRid(1) = InteroDaBooleano_(c_rckvariabile.Checked)
       PannelloDipendenzeFisse()
    End Sub
 End Class

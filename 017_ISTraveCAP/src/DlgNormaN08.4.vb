@@ -5,22 +5,17 @@ Partial Public Class DlgNormaN08
     Inherits System.Windows.Forms.Form
 
 #Region "Dati e routine Normativi"
-    ''' <summary>
-    ''' Scale between typed and stored values for c_rckmol and c_epsCS.
-    ''' </summary>
-    Const MOLEPS As Double = 100
-
-    Private Sub c_clstra_EtaglioCome_CheckedChanged(sender As Object, e As System.EventArgs)
+    Private Sub c_clstra_EtaglioCome_CheckedChanged(sender As Object, e As System.EventArgs) Handles c_clstra_EtaglioCome.CheckedChanged
         If m_DisattivaEvento Then Exit Sub
         ' Stored as an integer flag in slot 1, the active set, which is the only slot this dialog
         ' writes.
-        g_db.nr2_N08_clT_EtaglioCome(1) = vb1_interoDaBooleano_(c_clstra_EtaglioCome.Checked)
+        g_db.nr2_N08_clT_EtaglioCome(1) = InteroDaBooleano_(c_clstra_EtaglioCome.Checked)
         ' Refresh after every stored change so controls that depend on this option follow it.
         PannelloDipendenzeFisse()
     End Sub
-    Private Sub c_fer_nute_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_fer_nute_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_fer_nute.CheckedChanged
         If m_DisattivaEvento Then Exit Sub
-        g_db.nr2_N08_Fer_UsaN(1) = vb1_interoDaBooleano_(c_fer_nute.Checked)
+        g_db.nr2_N08_Fer_UsaN(1) = InteroDaBooleano_(c_fer_nute.Checked)
         PannelloDipendenzeFisse()
     End Sub
     Private Sub c_fer_n_ISNumTextChanged(sender As Object, e As System.EventArgs)
@@ -32,16 +27,16 @@ Partial Public Class DlgNormaN08
     ' Sezione cambiamento Check-Box
     ' --------------------------------
 
-    Private Sub c_parzializzazione_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_parzializzazione_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_parzializzazione.CheckedChanged
         If m_DisattivaEvento Then Exit Sub
-        g_db.nr2_N08_parzializzazione(1) = vb1_interoDaBooleano_(c_parzializzazione.Checked)
+        g_db.nr2_N08_parzializzazione(1) = InteroDaBooleano_(c_parzializzazione.Checked)
         PannelloDipendenzeFisse()
     End Sub
     ' --------------------------------
     ' Sezione selezione indici classe
     ' --------------------------------
 
-    Private Sub c_clstra_classe_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_clstra_classe_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_clstra_classe.SelectedIndexChanged
         If m_DisattivaEvento Then Exit Sub
         ' The list position is stored rather than the text, so the order of items in the combo
         ' must match the class numbering in g_db.
@@ -49,7 +44,7 @@ Partial Public Class DlgNormaN08
         PannelloDipendenzeFisse()
     End Sub
 
-    Private Sub c_clsget_classe_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_clsget_classe_SelectedIndexChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_clsget_classe.SelectedIndexChanged
         If m_DisattivaEvento Then Exit Sub
         g_db.nr2_N08_ClG_Classe(1) = c_clsget_classe.SelectedIndex
         PannelloDipendenzeFisse()
@@ -57,9 +52,9 @@ Partial Public Class DlgNormaN08
     '-------------------------------
     ' Sezione vincoli Cavi
     '--------------------------------
-    Private Sub c_cav_usaSvr_CheckedChanged(sender As Object, e As System.EventArgs)
+    Private Sub c_cav_usaSvr_CheckedChanged(sender As Object, e As System.EventArgs) Handles c_cav_usaSvr.CheckedChanged
         If m_DisattivaEvento Then Exit Sub
-        g_db.nr2_N08_Cav_usaSvr(1) = vb1_interoDaBooleano_(c_cav_usaSvr.Checked)
+        g_db.nr2_N08_Cav_usaSvr(1) = InteroDaBooleano_(c_cav_usaSvr.Checked)
         PannelloDipendenzeFisse()
     End Sub
 
@@ -67,9 +62,9 @@ Partial Public Class DlgNormaN08
     ' Sezione tetavariabile
     '---------------------------
 
-    Private Sub c_classecavi2_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_classecavi2_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_classecavi2.CheckedChanged
         If m_DisattivaEvento Then Exit Sub
-        ' Stored as 1 or 0, the same encoding vb1_interoDaBooleano_ gives the other check boxes.
+        ' Stored as 1 or 0, the same encoding InteroDaBooleano_ gives the other check boxes.
         If c_classecavi2.Checked = True Then
             g_db.pe2_classecavi(1) = 1
         Else
@@ -77,7 +72,7 @@ Partial Public Class DlgNormaN08
         End If
         PannelloDipendenzeFisse()
     End Sub
-    Private Sub ck_tg2_tetavariabile_CheckedChanged(sender As Object, e As System.EventArgs)
+    Private Sub ck_tg2_tetavariabile_CheckedChanged(sender As Object, e As System.EventArgs) Handles ck_tg2_tetavariabile.CheckedChanged
         If m_DisattivaEvento Then Exit Sub
         If ck_tg2_tetavariabile.Checked = True Then
             g_db.tg2_tetavariabile(1) = 1
@@ -90,7 +85,7 @@ Partial Public Class DlgNormaN08
     ' -------------------------
     ' Sezione Criterio rilassamento
     ' -------------------------
-    Private Sub c_attivaRiduzEC2_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_attivaRiduzEC2_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_attivaRiduzEC2.CheckedChanged
         If m_DisattivaEvento Then Exit Sub
         If c_attivaRiduzEC2.Checked = True Then
             g_db.pe2_attivaRiduzEC2(1) = 1
@@ -103,138 +98,138 @@ Partial Public Class DlgNormaN08
     ' Sezione ricevimento file TEXT Box
     ' --------------------------------
 
-    Private Sub c_clstra_gc_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_clstra_gc_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles c_clstra_gc.KeyDown
         ' sender must be a TextBox. With Option Strict Off the conversion is checked only at run
         ' time and fails for any other control.
         Dim Tb As TextBox = sender
         TbKeyDown(Tb, e)
     End Sub
-    Private Sub c_clstra_gc_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_clstra_gc_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_clstra_gc.LostFocus
         Dim Tb As TextBox = sender
         TbValuta(Tb)
     End Sub
-    Private Sub c_rckmol_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_rckmol_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles c_rckmol.KeyDown
         Dim Tb As TextBox = sender
         TbKeyDown(Tb, e)
     End Sub
-    Private Sub c_rckmol_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_rckmol_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_rckmol.LostFocus
         Dim Tb As TextBox = sender
         TbValuta(Tb)
     End Sub
-    Private Sub c_fer_k_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_fer_k_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles c_fer_k.KeyDown
         Dim Tb As TextBox = sender
         TbKeyDown(Tb, e)
     End Sub
-    Private Sub c_fer_k_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_fer_k_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_fer_k.LostFocus
         Dim Tb As TextBox = sender
         ' Passes origine 2. Any nonzero origine stores, so this behaves like the other LostFocus
         ' handlers.
         TbValuta(Tb, 2)
     End Sub
-    Private Sub c_fer_gs_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_fer_gs_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles c_fer_gs.KeyDown
         Dim Tb As TextBox = sender
         TbKeyDown(Tb, e)
     End Sub
-    Private Sub c_fer_gs_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_fer_gs_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_fer_gs.LostFocus
         Dim Tb As TextBox = sender
         TbValuta(Tb)
     End Sub
-    Private Sub c_fer_omogen_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_fer_omogen_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles c_fer_omogen.KeyDown
         Dim Tb As TextBox = sender
         TbKeyDown(Tb, e)
     End Sub
-    Private Sub c_fer_omogen_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_fer_omogen_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_fer_omogen.LostFocus
         Dim Tb As TextBox = sender
         TbValuta(Tb)
     End Sub
-    Private Sub c_cav_gs_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_cav_gs_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles c_cav_gs.KeyDown
         Dim Tb As TextBox = sender
         TbKeyDown(Tb, e)
     End Sub
-    Private Sub c_cav_gs_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_cav_gs_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_cav_gs.LostFocus
         Dim Tb As TextBox = sender
         TbValuta(Tb)
     End Sub
-    Private Sub c_cav_fptk_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_cav_fptk_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles c_cav_fptk.KeyDown
         Dim Tb As TextBox = sender
         TbKeyDown(Tb, e)
     End Sub
-    Private Sub c_cav_fptk_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_cav_fptk_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_cav_fptk.LostFocus
         Dim Tb As TextBox = sender
         TbValuta(Tb)
     End Sub
-    Private Sub c_cav_fyk_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_cav_fyk_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles c_cav_fyk.KeyDown
         Dim Tb As TextBox = sender
         TbKeyDown(Tb, e)
     End Sub
-    Private Sub c_cav_fyk_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_cav_fyk_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_cav_fyk.LostFocus
         Dim Tb As TextBox = sender
         TbValuta(Tb)
     End Sub
-    Private Sub c_coprsup_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_coprsup_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles c_coprsup.KeyDown
         Dim Tb As TextBox = sender
         TbKeyDown(Tb, e)
     End Sub
-    Private Sub c_coprsup_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_coprsup_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_coprsup.LostFocus
         Dim Tb As TextBox = sender
         TbValuta(Tb)
     End Sub
-    Private Sub c_coprinf_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_coprinf_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles c_coprinf.KeyDown
         Dim Tb As TextBox = sender
         TbKeyDown(Tb, e)
     End Sub
-    Private Sub c_coprinf_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_coprinf_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_coprinf.LostFocus
         Dim Tb As TextBox = sender
         TbValuta(Tb)
     End Sub
-    Private Sub c_epsCS_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_epsCS_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles c_epsCS.KeyDown
         Dim Tb As TextBox = sender
         TbKeyDown(Tb, e)
     End Sub
-    Private Sub c_epsCS_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_epsCS_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_epsCS.LostFocus
         Dim Tb As TextBox = sender
         TbValuta(Tb)
     End Sub
     '------------------
     ' Sezione tetavariabile e congello
-    Private Sub c_fiFluage_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_fiFluage_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles c_fiFluage.KeyDown
         Dim Tb As TextBox = sender
         TbKeyDown(Tb, e)
     End Sub
-    Private Sub c_fiFluage_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_fiFluage_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_fiFluage.LostFocus
         Dim Tb As TextBox = sender
         TbValuta(Tb)
     End Sub
     ' Sezione Criterio rilassamento
-    Private Sub c_cadRilas_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_cadRilas_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles c_cadRilas.KeyDown
         Dim Tb As TextBox = sender
         TbKeyDown(Tb, e)
     End Sub
-    Private Sub c_cadRilas_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_cadRilas_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_cadRilas.LostFocus
         Dim Tb As TextBox = sender
         TbValuta(Tb)
     End Sub
-    Private Sub c_ro1000_cl1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_ro1000_cl1_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles c_ro1000_cl1.KeyDown
         Dim Tb As TextBox = sender
         TbKeyDown(Tb, e)
     End Sub
-    Private Sub c_ro1000_cl1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_ro1000_cl1_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_ro1000_cl1.LostFocus
         Dim Tb As TextBox = sender
         TbValuta(Tb)
     End Sub
-    Private Sub c_ro1000_cl2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_ro1000_cl2_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles c_ro1000_cl2.KeyDown
         Dim Tb As TextBox = sender
         TbKeyDown(Tb, e)
     End Sub
-    Private Sub c_ro1000_cl2_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_ro1000_cl2_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_ro1000_cl2.LostFocus
         Dim Tb As TextBox = sender
         TbValuta(Tb)
     End Sub
-    Private Sub c_ril_coefRid_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_ril_coefRid_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles c_ril_coefRid.KeyDown
         Dim Tb As TextBox = sender
         TbKeyDown(Tb, e)
     End Sub
-    Private Sub c_ril_coefRid_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_ril_coefRid_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_ril_coefRid.LostFocus
         Dim Tb As TextBox = sender
         TbValuta(Tb)
     End Sub
@@ -247,11 +242,11 @@ Partial Public Class DlgNormaN08
         Dim Tb As TextBox = sender
         TbValuta(Tb)
     End Sub
-    Private Sub tb_tg2_Mz_trasl_tetavar_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub tb_tg2_Mz_trasl_tetavar_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles tb_tg2_Mz_trasl_tetavar.KeyDown
         Dim Tb As TextBox = sender
         TbKeyDown(Tb, e)
     End Sub
-    Private Sub tb_tg2_Mz_trasl_tetavar_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub tb_tg2_Mz_trasl_tetavar_LostFocus(sender As Object, e As System.EventArgs) Handles tb_tg2_Mz_trasl_tetavar.LostFocus
         Dim Tb As TextBox = sender
         TbValuta(Tb)
     End Sub
@@ -263,36 +258,36 @@ Partial Public Class DlgNormaN08
         Dim Tb As TextBox = sender
         TbValuta(Tb)
     End Sub
-    Private Sub tb_tg2_scabrezza_mu_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub tb_tg2_scabrezza_mu_KeyDown(sender As Object, e As System.Windows.Forms.KeyEventArgs) Handles tb_tg2_scabrezza_mu.KeyDown
         Dim Tb As TextBox = sender
         TbKeyDown(Tb, e)
     End Sub
-    Private Sub tb_tg2_scabrezza_mu_LostFocus(sender As Object, e As System.EventArgs)
+    Private Sub tb_tg2_scabrezza_mu_LostFocus(sender As Object, e As System.EventArgs) Handles tb_tg2_scabrezza_mu.LostFocus
         Dim Tb As TextBox = sender
         TbValuta(Tb)
     End Sub
 
-    Private Sub c_clstra_Eute_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_clstra_Eute_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles c_clstra_Eute.KeyDown
         Dim Tb As TextBox = sender
         TbKeyDown(Tb, e)
     End Sub
-    Private Sub c_clstra_Eute_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_clstra_Eute_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_clstra_Eute.LostFocus
         Dim Tb As TextBox = sender
         TbValuta(Tb)
     End Sub
-    Private Sub c_clstra_EtaglioUte_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_clstra_EtaglioUte_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles c_clstra_EtaglioUte.KeyDown
         Dim Tb As TextBox = sender
         TbKeyDown(Tb, e)
     End Sub
-    Private Sub c_clstra_EtaglioUte_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_clstra_EtaglioUte_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_clstra_EtaglioUte.LostFocus
         Dim Tb As TextBox = sender
         TbValuta(Tb)
     End Sub
-    Private Sub c_cav_moltDc_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_cav_moltDc_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles c_cav_moltDc.KeyDown
         Dim Tb As TextBox = sender
         TbKeyDown(Tb, e)
     End Sub
-    Private Sub c_cav_moltDc_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs)
+    Private Sub c_cav_moltDc_LostFocus(ByVal sender As Object, ByVal e As System.EventArgs) Handles c_cav_moltDc.LostFocus
         Dim Tb As TextBox = sender
         TbValuta(Tb)
     End Sub

@@ -69,7 +69,10 @@ namespace MideVan03
 			DW15 = 22,
 			DW16 = 23,
 			DW17 = 24,
-			DW18 = 25
+			DW18 = 25,
+			IS_NaviGeo = 28,
+			Omnia = 29,
+			@base = 30
 		}
 		static Chiave()
 		{

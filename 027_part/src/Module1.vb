@@ -7,7 +7,7 @@ Module Module1
 	Sub Main()
 		
 		' Dati programma
-		Dim tl() As MideVan03.Chiave.IndiceModulo = {MideVan03.Chiave.IndiceModulo.CarInc}
+		Dim tl() As MideVan03.Chiave.IndiceModulo = {MideVan03.Chiave.IndiceModulo.ISFuoco}
 		g_dp = New EstDatiProgramma("", Est.LivelloProtezione.Demo, "IS CarInc", "ci", "inc", "15", tl, "0001", Nothing, Nothing, Nothing, Nothing)
 		' Returns before any window is created when start-up fails.
 		If Not g_dp.AvvioProgramma Then Exit Sub
@@ -795,50 +795,50 @@ Module Module1
 		cella.Inserisci("")
 		cella = New RelTabCella(riga)
 		cella.StileCrea()
-		cella.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+		cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
 		tes = New RelTesto("Nome combustibile")
 		tes.StileCrea()
 		tes.Stile.Grassetto = True
 		cella.Inserisci(tes)
 		cella = New RelTabCella(riga)
 		cella.StileCrea()
-		cella.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+		cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
 		tes = New RelTesto("g [kg]")
 		tes.StileCrea()
 		tes.Stile.Grassetto = True
 		cella.Inserisci(tes)
 		cella = New RelTabCella(riga)
 		cella.StileCrea()
-		cella.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+		cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
 		tes = New RelTesto("H")
 		tes.StileCrea()
 		tes.Stile.Grassetto = True
 		cella.Inserisci(tes)
 		cella = New RelTabCella(riga)
 		cella.StileCrea()
-		cella.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+		cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
 		tes = New RelTesto("m")
 		tes.StileCrea()
 		tes.Stile.Grassetto = True
 		cella.Inserisci(tes)
 		cella = New RelTabCella(riga)
 		cella.StileCrea()
-		cella.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+		cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
 		tes = New RelTesto("y")
 		tes.StileCrea()
-		tes.Stile.CarTipo = RelStileTes.RelCarTipo.Simbolo
+		tes.Stile.CarTipo = RelStileTes.RelCarTipo.Greco
 		tes.Stile.Grassetto = True
 		cella.Inserisci(tes)
 		cella = New RelTabCella(riga)
 		cella.StileCrea()
-		cella.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+		cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
 		tes = New RelTesto("N.")
 		tes.StileCrea()
 		tes.Stile.Grassetto = True
 		cella.Inserisci(tes)
 		cella = New RelTabCella(riga)
 		cella.StileCrea()
-		cella.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+		cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
 		tes = New RelTesto("q")
 		tes.StileCrea()
 		tes.Stile.Grassetto = True
@@ -860,35 +860,35 @@ Module Module1
 			riga = New RelTabRiga(tab)
 			cella = New RelTabCella(riga)
 			cella.StileCrea()
-			cella.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+			cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
 			cella.Inserisci((i + 1).ToString)
 			cella = New RelTabCella(riga)
 			cella.StileCrea()
-			cella.Stile.Allineamento = RelStileCel.RelAllCella.Sinistra
+			cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
 			cella.Inserisci(com_cnome(i))
 			cella = New RelTabCella(riga)
 			cella.StileCrea()
-			cella.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+			cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
 			cella.Inserisci((Math.Round(com_cmassa(i), 2)).ToString)
 			cella = New RelTabCella(riga)
 			cella.StileCrea()
-			cella.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+			cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
 			cella.Inserisci((Math.Round(com_cpoter(i), 2)).ToString)
 			cella = New RelTabCella(riga)
 			cella.StileCrea()
-			cella.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+			cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
 			cella.Inserisci((Math.Round(com_cparte(i), 2)).ToString)
 			cella = New RelTabCella(riga)
 			cella.StileCrea()
-			cella.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+			cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
 			cella.Inserisci((Math.Round(com_climit(i), 2)).ToString)
 			cella = New RelTabCella(riga)
 			cella.StileCrea()
-			cella.Stile.Allineamento = RelStileCel.RelAllCella.Centro
+			cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
 			cella.Inserisci((Math.Round(CDec(com_cnumog(i)), 0)).ToString)
 			cella = New RelTabCella(riga)
 			cella.StileCrea()
-			cella.Stile.Allineamento = RelStileCel.RelAllCella.Destra
+			cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHDestra
 			' Same product as in CalcolaCaricoNominale. The two must stay identical, because the
 			' total printed below sits next to ci_carnom as computed there.
 			val_pa = com_cmassa(i) * com_cpoter(i) * com_cparte(i) * com_climit(i) * com_cnumog(i)
@@ -906,7 +906,7 @@ Module Module1
 		cella.Inserisci("")
 		cella = New RelTabCella(riga)
 		cella.StileCrea()
-		cella.Stile.Allineamento = RelStileCel.RelAllCella.Destra
+		cella.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHDestra
 		cella.Inserisci((Math.Round(val_d, 0)).ToString)
 		par = New RelEParagrafo(rel)
 		par.Inserisci("")
@@ -922,7 +922,7 @@ Module Module1
 		par.Inserisci("- ")
 		tes = New RelTesto("y")
 		tes.StileCrea()
-		tes.Stile.CarTipo = RelStileTes.RelCarTipo.Simbolo
+		tes.Stile.CarTipo = RelStileTes.RelCarTipo.Greco
 		par.Inserisci(tes)
 		par.Inserisci(": fattore di limitazione dell'i-esimo combustibile")
 		par = New RelEParagrafo(rel)
@@ -949,7 +949,7 @@ Module Module1
 		par.Inserisci(" = ")
 		tes = New RelTesto("S")
 		tes.StileCrea()
-		tes.Stile.CarTipo = RelStileTes.RelCarTipo.Simbolo
+		tes.Stile.CarTipo = RelStileTes.RelCarTipo.Greco
 		par.Inserisci(tes)
 		par.Inserisci("(g")
 		tes = New RelTesto("i")
@@ -969,7 +969,7 @@ Module Module1
 		par.Inserisci(" • ")
 		tes = New RelTesto("y")
 		tes.StileCrea()
-		tes.Stile.CarTipo = RelStileTes.RelCarTipo.Simbolo
+		tes.Stile.CarTipo = RelStileTes.RelCarTipo.Greco
 		par.Inserisci(tes)
 		tes = New RelTesto("i")
 		tes.StileCrea()
@@ -1019,7 +1019,7 @@ Module Module1
 				par.Inserisci(". Il coefficiente ")
 				tes = New RelTesto("d")
 				tes.StileCrea()
-				tes.Stile.CarTipo = RelStileTes.RelCarTipo.Simbolo
+				tes.Stile.CarTipo = RelStileTes.RelCarTipo.Greco
 				par.Inserisci(tes)
 				tes = New RelTesto("q1")
 				tes.StileCrea()
@@ -1036,7 +1036,7 @@ Module Module1
 				par.Inserisci(". Il coefficiente ")
 				tes = New RelTesto("d")
 				tes.StileCrea()
-				tes.Stile.CarTipo = RelStileTes.RelCarTipo.Simbolo
+				tes.Stile.CarTipo = RelStileTes.RelCarTipo.Greco
 				par.Inserisci(tes)
 				tes = New RelTesto("q1")
 				tes.StileCrea()
@@ -1053,7 +1053,7 @@ Module Module1
 				par.Inserisci(". Il coefficiente ")
 				tes = New RelTesto("d")
 				tes.StileCrea()
-				tes.Stile.CarTipo = RelStileTes.RelCarTipo.Simbolo
+				tes.Stile.CarTipo = RelStileTes.RelCarTipo.Greco
 				par.Inserisci(tes)
 				tes = New RelTesto("q1")
 				tes.StileCrea()
@@ -1070,7 +1070,7 @@ Module Module1
 				par.Inserisci(". Il coefficiente ")
 				tes = New RelTesto("d")
 				tes.StileCrea()
-				tes.Stile.CarTipo = RelStileTes.RelCarTipo.Simbolo
+				tes.Stile.CarTipo = RelStileTes.RelCarTipo.Greco
 				par.Inserisci(tes)
 				tes = New RelTesto("q1")
 				tes.StileCrea()
@@ -1087,7 +1087,7 @@ Module Module1
 				par.Inserisci(". Il coefficiente ")
 				tes = New RelTesto("d")
 				tes.StileCrea()
-				tes.Stile.CarTipo = RelStileTes.RelCarTipo.Simbolo
+				tes.Stile.CarTipo = RelStileTes.RelCarTipo.Greco
 				par.Inserisci(tes)
 				tes = New RelTesto("q1")
 				tes.StileCrea()
@@ -1104,7 +1104,7 @@ Module Module1
 				par.Inserisci(". Il coefficiente ")
 				tes = New RelTesto("d")
 				tes.StileCrea()
-				tes.Stile.CarTipo = RelStileTes.RelCarTipo.Simbolo
+				tes.Stile.CarTipo = RelStileTes.RelCarTipo.Greco
 				par.Inserisci(tes)
 				tes = New RelTesto("q1")
 				tes.StileCrea()
@@ -1125,7 +1125,7 @@ Module Module1
 			par.Inserisci("Il coefficiente ")
 			tes = New RelTesto("d")
 			tes.StileCrea()
-			tes.Stile.CarTipo = RelStileTes.RelCarTipo.Simbolo
+			tes.Stile.CarTipo = RelStileTes.RelCarTipo.Greco
 			par.Inserisci(tes)
 			tes = New RelTesto("q2")
 			tes.StileCrea()
@@ -1139,7 +1139,7 @@ Module Module1
 			par.Inserisci("Il coefficiente ")
 			tes = New RelTesto("d")
 			tes.StileCrea()
-			tes.Stile.CarTipo = RelStileTes.RelCarTipo.Simbolo
+			tes.Stile.CarTipo = RelStileTes.RelCarTipo.Greco
 			par.Inserisci(tes)
 			tes = New RelTesto("q2")
 			tes.StileCrea()
@@ -1153,7 +1153,7 @@ Module Module1
 			par.Inserisci("Il coefficiente ")
 			tes = New RelTesto("d")
 			tes.StileCrea()
-			tes.Stile.CarTipo = RelStileTes.RelCarTipo.Simbolo
+			tes.Stile.CarTipo = RelStileTes.RelCarTipo.Greco
 			par.Inserisci(tes)
 			tes = New RelTesto("q2")
 			tes.StileCrea()
@@ -1215,7 +1215,7 @@ Module Module1
 		par.Inserisci("Il coefficiente ")
 		tes = New RelTesto("d")
 		tes.StileCrea()
-		tes.Stile.CarTipo = RelStileTes.RelCarTipo.Simbolo
+		tes.Stile.CarTipo = RelStileTes.RelCarTipo.Greco
 		par.Inserisci(tes)
 		tes = New RelTesto("n")
 		tes.StileCrea()
@@ -1239,7 +1239,7 @@ Module Module1
 		par.Inserisci(" = ")
 		tes = New RelTesto("d")
 		tes.StileCrea()
-		tes.Stile.CarTipo = RelStileTes.RelCarTipo.Simbolo
+		tes.Stile.CarTipo = RelStileTes.RelCarTipo.Greco
 		par.Inserisci(tes)
 		tes = New RelTesto("q1")
 		tes.StileCrea()
@@ -1248,7 +1248,7 @@ Module Module1
 		par.Inserisci(" • ")
 		tes = New RelTesto("d")
 		tes.StileCrea()
-		tes.Stile.CarTipo = RelStileTes.RelCarTipo.Simbolo
+		tes.Stile.CarTipo = RelStileTes.RelCarTipo.Greco
 		par.Inserisci(tes)
 		tes = New RelTesto("q2")
 		tes.StileCrea()
@@ -1257,7 +1257,7 @@ Module Module1
 		par.Inserisci(" • ")
 		tes = New RelTesto("d")
 		tes.StileCrea()
-		tes.Stile.CarTipo = RelStileTes.RelCarTipo.Simbolo
+		tes.Stile.CarTipo = RelStileTes.RelCarTipo.Greco
 		par.Inserisci(tes)
 		tes = New RelTesto("n")
 		tes.StileCrea()
@@ -1397,7 +1397,7 @@ Module Module1
 		pag = New RelStilePar
 		pag.Nome = "MideVan Paragrafo"
 		pag.Allineamento = RelStilePar.RelAllTesto.Giustificato
-		pag.StileTesto.CarTipo = RelStileTes.RelCarTipo.Normale
+		pag.StileTesto.CarTipo = RelStileTes.RelCarTipo.PreDef
 		pag.StileTesto.CarNome = "Arial"
 		pag.StileTesto.CarAltezza = 10
 		rel.Stili.StiParInserisci(pag)

@@ -391,7 +391,7 @@ Partial Public Class MuriNonPortanti
         ' This name is the key that ParApplicaStile uses below, so both must use the same string.
         xsp.Nome = "MideVan Paragrafo"
         xsp.Allineamento = RelStilePar.RelAllTesto.Giustificato
-        xsp.StileTesto.CarTipo = RelStileTes.RelCarTipo.Arial
+        xsp.StileTesto.CarTipo = RelStileTes.RelCarTipo.Nome
         xsp.StileTesto.CarNome = "Arial"
         xsp.StileTesto.CarAltezza = 10
 

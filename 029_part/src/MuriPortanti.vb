@@ -711,12 +711,12 @@ Public Class MuriPortanti
         ' Every RelTesto in this file has StileCrea called before its Stile properties are set.
         ' Keep that order.
         test.StileCrea()
-        test.Stile.CarTipo = RelStileTes.RelCarTipo.apice
+        test.Stile.CarTipo = RelStileTes.RelCarTipo.Greco
         par.Inserisci(test)
 
         test = New RelTesto("fi")
         test.StileCrea()
-        test.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Genericata
+        test.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
         par.Inserisci(test)
 
         par.Inserisci(" pari a " & murP_muutil & ". ")
@@ -1256,7 +1256,7 @@ Public Class MuriPortanti
         Dim stilePar As New RelStilePar
         stilePar.Nome = "MideVan Paragrafo"
         stilePar.Allineamento = RelStilePar.RelAllTesto.Giustificato
-        stilePar.StileTesto.CarTipo = RelStileTes.RelCarTipo.Normale
+        stilePar.StileTesto.CarTipo = RelStileTes.RelCarTipo.PreDef
         stilePar.StileTesto.CarNome = "Arial"
         stilePar.StileTesto.CarAltezza = 10
         rel.Stili.StiParInserisci(stilePar)

@@ -679,20 +679,20 @@ Partial Public Class PiastreNervate
             ' Suffixes such as "s", "1", "2" and "min" go into their own RelTesto, so only they
             ' take the ApicediSopra position while the base letter stays in the plain paragraph
             ' text.
-            rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra
+            rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
             EPar.Inserisci(rteso)
             EPar.Inserisci(", dato dalla somma dello spessore della piastra in calcestruzzo h")
-            rteso = New RelTesto("1") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra
+            rteso = New RelTesto("1") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
             EPar.Inserisci(rteso)
             EPar.Inserisci(" e dello spessore del pavimento h")
-            rteso = New RelTesto("2") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra
+            rteso = New RelTesto("2") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
             EPar.Inserisci(rteso)
             EPar.Inserisci(", e di a, distanza assiale delle barre principali nella flangia, ")
             EPar.Inserisci("sono stati calcolati i minuti di resistenza REI.")
 
             EPar = New RelEParagrafo(R) : EPar.Inserisci("Dati costola:")
             EPar = New RelEParagrafo(R) : EPar.Inserisci("b")
-            rteso = New RelTesto("min") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra
+            rteso = New RelTesto("min") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
             EPar.Inserisci(rteso)
             EPar.Inserisci(" = ")
 
@@ -703,82 +703,82 @@ Partial Public Class PiastreNervate
                     Case nervate_b_a_hs_a_sa.b080_a15_hs080_a10
                         EPar.Inserisci("80 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 15 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("Dati flangia:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 80 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 80 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 10 mm")
                     Case nervate_b_a_hs_a_sa.b100_a35_hs080_a10
                         EPar.Inserisci("100 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 35 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("Dati flangia:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 80 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 80 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 10 mm")
                     Case nervate_b_a_hs_a_sa.b120_a25_hs080_a10
                         EPar.Inserisci("120 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 25 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("Dati flangia:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 80 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 80 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 10 mm")
                     Case nervate_b_a_hs_a_sa.b200_a15_hs080_a10
                         EPar.Inserisci("200 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 15 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("Dati flangia:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 80 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 80 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 10 mm")
                     Case nervate_b_a_hs_a_sa.b120_a45_hs100_a15
                         EPar.Inserisci("120 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 45 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("Dati flangia:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 100 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 100 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 15 mm")
                     Case nervate_b_a_hs_a_sa.b160_a40_hs100_a15
                         EPar.Inserisci("160 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 40 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("Dati flangia:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 100 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 100 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 15 mm")
                     Case nervate_b_a_hs_a_sa.b250_a30_hs100_a15
                         EPar.Inserisci("250 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 30 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("Dati flangia:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 100 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 100 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 15 mm")
                     Case nervate_b_a_hs_a_sa.b160_a60_hs120_a20
                         EPar.Inserisci("160 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 60 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("Dati flangia:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 120 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 120 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 20 mm")
                     Case nervate_b_a_hs_a_sa.b190_a55_hs120_a20
                         EPar.Inserisci("190 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 55 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("Dati flangia:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 120 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 120 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 20 mm")
                     Case nervate_b_a_hs_a_sa.b300_a40_hs120_a20
                         EPar.Inserisci("300 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 40 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("Dati flangia:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 120 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 120 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 20 mm")
                     Case nervate_b_a_hs_a_sa.b220_a75_hs150_a30
                         EPar.Inserisci("220 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 75 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("Dati flangia:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 150 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 150 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 30 mm")
                     Case nervate_b_a_hs_a_sa.b260_a70_hs150_a30
                         EPar.Inserisci("260 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 70 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("Dati flangia:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 150 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 150 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 30 mm")
                     Case nervate_b_a_hs_a_sa.b410_a60_hs150_a30
                         EPar.Inserisci("410 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 60 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("Dati flangia:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 150 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 150 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 30 mm")
                     Case nervate_b_a_hs_a_sa.b280_a90_hs175_a40
                         EPar.Inserisci("280 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 90 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("Dati flangia:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 175 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 175 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 40 mm")
                     Case nervate_b_a_hs_a_sa.b350_a75_hs175_a40
                         EPar.Inserisci("350 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 75 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("Dati flangia:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 175 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 175 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 40 mm")
                     Case nervate_b_a_hs_a_sa.b500_a70_hs175_a40
                         EPar.Inserisci("500 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 70 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("Dati flangia:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 175 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 175 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 40 mm")
                 End Select
 
@@ -788,72 +788,72 @@ Partial Public Class PiastreNervate
                     Case nervate_b_a_hs_a_lv.b080_a10_hs080_a10
                         EPar.Inserisci("80 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 10 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("Dati flangia:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 80 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 80 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 10 mm")
                     Case nervate_b_a_hs_a_lv.b100_a25_hs080_a10
                         EPar.Inserisci("100 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 25 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("Dati flangia:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 80 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 80 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 10 mm")
                     Case nervate_b_a_hs_a_lv.b120_a15_hs080_a10
                         EPar.Inserisci("120 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 15 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("Dati flangia:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 80 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 80 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 10 mm")
                     Case nervate_b_a_hs_a_lv.b200_a10_hs080_a10
                         EPar.Inserisci("200 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 10 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("Dati flangia:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 80 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 80 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 10 mm")
                     Case nervate_b_a_hs_a_lv.b120_a35_hs100_a15
                         EPar.Inserisci("120 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 35 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("Dati flangia:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 100 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 100 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 15 mm")
                     Case nervate_b_a_hs_a_lv.b160_a25_hs100_a15
                         EPar.Inserisci("160 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 25 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("Dati flangia:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 100 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 100 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 15 mm")
                     Case nervate_b_a_hs_a_lv.b250_a15_hs100_a15
                         EPar.Inserisci("250 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 15 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("Dati flangia:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 100 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 100 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 15 mm")
                     Case nervate_b_a_hs_a_lv.b160_a45_hs120_a20
                         EPar.Inserisci("160 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 45 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("Dati flangia:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 120 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 120 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 20 mm")
                     Case nervate_b_a_hs_a_lv.b190_a40_hs120_a20
                         EPar.Inserisci("190 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 40 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("Dati flangia:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 120 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 120 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 20 mm")
                     Case nervate_b_a_hs_a_lv.b300_a30_hs120_a20
                         EPar.Inserisci("300 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 30 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("Dati flangia:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 120 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 120 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 20 mm")
                     Case nervate_b_a_hs_a_lv.b310_a60_hs150_a30
                         EPar.Inserisci("310 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 60 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("Dati flangia:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 150 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 150 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 30 mm")
                     Case nervate_b_a_hs_a_lv.b600_a50_hs150_a30
                         EPar.Inserisci("600 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 50 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("Dati flangia:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 150 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 150 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 30 mm")
                     Case nervate_b_a_hs_a_lv.b450_a70_hs175_a40
                         EPar.Inserisci("450 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 70 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("Dati flangia:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 175 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 175 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 40 mm")
                     Case nervate_b_a_hs_a_lv.b700_a60_hs175_a40
                         EPar.Inserisci("700 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 60 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("Dati flangia:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 175 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 175 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 40 mm")
                 End Select
 
@@ -887,11 +887,11 @@ Partial Public Class PiastreNervate
             EPar = New RelEParagrafo(R) : EPar.Inserisci("In base ai minuti di resistenza REI sono stati calcolati i valori minimi di larghezza ")
             EPar.Inserisci("della costola b e della distaza assiale a delle barre di armatura nella costola, ")
             EPar.Inserisci("i valori minimi di h")
-            rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso)
+            rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso)
             EPar.Inserisci(", dato dalla somma dello spessore della piastra in calcestruzzo h")
-            rteso = New RelTesto("1") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso)
+            rteso = New RelTesto("1") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso)
             EPar.Inserisci(" e dello spessore del pavimento h")
-            rteso = New RelTesto("2") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso)
+            rteso = New RelTesto("2") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso)
             EPar.Inserisci(", e di a, distanza assiale delle barre principali.")
 
             EPar = New RelEParagrafo(R) : EPar.Inserisci("La resistenza richiesta è di ")
@@ -915,7 +915,7 @@ Partial Public Class PiastreNervate
             ' The b value is appended to this paragraph by the case below. The case then starts
             ' new paragraphs for a and for the flange rows.
             EPar = New RelEParagrafo(R) : EPar.Inserisci("b")
-            rteso = New RelTesto("min") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso)
+            rteso = New RelTesto("min") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso)
             EPar.Inserisci(" = ")
             ' For each class, every rib b/a pair is printed in the same order as bt_calcola2_Click
             ' lists them, separated by blank paragraphs, and followed by the single flange row.
@@ -926,57 +926,57 @@ Partial Public Class PiastreNervate
                     Case Resistenza.R030
                         EPar.Inserisci("80 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 15 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("I valori ottenuti per la flangia sono:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 80 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 80 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 10 mm")
                     Case Resistenza.R060
                         EPar.Inserisci("100 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 35 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("b") : rteso = New RelTesto("min") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = ") : EPar.Inserisci("120 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 25 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("b") : rteso = New RelTesto("min") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = ") : EPar.Inserisci("120 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 25 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("b") : rteso = New RelTesto("min") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = ") : EPar.Inserisci("200 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 15 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("b") : rteso = New RelTesto("min") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = ") : EPar.Inserisci("200 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 15 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("I valori ottenuti per la flangia sono:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 80 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 80 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 10 mm")
                     Case Resistenza.R090
                         EPar.Inserisci("120 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 45 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("b") : rteso = New RelTesto("min") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = ") : EPar.Inserisci("160 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 40 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("b") : rteso = New RelTesto("min") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = ") : EPar.Inserisci("160 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 40 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("b") : rteso = New RelTesto("min") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = ") : EPar.Inserisci("250 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 30 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("b") : rteso = New RelTesto("min") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = ") : EPar.Inserisci("250 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 30 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("I valori ottenuti per la flangia sono:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 100 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 100 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 15 mm")
                     Case Resistenza.R120
                         EPar.Inserisci("160 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 60 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("b") : rteso = New RelTesto("min") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = ") : EPar.Inserisci("190 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 55 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("b") : rteso = New RelTesto("min") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = ") : EPar.Inserisci("190 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 55 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("b") : rteso = New RelTesto("min") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = ") : EPar.Inserisci("300 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 40 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("b") : rteso = New RelTesto("min") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = ") : EPar.Inserisci("300 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 40 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("I valori ottenuti per la flangia sono:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 120 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 120 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 20 mm")
                     Case Resistenza.R180
                         EPar.Inserisci("220 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 75 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("b") : rteso = New RelTesto("min") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = ") : EPar.Inserisci("260 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 70 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("b") : rteso = New RelTesto("min") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = ") : EPar.Inserisci("260 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 70 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("b") : rteso = New RelTesto("min") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = ") : EPar.Inserisci("410 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 60 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("b") : rteso = New RelTesto("min") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = ") : EPar.Inserisci("410 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 60 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("I valori ottenuti per la flangia sono:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 150 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 150 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 30 mm")
                     Case Resistenza.R240
                         EPar.Inserisci("280 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 90 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("b") : rteso = New RelTesto("min") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = ") : EPar.Inserisci("350 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 75 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("b") : rteso = New RelTesto("min") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = ") : EPar.Inserisci("350 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 75 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("b") : rteso = New RelTesto("min") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = ") : EPar.Inserisci("500 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 70 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("b") : rteso = New RelTesto("min") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = ") : EPar.Inserisci("500 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 70 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("I valori ottenuti per la flangia sono:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 175 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 175 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 40 mm")
                 End Select
             ElseIf (nerv_tipolo = 2) Then
@@ -984,53 +984,53 @@ Partial Public Class PiastreNervate
                     Case Resistenza.R030
                         EPar.Inserisci("80 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 10 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("I valori ottenuti per la flangia sono:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 80 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 80 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 10 mm")
                     Case Resistenza.R060
                         EPar.Inserisci("100 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 25 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("b") : rteso = New RelTesto("min") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = ") : EPar.Inserisci("120 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 15 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("b") : rteso = New RelTesto("min") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = ") : EPar.Inserisci("120 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 15 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("b") : rteso = New RelTesto("min") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = ") : EPar.Inserisci("200 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 10 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("b") : rteso = New RelTesto("min") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = ") : EPar.Inserisci("200 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 10 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("I valori ottenuti per la flangia sono:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 80 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 80 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 10 mm")
                     Case Resistenza.R090
                         EPar.Inserisci("120 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 35 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("b") : rteso = New RelTesto("min") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = ") : EPar.Inserisci("160 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 25 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("b") : rteso = New RelTesto("min") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = ") : EPar.Inserisci("160 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 25 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("b") : rteso = New RelTesto("min") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = ") : EPar.Inserisci("250 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 15 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("b") : rteso = New RelTesto("min") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = ") : EPar.Inserisci("250 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 15 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("I valori ottenuti per la flangia sono:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 100 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 100 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 15 mm")
                     Case Resistenza.R120
                         EPar.Inserisci("160 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 45 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("b") : rteso = New RelTesto("min") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = ") : EPar.Inserisci("190 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 40 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("b") : rteso = New RelTesto("min") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = ") : EPar.Inserisci("190 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 40 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("b") : rteso = New RelTesto("min") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = ") : EPar.Inserisci("300 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 30 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("b") : rteso = New RelTesto("min") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = ") : EPar.Inserisci("300 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 30 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("I valori ottenuti per la flangia sono:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 120 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 120 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 20 mm")
                     Case Resistenza.R180
                         EPar.Inserisci("310 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 60 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("b") : rteso = New RelTesto("min") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = ") : EPar.Inserisci("600 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 50 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("b") : rteso = New RelTesto("min") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = ") : EPar.Inserisci("600 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 50 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("I valori ottenuti per la flangia sono:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 150 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 150 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 30 mm")
                     Case Resistenza.R240
                         EPar.Inserisci("450 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 70 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("b") : rteso = New RelTesto("min") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = ") : EPar.Inserisci("700 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 60 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("b") : rteso = New RelTesto("min") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = ") : EPar.Inserisci("700 mm") : EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 60 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("I valori ottenuti per la flangia sono:")
-                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.ApicediSopra : EPar.Inserisci(rteso) : EPar.Inserisci(" = 175 mm")
+                        EPar = New RelEParagrafo(R) : EPar.Inserisci("h") : rteso = New RelTesto("s") : rteso.StileCrea() : rteso.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : EPar.Inserisci(rteso) : EPar.Inserisci(" = 175 mm")
                         EPar = New RelEParagrafo(R) : EPar.Inserisci("a = 40 mm")
                 End Select
             End If
@@ -1054,7 +1054,7 @@ Partial Public Class PiastreNervate
 
         StilePar.Nome = "MideVan Paragrafo"
         StilePar.Allineamento = RelStilePar.RelAllTesto.Giustificato
-        StilePar.StileTesto.CarTipo = RelStileTes.RelCarTipo.Arial
+        StilePar.StileTesto.CarTipo = RelStileTes.RelCarTipo.Nome
         StilePar.StileTesto.CarNome = "Arial"
         StilePar.StileTesto.CarAltezza = 10
         R.Stili.StiParInserisci(StilePar)

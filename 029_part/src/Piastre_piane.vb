@@ -291,17 +291,17 @@ Public Class Piastre_piane
             ' A separate text with lower position renders the subscript in h_s, h_1 and h_2.
             tes = New MideVan.RelTesto("s")
             tes.StileCrea()
-            tes.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Inferiore
+            tes.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
             par.Inserisci(tes)
             par.Inserisci(", dato dalla somma dello spessore della piastra in calcestruzzo h")
             tes = New MideVan.RelTesto("1")
             tes.StileCrea()
-            tes.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Inferiore
+            tes.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
             par.Inserisci(tes)
             par.Inserisci(" e dello spessore del pavimento h")
             tes = New MideVan.RelTesto("2")
             tes.StileCrea()
-            tes.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Inferiore
+            tes.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
             par.Inserisci(tes)
             par.Inserisci(", e di a, distanza assiale delle barre principali, ")
             par.Inserisci("sono stati calcolati i minuti di resistenza REI.")
@@ -311,7 +311,7 @@ Public Class Piastre_piane
             par.Inserisci("h")
             tes = New MideVan.RelTesto("s")
             tes.StileCrea()
-            tes.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Inferiore
+            tes.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
             par.Inserisci(tes)
             par.Inserisci(" = ")
             ' Each case closes the h_s line and opens a new paragraph for a, so the two appear on
@@ -372,17 +372,17 @@ Public Class Piastre_piane
             par.Inserisci("In base ai minuti di resistenza REI sono stati calcolati i valori minimi di h")
             tes = New MideVan.RelTesto("s")
             tes.StileCrea()
-            tes.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Inferiore
+            tes.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
             par.Inserisci(tes)
             par.Inserisci(", dato dalla somma dello spessore della piastra in calcestruzzo h")
             tes = New MideVan.RelTesto("1")
             tes.StileCrea()
-            tes.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Inferiore
+            tes.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
             par.Inserisci(tes)
             par.Inserisci(" e dello spessore del pavimento h")
             tes = New MideVan.RelTesto("2")
             tes.StileCrea()
-            tes.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Inferiore
+            tes.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
             par.Inserisci(tes)
             par.Inserisci(", e di a, distanza assiale delle barre principali.")
 
@@ -412,7 +412,7 @@ Public Class Piastre_piane
             par.Inserisci("h")
             tes = New MideVan.RelTesto("s")
             tes.StileCrea()
-            tes.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Inferiore
+            tes.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
             par.Inserisci(tes)
             par.Inserisci(" = ")
             ' Same layout as the first mode, but these values come from bt_calcola2.
@@ -458,7 +458,7 @@ Public Class Piastre_piane
         stilP = New MideVan.RelStilePar
         stilP.Nome = "MideVan Paragrafo"              'stile utilizzato
         stilP.Allineamento = MideVan.RelStilePar.RelAllTesto.Giustificato
-        stilP.StileTesto.CarTipo = MideVan.RelStileTes.RelCarTipo.Arial
+        stilP.StileTesto.CarTipo = MideVan.RelStileTes.RelCarTipo.Nome
         stilP.StileTesto.CarNome = "Arial"
         stilP.StileTesto.CarAltezza = 10
 

@@ -61,7 +61,7 @@ Partial Public Class PilastriA
             par.Inserisci("Il fattore di riduzione ")
             tes = New RelTesto("m")
             tes.StileCrea()
-            tes.Stile.CarTipo = RelStileTes.RelCarTipo.Variabile
+            tes.Stile.CarTipo = RelStileTes.RelCarTipo.Greco
             par.Inserisci(tes)
             par.Inserisci(" in caso di incendio è preso pari a 0,7.")
             ' With fire on one side only, the factor is fixed at 0.7 and CalcolaMuPilA is not
@@ -83,7 +83,7 @@ Partial Public Class PilastriA
             par.Inserisci("Nei calcoli viene utilizzato un fattore ")
             tes = New RelTesto("m")
             tes.StileCrea()
-            tes.Stile.CarTipo = RelStileTes.RelCarTipo.Variabile
+            tes.Stile.CarTipo = RelStileTes.RelCarTipo.Greco
             par.Inserisci(tes)
             par.Inserisci(" pari a " & mum & ". ")
 
@@ -106,39 +106,39 @@ Partial Public Class PilastriA
         ' are only repositioned.
         tes = New RelTesto("m")
         tes.StileCrea()
-        tes.Stile.CarTipo = RelStileTes.RelCarTipo.Variabile
-        tes.Stile.Posizione = RelStileTes.RelPosTesto.ApiceDestra
+        tes.Stile.CarTipo = RelStileTes.RelCarTipo.Greco
+        tes.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
         par.Inserisci(tes)
         tes = New RelTesto("fi")
         tes.StileCrea()
-        tes.Stile.Posizione = RelStileTes.RelPosTesto.ApiceDestra
+        tes.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
         par.Inserisci(tes)
         par.Inserisci(" + R")
         tes = New RelTesto("a")
         tes.StileCrea()
-        tes.Stile.Posizione = RelStileTes.RelPosTesto.ApiceDestra
+        tes.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
         par.Inserisci(tes)
         par.Inserisci(" + R")
         tes = New RelTesto("l")
         tes.StileCrea()
-        tes.Stile.Posizione = RelStileTes.RelPosTesto.ApiceDestra
+        tes.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
         par.Inserisci(tes)
         par.Inserisci(" + R")
         tes = New RelTesto("b")
         tes.StileCrea()
-        tes.Stile.Posizione = RelStileTes.RelPosTesto.ApiceDestra
+        tes.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
         par.Inserisci(tes)
         par.Inserisci(" + R")
         tes = New RelTesto("n")
         tes.StileCrea()
-        tes.Stile.Posizione = RelStileTes.RelPosTesto.ApiceDestra
+        tes.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
         par.Inserisci(tes)
         par.Inserisci(" )/120)")
         ' The exponent is a separate text run placed after the closing bracket, so it applies to
         ' the whole bracket.
         tes = New RelTesto("1.8")
         tes.StileCrea()
-        tes.Stile.Posizione = RelStileTes.RelPosTesto.Esponente
+        tes.Stile.Posizione = RelStileTes.RelPosTesto.Apice
         par.Inserisci(tes)
 
         par = New RelEParagrafo(rel)
@@ -150,38 +150,38 @@ Partial Public Class PilastriA
         par.Inserisci("R")
         tes = New RelTesto("m")
         tes.StileCrea()
-        tes.Stile.CarTipo = RelStileTes.RelCarTipo.Variabile
-        tes.Stile.Posizione = RelStileTes.RelPosTesto.ApiceDestra
+        tes.Stile.CarTipo = RelStileTes.RelCarTipo.Greco
+        tes.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
         par.Inserisci(tes)
         tes = New RelTesto("fi")
         tes.StileCrea()
-        tes.Stile.Posizione = RelStileTes.RelPosTesto.ApiceDestra
+        tes.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
         par.Inserisci(tes)
         par.Inserisci(" = 83(1 - ")
 
         tes = New RelTesto("m")
         tes.StileCrea()
-        tes.Stile.CarTipo = RelStileTes.RelCarTipo.Variabile
+        tes.Stile.CarTipo = RelStileTes.RelCarTipo.Greco
         par.Inserisci(tes)
         par.Inserisci(" ((1 + ")
         tes = New RelTesto("w")
         tes.StileCrea()
-        tes.Stile.CarTipo = RelStileTes.RelCarTipo.Variabile
+        tes.Stile.CarTipo = RelStileTes.RelCarTipo.Greco
         par.Inserisci(tes)
         par.Inserisci(")/(0.85 / ")
 
         tes = New RelTesto("a")
         tes.StileCrea()
-        tes.Stile.CarTipo = RelStileTes.RelCarTipo.Variabile
+        tes.Stile.CarTipo = RelStileTes.RelCarTipo.Greco
         par.Inserisci(tes)
         tes = New RelTesto("cc")
         tes.StileCrea()
-        tes.Stile.Posizione = RelStileTes.RelPosTesto.ApiceDestra
+        tes.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
         par.Inserisci(tes)
         par.Inserisci(" + ")
         tes = New RelTesto("w")
         tes.StileCrea()
-        tes.Stile.CarTipo = RelStileTes.RelCarTipo.Variabile
+        tes.Stile.CarTipo = RelStileTes.RelCarTipo.Greco
         par.Inserisci(tes)
         par.Inserisci(" ))")
         par = New RelEParagrafo(rel)
@@ -190,41 +190,41 @@ Partial Public Class PilastriA
         par = New RelEParagrafo(rel)
         tes = New RelTesto("w")
         tes.StileCrea()
-        tes.Stile.CarTipo = RelStileTes.RelCarTipo.Variabile
+        tes.Stile.CarTipo = RelStileTes.RelCarTipo.Greco
         par.Inserisci(tes)
         par.Inserisci(" = A")
         tes = New RelTesto("s")
         tes.StileCrea()
-        tes.Stile.Posizione = RelStileTes.RelPosTesto.ApiceDestra
+        tes.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
         par.Inserisci(tes)
         par.Inserisci(" f")
         tes = New RelTesto("yd")
         tes.StileCrea()
-        tes.Stile.Posizione = RelStileTes.RelPosTesto.ApiceDestra
+        tes.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
         par.Inserisci(tes)
         par.Inserisci(" / A")
         tes = New RelTesto("c")
         tes.StileCrea()
-        tes.Stile.Posizione = RelStileTes.RelPosTesto.ApiceDestra
+        tes.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
         par.Inserisci(tes)
         par.Inserisci(" f")
         tes = New RelTesto("cd")
         tes.StileCrea()
-        tes.Stile.Posizione = RelStileTes.RelPosTesto.ApiceDestra
+        tes.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
         par.Inserisci(tes)
 
         par = New RelEParagrafo(rel)
         par.Inserisci("A")
         tes = New RelTesto("c")
         tes.StileCrea()
-        tes.Stile.Posizione = RelStileTes.RelPosTesto.ApiceDestra
+        tes.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
         par.Inserisci(tes)
         ' The units written here are fixed text: cm² for areas, m for length and mm for sides. The
         ' stored values must already be in those units, because no conversion happens here.
         par.Inserisci(" = " & pilA_cls_ac & " cm")
         tes = New RelTesto("2")
         tes.StileCrea()
-        tes.Stile.Posizione = RelStileTes.RelPosTesto.Esponente
+        tes.Stile.Posizione = RelStileTes.RelPosTesto.Apice
         par.Inserisci(tes)
         par.Inserisci(" Area di calcestruzzo.")
 
@@ -232,12 +232,12 @@ Partial Public Class PilastriA
         par.Inserisci("A")
         tes = New RelTesto("s")
         tes.StileCrea()
-        tes.Stile.Posizione = RelStileTes.RelPosTesto.ApiceDestra
+        tes.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
         par.Inserisci(tes)
         par.Inserisci(" = " & pilA_acc_as & " cm")
         tes = New RelTesto("2")
         tes.StileCrea()
-        tes.Stile.Posizione = RelStileTes.RelPosTesto.Esponente
+        tes.Stile.Posizione = RelStileTes.RelPosTesto.Apice
         par.Inserisci(tes)
         par.Inserisci(" Area di acciaio.")
 
@@ -248,7 +248,7 @@ Partial Public Class PilastriA
         par.Inserisci("R")
         tes = New RelTesto("a")
         tes.StileCrea()
-        tes.Stile.Posizione = RelStileTes.RelPosTesto.ApiceDestra
+        tes.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
         par.Inserisci(tes)
         ' For example, with a = 40 this term gives 1.60 * 10 = 16.
         par.Inserisci(" = 1.60(a - 30)")
@@ -260,14 +260,14 @@ Partial Public Class PilastriA
         par.Inserisci("R")
         tes = New RelTesto("l")
         tes.StileCrea()
-        tes.Stile.Posizione = RelStileTes.RelPosTesto.ApiceDestra
+        tes.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
         par.Inserisci(tes)
         ' For example, a fire length of 3 m gives 9.60 * 2 = 19.2. The text is printed whatever
         ' the length.
         par.Inserisci(" = 9.60 (5 - l")
         tes = New RelTesto("o,fi")
         tes.StileCrea()
-        tes.Stile.Posizione = RelStileTes.RelPosTesto.ApiceDestra
+        tes.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
         par.Inserisci(tes)
         par.Inserisci(")")
 
@@ -278,7 +278,7 @@ Partial Public Class PilastriA
         par.Inserisci("l")
         tes = New RelTesto("o,fi")
         tes.StileCrea()
-        tes.Stile.Posizione = RelStileTes.RelPosTesto.ApiceDestra
+        tes.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
         par.Inserisci(tes)
         par.Inserisci(" = " & pilA_lunghe & " m Lunghezza del pilastro in condizioni di incendio.")
 
@@ -289,7 +289,7 @@ Partial Public Class PilastriA
         par.Inserisci("R")
         tes = New RelTesto("b")
         tes.StileCrea()
-        tes.Stile.Posizione = RelStileTes.RelPosTesto.ApiceDestra
+        tes.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
         par.Inserisci(tes)
         par.Inserisci(" = 0.09(b')")
 
@@ -300,7 +300,7 @@ Partial Public Class PilastriA
         par.Inserisci("b' = 2A")
         tes = New RelTesto("c")
         tes.StileCrea()
-        tes.Stile.Posizione = RelStileTes.RelPosTesto.ApiceDestra
+        tes.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
         par.Inserisci(tes)
         par.Inserisci(" / (b + h)")
 
@@ -320,7 +320,7 @@ Partial Public Class PilastriA
             par.Inserisci("R")
             tes = New RelTesto("n")
             tes.StileCrea()
-            tes.Stile.Posizione = RelStileTes.RelPosTesto.ApiceDestra
+            tes.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
             par.Inserisci(tes)
             par.Inserisci(" = 0 perchè il numero di barre è pari a 4.")
         Else
@@ -328,7 +328,7 @@ Partial Public Class PilastriA
             par.Inserisci("R")
             tes = New RelTesto("n")
             tes.StileCrea()
-            tes.Stile.Posizione = RelStileTes.RelPosTesto.ApiceDestra
+            tes.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
             par.Inserisci(tes)
             par.Inserisci(" = 12 perchè il numero di barre è maggiore di 4.")
         End If
@@ -403,7 +403,7 @@ Partial Public Class PilastriA
         Dim par1 As New RelStilePar
         par1.Nome = "MideVan Paragrafo"
         par1.Allineamento = RelStilePar.RelAllTesto.Giustificato
-        par1.StileTesto.CarTipo = RelStileTes.RelCarTipo.Normale
+        par1.StileTesto.CarTipo = RelStileTes.RelCarTipo.PreDef
         par1.StileTesto.CarNome = "Arial"
         par1.StileTesto.CarAltezza = 10
         ' The style is registered first and then applied by name, so both calls depend on the same

@@ -53,7 +53,7 @@ Partial Public Class PilastriA
             ' character type; the rest of the sentence keeps the paragraph's text font.
             ins = New RelTesto("m")
             ins.StileCrea()
-            ins.Stile.CarTipo = RelStileTes.RelCarTipo.Simbolo
+            ins.Stile.CarTipo = RelStileTes.RelCarTipo.Greco
             par.Inserisci(ins)
             par.Inserisci(" in caso di incendio è preso pari a 0,7.")
             ' The one-side factor is fixed and no loads are printed for it. Mul still has to be
@@ -82,7 +82,7 @@ Partial Public Class PilastriA
             par.Inserisci("Nei calcoli viene utilizzato un fattore ")
             ins = New RelTesto("m")
             ins.StileCrea()
-            ins.Stile.CarTipo = RelStileTes.RelCarTipo.Simbolo
+            ins.Stile.CarTipo = RelStileTes.RelCarTipo.Greco
             par.Inserisci(ins)
             par.Inserisci(" pari a " & Mul & ". ")
 
@@ -943,7 +943,7 @@ Partial Public Class PilastriA
         ' set above must match the one passed to ParApplicaStile. Both calls run after every
         ' paragraph has been added.
         stilePar.Allineamento = RelStilePar.RelAllTesto.Giustificato
-        stilePar.StileTesto.CarTipo = RelStileTes.RelCarTipo.Testo
+        stilePar.StileTesto.CarTipo = RelStileTes.RelCarTipo.PreDef
         stilePar.StileTesto.CarNome = "Arial"
         stilePar.StileTesto.CarAltezza = 10
 

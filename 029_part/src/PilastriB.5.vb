@@ -762,11 +762,11 @@ Partial Public Class PilastriB
         ' The symbol is inserted as a separate run with the Lettera character type. Only these ω
         ' runs set CarTipo; the sub- and superscripts set Posizione instead.
         relEParagrafo.Inserisci("Il rapporto meccanico di armatura ")
-        relTestoCK1 = New RelTesto("w") : relTestoCK1.StileCrea() : relTestoCK1.Stile.CarTipo = RelStileTes.RelCarTipo.Lettera : relEParagrafo.Inserisci(relTestoCK1)
+        relTestoCK1 = New RelTesto("w") : relTestoCK1.StileCrea() : relTestoCK1.Stile.CarTipo = RelStileTes.RelCarTipo.Greco : relEParagrafo.Inserisci(relTestoCK1)
         relEParagrafo.Inserisci(" è dato dalla seguente formula:")
 
         relEParagrafo = New RelEParagrafo(rel)
-        relTestoCK1 = New RelTesto("w") : relTestoCK1.StileCrea() : relTestoCK1.Stile.CarTipo = RelStileTes.RelCarTipo.Lettera : relEParagrafo.Inserisci(relTestoCK1)
+        relTestoCK1 = New RelTesto("w") : relTestoCK1.StileCrea() : relTestoCK1.Stile.CarTipo = RelStileTes.RelCarTipo.Greco : relEParagrafo.Inserisci(relTestoCK1)
         relEParagrafo.Inserisci(" = A") : relTestoCK1 = New RelTesto("s") : relTestoCK1.StileCrea() : relTestoCK1.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : relEParagrafo.Inserisci(relTestoCK1)
         relEParagrafo.Inserisci(" f") : relTestoCK1 = New RelTesto("yd") : relTestoCK1.StileCrea() : relTestoCK1.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : relEParagrafo.Inserisci(relTestoCK1)
         relEParagrafo.Inserisci(" / A")
@@ -778,7 +778,7 @@ Partial Public Class PilastriB
         relEParagrafo.Inserisci(" = " + String.Format("{0:N2}", Calcola_omega()) + ".")
         relEParagrafo = New RelEParagrafo(rel)
         relEParagrafo.Inserisci("Il valore di ")
-        relTestoCK1 = New RelTesto("w") : relTestoCK1.StileCrea() : relTestoCK1.Stile.CarTipo = RelStileTes.RelCarTipo.Lettera : relEParagrafo.Inserisci(relTestoCK1)
+        relTestoCK1 = New RelTesto("w") : relTestoCK1.StileCrea() : relTestoCK1.Stile.CarTipo = RelStileTes.RelCarTipo.Greco : relEParagrafo.Inserisci(relTestoCK1)
         ' This is the anchor value that selected the tables. CType follows the current culture and
         ' drops trailing zeros, so 1.0 prints "1" and 0.5 prints "0,5" under an Italian culture.
         relEParagrafo.Inserisci(" di ancoraggio utilizzato nei calcoli è pari a: " + CType(pilB_omegau, String) + ".")
@@ -2074,7 +2074,7 @@ Partial Public Class PilastriB
         ' This name is the key passed to ParApplicaStile below, so the two must stay identical.
         relStileParBase.Nome = "MideVan Paragrafo"
         relStileParBase.Allineamento = RelStilePar.RelAllTesto.Giustificato
-        relStileParBase.StileTesto.CarTipo = RelStileTes.RelCarTipo.Normale
+        relStileParBase.StileTesto.CarTipo = RelStileTes.RelCarTipo.PreDef
         relStileParBase.StileTesto.CarNome = "Arial"
         relStileParBase.StileTesto.CarAltezza = 10
         ' The style must be registered in rel.Stili before ParApplicaStile is called, because that

@@ -788,7 +788,7 @@ Public Class Solai
         Dim Stile As New MideVan.RelStilePar
         Stile.Nome = "MideVan Paragrafo"
         Stile.Allineamento = MideVan.RelStilePar.RelAllTesto.Giustificato
-        Stile.StileTesto.CarTipo = MideVan.RelStileTes.RelCarTipo.Normale
+        Stile.StileTesto.CarTipo = MideVan.RelStileTes.RelCarTipo.PreDef
         Stile.StileTesto.CarNome = "Arial"
         Stile.StileTesto.CarAltezza = 10
         Relazione.Stili.StiParInserisci(Stile)

@@ -1101,7 +1101,7 @@ Public Class Travi
                 ' StileCrea before its Stile is touched.
                 myT = New MideVan.RelTesto("w")
                 myT.StileCrea()
-                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                 myP.Inserisci(myT)
                 myP.Inserisci(" e della distanza assiale a ")
             Else
@@ -1120,7 +1120,7 @@ Public Class Travi
             myP.Inserisci("b")
             myT = New MideVan.RelTesto("min")
             myT.StileCrea()
-            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
             myP.Inserisci(myT)
             myP.Inserisci(" = ")
 
@@ -1142,7 +1142,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 80 mm ")
@@ -1157,7 +1157,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 80 mm ")
@@ -1173,7 +1173,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 80 mm ")
@@ -1189,7 +1189,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 80 mm ")
@@ -1206,7 +1206,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 100 mm ")
@@ -1222,7 +1222,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 100 mm ")
@@ -1237,7 +1237,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 100 mm ")
@@ -1253,7 +1253,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 100 mm ")
@@ -1269,7 +1269,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 110 mm ")
@@ -1285,7 +1285,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 110 mm ")
@@ -1301,7 +1301,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 110 mm ")
@@ -1317,7 +1317,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 110 mm ")
@@ -1333,7 +1333,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 130 mm ")
@@ -1349,7 +1349,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 130 mm ")
@@ -1365,7 +1365,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 130 mm ")
@@ -1381,7 +1381,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 130 mm ")
@@ -1397,7 +1397,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 150 mm ")
@@ -1413,7 +1413,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 150 mm ")
@@ -1429,7 +1429,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 150 mm ")
@@ -1445,7 +1445,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 150 mm ")
@@ -1461,7 +1461,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 170 mm ")
@@ -1477,7 +1477,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 170 mm ")
@@ -1493,7 +1493,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 170 mm ")
@@ -1510,7 +1510,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 170 mm ")
@@ -1531,7 +1531,7 @@ Public Class Travi
                                 myP.Inserisci("b")
                                 myT = New MideVan.RelTesto("w")
                                 myT.StileCrea()
-                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                                 myP.Inserisci(myT)
 
                                 myP.Inserisci(" = 80 mm ")
@@ -1547,7 +1547,7 @@ Public Class Travi
                                 myP.Inserisci("b")
                                 myT = New MideVan.RelTesto("w")
                                 myT.StileCrea()
-                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                                 myP.Inserisci(myT)
 
                                 myP.Inserisci(" = 80 mm ")
@@ -1563,7 +1563,7 @@ Public Class Travi
                                 myP.Inserisci("b")
                                 myT = New MideVan.RelTesto("w")
                                 myT.StileCrea()
-                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                                 myP.Inserisci(myT)
 
                                 myP.Inserisci(" = 100 mm ")
@@ -1579,7 +1579,7 @@ Public Class Travi
                                 myP.Inserisci("b")
                                 myT = New MideVan.RelTesto("w")
                                 myT.StileCrea()
-                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                                 myP.Inserisci(myT)
 
                                 myP.Inserisci(" = 100 mm ")
@@ -1595,7 +1595,7 @@ Public Class Travi
                                 myP.Inserisci("b")
                                 myT = New MideVan.RelTesto("w")
                                 myT.StileCrea()
-                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                                 myP.Inserisci(myT)
 
                                 myP.Inserisci(" = 110 mm ")
@@ -1611,7 +1611,7 @@ Public Class Travi
                                 myP.Inserisci("b")
                                 myT = New MideVan.RelTesto("w")
                                 myT.StileCrea()
-                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                                 myP.Inserisci(myT)
 
                                 myP.Inserisci(" = 110 mm ")
@@ -1627,7 +1627,7 @@ Public Class Travi
                                 myP.Inserisci("b")
                                 myT = New MideVan.RelTesto("w")
                                 myT.StileCrea()
-                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                                 myP.Inserisci(myT)
 
                                 myP.Inserisci(" = 130 mm ")
@@ -1643,7 +1643,7 @@ Public Class Travi
                                 myP.Inserisci("b")
                                 myT = New MideVan.RelTesto("w")
                                 myT.StileCrea()
-                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                                 myP.Inserisci(myT)
 
                                 myP.Inserisci(" = 130 mm ")
@@ -1659,7 +1659,7 @@ Public Class Travi
                                 myP.Inserisci("b")
                                 myT = New MideVan.RelTesto("w")
                                 myT.StileCrea()
-                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                                 myP.Inserisci(myT)
 
                                 myP.Inserisci(" = 130 mm ")
@@ -1675,7 +1675,7 @@ Public Class Travi
                                 myP.Inserisci("b")
                                 myT = New MideVan.RelTesto("w")
                                 myT.StileCrea()
-                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                                 myP.Inserisci(myT)
 
                                 myP.Inserisci(" = 130 mm ")
@@ -1691,7 +1691,7 @@ Public Class Travi
                                 myP.Inserisci("b")
                                 myT = New MideVan.RelTesto("w")
                                 myT.StileCrea()
-                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                                 myP.Inserisci(myT)
 
                                 myP.Inserisci(" = 150 mm ")
@@ -1707,7 +1707,7 @@ Public Class Travi
                                 myP.Inserisci("b")
                                 myT = New MideVan.RelTesto("w")
                                 myT.StileCrea()
-                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                                 myP.Inserisci(myT)
 
                                 myP.Inserisci(" = 150 mm ")
@@ -1723,7 +1723,7 @@ Public Class Travi
                                 myP.Inserisci("b")
                                 myT = New MideVan.RelTesto("w")
                                 myT.StileCrea()
-                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                                 myP.Inserisci(myT)
 
                                 myP.Inserisci(" = 150 mm ")
@@ -1739,7 +1739,7 @@ Public Class Travi
                                 myP.Inserisci("b")
                                 myT = New MideVan.RelTesto("w")
                                 myT.StileCrea()
-                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                                 myP.Inserisci(myT)
 
                                 myP.Inserisci(" = 150 mm ")
@@ -1755,7 +1755,7 @@ Public Class Travi
                                 myP.Inserisci("b")
                                 myT = New MideVan.RelTesto("w")
                                 myT.StileCrea()
-                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                                 myP.Inserisci(myT)
 
                                 myP.Inserisci(" = 170 mm ")
@@ -1771,7 +1771,7 @@ Public Class Travi
                                 myP.Inserisci("b")
                                 myT = New MideVan.RelTesto("w")
                                 myT.StileCrea()
-                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                                 myP.Inserisci(myT)
 
                                 myP.Inserisci(" = 170 mm ")
@@ -1787,7 +1787,7 @@ Public Class Travi
                                 myP.Inserisci("b")
                                 myT = New MideVan.RelTesto("w")
                                 myT.StileCrea()
-                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                                 myP.Inserisci(myT)
 
                                 myP.Inserisci(" = 170 mm ")
@@ -1803,7 +1803,7 @@ Public Class Travi
                                 myP.Inserisci("b")
                                 myT = New MideVan.RelTesto("w")
                                 myT.StileCrea()
-                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                                 myP.Inserisci(myT)
 
                                 myP.Inserisci(" = 170 mm ")
@@ -1849,7 +1849,7 @@ Public Class Travi
                 myP.Inserisci("i valori minimi di b, di b")
                 myT = New MideVan.RelTesto("w")
                 myT.StileCrea()
-                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                 myP.Inserisci(myT)
                 myP.Inserisci(" e della distanza assiale delle barre principali.")
             Else
@@ -1893,7 +1893,7 @@ Public Class Travi
                         myP.Inserisci("b")
                         myT = New MideVan.RelTesto("min")
                         myT.StileCrea()
-                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                         myP.Inserisci(myT)
                         myP.Inserisci(" = ")
                         myP.Inserisci("80 mm")
@@ -1905,7 +1905,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 80 mm ")
@@ -1919,7 +1919,7 @@ Public Class Travi
                         myP.Inserisci("b")
                         myT = New MideVan.RelTesto("min")
                         myT.StileCrea()
-                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                         myP.Inserisci(myT)
                         myP.Inserisci(" = ")
                         myP.Inserisci("120 mm")
@@ -1931,7 +1931,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 80 mm ")
@@ -1944,7 +1944,7 @@ Public Class Travi
                         myP.Inserisci("b")
                         myT = New MideVan.RelTesto("min")
                         myT.StileCrea()
-                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                         myP.Inserisci(myT)
                         myP.Inserisci(" = ")
                         myP.Inserisci("160 mm")
@@ -1956,7 +1956,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 80 mm ")
@@ -1969,7 +1969,7 @@ Public Class Travi
                         myP.Inserisci("b")
                         myT = New MideVan.RelTesto("min")
                         myT.StileCrea()
-                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                         myP.Inserisci(myT)
                         myP.Inserisci(" = ")
                         myP.Inserisci("200 mm")
@@ -1986,7 +1986,7 @@ Public Class Travi
                         myP.Inserisci("b")
                         myT = New MideVan.RelTesto("w")
                         myT.StileCrea()
-                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                         myP.Inserisci(myT)
 
                         myP.Inserisci(" = 80 mm ")
@@ -1997,7 +1997,7 @@ Public Class Travi
                         myP.Inserisci("b")
                         myT = New MideVan.RelTesto("min")
                         myT.StileCrea()
-                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                         myP.Inserisci(myT)
                         myP.Inserisci(" = ")
                         myP.Inserisci("120 mm")
@@ -2009,7 +2009,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 100 mm ")
@@ -2022,7 +2022,7 @@ Public Class Travi
                         myP.Inserisci("b")
                         myT = New MideVan.RelTesto("min")
                         myT.StileCrea()
-                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                         myP.Inserisci(myT)
                         myP.Inserisci(" = ")
                         myP.Inserisci("160 mm")
@@ -2034,7 +2034,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 100 mm ")
@@ -2047,7 +2047,7 @@ Public Class Travi
                         myP.Inserisci("b")
                         myT = New MideVan.RelTesto("min")
                         myT.StileCrea()
-                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                         myP.Inserisci(myT)
                         myP.Inserisci(" = ")
                         myP.Inserisci("200 mm")
@@ -2059,7 +2059,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 100 mm ")
@@ -2072,7 +2072,7 @@ Public Class Travi
                         myP.Inserisci("b")
                         myT = New MideVan.RelTesto("min")
                         myT.StileCrea()
-                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                         myP.Inserisci(myT)
                         myP.Inserisci(" = ")
                         myP.Inserisci("300 mm")
@@ -2086,7 +2086,7 @@ Public Class Travi
                         myP.Inserisci("b")
                         myT = New MideVan.RelTesto("w")
                         myT.StileCrea()
-                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                         myP.Inserisci(myT)
 
                         myP.Inserisci(" = 100 mm ")
@@ -2097,7 +2097,7 @@ Public Class Travi
                         myP.Inserisci("b")
                         myT = New MideVan.RelTesto("min")
                         myT.StileCrea()
-                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                         myP.Inserisci(myT)
                         myP.Inserisci(" = ")
                         myP.Inserisci("150 mm")
@@ -2109,7 +2109,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 110 mm ")
@@ -2122,7 +2122,7 @@ Public Class Travi
                         myP.Inserisci("b")
                         myT = New MideVan.RelTesto("min")
                         myT.StileCrea()
-                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                         myP.Inserisci(myT)
                         myP.Inserisci(" = ")
                         myP.Inserisci("200 mm")
@@ -2134,7 +2134,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 110 mm ")
@@ -2147,7 +2147,7 @@ Public Class Travi
                         myP.Inserisci("b")
                         myT = New MideVan.RelTesto("min")
                         myT.StileCrea()
-                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                         myP.Inserisci(myT)
                         myP.Inserisci(" = ")
                         myP.Inserisci("300 mm")
@@ -2159,7 +2159,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 110 mm ")
@@ -2172,7 +2172,7 @@ Public Class Travi
                         myP.Inserisci("b")
                         myT = New MideVan.RelTesto("min")
                         myT.StileCrea()
-                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                         myP.Inserisci(myT)
                         myP.Inserisci(" = ")
                         myP.Inserisci("400 mm")
@@ -2186,7 +2186,7 @@ Public Class Travi
                         myP.Inserisci("b")
                         myT = New MideVan.RelTesto("w")
                         myT.StileCrea()
-                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                         myP.Inserisci(myT)
 
                         myP.Inserisci(" = 110 mm ")
@@ -2197,7 +2197,7 @@ Public Class Travi
                         myP.Inserisci("b")
                         myT = New MideVan.RelTesto("min")
                         myT.StileCrea()
-                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                         myP.Inserisci(myT)
                         myP.Inserisci(" = ")
                         myP.Inserisci("200 mm")
@@ -2209,7 +2209,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 130 mm ")
@@ -2222,7 +2222,7 @@ Public Class Travi
                         myP.Inserisci("b")
                         myT = New MideVan.RelTesto("min")
                         myT.StileCrea()
-                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                         myP.Inserisci(myT)
                         myP.Inserisci(" = ")
                         myP.Inserisci("240 mm")
@@ -2234,7 +2234,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 130 mm ")
@@ -2247,7 +2247,7 @@ Public Class Travi
                         myP.Inserisci("b")
                         myT = New MideVan.RelTesto("min")
                         myT.StileCrea()
-                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                         myP.Inserisci(myT)
                         myP.Inserisci(" = ")
                         myP.Inserisci("300 mm")
@@ -2259,7 +2259,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 130 mm ")
@@ -2272,7 +2272,7 @@ Public Class Travi
                         myP.Inserisci("b")
                         myT = New MideVan.RelTesto("min")
                         myT.StileCrea()
-                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                         myP.Inserisci(myT)
                         myP.Inserisci(" = ")
                         myP.Inserisci("500 mm")
@@ -2286,7 +2286,7 @@ Public Class Travi
                         myP.Inserisci("b")
                         myT = New MideVan.RelTesto("w")
                         myT.StileCrea()
-                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                         myP.Inserisci(myT)
 
                         myP.Inserisci(" = 130 mm ")
@@ -2297,7 +2297,7 @@ Public Class Travi
                         myP.Inserisci("b")
                         myT = New MideVan.RelTesto("min")
                         myT.StileCrea()
-                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                         myP.Inserisci(myT)
                         myP.Inserisci(" = ")
                         myP.Inserisci("240 mm")
@@ -2309,7 +2309,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 150 mm ")
@@ -2322,7 +2322,7 @@ Public Class Travi
                         myP.Inserisci("b")
                         myT = New MideVan.RelTesto("min")
                         myT.StileCrea()
-                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                         myP.Inserisci(myT)
                         myP.Inserisci(" = ")
                         myP.Inserisci("300 mm")
@@ -2334,7 +2334,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 150 mm ")
@@ -2347,7 +2347,7 @@ Public Class Travi
                         myP.Inserisci("b")
                         myT = New MideVan.RelTesto("min")
                         myT.StileCrea()
-                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                         myP.Inserisci(myT)
                         myP.Inserisci(" = ")
                         myP.Inserisci("400 mm")
@@ -2359,7 +2359,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 150 mm ")
@@ -2372,7 +2372,7 @@ Public Class Travi
                         myP.Inserisci("b")
                         myT = New MideVan.RelTesto("min")
                         myT.StileCrea()
-                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                         myP.Inserisci(myT)
                         myP.Inserisci(" = ")
                         myP.Inserisci("600 mm")
@@ -2386,7 +2386,7 @@ Public Class Travi
                         myP.Inserisci("b")
                         myT = New MideVan.RelTesto("w")
                         myT.StileCrea()
-                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                         myP.Inserisci(myT)
 
                         myP.Inserisci(" = 150 mm ")
@@ -2397,7 +2397,7 @@ Public Class Travi
                         myP.Inserisci("b")
                         myT = New MideVan.RelTesto("min")
                         myT.StileCrea()
-                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                         myP.Inserisci(myT)
                         myP.Inserisci(" = ")
                         myP.Inserisci("280 mm")
@@ -2409,7 +2409,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 170 mm ")
@@ -2422,7 +2422,7 @@ Public Class Travi
                         myP.Inserisci("b")
                         myT = New MideVan.RelTesto("min")
                         myT.StileCrea()
-                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                         myP.Inserisci(myT)
                         myP.Inserisci(" = ")
                         myP.Inserisci("350 mm")
@@ -2434,7 +2434,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 170 mm ")
@@ -2447,7 +2447,7 @@ Public Class Travi
                         myP.Inserisci("b")
                         myT = New MideVan.RelTesto("min")
                         myT.StileCrea()
-                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                         myP.Inserisci(myT)
                         myP.Inserisci(" = ")
                         myP.Inserisci("500 mm")
@@ -2459,7 +2459,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 170 mm ")
@@ -2472,7 +2472,7 @@ Public Class Travi
                         myP.Inserisci("b")
                         myT = New MideVan.RelTesto("min")
                         myT.StileCrea()
-                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                        myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                         myP.Inserisci(myT)
                         myP.Inserisci(" = ")
                         myP.Inserisci("700 mm")
@@ -2484,7 +2484,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 170 mm ")
@@ -2503,7 +2503,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("min")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
                             myP.Inserisci(" = ")
                             myP.Inserisci("80 mm")
@@ -2515,7 +2515,7 @@ Public Class Travi
                                 myP.Inserisci("b")
                                 myT = New MideVan.RelTesto("w")
                                 myT.StileCrea()
-                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                                 myP.Inserisci(myT)
 
                                 myP.Inserisci(" = 80 mm ")
@@ -2528,7 +2528,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("min")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
                             myP.Inserisci(" = ")
                             myP.Inserisci("160 mm")
@@ -2544,7 +2544,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 80 mm ")
@@ -2555,7 +2555,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("min")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
                             myP.Inserisci(" = ")
                             myP.Inserisci("120 mm")
@@ -2567,7 +2567,7 @@ Public Class Travi
                                 myP.Inserisci("b")
                                 myT = New MideVan.RelTesto("w")
                                 myT.StileCrea()
-                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                                 myP.Inserisci(myT)
 
                                 myP.Inserisci(" = 100 mm ")
@@ -2580,7 +2580,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("min")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
                             myP.Inserisci(" = ")
                             myP.Inserisci("200 mm")
@@ -2594,7 +2594,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 100 mm ")
@@ -2605,7 +2605,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("min")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
                             myP.Inserisci(" = ")
                             myP.Inserisci("150 mm")
@@ -2617,7 +2617,7 @@ Public Class Travi
                                 myP.Inserisci("b")
                                 myT = New MideVan.RelTesto("w")
                                 myT.StileCrea()
-                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                                 myP.Inserisci(myT)
 
                                 myP.Inserisci(" = 110 mm ")
@@ -2630,7 +2630,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("min")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
                             myP.Inserisci(" = ")
                             myP.Inserisci("250 mm")
@@ -2644,7 +2644,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 110 mm ")
@@ -2655,7 +2655,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("min")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
                             myP.Inserisci(" = ")
                             myP.Inserisci("200 mm")
@@ -2667,7 +2667,7 @@ Public Class Travi
                                 myP.Inserisci("b")
                                 myT = New MideVan.RelTesto("w")
                                 myT.StileCrea()
-                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                                 myP.Inserisci(myT)
 
                                 myP.Inserisci(" = 130 mm ")
@@ -2680,7 +2680,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("min")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
                             myP.Inserisci(" = ")
                             myP.Inserisci("300 mm")
@@ -2692,7 +2692,7 @@ Public Class Travi
                                 myP.Inserisci("b")
                                 myT = New MideVan.RelTesto("w")
                                 myT.StileCrea()
-                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                                 myP.Inserisci(myT)
 
                                 myP.Inserisci(" = 130 mm ")
@@ -2705,7 +2705,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("min")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
                             myP.Inserisci(" = ")
                             myP.Inserisci("450 mm")
@@ -2717,7 +2717,7 @@ Public Class Travi
                                 myP.Inserisci("b")
                                 myT = New MideVan.RelTesto("w")
                                 myT.StileCrea()
-                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                                 myP.Inserisci(myT)
 
                                 myP.Inserisci(" = 130 mm ")
@@ -2730,7 +2730,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("min")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
                             myP.Inserisci(" = ")
                             myP.Inserisci("500 mm")
@@ -2744,7 +2744,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 130 mm ")
@@ -2755,7 +2755,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("min")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
                             myP.Inserisci(" = ")
                             myP.Inserisci("240 mm")
@@ -2767,7 +2767,7 @@ Public Class Travi
                                 myP.Inserisci("b")
                                 myT = New MideVan.RelTesto("w")
                                 myT.StileCrea()
-                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                                 myP.Inserisci(myT)
 
                                 myP.Inserisci(" = 150 mm ")
@@ -2780,7 +2780,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("min")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
                             myP.Inserisci(" = ")
                             myP.Inserisci("400 mm")
@@ -2792,7 +2792,7 @@ Public Class Travi
                                 myP.Inserisci("b")
                                 myT = New MideVan.RelTesto("w")
                                 myT.StileCrea()
-                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                                 myP.Inserisci(myT)
 
                                 myP.Inserisci(" = 150 mm ")
@@ -2805,7 +2805,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("min")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
                             myP.Inserisci(" = ")
                             myP.Inserisci("550 mm")
@@ -2817,7 +2817,7 @@ Public Class Travi
                                 myP.Inserisci("b")
                                 myT = New MideVan.RelTesto("w")
                                 myT.StileCrea()
-                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                                 myP.Inserisci(myT)
 
                                 myP.Inserisci(" = 150 mm ")
@@ -2830,7 +2830,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("min")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
                             myP.Inserisci(" = ")
                             myP.Inserisci("600 mm")
@@ -2844,7 +2844,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("w")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
 
                             myP.Inserisci(" = 150 mm ")
@@ -2855,7 +2855,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("min")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
                             myP.Inserisci(" = ")
                             myP.Inserisci("280 mm")
@@ -2867,7 +2867,7 @@ Public Class Travi
                                 myP.Inserisci("b")
                                 myT = New MideVan.RelTesto("w")
                                 myT.StileCrea()
-                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                                 myP.Inserisci(myT)
 
                                 myP.Inserisci(" = 170 mm ")
@@ -2880,7 +2880,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("min")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
                             myP.Inserisci(" = ")
                             myP.Inserisci("500 mm")
@@ -2892,7 +2892,7 @@ Public Class Travi
                                 myP.Inserisci("b")
                                 myT = New MideVan.RelTesto("w")
                                 myT.StileCrea()
-                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                                 myP.Inserisci(myT)
 
                                 myP.Inserisci(" = 170 mm ")
@@ -2905,7 +2905,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("min")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
                             myP.Inserisci(" = ")
                             myP.Inserisci("650 mm")
@@ -2917,7 +2917,7 @@ Public Class Travi
                                 myP.Inserisci("b")
                                 myT = New MideVan.RelTesto("w")
                                 myT.StileCrea()
-                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                                 myP.Inserisci(myT)
 
                                 myP.Inserisci(" = 170 mm ")
@@ -2930,7 +2930,7 @@ Public Class Travi
                             myP.Inserisci("b")
                             myT = New MideVan.RelTesto("min")
                             myT.StileCrea()
-                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                            myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                             myP.Inserisci(myT)
                             myP.Inserisci(" = ")
                             myP.Inserisci("700 mm")
@@ -2942,7 +2942,7 @@ Public Class Travi
                                 myP.Inserisci("b")
                                 myT = New MideVan.RelTesto("w")
                                 myT.StileCrea()
-                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.RelPedice
+                                myT.Stile.Posizione = MideVan.RelStileTes.RelPosTesto.Pedice
                                 myP.Inserisci(myT)
 
                                 myP.Inserisci(" = 170 mm ")
@@ -2972,8 +2972,8 @@ Public Class Travi
         Dim myStilePar As New MideVan.RelStilePar
         ' ParApplicaStile receives only this name, so the two strings must stay identical.
         myStilePar.Nome = "MideVan Paragrafo"
-        myStilePar.Allineamento = MideVan.RelStilePar.RelAllTesto.RelAllGiustificato
-        myStilePar.StileTesto.CarTipo = MideVan.RelStileTes.RelCarTipo.RelCarNomeAltezzaStile
+        myStilePar.Allineamento = MideVan.RelStilePar.RelAllTesto.Giustificato
+        myStilePar.StileTesto.CarTipo = MideVan.RelStileTes.RelCarTipo.Nome
         myStilePar.StileTesto.CarNome = "Arial"
         myStilePar.StileTesto.CarAltezza = 10
         ' The style is put into R's style list before ParApplicaStile looks it up by name.

@@ -60,7 +60,7 @@ Public Class CPTapplicabilita
         Dim rig As New RelTabRiga(tab)
         Dim cel As New RelTabCella(rig)
         cel.StileCrea()
-        cel.Stile.Allineamento = RelStileCel.RelAllCella.Allineato_Centro
+        cel.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
         Dim tes As New RelTesto("N.")
         tes.StileCrea()
         tes.Stile.Grassetto = True
@@ -71,7 +71,7 @@ Public Class CPTapplicabilita
 
         cel = New RelTabCella(rig)
         cel.StileCrea()
-        cel.Stile.Allineamento = RelStileCel.RelAllCella.Allineato_Sinistra
+        cel.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
         tes = New RelTesto("Dr - Densità relativa")
         tes.StileCrea()
         tes.Stile.Grassetto = True
@@ -84,7 +84,7 @@ Public Class CPTapplicabilita
             rig = New RelTabRiga(tab)
             cel = New RelTabCella(rig)
             cel.StileCrea()
-            cel.Stile.Allineamento = RelStileCel.RelAllCella.Allineato_Centro
+            cel.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             tes = New RelTesto("Strato " & (i + 1).ToString)
             tes.StileCrea()
             tes.Stile.Grassetto = True
@@ -93,7 +93,7 @@ Public Class CPTapplicabilita
 
             cel = New RelTabCella(rig)
             cel.StileCrea()
-            cel.Stile.Allineamento = RelStileCel.RelAllCella.Allineato_Sinistra
+            cel.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
             stringa = ""
             ' The lithology is worked out again from gs_punret in every table, so all tables
             ' classify a layer the same way.
@@ -129,7 +129,7 @@ Public Class CPTapplicabilita
         rig = New RelTabRiga(tab)
         cel = New RelTabCella(rig)
         cel.StileCrea()
-        cel.Stile.Allineamento = RelStileCel.RelAllCella.Allineato_Centro
+        cel.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
         tes = New RelTesto("N.")
         tes.StileCrea()
         tes.Stile.Grassetto = True
@@ -139,14 +139,14 @@ Public Class CPTapplicabilita
 
         cel = New RelTabCella(rig)
         cel.StileCrea()
-        cel.Stile.Allineamento = RelStileCel.RelAllCella.Allineato_Sinistra
+        cel.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
         tes = New RelTesto("f")
         tes.StileCrea()
         tes.Stile.Grassetto = True
         tes.Stile.CarColore = System.Drawing.Color.FromArgb(255, 185, 8, 152)
         ' The symbol is a separate text run, so the index character style applies only to it. The
         ' rest of the heading follows as a second run without that style.
-        tes.Stile.CarTipo = RelStileTes.RelCarTipo.Carattere_Indice
+        tes.Stile.CarTipo = RelStileTes.RelCarTipo.Greco
 
         cel.Inserisci(tes)
         tes = New RelTesto(" - Angolo di attrito")
@@ -159,7 +159,7 @@ Public Class CPTapplicabilita
             rig = New RelTabRiga(tab)
             cel = New RelTabCella(rig)
             cel.StileCrea()
-            cel.Stile.Allineamento = RelStileCel.RelAllCella.Allineato_Centro
+            cel.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             tes = New RelTesto("Strato " & (i + 1).ToString)
             tes.StileCrea()
             tes.Stile.Grassetto = True
@@ -168,7 +168,7 @@ Public Class CPTapplicabilita
             cel.Inserisci(tes)
             cel = New RelTabCella(rig)
             cel.StileCrea()
-            cel.Stile.Allineamento = RelStileCel.RelAllCella.Allineato_Sinistra
+            cel.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
             stringa = ""
             tmp = RetinoClassificazione2(gs_punret(i))
             ' This list is the sand list below plus Ghiaietto and Ghiaia. Gravels therefore get
@@ -202,7 +202,7 @@ Public Class CPTapplicabilita
         rig = New RelTabRiga(tab)
         cel = New RelTabCella(rig)
         cel.StileCrea()
-        cel.Stile.Allineamento = RelStileCel.RelAllCella.Allineato_Centro
+        cel.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
         tes = New RelTesto("N.")
         tes.StileCrea()
         tes.Stile.Grassetto = True
@@ -212,7 +212,7 @@ Public Class CPTapplicabilita
 
         cel = New RelTabCella(rig)
         cel.StileCrea()
-        cel.Stile.Allineamento = RelStileCel.RelAllCella.Allineato_Sinistra
+        cel.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
         tes = New RelTesto("E - Modulo elastico")
         tes.StileCrea()
         tes.Stile.Grassetto = True
@@ -224,7 +224,7 @@ Public Class CPTapplicabilita
             rig = New RelTabRiga(tab)
             cel = New RelTabCella(rig)
             cel.StileCrea()
-            cel.Stile.Allineamento = RelStileCel.RelAllCella.Allineato_Centro
+            cel.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             tes = New RelTesto("Strato " & (i + 1).ToString)
             tes.StileCrea()
             tes.Stile.Grassetto = True
@@ -233,7 +233,7 @@ Public Class CPTapplicabilita
             cel.Inserisci(tes)
             cel = New RelTabCella(rig)
             cel.StileCrea()
-            cel.Stile.Allineamento = RelStileCel.RelAllCella.Allineato_Sinistra
+            cel.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
             stringa = ""
             tmp = RetinoClassificazione2(gs_punret(i))
             If tmp = Litologia.SabbiaFine Or tmp = Litologia.SabbiaMedia Or tmp = Litologia.SabbiaGrossa Or tmp = Litologia.LimoSabbioso _
@@ -268,7 +268,7 @@ Public Class CPTapplicabilita
         rig = New RelTabRiga(tab)
         cel = New RelTabCella(rig)
         cel.StileCrea()
-        cel.Stile.Allineamento = RelStileCel.RelAllCella.Allineato_Centro
+        cel.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
         tes = New RelTesto("N.")
         tes.StileCrea()
         tes.Stile.Grassetto = True
@@ -278,7 +278,7 @@ Public Class CPTapplicabilita
 
         cel = New RelTabCella(rig)
         cel.StileCrea()
-        cel.Stile.Allineamento = RelStileCel.RelAllCella.Allineato_Sinistra
+        cel.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
         tes = New RelTesto("G - Modulo di taglio")
         tes.StileCrea()
         tes.Stile.Grassetto = True
@@ -290,7 +290,7 @@ Public Class CPTapplicabilita
             rig = New RelTabRiga(tab)
             cel = New RelTabCella(rig)
             cel.StileCrea()
-            cel.Stile.Allineamento = RelStileCel.RelAllCella.Allineato_Centro
+            cel.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             tes = New RelTesto("Strato " & (i + 1).ToString)
             tes.StileCrea()
             tes.Stile.Grassetto = True
@@ -299,7 +299,7 @@ Public Class CPTapplicabilita
             cel.Inserisci(tes)
             cel = New RelTabCella(rig)
             cel.StileCrea()
-            cel.Stile.Allineamento = RelStileCel.RelAllCella.Allineato_Sinistra
+            cel.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
             stringa = ""
             ' No lithology test is made here, so every layer lists the same two correlations.
             stringa = stringa & " Mayne e Rix -"
@@ -313,7 +313,7 @@ Public Class CPTapplicabilita
         rig = New RelTabRiga(tab)
         cel = New RelTabCella(rig)
         cel.StileCrea()
-        cel.Stile.Allineamento = RelStileCel.RelAllCella.Allineato_Centro
+        cel.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
         tes = New RelTesto("N.")
         tes.StileCrea()
         tes.Stile.Grassetto = True
@@ -322,7 +322,7 @@ Public Class CPTapplicabilita
         cel.Inserisci(tes)
         cel = New RelTabCella(rig)
         cel.StileCrea()
-        cel.Stile.Allineamento = RelStileCel.RelAllCella.Allineato_Sinistra
+        cel.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
         tes = New RelTesto("Su - Resistenza non drenata")
         tes.StileCrea()
         tes.Stile.Grassetto = True
@@ -333,7 +333,7 @@ Public Class CPTapplicabilita
             rig = New RelTabRiga(tab)
             cel = New RelTabCella(rig)
             cel.StileCrea()
-            cel.Stile.Allineamento = RelStileCel.RelAllCella.Allineato_Centro
+            cel.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             tes = New RelTesto("Strato " & (i + 1).ToString)
             tes.StileCrea()
             tes.Stile.Grassetto = True
@@ -342,7 +342,7 @@ Public Class CPTapplicabilita
             cel.Inserisci(tes)
             cel = New RelTabCella(rig)
             cel.StileCrea()
-            cel.Stile.Allineamento = RelStileCel.RelAllCella.Allineato_Sinistra
+            cel.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
             stringa = ""
             tmp = RetinoClassificazione2(gs_punret(i))
             If tmp = Litologia.ArgillaAltPl Or tmp = Litologia.ArgillaBasPl Or tmp = Litologia.ArgillaMedPl Or tmp = Litologia.Argilliti _
@@ -378,7 +378,7 @@ Public Class CPTapplicabilita
         rig = New RelTabRiga(tab)
         cel = New RelTabCella(rig)
         cel.StileCrea()
-        cel.Stile.Allineamento = RelStileCel.RelAllCella.Allineato_Centro
+        cel.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
         tes = New RelTesto("N.")
         tes.StileCrea()
         tes.Stile.Grassetto = True
@@ -388,7 +388,7 @@ Public Class CPTapplicabilita
 
         cel = New RelTabCella(rig)
         cel.StileCrea()
-        cel.Stile.Allineamento = RelStileCel.RelAllCella.Allineato_Sinistra
+        cel.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
         tes = New RelTesto("M - Modulo di deformazione edometrica")
         tes.StileCrea()
         tes.Stile.Grassetto = True
@@ -400,7 +400,7 @@ Public Class CPTapplicabilita
             rig = New RelTabRiga(tab)
             cel = New RelTabCella(rig)
             cel.StileCrea()
-            cel.Stile.Allineamento = RelStileCel.RelAllCella.Allineato_Centro
+            cel.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             tes = New RelTesto("Strato " & (i + 1).ToString)
             tes.StileCrea()
             tes.Stile.Grassetto = True
@@ -409,7 +409,7 @@ Public Class CPTapplicabilita
             cel.Inserisci(tes)
             cel = New RelTabCella(rig)
             cel.StileCrea()
-            cel.Stile.Allineamento = RelStileCel.RelAllCella.Allineato_Sinistra
+            cel.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
             stringa = ""
             tmp = RetinoClassificazione2(gs_punret(i))
 
@@ -442,7 +442,7 @@ Public Class CPTapplicabilita
         rig = New RelTabRiga(tab)
         cel = New RelTabCella(rig)
         cel.StileCrea()
-        cel.Stile.Allineamento = RelStileCel.RelAllCella.Allineato_Centro
+        cel.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
         tes = New RelTesto("N.")
         tes.StileCrea()
         tes.Stile.Grassetto = True
@@ -452,7 +452,7 @@ Public Class CPTapplicabilita
 
         cel = New RelTabCella(rig)
         cel.StileCrea()
-        cel.Stile.Allineamento = RelStileCel.RelAllCella.Allineato_Sinistra
+        cel.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
         tes = New RelTesto("OCR - Grado di sovraconsolidazione")
         tes.StileCrea()
         tes.Stile.Grassetto = True
@@ -464,7 +464,7 @@ Public Class CPTapplicabilita
             rig = New RelTabRiga(tab)
             cel = New RelTabCella(rig)
             cel.StileCrea()
-            cel.Stile.Allineamento = RelStileCel.RelAllCella.Allineato_Centro
+            cel.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             tes = New RelTesto("Strato " & (i + 1).ToString)
             tes.StileCrea()
             tes.Stile.Grassetto = True
@@ -473,7 +473,7 @@ Public Class CPTapplicabilita
             cel.Inserisci(tes)
             cel = New RelTabCella(rig)
             cel.StileCrea()
-            cel.Stile.Allineamento = RelStileCel.RelAllCella.Allineato_Sinistra
+            cel.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
             ' This table depends only on the penetrometer type, not on lithology. A piezocone
             ' lists the correlation on every layer, and any other type shows the red notice on
             ' every layer.
@@ -492,7 +492,7 @@ Public Class CPTapplicabilita
         rig = New RelTabRiga(tab)
         cel = New RelTabCella(rig)
         cel.StileCrea()
-        cel.Stile.Allineamento = RelStileCel.RelAllCella.Allineato_Centro
+        cel.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
         tes = New RelTesto("N.")
         tes.StileCrea()
         tes.Stile.Grassetto = True
@@ -502,7 +502,7 @@ Public Class CPTapplicabilita
 
         cel = New RelTabCella(rig)
         cel.StileCrea()
-        cel.Stile.Allineamento = RelStileCel.RelAllCella.Allineato_Sinistra
+        cel.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
         tes = New RelTesto("k0 - Coefficiente di spinta a riposo")
         tes.StileCrea()
         tes.Stile.Grassetto = True
@@ -514,7 +514,7 @@ Public Class CPTapplicabilita
             rig = New RelTabRiga(tab)
             cel = New RelTabCella(rig)
             cel.StileCrea()
-            cel.Stile.Allineamento = RelStileCel.RelAllCella.Allineato_Centro
+            cel.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             tes = New RelTesto("Strato " & (i + 1).ToString)
             tes.StileCrea()
             tes.Stile.Grassetto = True
@@ -523,7 +523,7 @@ Public Class CPTapplicabilita
             cel.Inserisci(tes)
             cel = New RelTabCella(rig)
             cel.StileCrea()
-            cel.Stile.Allineamento = RelStileCel.RelAllCella.Allineato_Sinistra
+            cel.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHSinistra
             ' k0 is listed the same way for every layer, with no lithology or probe test.
             cel.Inserisci(" Kulhawy & Mayne ")
         Next i

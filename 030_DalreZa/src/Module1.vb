@@ -532,7 +532,7 @@ Public Module Module1
             "gst",
             "",
             "19",
-            New MideVan03.Chiave.IndiceModulo() {MideVan03.Chiave.IndiceModulo.MISS},
+            New MideVan03.Chiave.IndiceModulo() {MideVan03.Chiave.IndiceModulo.DalreZa},
             "0001",
             Nothing,
             Nothing,

@@ -113,7 +113,7 @@ Public Class SPTapplicabilita
 
         cella = New MideVan.RelTabCella(riga)
         cella.StileCrea()
-        cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+        cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
         ' The header colour set here is reused for the "N." cell and for every layer label of this
         ' table. Each table has its own colour.
         testo = New MideVan.RelTesto("N.")
@@ -124,7 +124,7 @@ Public Class SPTapplicabilita
 
         cella = New MideVan.RelTabCella(riga)
         cella.StileCrea()
-        cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Centro
+        cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
         testo = New MideVan.RelTesto("Dr - Densità relativa")
         testo.StileCrea()
         testo.Stile.Grassetto = True
@@ -140,7 +140,7 @@ Public Class SPTapplicabilita
 
             cella = New MideVan.RelTabCella(riga)
             cella.StileCrea()
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             ' Layers are shown 1-based: i_j = 0 is printed as "Strato 1". The same numbering is
             ' used in every table.
             testo = New MideVan.RelTesto("Strato " & CStr((i_j + 1)))
@@ -151,7 +151,7 @@ Public Class SPTapplicabilita
 
             cella = New MideVan.RelTabCella(riga)
             cella.StileCrea()
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Centro
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
 
             t_deq = ""
 
@@ -190,7 +190,7 @@ Public Class SPTapplicabilita
 
         cella = New MideVan.RelTabCella(riga)
         cella.StileCrea()
-        cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+        cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
         testo = New MideVan.RelTesto("N.")
         testo.StileCrea()
         testo.Stile.Grassetto = True
@@ -199,14 +199,14 @@ Public Class SPTapplicabilita
 
         cella = New MideVan.RelTabCella(riga)
         cella.StileCrea()
-        cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Centro
+        cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
         ' The cell is written in the Symbol character type set just below. In the Symbol font, "f"
         ' is drawn as φ, the friction-angle symbol.
         testo = New MideVan.RelTesto("f")
         testo.StileCrea()
         testo.Stile.Grassetto = True
         testo.Stile.CarColore = System.Drawing.Color.FromArgb(255, 185, 8, 152)
-        testo.Stile.CarTipo = MideVan.RelStileTes.RelCarTipo.Simbolo
+        testo.Stile.CarTipo = MideVan.RelStileTes.RelCarTipo.Greco
         cella.Inserisci(testo)
 
         testo = New MideVan.RelTesto(" - Angolo di attrito")
@@ -224,7 +224,7 @@ Public Class SPTapplicabilita
 
             cella = New MideVan.RelTabCella(riga)
             cella.StileCrea()
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             testo = New MideVan.RelTesto("Strato " & CStr((i_j + 1)))
             testo.StileCrea()
             testo.Stile.Grassetto = True
@@ -233,7 +233,7 @@ Public Class SPTapplicabilita
 
             cella = New MideVan.RelTabCella(riga)
             cella.StileCrea()
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Centro
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
 
             t_deq = ""
 
@@ -284,7 +284,7 @@ Public Class SPTapplicabilita
 
         cella = New MideVan.RelTabCella(riga)
         cella.StileCrea()
-        cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+        cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
         testo = New MideVan.RelTesto("N.")
         testo.StileCrea()
         testo.Stile.Grassetto = True
@@ -293,7 +293,7 @@ Public Class SPTapplicabilita
 
         cella = New MideVan.RelTabCella(riga)
         cella.StileCrea()
-        cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Centro
+        cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
         testo = New MideVan.RelTesto("E - Modulo elastico")
         testo.StileCrea()
         testo.Stile.Grassetto = True
@@ -310,7 +310,7 @@ Public Class SPTapplicabilita
 
             cella = New MideVan.RelTabCella(riga)
             cella.StileCrea()
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             testo = New MideVan.RelTesto("Strato " & CStr((i_j + 1)))
             testo.StileCrea()
             testo.Stile.Grassetto = True
@@ -319,7 +319,7 @@ Public Class SPTapplicabilita
 
             cella = New MideVan.RelTabCella(riga)
             cella.StileCrea()
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Centro
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
 
             t_deq = ""
 
@@ -412,7 +412,7 @@ Public Class SPTapplicabilita
 
         cella = New MideVan.RelTabCella(riga)
         cella.StileCrea()
-        cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+        cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
         testo = New MideVan.RelTesto("N.")
         testo.StileCrea()
         testo.Stile.Grassetto = True
@@ -421,7 +421,7 @@ Public Class SPTapplicabilita
 
         cella = New MideVan.RelTabCella(riga)
         cella.StileCrea()
-        cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Centro
+        cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
         testo = New MideVan.RelTesto("G - Modulo di taglio")
         testo.StileCrea()
         testo.Stile.Grassetto = True
@@ -437,7 +437,7 @@ Public Class SPTapplicabilita
 
             cella = New MideVan.RelTabCella(riga)
             cella.StileCrea()
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             testo = New MideVan.RelTesto("Strato " & CStr((i_j + 1)))
             testo.StileCrea()
             testo.Stile.Grassetto = True
@@ -446,7 +446,7 @@ Public Class SPTapplicabilita
 
             cella = New MideVan.RelTabCella(riga)
             cella.StileCrea()
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Centro
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
 
             t_deq = ""
 
@@ -496,7 +496,7 @@ Public Class SPTapplicabilita
 
         cella = New MideVan.RelTabCella(riga)
         cella.StileCrea()
-        cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+        cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
         testo = New MideVan.RelTesto("N.")
         testo.StileCrea()
         testo.Stile.Grassetto = True
@@ -505,7 +505,7 @@ Public Class SPTapplicabilita
 
         cella = New MideVan.RelTabCella(riga)
         cella.StileCrea()
-        cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Centro
+        cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
         testo = New MideVan.RelTesto("Cu - Coesione non drenata")
         testo.StileCrea()
         testo.Stile.Grassetto = True
@@ -521,7 +521,7 @@ Public Class SPTapplicabilita
 
             cella = New MideVan.RelTabCella(riga)
             cella.StileCrea()
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             testo = New MideVan.RelTesto("Strato " & CStr((i_j + 1)))
             testo.StileCrea()
             testo.Stile.Grassetto = True
@@ -530,7 +530,7 @@ Public Class SPTapplicabilita
 
             cella = New MideVan.RelTabCella(riga)
             cella.StileCrea()
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Centro
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
 
             t_deq = ""
 
@@ -570,7 +570,7 @@ Public Class SPTapplicabilita
 
         cella = New MideVan.RelTabCella(riga)
         cella.StileCrea()
-        cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+        cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
         testo = New MideVan.RelTesto("N.")
         testo.StileCrea()
         testo.Stile.Grassetto = True
@@ -579,7 +579,7 @@ Public Class SPTapplicabilita
 
         cella = New MideVan.RelTabCella(riga)
         cella.StileCrea()
-        cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Centro
+        cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
         testo = New MideVan.RelTesto("M - Modulo di deformazione edometrica")
         testo.StileCrea()
         testo.Stile.Grassetto = True
@@ -595,7 +595,7 @@ Public Class SPTapplicabilita
 
             cella = New MideVan.RelTabCella(riga)
             cella.StileCrea()
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             testo = New MideVan.RelTesto("Strato " & CStr((i_j + 1)))
             testo.StileCrea()
             testo.Stile.Grassetto = True
@@ -604,7 +604,7 @@ Public Class SPTapplicabilita
 
             cella = New MideVan.RelTabCella(riga)
             cella.StileCrea()
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Centro
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
 
             t_deq = ""
 
@@ -644,7 +644,7 @@ Public Class SPTapplicabilita
 
         cella = New MideVan.RelTabCella(riga)
         cella.StileCrea()
-        cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+        cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
         testo = New MideVan.RelTesto("N.")
         testo.StileCrea()
         testo.Stile.Grassetto = True
@@ -653,7 +653,7 @@ Public Class SPTapplicabilita
 
         cella = New MideVan.RelTabCella(riga)
         cella.StileCrea()
-        cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Centro
+        cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
         testo = New MideVan.RelTesto("Eu - Modulo elastico non drenato")
         testo.StileCrea()
         testo.Stile.Grassetto = True
@@ -669,7 +669,7 @@ Public Class SPTapplicabilita
 
             cella = New MideVan.RelTabCella(riga)
             cella.StileCrea()
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             testo = New MideVan.RelTesto("Strato " & CStr((i_j + 1)))
             testo.StileCrea()
             testo.Stile.Grassetto = True
@@ -678,7 +678,7 @@ Public Class SPTapplicabilita
 
             cella = New MideVan.RelTabCella(riga)
             cella.StileCrea()
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Centro
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
             ' Stroud is the only undrained modulus correlation and is listed for every layer,
             ' whatever the soil.
             cella.Inserisci(" Stroud")
@@ -698,7 +698,7 @@ Public Class SPTapplicabilita
 
         cella = New MideVan.RelTabCella(riga)
         cella.StileCrea()
-        cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+        cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
         testo = New MideVan.RelTesto("N.")
         testo.StileCrea()
         testo.Stile.Grassetto = True
@@ -707,7 +707,7 @@ Public Class SPTapplicabilita
 
         cella = New MideVan.RelTabCella(riga)
         cella.StileCrea()
-        cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Centro
+        cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
         testo = New MideVan.RelTesto("Liq - Potenziale di liquefazione")
         testo.StileCrea()
         testo.Stile.Grassetto = True
@@ -723,7 +723,7 @@ Public Class SPTapplicabilita
 
             cella = New MideVan.RelTabCella(riga)
             cella.StileCrea()
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             testo = New MideVan.RelTesto("Strato " & CStr((i_j + 1)))
             testo.StileCrea()
             testo.Stile.Grassetto = True
@@ -732,7 +732,7 @@ Public Class SPTapplicabilita
 
             cella = New MideVan.RelTabCella(riga)
             cella.StileCrea()
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Centro
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
 
             t_deq = ""
 
@@ -777,7 +777,7 @@ Public Class SPTapplicabilita
 
         cella = New MideVan.RelTabCella(riga)
         cella.StileCrea()
-        cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+        cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
         testo = New MideVan.RelTesto("N.")
         testo.StileCrea()
         testo.Stile.Grassetto = True
@@ -786,7 +786,7 @@ Public Class SPTapplicabilita
 
         cella = New MideVan.RelTabCella(riga)
         cella.StileCrea()
-        cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Centro
+        cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
         testo = New MideVan.RelTesto("Vs - Velocità onde di taglio")
         testo.StileCrea()
         testo.Stile.Grassetto = True
@@ -802,7 +802,7 @@ Public Class SPTapplicabilita
 
             cella = New MideVan.RelTabCella(riga)
             cella.StileCrea()
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Sinistra
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHSinistra
             testo = New MideVan.RelTesto("Strato " & CStr((i_j + 1)))
             testo.StileCrea()
             testo.Stile.Grassetto = True
@@ -811,7 +811,7 @@ Public Class SPTapplicabilita
 
             cella = New MideVan.RelTabCella(riga)
             cella.StileCrea()
-            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.Centro
+            cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
 
             t_deq = ""
 

@@ -130,7 +130,7 @@ Partial Public Class CtrCtlStratigrafia
                 Bmp.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
             End Using
 
-            Dim Im As RelEImmagine = New RelEImmagine(nf, RelImmagine.RelImgFormato.Jpeg, RelStileImm.RelDimImmagine.Schermo, 15, 15, R)
+            Dim Im As RelEImmagine = New RelEImmagine(nf, RelImmagine.RelImgFormato.Jpeg, RelStileImm.RelDimImmagine.Massime, 15, 15, R)
 
 
         End If

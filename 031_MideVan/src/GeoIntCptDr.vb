@@ -668,9 +668,9 @@ Public NotInheritable Class GeoIntCptDr
     rtcl.Stile.SfoColore = Color.LightGray
     rtcl.Inserisci("Prova CPT (Cone Penetration Test) - ")
     rtcl.Inserisci("Correlazioni q")
-    rtcl.Inserisci("c", RelStileTes.RelPosTesto.Indice)
+    rtcl.Inserisci("c", RelStileTes.RelPosTesto.Pedice)
     rtcl.Inserisci(" - D")
-    rtcl.Inserisci("R", RelStileTes.RelPosTesto.Indice)
+    rtcl.Inserisci("R", RelStileTes.RelPosTesto.Pedice)
     rtcl.Inserisci(" [%]")
     ' Indefinito means no statistical approach is set. In that case the sample-size line and the
     ' k05/k95 columns are left out. The header then spans 5 columns (reference, qc, Dr min, max,
@@ -739,9 +739,9 @@ Public NotInheritable Class GeoIntCptDr
     End If
     rtcl.Inserisci("Prova CPT (Cone Penetration Test) - ")
     rtcl.Inserisci("Correlazioni q")
-    rtcl.Inserisci("c", RelStileTes.RelPosTesto.Indice)
+    rtcl.Inserisci("c", RelStileTes.RelPosTesto.Pedice)
     rtcl.Inserisci(" - D")
-    rtcl.Inserisci("R", RelStileTes.RelPosTesto.Indice)
+    rtcl.Inserisci("R", RelStileTes.RelPosTesto.Pedice)
     rtcl.Inserisci(" [%]")
 
     'Riga con nomi
@@ -757,13 +757,13 @@ Public NotInheritable Class GeoIntCptDr
     rtcl.Stile.SfoColore = Color.LightGray
     rtcl.Inserisci("s", RelStileTes.RelCarTipo.Greco)
     rtcl.Inserisci("'")
-    rtcl.Inserisci("v0", RelStileTes.RelPosTesto.Indice)
+    rtcl.Inserisci("v0", RelStileTes.RelPosTesto.Pedice)
     'qc [kPa]
     rtcl = New RelTabCella(rtrg)
     rtcl.StileCrea()
     rtcl.Stile.SfoColore = Color.LightGray
     rtcl.Inserisci("q")
-    rtcl.Inserisci("c", RelStileTes.RelPosTesto.Indice)
+    rtcl.Inserisci("c", RelStileTes.RelPosTesto.Pedice)
     ' The qt column exists only for a piezocone whose qc correction is not Nessuno.
     If (cpt.DatiStrumento.TipoPunta = Geo.CptTipoPunta.Piezocono) AndAlso (opz.MetCorrezioneQc <> Geo.CptuCorrezioneQc.Nessuno) Then
       rtcl = New RelTabCella(rtrg)
@@ -771,7 +771,7 @@ Public NotInheritable Class GeoIntCptDr
       rtcl.Stile.SfoColore = Color.LightGray
       'qt [kPa]
       rtcl.Inserisci("q")
-      rtcl.Inserisci("t", RelStileTes.RelPosTesto.Indice)
+      rtcl.Inserisci("t", RelStileTes.RelPosTesto.Pedice)
     End If
     'correlazioni
     For i As Integer = 0 To ncorr.Length - 1
@@ -930,9 +930,9 @@ Public NotInheritable Class GeoIntCptDr
     ' CalcolaQc. In that case it is the value TabellaDr places under qt.
     If (tp = Geo.CptTipoPunta.Piezocono) AndAlso _
        (opz.OpzioniCpt.MetCorrezioneQc <> Geo.CptuCorrezioneQc.Nessuno) Then
-      rtcl.Inserisci("t,med", RelStileTes.RelPosTesto.Indice)
+      rtcl.Inserisci("t,med", RelStileTes.RelPosTesto.Pedice)
     Else
-      rtcl.Inserisci("c,med", RelStileTes.RelPosTesto.Indice)
+      rtcl.Inserisci("c,med", RelStileTes.RelPosTesto.Pedice)
     End If
     'unita` di misura
     rtcl.Inserisci(" ")
@@ -943,7 +943,7 @@ Public NotInheritable Class GeoIntCptDr
     rtcl.Stile.SfoColore = Color.LightGray
     'simbolo
     rtcl.Inserisci("D")
-    rtcl.Inserisci("R,min", RelStileTes.RelPosTesto.Indice)
+    rtcl.Inserisci("R,min", RelStileTes.RelPosTesto.Pedice)
     'unita` di misura
     'Poiche` attualmente il sistema tratta solo valori decimali, la
     'densita` relativa e` espressa in termini di percentuale [%] e
@@ -955,13 +955,13 @@ Public NotInheritable Class GeoIntCptDr
     rtcl.StileCrea()
     rtcl.Stile.SfoColore = Color.LightGray
     rtcl.Inserisci("D")
-    rtcl.Inserisci("R,max", RelStileTes.RelPosTesto.Indice)
+    rtcl.Inserisci("R,max", RelStileTes.RelPosTesto.Pedice)
 
     rtcl = New RelTabCella(rtrg)
     rtcl.StileCrea()
     rtcl.Stile.SfoColore = Color.LightGray
     rtcl.Inserisci("D")
-    rtcl.Inserisci("R,med", RelStileTes.RelPosTesto.Indice)
+    rtcl.Inserisci("R,med", RelStileTes.RelPosTesto.Pedice)
 
     ' The two characteristic-value columns appear only when a statistical approach is set. This
     ' gives 7 title cells, matching the header span.
@@ -970,13 +970,13 @@ Public NotInheritable Class GeoIntCptDr
       rtcl.StileCrea()
       rtcl.Stile.SfoColore = Color.LightGray
       rtcl.Inserisci("D")
-      rtcl.Inserisci("R,k,05", RelStileTes.RelPosTesto.Indice)
+      rtcl.Inserisci("R,k,05", RelStileTes.RelPosTesto.Pedice)
 
       rtcl = New RelTabCella(rtrg)
       rtcl.StileCrea()
       rtcl.Stile.SfoColore = Color.LightGray
       rtcl.Inserisci("D")
-      rtcl.Inserisci("R,k,95", RelStileTes.RelPosTesto.Indice)
+      rtcl.Inserisci("R,k,95", RelStileTes.RelPosTesto.Pedice)
     End If
 
   End Sub

@@ -495,10 +495,10 @@ Public NotInheritable Class GeoIntCptSu
 		tc.Stile.SfoColore = Drawing.Color.LightGray
 		tc.Inserisci("Prova CPT (Cone Penetration Test) - ")
 		tc.Inserisci("Correlazioni q")
-		tc.Inserisci("c", RelStileTes.RelPosTesto.Deponente)
+		tc.Inserisci("c", RelStileTes.RelPosTesto.Pedice)
 		tc.Inserisci(" - ")
 		tc.Inserisci("s")
-		tc.Inserisci("u", RelStileTes.RelPosTesto.Deponente)
+		tc.Inserisci("u", RelStileTes.RelPosTesto.Pedice)
 		tc.Inserisci(" ")
 		tc.Inserisci(UMisConvenzioni.Tipologia.Pressione, orel.UMConvenzioni, ustr.OpzioniSimbolo)
 		If (opz.OpzioniStatistica.ApproccioStatisticoSituazione <> GeoInterpretazione.MetodoStatisticoSituazione.Indefinito) Then
@@ -550,10 +550,10 @@ Public NotInheritable Class GeoIntCptSu
 		If (cpt.DatiStrumento.TipoPunta = Geo.CptTipoPunta.Piezocono) AndAlso (opz.MetCorrezioneQc <> Geo.CptuCorrezioneQc.Nessuno) Then tc.IntervalloColonne = 4 + cmets.Length Else tc.IntervalloColonne = 3 + cmets.Length
 		tc.Inserisci("Prova CPT (Cone Penetration Test) - ")
 		tc.Inserisci("Correlazioni q")
-		tc.Inserisci("c", RelStileTes.RelPosTesto.Deponente)
+		tc.Inserisci("c", RelStileTes.RelPosTesto.Pedice)
 		tc.Inserisci(" - ")
 		tc.Inserisci("s")
-		tc.Inserisci("u", RelStileTes.RelPosTesto.Deponente)
+		tc.Inserisci("u", RelStileTes.RelPosTesto.Pedice)
 		tc.Inserisci(" ")
 		tc.Inserisci(UMisConvenzioni.Tipologia.Pressione, orel.UMConvenzioni, ustr.OpzioniSimbolo)
 		tr = New RelTabRiga(rtab)
@@ -564,14 +564,14 @@ Public NotInheritable Class GeoIntCptSu
 		tc = New RelTabCella(tr)
 		tc.StileCrea()
 		tc.Stile.SfoColore = Drawing.Color.LightGray
-		tc.Inserisci("s", RelStileTes.RelCarTipo.SimboloCarattere)
+		tc.Inserisci("s", RelStileTes.RelCarTipo.Greco)
 		tc.Inserisci("'")
-		tc.Inserisci("v0", RelStileTes.RelPosTesto.Deponente)
+		tc.Inserisci("v0", RelStileTes.RelPosTesto.Pedice)
 		tc = New RelTabCella(tr)
 		tc.StileCrea()
 		tc.Stile.SfoColore = Drawing.Color.LightGray
 		tc.Inserisci("q")
-		tc.Inserisci("c", RelStileTes.RelPosTesto.Deponente)
+		tc.Inserisci("c", RelStileTes.RelPosTesto.Pedice)
 		' This condition recurs in the title, header, unit and data rows. It must read the
 		' same everywhere, or cells shift under the wrong heading.
 		If (cpt.DatiStrumento.TipoPunta = Geo.CptTipoPunta.Piezocono) AndAlso (opz.MetCorrezioneQc <> Geo.CptuCorrezioneQc.Nessuno) Then
@@ -579,7 +579,7 @@ Public NotInheritable Class GeoIntCptSu
 			tc.StileCrea()
 			tc.Stile.SfoColore = Drawing.Color.LightGray
 			tc.Inserisci("q")
-			tc.Inserisci("t", RelStileTes.RelPosTesto.Deponente)
+			tc.Inserisci("t", RelStileTes.RelPosTesto.Pedice)
 		End If
 		For i As Integer = 0 To cmets.Length - 1
 			tc = New RelTabCella(tr)
@@ -686,40 +686,40 @@ Public NotInheritable Class GeoIntCptSu
 		tc.StileCrea()
 		tc.Stile.SfoColore = Drawing.Color.LightGray
 		tc.Inserisci("q")
-		If tp = Geo.CptTipoPunta.Piezocono AndAlso opz.OpzioniCpt.MetCorrezioneQc <> Geo.CptuCorrezioneQc.Nessuno Then tc.Inserisci("t,med", RelStileTes.RelPosTesto.Deponente) Else tc.Inserisci("c,med", RelStileTes.RelPosTesto.Deponente)
+		If tp = Geo.CptTipoPunta.Piezocono AndAlso opz.OpzioniCpt.MetCorrezioneQc <> Geo.CptuCorrezioneQc.Nessuno Then tc.Inserisci("t,med", RelStileTes.RelPosTesto.Pedice) Else tc.Inserisci("c,med", RelStileTes.RelPosTesto.Pedice)
 		tc.Inserisci(" ")
 		tc.Inserisci(UMisConvenzioni.Tipologia.Pressione, orel.UMConvenzioni, ustr.OpzioniSimbolo)
 		tc = New RelTabCella(tr)
 		tc.StileCrea()
 		tc.Stile.SfoColore = Drawing.Color.LightGray
 		tc.Inserisci("s")
-		tc.Inserisci("u", RelStileTes.RelPosTesto.Deponente)
-		tc.Inserisci(",min", RelStileTes.RelPosTesto.Deponente)
+		tc.Inserisci("u", RelStileTes.RelPosTesto.Pedice)
+		tc.Inserisci(",min", RelStileTes.RelPosTesto.Pedice)
 		tc = New RelTabCella(tr)
 		tc.StileCrea()
 		tc.Stile.SfoColore = Drawing.Color.LightGray
 		tc.Inserisci("s")
-		tc.Inserisci("u", RelStileTes.RelPosTesto.Deponente)
-		tc.Inserisci(",max", RelStileTes.RelPosTesto.Deponente)
+		tc.Inserisci("u", RelStileTes.RelPosTesto.Pedice)
+		tc.Inserisci(",max", RelStileTes.RelPosTesto.Pedice)
 		tc = New RelTabCella(tr)
 		tc.StileCrea()
 		tc.Stile.SfoColore = Drawing.Color.LightGray
 		tc.Inserisci("s")
-		tc.Inserisci("u", RelStileTes.RelPosTesto.Deponente)
-		tc.Inserisci(",med", RelStileTes.RelPosTesto.Deponente)
+		tc.Inserisci("u", RelStileTes.RelPosTesto.Pedice)
+		tc.Inserisci(",med", RelStileTes.RelPosTesto.Pedice)
 		If (opz.OpzioniStatistica.ApproccioStatisticoSituazione <> GeoInterpretazione.MetodoStatisticoSituazione.Indefinito) Then
 			tc = New RelTabCella(tr)
 			tc.StileCrea()
 			tc.Stile.SfoColore = Drawing.Color.LightGray
 			tc.Inserisci("s")
-			tc.Inserisci("u", RelStileTes.RelPosTesto.Deponente)
-			tc.Inserisci(",k,05", RelStileTes.RelPosTesto.Deponente)
+			tc.Inserisci("u", RelStileTes.RelPosTesto.Pedice)
+			tc.Inserisci(",k,05", RelStileTes.RelPosTesto.Pedice)
 			tc = New RelTabCella(tr)
 			tc.StileCrea()
 			tc.Stile.SfoColore = Drawing.Color.LightGray
 			tc.Inserisci("s")
-			tc.Inserisci("u", RelStileTes.RelPosTesto.Deponente)
-			tc.Inserisci(",k,95", RelStileTes.RelPosTesto.Deponente)
+			tc.Inserisci("u", RelStileTes.RelPosTesto.Pedice)
+			tc.Inserisci(",k,95", RelStileTes.RelPosTesto.Pedice)
 		End If
 	End Sub
 

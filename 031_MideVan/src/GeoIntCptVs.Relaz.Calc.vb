@@ -177,7 +177,7 @@ Partial Public NotInheritable Class GeoIntCptVs
     c0.Stile.SfoColore = Drawing.Color.LightGray
     ' The extra qt column is added under the same condition in the header, units, value and note
     ' rows, so the rows stay aligned.
-    c0.Inserisci("s", RelStileTes.RelCarTipo.Lettera_dc)
+    c0.Inserisci("s", RelStileTes.RelCarTipo.Greco)
     c0.Inserisci("'")
     c0.Inserisci("v0", RelStileTes.RelPosTesto.Pedice)
     c0 = New RelTabCella(r0)

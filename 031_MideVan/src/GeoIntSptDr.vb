@@ -573,7 +573,7 @@ Public NotInheritable Class GeoIntSptDr
         rtb_cl.StileCrea() : rtb_cl.Stile.SfoColore = Color.LightGray
         rtb_cl.Inserisci("Prova SPT (Standard Penetration Test) - ")
         rtb_cl.Inserisci("Correlazioni N - D")
-        rtb_cl.Inserisci("R", RelStileTes.RelPosTesto.Deponente)
+        rtb_cl.Inserisci("R", RelStileTes.RelPosTesto.Pedice)
         rtb_cl.Inserisci(" [%]")
         ' With statistics, the header spans 7 columns: reference, Nmed, DR min, max and med, k05
         ' and k95. Without statistics it spans the first five. This must match the columns made by
@@ -631,7 +631,7 @@ Public NotInheritable Class GeoIntSptDr
         rtb_cl.IntervalloColonne = 4 + mll.Length
         rtb_cl.Inserisci("Prova SPT (Standard Penetration Test) - ")
         rtb_cl.Inserisci("Correlazioni N - D")
-        rtb_cl.Inserisci("R", RelStileTes.RelPosTesto.Deponente)
+        rtb_cl.Inserisci("R", RelStileTes.RelPosTesto.Pedice)
         rtb_cl.Inserisci(" [%]")
 
         ' Inserisce intestazioni colonne
@@ -641,13 +641,13 @@ Public NotInheritable Class GeoIntSptDr
         rtb_cl.Inserisci("z")
         rtb_cl = New RelTabCella(rtb_rg)
         rtb_cl.StileCrea() : rtb_cl.Stile.SfoColore = Color.LightGray
-        rtb_cl.Inserisci("s", RelStileTes.RelCarTipo.Simbolo) : rtb_cl.Inserisci("'") : rtb_cl.Inserisci("v0", RelStileTes.RelPosTesto.Deponente)
+        rtb_cl.Inserisci("s", RelStileTes.RelCarTipo.Greco) : rtb_cl.Inserisci("'") : rtb_cl.Inserisci("v0", RelStileTes.RelPosTesto.Pedice)
         rtb_cl = New RelTabCella(rtb_rg)
         rtb_cl.StileCrea() : rtb_cl.Stile.SfoColore = Color.LightGray
-        rtb_cl.Inserisci("N") : rtb_cl.Inserisci("spt", RelStileTes.RelPosTesto.Deponente)
+        rtb_cl.Inserisci("N") : rtb_cl.Inserisci("spt", RelStileTes.RelPosTesto.Pedice)
         rtb_cl = New RelTabCella(rtb_rg)
         rtb_cl.StileCrea() : rtb_cl.Stile.SfoColore = Color.LightGray
-        rtb_cl.Inserisci("(N") : rtb_cl.Inserisci("1", RelStileTes.RelPosTesto.Deponente) : rtb_cl.Inserisci(")") : rtb_cl.Inserisci("60", RelStileTes.RelPosTesto.Deponente)
+        rtb_cl.Inserisci("(N") : rtb_cl.Inserisci("1", RelStileTes.RelPosTesto.Pedice) : rtb_cl.Inserisci(")") : rtb_cl.Inserisci("60", RelStileTes.RelPosTesto.Pedice)
         For f As Integer = 0 To mll.Length - 1
             rtb_cl = New RelTabCella(rtb_rg)
             rtb_cl.StileCrea() : rtb_cl.Stile.SfoColore = Color.LightGray
@@ -750,21 +750,21 @@ Public NotInheritable Class GeoIntSptDr
         rtb_cl.StileCrea() : rtb_cl.Stile.SfoColore = Color.LightGray : rtb_cl.Inserisci("Riferimento")
 
         rtb_cl = New RelTabCella(rtb_rg)
-        rtb_cl.StileCrea() : rtb_cl.Stile.SfoColore = Color.LightGray : rtb_cl.Inserisci("N") : rtb_cl.Inserisci("med", RelStileTes.RelPosTesto.Deponente)
+        rtb_cl.StileCrea() : rtb_cl.Stile.SfoColore = Color.LightGray : rtb_cl.Inserisci("N") : rtb_cl.Inserisci("med", RelStileTes.RelPosTesto.Pedice)
 
         rtb_cl = New RelTabCella(rtb_rg)
-        rtb_cl.StileCrea() : rtb_cl.Stile.SfoColore = Color.LightGray : rtb_cl.Inserisci("D") : rtb_cl.Inserisci("R,min", RelStileTes.RelPosTesto.Deponente)
+        rtb_cl.StileCrea() : rtb_cl.Stile.SfoColore = Color.LightGray : rtb_cl.Inserisci("D") : rtb_cl.Inserisci("R,min", RelStileTes.RelPosTesto.Pedice)
         rtb_cl = New RelTabCella(rtb_rg)
-        rtb_cl.StileCrea() : rtb_cl.Stile.SfoColore = Color.LightGray : rtb_cl.Inserisci("D") : rtb_cl.Inserisci("R,max", RelStileTes.RelPosTesto.Deponente)
+        rtb_cl.StileCrea() : rtb_cl.Stile.SfoColore = Color.LightGray : rtb_cl.Inserisci("D") : rtb_cl.Inserisci("R,max", RelStileTes.RelPosTesto.Pedice)
         rtb_cl = New RelTabCella(rtb_rg)
-        rtb_cl.StileCrea() : rtb_cl.Stile.SfoColore = Color.LightGray : rtb_cl.Inserisci("D") : rtb_cl.Inserisci("R,med", RelStileTes.RelPosTesto.Deponente)
+        rtb_cl.StileCrea() : rtb_cl.Stile.SfoColore = Color.LightGray : rtb_cl.Inserisci("D") : rtb_cl.Inserisci("R,med", RelStileTes.RelPosTesto.Pedice)
         ' The k05 and k95 columns are added under the same condition as their values in
         ' RelazioneCalcoloDrRigheValori and as the header span.
         If opz.OpzioniStatistica.ApproccioStatisticoSituazione <> GeoInterpretazione.MetodoStatisticoSituazione.Indefinito Then
             rtb_cl = New RelTabCella(rtb_rg)
-            rtb_cl.StileCrea() : rtb_cl.Stile.SfoColore = Color.LightGray : rtb_cl.Inserisci("D") : rtb_cl.Inserisci("R,k,05", RelStileTes.RelPosTesto.Deponente)
+            rtb_cl.StileCrea() : rtb_cl.Stile.SfoColore = Color.LightGray : rtb_cl.Inserisci("D") : rtb_cl.Inserisci("R,k,05", RelStileTes.RelPosTesto.Pedice)
             rtb_cl = New RelTabCella(rtb_rg)
-            rtb_cl.StileCrea() : rtb_cl.Stile.SfoColore = Color.LightGray : rtb_cl.Inserisci("D") : rtb_cl.Inserisci("R,k,95", RelStileTes.RelPosTesto.Deponente)
+            rtb_cl.StileCrea() : rtb_cl.Stile.SfoColore = Color.LightGray : rtb_cl.Inserisci("D") : rtb_cl.Inserisci("R,k,95", RelStileTes.RelPosTesto.Pedice)
         End If
     End Sub
 

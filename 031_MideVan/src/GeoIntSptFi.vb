@@ -797,7 +797,7 @@ Public NotInheritable Class GeoIntSptFi
         rtc.Stile.SfoColore = Color.LightGray
         rtc.Inserisci("Prova SPT (Standard Penetration Test) - ")
         rtc.Inserisci("Correlazioni N - ")
-        rtc.Inserisci("j", RelStileTes.RelCarTipo.Speciale)
+        rtc.Inserisci("j", RelStileTes.RelCarTipo.Greco)
         rtc.Inserisci(" ")
         rtc.Inserisci(UMisGrandezza.AngoloPiano, orel.UMSistema, opz_t.OpzioniSimbolo)
 
@@ -877,7 +877,7 @@ Public NotInheritable Class GeoIntSptFi
         rtc.IntervalloColonne = 4 + fis.Length
         rtc.Inserisci("Prova SPT (Standard Penetration Test) - ")
         rtc.Inserisci("Correlazioni N - ")
-        rtc.Inserisci("j", RelStileTes.RelCarTipo.Speciale)
+        rtc.Inserisci("j", RelStileTes.RelCarTipo.Greco)
         rtc.Inserisci(" ")
         rtc.Inserisci(UMisGrandezza.AngoloPiano, orel.UMSistema, opz_t.OpzioniSimbolo)
 
@@ -891,23 +891,23 @@ Public NotInheritable Class GeoIntSptFi
         rtc = New RelTabCella(rtr)
         rtc.StileCrea()
         rtc.Stile.SfoColore = Color.LightGray
-        rtc.Inserisci("s", RelStileTes.RelCarTipo.Speciale)
+        rtc.Inserisci("s", RelStileTes.RelCarTipo.Greco)
         rtc.Inserisci("'")
-        rtc.Inserisci("v0", RelStileTes.RelPosTesto.ApicePedice)
+        rtc.Inserisci("v0", RelStileTes.RelPosTesto.Pedice)
         ' Terza colonna: N (scritta)
         rtc = New RelTabCella(rtr)
         rtc.StileCrea()
         rtc.Stile.SfoColore = Color.LightGray
         rtc.Inserisci("N")
-        rtc.Inserisci("spt", RelStileTes.RelPosTesto.ApicePedice)
+        rtc.Inserisci("spt", RelStileTes.RelPosTesto.Pedice)
         ' Quarta colonna: N1(60) (scritta)
         rtc = New RelTabCella(rtr)
         rtc.StileCrea()
         rtc.Stile.SfoColore = Color.LightGray
         rtc.Inserisci("(N")
-        rtc.Inserisci("1", RelStileTes.RelPosTesto.ApicePedice)
+        rtc.Inserisci("1", RelStileTes.RelPosTesto.Pedice)
         rtc.Inserisci(")")
-        rtc.Inserisci("60", RelStileTes.RelPosTesto.ApicePedice)
+        rtc.Inserisci("60", RelStileTes.RelPosTesto.Pedice)
         ' Colonne correlazioni: Fi(spt)
         For i = 0 To fis.Length - 1
             rtc = New RelTabCella(rtr)
@@ -1048,34 +1048,34 @@ Public NotInheritable Class GeoIntSptFi
         rtc.StileCrea()
         rtc.Stile.SfoColore = Color.LightGray
         rtc.Inserisci("N")
-        rtc.Inserisci("med", RelStileTes.RelPosTesto.ApicePedice)
+        rtc.Inserisci("med", RelStileTes.RelPosTesto.Pedice)
         rtc = New RelTabCella(rtr)
         rtc.StileCrea()
         rtc.Stile.SfoColore = Color.LightGray
-        rtc.Inserisci("j", RelStileTes.RelCarTipo.Speciale)
-        rtc.Inserisci("min", RelStileTes.RelPosTesto.ApicePedice)
+        rtc.Inserisci("j", RelStileTes.RelCarTipo.Greco)
+        rtc.Inserisci("min", RelStileTes.RelPosTesto.Pedice)
         rtc = New RelTabCella(rtr)
         rtc.StileCrea()
         rtc.Stile.SfoColore = Color.LightGray
-        rtc.Inserisci("j", RelStileTes.RelCarTipo.Speciale)
-        rtc.Inserisci("max", RelStileTes.RelPosTesto.ApicePedice)
+        rtc.Inserisci("j", RelStileTes.RelCarTipo.Greco)
+        rtc.Inserisci("max", RelStileTes.RelPosTesto.Pedice)
         rtc = New RelTabCella(rtr)
         rtc.StileCrea()
         rtc.Stile.SfoColore = Color.LightGray
-        rtc.Inserisci("j", RelStileTes.RelCarTipo.Speciale)
-        rtc.Inserisci("med", RelStileTes.RelPosTesto.ApicePedice)
+        rtc.Inserisci("j", RelStileTes.RelCarTipo.Greco)
+        rtc.Inserisci("med", RelStileTes.RelPosTesto.Pedice)
 
         If opz.OpzioniStatistica.ApproccioStatisticoSituazione <> GeoInterpretazione.MetodoStatisticoSituazione.Indefinito Then
             rtc = New RelTabCella(rtr)
             rtc.StileCrea()
             rtc.Stile.SfoColore = Color.LightGray
-            rtc.Inserisci("j", RelStileTes.RelCarTipo.Speciale)
-            rtc.Inserisci("k,05", RelStileTes.RelPosTesto.ApicePedice)
+            rtc.Inserisci("j", RelStileTes.RelCarTipo.Greco)
+            rtc.Inserisci("k,05", RelStileTes.RelPosTesto.Pedice)
             rtc = New RelTabCella(rtr)
             rtc.StileCrea()
             rtc.Stile.SfoColore = Color.LightGray
-            rtc.Inserisci("j", RelStileTes.RelCarTipo.Speciale)
-            rtc.Inserisci("k,95", RelStileTes.RelPosTesto.ApicePedice)
+            rtc.Inserisci("j", RelStileTes.RelCarTipo.Greco)
+            rtc.Inserisci("k,95", RelStileTes.RelPosTesto.Pedice)
         End If
     End Sub
 

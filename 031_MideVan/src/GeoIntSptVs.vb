@@ -364,7 +364,7 @@ Public NotInheritable Class GeoIntSptVs
         rcella.Stile.SfoColore = Color.LightGray
         rcella.Inserisci("Prova SPT (Standard Penetration Test) - ")
         rcella.Inserisci("Correlazioni N - V")
-        rcella.Inserisci("s", RelStileTes.RelPosTesto.Indice)
+        rcella.Inserisci("s", RelStileTes.RelPosTesto.Pedice)
         rcella.Inserisci(" ")
         rcella.Inserisci(UMisGrandezza.Velocita, orel.UMSistema, otes.OpzioniSimbolo)
 
@@ -410,7 +410,7 @@ Public NotInheritable Class GeoIntSptVs
         rcella.IntervalloColonne = 4 + elenco.Length
         rcella.Inserisci("Prova SPT (Standard Penetration Test) - ")
         rcella.Inserisci("Correlazioni N - V")
-        rcella.Inserisci("s", RelStileTes.RelPosTesto.Indice)
+        rcella.Inserisci("s", RelStileTes.RelPosTesto.Pedice)
         rcella.Inserisci(" ")
         rcella.Inserisci(UMisGrandezza.Velocita, orel.UMSistema, otes.OpzioniSimbolo)
 
@@ -422,21 +422,21 @@ Public NotInheritable Class GeoIntSptVs
         rcella = New RelTabCella(rriga)
         rcella.StileCrea()
         rcella.Stile.SfoColore = Color.LightGray
-        rcella.Inserisci("s", RelStileTes.RelCarTipo.SimboloLettera)
+        rcella.Inserisci("s", RelStileTes.RelCarTipo.Greco)
         rcella.Inserisci("'")
-        rcella.Inserisci("v0", RelStileTes.RelPosTesto.Indice)
+        rcella.Inserisci("v0", RelStileTes.RelPosTesto.Pedice)
         rcella = New RelTabCella(rriga)
         rcella.StileCrea()
         rcella.Stile.SfoColore = Color.LightGray
         rcella.Inserisci("N")
-        rcella.Inserisci("spt", RelStileTes.RelPosTesto.Indice)
+        rcella.Inserisci("spt", RelStileTes.RelPosTesto.Pedice)
         rcella = New RelTabCella(rriga)
         rcella.StileCrea()
         rcella.Stile.SfoColore = Color.LightGray
         rcella.Inserisci("(N")
-        rcella.Inserisci("1", RelStileTes.RelPosTesto.Indice)
+        rcella.Inserisci("1", RelStileTes.RelPosTesto.Pedice)
         rcella.Inserisci(")")
-        rcella.Inserisci("60", RelStileTes.RelPosTesto.Indice)
+        rcella.Inserisci("60", RelStileTes.RelPosTesto.Pedice)
         For i As Integer = 0 To elenco.Length - 1
             rcella = New RelTabCella(rriga)
             rcella.StileCrea()
@@ -558,25 +558,25 @@ Public NotInheritable Class GeoIntSptVs
         rcella.StileCrea()
         rcella.Stile.SfoColore = Color.LightGray
         rcella.Inserisci("N")
-        rcella.Inserisci("med", RelStileTes.RelPosTesto.Indice)
+        rcella.Inserisci("med", RelStileTes.RelPosTesto.Pedice)
         rcella = New RelTabCella(rriga)
         rcella.StileCrea()
         rcella.Stile.SfoColore = Color.LightGray
         rcella.Inserisci("V")
-        rcella.Inserisci("s", RelStileTes.RelPosTesto.Indice)
-        rcella.Inserisci(",min", RelStileTes.RelPosTesto.Indice)
+        rcella.Inserisci("s", RelStileTes.RelPosTesto.Pedice)
+        rcella.Inserisci(",min", RelStileTes.RelPosTesto.Pedice)
         rcella = New RelTabCella(rriga)
         rcella.StileCrea()
         rcella.Stile.SfoColore = Color.LightGray
         rcella.Inserisci("V")
-        rcella.Inserisci("s", RelStileTes.RelPosTesto.Indice)
-        rcella.Inserisci(",max", RelStileTes.RelPosTesto.Indice)
+        rcella.Inserisci("s", RelStileTes.RelPosTesto.Pedice)
+        rcella.Inserisci(",max", RelStileTes.RelPosTesto.Pedice)
         rcella = New RelTabCella(rriga)
         rcella.StileCrea()
         rcella.Stile.SfoColore = Color.LightGray
         rcella.Inserisci("V")
-        rcella.Inserisci("s", RelStileTes.RelPosTesto.Indice)
-        rcella.Inserisci(",med", RelStileTes.RelPosTesto.Indice)
+        rcella.Inserisci("s", RelStileTes.RelPosTesto.Pedice)
+        rcella.Inserisci(",med", RelStileTes.RelPosTesto.Pedice)
 
         If opz.OpzioniStatistica.ApproccioStatisticoSituazione <> GeoInterpretazione.MetodoStatisticoSituazione.Indefinito Then
 
@@ -584,15 +584,15 @@ Public NotInheritable Class GeoIntSptVs
             rcella.StileCrea()
             rcella.Stile.SfoColore = Color.LightGray
             rcella.Inserisci("V")
-            rcella.Inserisci("s", RelStileTes.RelPosTesto.Indice)
-            rcella.Inserisci(",k,05", RelStileTes.RelPosTesto.Indice)
+            rcella.Inserisci("s", RelStileTes.RelPosTesto.Pedice)
+            rcella.Inserisci(",k,05", RelStileTes.RelPosTesto.Pedice)
 
             rcella = New RelTabCella(rriga)
             rcella.StileCrea()
             rcella.Stile.SfoColore = Color.LightGray
             rcella.Inserisci("V")
-            rcella.Inserisci("s", RelStileTes.RelPosTesto.Indice)
-            rcella.Inserisci(",k,95", RelStileTes.RelPosTesto.Indice)
+            rcella.Inserisci("s", RelStileTes.RelPosTesto.Pedice)
+            rcella.Inserisci(",k,95", RelStileTes.RelPosTesto.Pedice)
 
         End If
 

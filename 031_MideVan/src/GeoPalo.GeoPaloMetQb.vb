@@ -689,12 +689,12 @@ Protected Function CalcolaQbConAreaBase3(ByVal dp As GeoDatiPalo, ByVal ida As I
           ' the larger of the two is shown, labelled min or med.
           If DsGra <> 1 AndAlso DsRag <> 1 Then
             .Inserisci(". Si applica ")
-            .Inserisci("x", RelStileTes.RelCarTipo.Corsivo)
+            .Inserisci("x", RelStileTes.RelCarTipo.Greco)
             If DsGra > DsRag Then
-              .Inserisci("min", RelStileTes.RelPosTesto.Indice)
+              .Inserisci("min", RelStileTes.RelPosTesto.Pedice)
               .Inserisci(String.Format("={0:N2}", DsGra))
             Else
-              .Inserisci("med", RelStileTes.RelPosTesto.Indice)
+              .Inserisci("med", RelStileTes.RelPosTesto.Pedice)
               .Inserisci(String.Format("={0:N2}", DsRag))
             End If
           End If
@@ -705,19 +705,19 @@ Protected Function CalcolaQbConAreaBase3(ByVal dp As GeoDatiPalo, ByVal ida As I
             .Inserisci(dp.Portate.QbDati(ida).Qbc(vk), UMisConvenzioni.Tipologia.Portata, orel.UMConvenzioni, otr.OpzioniNumero)
           Next
           .Inserisci(". Si sceglie il valore minore tra la portata minima e la portata media, applicando ")
-          .Inserisci("x", RelStileTes.RelCarTipo.Corsivo)
-          .Inserisci("min", RelStileTes.RelPosTesto.Indice)
+          .Inserisci("x", RelStileTes.RelCarTipo.Greco)
+          .Inserisci("min", RelStileTes.RelPosTesto.Pedice)
           .Inserisci(String.Format("={0:N2}", DsGra))
           .Inserisci(" e ")
-          .Inserisci("x", RelStileTes.RelCarTipo.Corsivo)
-          .Inserisci("med", RelStileTes.RelPosTesto.Indice)
+          .Inserisci("x", RelStileTes.RelCarTipo.Greco)
+          .Inserisci("med", RelStileTes.RelPosTesto.Pedice)
           .Inserisci(String.Format("={0:N2}", DsRag))
         End If
       End If
       If fsic.UsaFsPalo Then
         .Inserisci(". Si applica ")
-        .Inserisci("g", RelStileTes.RelCarTipo.Corsivo)
-        .Inserisci("b", RelStileTes.RelPosTesto.Indice)
+        .Inserisci("g", RelStileTes.RelCarTipo.Greco)
+        .Inserisci("b", RelStileTes.RelPosTesto.Pedice)
         .Inserisci(String.Format("={0:N2}", fsic.FsPalo(dp.Palo.Tipo)))
         .Inserisci(". ")
       End If
@@ -1056,12 +1056,12 @@ Protected Function CalcolaQaacConAreaBase3(ByVal dp As GeoDatiPalo, ByVal iaac A
           .Inserisci(dp.Portate.QaacDati(iaac, ida).Qbc(0), UMisConvenzioni.Tipologia.Portata, orel.UMConvenzioni, otr)
           If DsGra <> 1 AndAlso DsRag <> 1 Then
             .Inserisci(". Si applica ")
-            .Inserisci("x", RelStileTes.RelCarTipo.Corsivo)
+            .Inserisci("x", RelStileTes.RelCarTipo.Greco)
             If DsGra > DsRag Then
-              .Inserisci("min", RelStileTes.RelPosTesto.Indice)
+              .Inserisci("min", RelStileTes.RelPosTesto.Pedice)
               .Inserisci(String.Format("={0:N2}", DsGra))
             Else
-              .Inserisci("med", RelStileTes.RelPosTesto.Indice)
+              .Inserisci("med", RelStileTes.RelPosTesto.Pedice)
               .Inserisci(String.Format("={0:N2}", DsRag))
             End If
           End If
@@ -1072,19 +1072,19 @@ Protected Function CalcolaQaacConAreaBase3(ByVal dp As GeoDatiPalo, ByVal iaac A
             .Inserisci(dp.Portate.QaacDati(iaac, ida).Qbc(vk), UMisConvenzioni.Tipologia.Portata, orel.UMConvenzioni, otr.OpzioniNumero)
           Next
           .Inserisci(". Si sceglie il valore minore tra la portata minima e la portata media, applicando ")
-          .Inserisci("x", RelStileTes.RelCarTipo.Corsivo)
-          .Inserisci("min", RelStileTes.RelPosTesto.Indice)
+          .Inserisci("x", RelStileTes.RelCarTipo.Greco)
+          .Inserisci("min", RelStileTes.RelPosTesto.Pedice)
           .Inserisci(String.Format("={0:N2}", DsGra))
           .Inserisci(" e ")
-          .Inserisci("x", RelStileTes.RelCarTipo.Corsivo)
-          .Inserisci("med", RelStileTes.RelPosTesto.Indice)
+          .Inserisci("x", RelStileTes.RelCarTipo.Greco)
+          .Inserisci("med", RelStileTes.RelPosTesto.Pedice)
           .Inserisci(String.Format("={0:N2}", DsRag))
         End If
       End If
       If fsic.UsaFsPalo Then
         .Inserisci(". Si applica ")
-        .Inserisci("g", RelStileTes.RelCarTipo.Corsivo)
-        .Inserisci("b", RelStileTes.RelPosTesto.Indice)
+        .Inserisci("g", RelStileTes.RelCarTipo.Greco)
+        .Inserisci("b", RelStileTes.RelPosTesto.Pedice)
         .Inserisci(String.Format("={0:N2}", fsic.FsPalo(dp.Palo.Tipo)))
         .Inserisci(". ")
       End If

@@ -659,7 +659,7 @@ Public NotInheritable Class GeoPaloInsMetKs
             rel = New RelEParagrafo(orel.Relazione)
             If rb Then
                 rel.Inserisci("ks")
-                rel.Inserisci("o,med", RelStileTes.RelPosTesto.Indice)
+                rel.Inserisci("o,med", RelStileTes.RelPosTesto.Pedice)
                 rel.Inserisci(String.Format(" medio, su {0} metodi, vale ", dp.Portate.KsDatiNumero(ist)))
                 rel.Inserisci(dp.Portate.KsoMed(ist), UMisConvenzioni.Tipologia.Lunghezza, orel.UMConvenzioni, opttes)
                 rel.Inserisci(".")
@@ -725,7 +725,7 @@ Public NotInheritable Class GeoPaloInsMetKs
             If rb Then
                 If tpe > 0 Then
                     rel.Inserisci("ks")
-                    rel.Inserisci("o,med", RelStileTes.RelPosTesto.Indice)
+                    rel.Inserisci("o,med", RelStileTes.RelPosTesto.Pedice)
                     rel.Inserisci(String.Format(" medio pesato, su {0} metodi, vale ", dp.Portate.KsDatiNumero(ist)))
                     rel.Inserisci(dp.Portate.KsoMed(ist), UMisConvenzioni.Tipologia.Lunghezza, orel.UMConvenzioni, opttes)
                     rel.Inserisci(".")
@@ -788,7 +788,7 @@ Public NotInheritable Class GeoPaloInsMetKs
             rel = New RelEParagrafo(orel.Relazione)
             If rb Then
                 rel.Inserisci("ks")
-                rel.Inserisci("o,med", RelStileTes.RelPosTesto.Indice)
+                rel.Inserisci("o,med", RelStileTes.RelPosTesto.Pedice)
                 rel.Inserisci(String.Format(" minimo, su {0} metodi, vale ", dp.Portate.KsDatiNumero(ist)))
                 rel.Inserisci(dp.Portate.KsoMed(ist), UMisConvenzioni.Tipologia.Lunghezza, orel.UMConvenzioni, opttes)
                 rel.Inserisci(".")
@@ -845,7 +845,7 @@ Public NotInheritable Class GeoPaloInsMetKs
             rel = New RelEParagrafo(orel.Relazione)
             If rb Then
                 rel.Inserisci("ks")
-                rel.Inserisci("o,med", RelStileTes.RelPosTesto.Indice)
+                rel.Inserisci("o,med", RelStileTes.RelPosTesto.Pedice)
                 rel.Inserisci(String.Format(" massimo, su {0} metodi, vale ", dp.Portate.KsDatiNumero(ist)))
                 rel.Inserisci(dp.Portate.KsoMed(ist), UMisConvenzioni.Tipologia.Lunghezza, orel.UMConvenzioni, opttes)
                 rel.Inserisci(".")

@@ -2465,14 +2465,14 @@ Option Explicit On
                r = New RelEParagrafo(rel.Relazione)
                If res Then
                     r.Inserisci("Q")
-                    r.Inserisci("sc,d", RelStileTes.RelPosTesto.Indice)
+                    r.Inserisci("sc,d", RelStileTes.RelPosTesto.Pedice)
                     r.Inserisci(String.Format(" media, su {0} metodi, vale ", dp.Portate.QsDatiNumero(ist)))
                     r.Inserisci(dp.Portate.QscParz(ist), UMisConvenzioni.Tipologia.Forza, rel.UMConvenzioni, umt)
                     ' s/D is printed as a percentage with two decimals, so a ratio of 0.0125
                     ' prints as 1.25%.
                     r.Inserisci(String.Format(" (s/D={0:N2}%), ", dp.Portate.QsSDcParz(ist) * 100))
                     r.Inserisci("Q")
-                    r.Inserisci("st,d", RelStileTes.RelPosTesto.Indice)
+                    r.Inserisci("st,d", RelStileTes.RelPosTesto.Pedice)
                     r.Inserisci(dp.Portate.QstParz(ist), UMisConvenzioni.Tipologia.Forza, rel.UMConvenzioni, umt)
                     r.Inserisci(String.Format(" (s/D={0:N2}%).", dp.Portate.QsSDtParz(ist) * 100))
                Else
@@ -2574,12 +2574,12 @@ Option Explicit On
                     ' function still returns True. Only this message tells the two cases apart.
                     If p > 0 Then
                          r.Inserisci("Q")
-                         r.Inserisci("sc,d", RelStileTes.RelPosTesto.Indice)
+                         r.Inserisci("sc,d", RelStileTes.RelPosTesto.Pedice)
                          r.Inserisci(String.Format(" media pesata, su {0} metodi, vale ", dp.Portate.QsDatiNumero(ist)))
                          r.Inserisci(dp.Portate.QscParz(ist), UMisConvenzioni.Tipologia.Forza, rel.UMConvenzioni, umt)
                          r.Inserisci(String.Format(" (s/D={0:N2}%), ", dp.Portate.QsSDcParz(ist) * 100))
                          r.Inserisci("Q")
-                         r.Inserisci("st,d", RelStileTes.RelPosTesto.Indice)
+                         r.Inserisci("st,d", RelStileTes.RelPosTesto.Pedice)
                          r.Inserisci(dp.Portate.QstParz(ist), UMisConvenzioni.Tipologia.Forza, rel.UMConvenzioni, umt)
                          r.Inserisci(String.Format(" (s/D={0:N2}%).", dp.Portate.QsSDtParz(ist) * 100))
                     Else
@@ -2672,12 +2672,12 @@ Option Explicit On
                r = New RelEParagrafo(rel.Relazione)
                If res Then
                     r.Inserisci("Q")
-                    r.Inserisci("sc,d", RelStileTes.RelPosTesto.Indice)
+                    r.Inserisci("sc,d", RelStileTes.RelPosTesto.Pedice)
                     r.Inserisci(String.Format(" minima, su {0} metodi, vale ", dp.Portate.QsDatiNumero(ist)))
                     r.Inserisci(dp.Portate.QscParz(ist), UMisConvenzioni.Tipologia.Forza, rel.UMConvenzioni, umt)
                     r.Inserisci(String.Format(" (s/D={0:N2}%), ", dp.Portate.QsSDcParz(ist) * 100))
                     r.Inserisci("Q")
-                    r.Inserisci("st,d", RelStileTes.RelPosTesto.Indice)
+                    r.Inserisci("st,d", RelStileTes.RelPosTesto.Pedice)
                     r.Inserisci(dp.Portate.QstParz(ist), UMisConvenzioni.Tipologia.Forza, rel.UMConvenzioni, umt)
                     r.Inserisci(String.Format(" (s/D={0:N2}%).", dp.Portate.QsSDtParz(ist) * 100))
                Else
@@ -2767,12 +2767,12 @@ Option Explicit On
                r = New RelEParagrafo(rel.Relazione)
                If res Then
                     r.Inserisci("Q")
-                    r.Inserisci("sc,d", RelStileTes.RelPosTesto.Indice)
+                    r.Inserisci("sc,d", RelStileTes.RelPosTesto.Pedice)
                     r.Inserisci(String.Format(" massima, su {0} metodi, vale ", dp.Portate.QsDatiNumero(ist)))
                     r.Inserisci(dp.Portate.QscParz(ist), UMisConvenzioni.Tipologia.Forza, rel.UMConvenzioni, umt)
                     r.Inserisci(String.Format(" (s/D={0:N2}%), ", dp.Portate.QsSDcParz(ist) * 100))
                     r.Inserisci("Q")
-                    r.Inserisci("st,d", RelStileTes.RelPosTesto.Indice)
+                    r.Inserisci("st,d", RelStileTes.RelPosTesto.Pedice)
                     r.Inserisci(dp.Portate.QstParz(ist), UMisConvenzioni.Tipologia.Forza, rel.UMConvenzioni, umt)
                     r.Inserisci(String.Format(" (s/D={0:N2}%).", dp.Portate.QsSDtParz(ist) * 100))
                Else

@@ -679,7 +679,7 @@ Public NotInheritable Class GeoPaloInsMetTr
       ' The result goes into a new paragraph, after the inline list written by CalcolaTrElenco.
       p = New RelEParagrafo(rel.Relazione)
       If (ok) Then
-        p.Inserisci("R") : p.Inserisci("tr,d", RelStileTes.RelPosTesto.IniziaPedice)
+        p.Inserisci("R") : p.Inserisci("tr,d", RelStileTes.RelPosTesto.Pedice)
         p.Inserisci(String.Format(" media, su {0} metodi, vale ", _
                                   dp.Portate.TrDatiNumero(ist)))
         p.Inserisci(dp.Portate.TrcParz(ist), UMisConvenzioni.Tipologia.Resistenza, rel.UMConvenzioni, ot)
@@ -779,7 +779,7 @@ Public NotInheritable Class GeoPaloInsMetTr
         ' ok can be True while scp is 0. The results are then already zeroed and the report
         ' explains the zero weight sum instead of printing a value.
         If (scp > 0) Then
-          p.Inserisci("R") : p.Inserisci("tr,d", RelStileTes.RelPosTesto.IniziaPedice)
+          p.Inserisci("R") : p.Inserisci("tr,d", RelStileTes.RelPosTesto.Pedice)
           p.Inserisci(String.Format(" media pesata, su {0} metodi, vale ", _
                                     dp.Portate.TrDatiNumero(ist)))
           p.Inserisci(dp.Portate.TrcParz(ist), UMisConvenzioni.Tipologia.Resistenza, rel.UMConvenzioni, ot)
@@ -873,7 +873,7 @@ Public NotInheritable Class GeoPaloInsMetTr
     If (rel IsNot Nothing) Then
       p = New RelEParagrafo(rel.Relazione)
       If (ok) Then
-        p.Inserisci("R") : p.Inserisci("tr,d", RelStileTes.RelPosTesto.IniziaPedice)
+        p.Inserisci("R") : p.Inserisci("tr,d", RelStileTes.RelPosTesto.Pedice)
         p.Inserisci(String.Format(" minima, su {0} metodi, vale ", _
                                   dp.Portate.TrDatiNumero(ist)))
         p.Inserisci(dp.Portate.TrcParz(ist), UMisConvenzioni.Tipologia.Resistenza, rel.UMConvenzioni, ot)
@@ -956,7 +956,7 @@ Public NotInheritable Class GeoPaloInsMetTr
     If (rel IsNot Nothing) Then
       p = New RelEParagrafo(rel.Relazione)
       If (ok) Then
-        p.Inserisci("R") : p.Inserisci("tr,d", RelStileTes.RelPosTesto.IniziaPedice)
+        p.Inserisci("R") : p.Inserisci("tr,d", RelStileTes.RelPosTesto.Pedice)
         p.Inserisci(String.Format(" massima, su {0} metodi, vale ", _
                                   dp.Portate.TrDatiNumero(ist)))
         p.Inserisci(dp.Portate.TrcParz(ist), UMisConvenzioni.Tipologia.Resistenza, rel.UMConvenzioni, ot)

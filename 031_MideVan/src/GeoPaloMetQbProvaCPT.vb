@@ -56,13 +56,13 @@ Imports MideVan.Err
     Dim t As RelTesto
     t = New RelTesto : t.Stringa = "q"
     p.Inserisci(t)
-    t = New RelTesto : t.Stringa = "lim" : t.StileCrea() : t.Stile.Posizione = RelStileTes.RelPosTesto.ApiceInferiore
+    t = New RelTesto : t.Stringa = "lim" : t.StileCrea() : t.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
     p.Inserisci(t)
     t = New RelTesto : t.Stringa = " = "
     p.Inserisci(t)
     t = New RelTesto : t.Stringa = "q"
     p.Inserisci(t)
-    t = New RelTesto : t.Stringa = "c" : t.StileCrea() : t.Stile.Posizione = RelStileTes.RelPosTesto.ApiceInferiore
+    t = New RelTesto : t.Stringa = "c" : t.StileCrea() : t.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
     p.Inserisci(t)
     t = New RelTesto : t.Stringa = " < 15 MPa"
     p.Inserisci(t)
@@ -490,7 +490,7 @@ Imports MideVan.Err
 
       If crok Then
         rp.Inserisci("La base del palo si trova alla quota z")
-        rp.Inserisci("b", RelStileTes.RelPosTesto.ApiceInferiore)
+        rp.Inserisci("b", RelStileTes.RelPosTesto.Pedice)
         rp.Inserisci(" = ")
         rp.Inserisci(zbp, UMisConvenzioni.Tipologia.Lunghezza, orel.UMConvenzioni, op)
 
@@ -498,12 +498,12 @@ Imports MideVan.Err
         ' bare numbers followed by a single unit symbol.
         If dp.Portate.QbDati(ida).CuNumero = 1 Then
           rp.Inserisci(", dove si riscontra una resistenza alla punta q")
-          rp.Inserisci("c", RelStileTes.RelPosTesto.ApiceInferiore)
+          rp.Inserisci("c", RelStileTes.RelPosTesto.Pedice)
           rp.Inserisci(" = ")
           rp.Inserisci(qcresp(0), UMisConvenzioni.Tipologia.Tensione, orel.UMConvenzioni, op)
         Else
           rp.Inserisci(", dove si riscontrano i seguenti valori di resistenza alla punta q")
-          rp.Inserisci("c", RelStileTes.RelPosTesto.ApiceInferiore)
+          rp.Inserisci("c", RelStileTes.RelPosTesto.Pedice)
           rp.Inserisci(String.Format(" ({0} prove): ", dp.Portate.QbDati(ida).CuNumero))
           For idp2 As Integer = 0 To dp.Portate.QbDati(ida).CuNumero - 1
             If idp2 > 0 Then rp.Inserisci(", ")
@@ -702,18 +702,18 @@ Imports MideVan.Err
       If crok Then
 
         rp.Inserisci("L'allargamento anulare si trova alla quota z")
-        rp.Inserisci("b", RelStileTes.RelPosTesto.ApiceInferiore)
+        rp.Inserisci("b", RelStileTes.RelPosTesto.Pedice)
         rp.Inserisci(" = ")
         rp.Inserisci(zbp, UMisConvenzioni.Tipologia.Lunghezza, orel.UMConvenzioni, op)
 
         If dp.Portate.QaacDati(iaac, ida).CuNumero = 1 Then
           rp.Inserisci(", dove si riscontra una resistenza alla punta q")
-          rp.Inserisci("c", RelStileTes.RelPosTesto.ApiceInferiore)
+          rp.Inserisci("c", RelStileTes.RelPosTesto.Pedice)
           rp.Inserisci(" = ")
           rp.Inserisci(qcresp(0), UMisConvenzioni.Tipologia.Tensione, orel.UMConvenzioni, op)
         Else
           rp.Inserisci(", dove si riscontrano i seguenti valori di resistenza alla punta q")
-          rp.Inserisci("c", RelStileTes.RelPosTesto.ApiceInferiore)
+          rp.Inserisci("c", RelStileTes.RelPosTesto.Pedice)
           rp.Inserisci(String.Format(" ({0} prove): ", dp.Portate.QaacDati(iaac, ida).CuNumero))
           For idp2 As Integer = 0 To dp.Portate.QaacDati(iaac, ida).CuNumero - 1
             If idp2 > 0 Then rp.Inserisci(", ")

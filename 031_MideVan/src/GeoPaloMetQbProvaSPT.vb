@@ -56,7 +56,7 @@ Partial Public NotInheritable Class GeoPaloMetQbProvaSPT
     t = New RelTesto
     t.Stringa = "a"
     t.StileCrea()
-    t.Stile.CarTipo = RelStileTes.RelCarTipo.Corsivo
+    t.Stile.CarTipo = RelStileTes.RelCarTipo.Greco
     r.Inserisci(t)
     t = New RelTesto
     t.Stringa = " R N"
@@ -332,11 +332,11 @@ Partial Public NotInheritable Class GeoPaloMetQbProvaSPT
       rtxt.Inserisci(String.Format("viene scelto un coefficiente di correlazione R = {0:N2} ", erre))
       If dp.Portate.QbDati(ida).CuNumero = 1 Then
         rtxt.Inserisci("e un coefficiente correttivo ")
-        rtxt.Inserisci("a", RelStileTes.RelCarTipo.Corsivo)
+        rtxt.Inserisci("a", RelStileTes.RelCarTipo.Greco)
         rtxt.Inserisci(String.Format(" = {0:N3} (Weltman e Healy, 1978). ", alfa(0)))
       Else
         rtxt.Inserisci("ed i seguenti coefficienti correttivi ")
-        rtxt.Inserisci("a", RelStileTes.RelCarTipo.Corsivo)
+        rtxt.Inserisci("a", RelStileTes.RelCarTipo.Greco)
         rtxt.Inserisci(" (Weltman e Healy, 1978): ")
         For i = 0 To dp.Portate.QbDati(ida).CuNumero - 1
           If i > 0 Then
@@ -513,11 +513,11 @@ Partial Public NotInheritable Class GeoPaloMetQbProvaSPT
       rtxt.Inserisci(String.Format("viene scelto un coefficiente di correlazione R = {0:N2} ", erre))
       If dp.Portate.QaacDati(iaac, ida).CuNumero = 1 Then
         rtxt.Inserisci("e un coefficiente correttivo ")
-        rtxt.Inserisci("a", RelStileTes.RelCarTipo.Corsivo)
+        rtxt.Inserisci("a", RelStileTes.RelCarTipo.Greco)
         rtxt.Inserisci(String.Format(" = {0:N3} (Weltman e Healy, 1978). ", alfa(0)))
       Else
         rtxt.Inserisci("ed i seguenti coefficienti correttivi ")
-        rtxt.Inserisci("a", RelStileTes.RelCarTipo.Corsivo)
+        rtxt.Inserisci("a", RelStileTes.RelCarTipo.Greco)
         rtxt.Inserisci(" (Weltman e Healy, 1978): ")
         For i = 0 To dp.Portate.QaacDati(iaac, ida).CuNumero - 1
           If i > 0 Then

@@ -186,16 +186,16 @@ Public NotInheritable Class GeoPaloMetQsAvvitato
         par.Inserisci(" e della tensione verticale efficace ")
         par.Inserisci("s", RelStileTes.RelCarTipo.Greco)
         par.Inserisci("'")
-        par.Inserisci("v", RelStileTes.RelPosTesto.FissoBasso)
+        par.Inserisci("v", RelStileTes.RelPosTesto.Pedice)
         par.Inserisci(". Nel tratto a spirale, usualmente si può porre k = k")
-        par.Inserisci("0", RelStileTes.RelPosTesto.FissoBasso)
+        par.Inserisci("0", RelStileTes.RelPosTesto.Pedice)
         par.Inserisci(", ")
         par.Inserisci("d", RelStileTes.RelCarTipo.Greco)
         par.Inserisci(" = ")
         par.Inserisci("j", RelStileTes.RelCarTipo.Greco)
         par.Inserisci("', e superficie laterale valutata in funzione del diametro della spira. ")
         par.Inserisci("Lungo l'asta del palo (tratto privo di spire), normalmente si pone k = 0.7k")
-        par.Inserisci("0", RelStileTes.RelPosTesto.FissoBasso)
+        par.Inserisci("0", RelStileTes.RelPosTesto.Pedice)
         par.Inserisci(", ")
         par.Inserisci("d", RelStileTes.RelCarTipo.Greco)
         par.Inserisci("=2/3")
@@ -203,11 +203,11 @@ Public NotInheritable Class GeoPaloMetQsAvvitato
         par.Inserisci("', e superficie laterale valutata in funzione del diametro dell'asta. ")
         par.Inserisci("Per terreni coesivi, l'attrito laterale è valutato in termini di tensioni totali, " & _
                       "utilizzando la resistenza al taglio non drenata s")
-        par.Inserisci("u", RelStileTes.RelPosTesto.FissoBasso)
+        par.Inserisci("u", RelStileTes.RelPosTesto.Pedice)
         par.Inserisci(", moltiplicata per un coefficiente di adesione ")
         par.Inserisci("a", RelStileTes.RelCarTipo.Greco)
         par.Inserisci(". In condizioni drenate, viene inoltre valutata la profondità critica z")
-        par.Inserisci("c", RelStileTes.RelPosTesto.FissoBasso)
+        par.Inserisci("c", RelStileTes.RelPosTesto.Pedice)
         par.Inserisci(" oltre cui l'attrito rimane costante, secondo il diametro del palo.")
         par.Inserisci(" Questo metodo e' applicabile a terreni non coesivi e coesivi, solo per pali infissi per avvitamento.")
         '
@@ -238,7 +238,7 @@ Public NotInheritable Class GeoPaloMetQsAvvitato
         t = New RelTesto
         t.Stringa = "s,lim"
         t.StileCrea()
-        t.Stile.Posizione = RelStileTes.RelPosTesto.FissoBasso
+        t.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
         par.Inserisci(t)
         '
         ' -- = k tan(d)s'v0 (terreno non coesivo)
@@ -265,7 +265,7 @@ Public NotInheritable Class GeoPaloMetQsAvvitato
         t = New RelTesto()
         t.Stringa = "v0"
         t.StileCrea()
-        t.Stile.Posizione = RelStileTes.RelPosTesto.FissoBasso
+        t.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
         par.Inserisci(t)
         t = New RelTesto()
         t.Stringa = " (terreno non coesivo)"
@@ -284,7 +284,7 @@ Public NotInheritable Class GeoPaloMetQsAvvitato
         t = New RelTesto
         t.Stringa = "s,lim"
         t.StileCrea()
-        t.Stile.Posizione = RelStileTes.RelPosTesto.FissoBasso
+        t.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
         par.Inserisci(t)
         '
         ' -- = a s(u) (terreno coesivo)
@@ -303,7 +303,7 @@ Public NotInheritable Class GeoPaloMetQsAvvitato
         t = New RelTesto()
         t.Stringa = "u"
         t.StileCrea()
-        t.Stile.Posizione = RelStileTes.RelPosTesto.FissoBasso
+        t.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
         par.Inserisci(t)
         t = New RelTesto()
         t.Stringa = " (terreno coesivo)"
@@ -812,7 +812,7 @@ Public NotInheritable Class GeoPaloMetQsAvvitato
             ' -- Quota critica.
             If Me.m_mzc <> MetodoZcSuD.Nessuno Then
                 rp.Inserisci("La quota critica z")
-                rp.Inserisci("c", RelStileTes.RelPosTesto.FissoBasso)
+                rp.Inserisci("c", RelStileTes.RelPosTesto.Pedice)
                 rp.Inserisci(" vale ")
                 rp.Inserisci(zc, VisMat.MatCoord, rel.UMConvenzioni, op)
                 rp.Inserisci(". La quota di interesse (")
@@ -821,7 +821,7 @@ Public NotInheritable Class GeoPaloMetQsAvvitato
                 ' test that fixes the stress at zc in CalcolaFiK0S1vNon.
                 If zvis < zc Then
                     rp.Inserisci(") è al di sotto della profondità critica, perciò nei calcoli si usa z")
-                    rp.Inserisci("c", RelStileTes.RelPosTesto.FissoBasso)
+                    rp.Inserisci("c", RelStileTes.RelPosTesto.Pedice)
                     rp.Inserisci(". ")
                 Else
                     rp.Inserisci(") è al di sopra della profondità critica. ")
@@ -841,9 +841,9 @@ Public NotInheritable Class GeoPaloMetQsAvvitato
                 ' Subscript d when the FsTerreno correction was applied to phi, k otherwise,
                 ' matching the angle used in the calculation.
                 If fsic.UsaFsTerreno Then
-                    rp.Inserisci("d", RelStileTes.RelPosTesto.FissoBasso)
+                    rp.Inserisci("d", RelStileTes.RelPosTesto.Pedice)
                 Else
-                    rp.Inserisci("k", RelStileTes.RelPosTesto.FissoBasso)
+                    rp.Inserisci("k", RelStileTes.RelPosTesto.Pedice)
                 End If
                 rp.Inserisci(" (angolo di resistenza al taglio) = ")
                 If deltac <> 1.0 Then
@@ -859,7 +859,7 @@ Public NotInheritable Class GeoPaloMetQsAvvitato
                     rp.Inserisci(String.Format("{0:N3}×", k0c))
                 End If
                 rp.Inserisci("K")
-                rp.Inserisci("0", RelStileTes.RelPosTesto.FissoBasso)
+                rp.Inserisci("0", RelStileTes.RelPosTesto.Pedice)
                 rp.Inserisci(" (coeff. di spinta a riposo) = ")
                 If k0c <> 1.0 Then
                     rp.Inserisci(String.Format("{0:N3}×{1:N3} = {2:N3}. ", k0c, k0(0), k0c * k0(0)))
@@ -869,7 +869,7 @@ Public NotInheritable Class GeoPaloMetQsAvvitato
                 rp.Inserisci("La tensione verticale efficace vale ")
                 rp.Inserisci("s", RelStileTes.RelCarTipo.Greco)
                 rp.Inserisci("'")
-                rp.Inserisci("v", RelStileTes.RelPosTesto.FissoBasso)
+                rp.Inserisci("v", RelStileTes.RelPosTesto.Pedice)
                 rp.Inserisci(" = ")
                 rp.Inserisci(s1v(0), VisMat.MatForza, rel.UMConvenzioni, op)
                 rp.Inserisci(". ")
@@ -891,9 +891,9 @@ Public NotInheritable Class GeoPaloMetQsAvvitato
                 ct.Inserisci("j", RelStileTes.RelCarTipo.Greco)
                 ct.Inserisci("' ")
                 If fsic.UsaFsTerreno Then
-                    ct.Inserisci("d", RelStileTes.RelPosTesto.FissoBasso)
+                    ct.Inserisci("d", RelStileTes.RelPosTesto.Pedice)
                 Else
-                    ct.Inserisci("k", RelStileTes.RelPosTesto.FissoBasso)
+                    ct.Inserisci("k", RelStileTes.RelPosTesto.Pedice)
                 End If
                 ct = New RelTabCella(rg)
                 ct.StileCrea()
@@ -908,13 +908,13 @@ Public NotInheritable Class GeoPaloMetQsAvvitato
                 ct.StileCrea()
                 ct.Stile.SfoColore = Drawing.Color.LightGray
                 ct.Inserisci("K")
-                ct.Inserisci("0", RelStileTes.RelPosTesto.FissoBasso)
+                ct.Inserisci("0", RelStileTes.RelPosTesto.Pedice)
                 ct = New RelTabCella(rg)
                 ct.StileCrea()
                 ct.Stile.SfoColore = Drawing.Color.LightGray
                 ct.Inserisci("s", RelStileTes.RelCarTipo.Greco)
                 ct.Inserisci("'")
-                ct.Inserisci("v", RelStileTes.RelPosTesto.FissoBasso)
+                ct.Inserisci("v", RelStileTes.RelPosTesto.Pedice)
                 ct.Inserisci(VisMat.MatForza, rel.UMConvenzioni, op.OpzioniSimbolo)
                 '
                 ' Ciclo sui terreni
@@ -1010,13 +1010,13 @@ Public NotInheritable Class GeoPaloMetQsAvvitato
                 rp.Inserisci(String.Format(" vale {0:N3}. ", aac(0)))
                 rp.Inserisci("La resistenza al taglio non drenata vale ")
                 rp.Inserisci("s")
-                rp.Inserisci("u", RelStileTes.RelPosTesto.FissoBasso)
+                rp.Inserisci("u", RelStileTes.RelPosTesto.Pedice)
                 ' Subscript d when su was corrected by FsTerreno, k otherwise, as in
                 ' CalcolaSuAlfaCoe.
                 If fsic.UsaFsTerreno Then
-                    rp.Inserisci(",d", RelStileTes.RelPosTesto.FissoBasso)
+                    rp.Inserisci(",d", RelStileTes.RelPosTesto.Pedice)
                 Else
-                    rp.Inserisci(",k", RelStileTes.RelPosTesto.FissoBasso)
+                    rp.Inserisci(",k", RelStileTes.RelPosTesto.Pedice)
                 End If
                 rp.Inserisci(" = ")
                 rp.Inserisci(su(0), VisMat.MatForza, rel.UMConvenzioni, op)
@@ -1039,11 +1039,11 @@ Public NotInheritable Class GeoPaloMetQsAvvitato
                 ct.StileCrea()
                 ct.Stile.SfoColore = Drawing.Color.LightGray
                 ct.Inserisci("s")
-                ct.Inserisci("u", RelStileTes.RelPosTesto.FissoBasso)
+                ct.Inserisci("u", RelStileTes.RelPosTesto.Pedice)
                 If fsic.UsaFsTerreno Then
-                    ct.Inserisci(",d", RelStileTes.RelPosTesto.FissoBasso)
+                    ct.Inserisci(",d", RelStileTes.RelPosTesto.Pedice)
                 Else
-                    ct.Inserisci(",k", RelStileTes.RelPosTesto.FissoBasso)
+                    ct.Inserisci(",k", RelStileTes.RelPosTesto.Pedice)
                 End If
                 ct.Inserisci(VisMat.MatForza, rel.UMConvenzioni, op.OpzioniSimbolo)
                 For i = 0 To dp.Portate.QsDati(dp.QcStratoInd(iqc), ida).CuNumero - 1

@@ -83,13 +83,13 @@ Public NotInheritable Class GeoPaloMetQsGenerale
     Public Shared Overloads Sub Descrizione(rl As IRelInsElementi)
         Dim p As New RelEParagrafo(rl)
         p.Inserisci("L'attrito laterale è valutato in termini di tensioni efficaci, in funzione di un coefficiente di spinta orizzontale K, dell'angolo di attrito palo-terreno ")
-        p.Inserisci("d", RelStileTes.RelCarTipo.GreekItalic)
+        p.Inserisci("d", RelStileTes.RelCarTipo.Greco)
         p.Inserisci(" e della tensione verticale efficace ")
-        p.Inserisci("s", RelStileTes.RelCarTipo.GreekItalic)
+        p.Inserisci("s", RelStileTes.RelCarTipo.Greco)
         p.Inserisci("'")
-        p.Inserisci("v", RelStileTes.RelPosTesto.Indice)
+        p.Inserisci("v", RelStileTes.RelPosTesto.Pedice)
         p.Inserisci(". Viene inoltre valutata la profondità critica z")
-        p.Inserisci("c", RelStileTes.RelPosTesto.Indice)
+        p.Inserisci("c", RelStileTes.RelPosTesto.Pedice)
         p.Inserisci(" oltre cui l'attrito rimane costante, secondo il diametro del palo.")
         p.Inserisci(" Questo metodo e' applicabile a terreni non coesivi, sia per pali infissi che per pali trivellati.")
 
@@ -109,7 +109,7 @@ Public NotInheritable Class GeoPaloMetQsGenerale
         t = New RelTesto
         t.Stringa = "s,lim"
         t.StileCrea()
-        t.Stile.Posizione = RelStileTes.RelPosTesto.Indice
+        t.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
         p.Inserisci(t)
         t = New RelTesto
         t.Stringa = " = K "
@@ -117,7 +117,7 @@ Public NotInheritable Class GeoPaloMetQsGenerale
         t = New RelTesto
         t.Stringa = "s"
         t.StileCrea()
-        t.Stile.CarTipo = RelStileTes.RelCarTipo.GreekItalic
+        t.Stile.CarTipo = RelStileTes.RelCarTipo.Greco
         p.Inserisci(t)
         t = New RelTesto
         t.Stringa = "'"
@@ -125,7 +125,7 @@ Public NotInheritable Class GeoPaloMetQsGenerale
         t = New RelTesto
         t.Stringa = "v0"
         t.StileCrea()
-        t.Stile.Posizione = RelStileTes.RelPosTesto.Indice
+        t.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
         p.Inserisci(t)
         t = New RelTesto
         t.Stringa = " tan"
@@ -133,7 +133,7 @@ Public NotInheritable Class GeoPaloMetQsGenerale
         t = New RelTesto
         t.Stringa = "d"
         t.StileCrea()
-        t.Stile.CarTipo = RelStileTes.RelCarTipo.GreekItalic
+        t.Stile.CarTipo = RelStileTes.RelCarTipo.Greco
         p.Inserisci(t)
         rl.Aggiungi(p)
     End Sub
@@ -711,7 +711,7 @@ Public NotInheritable Class GeoPaloMetQsGenerale
 
             p = New RelEParagrafo(rel.Relazione)
             p.Inserisci("La quota critica z")
-            p.Inserisci("c", RelStileTes.RelPosTesto.Indice)
+            p.Inserisci("c", RelStileTes.RelPosTesto.Pedice)
             p.Inserisci(" vale ")
             p.Inserisci(d1, UMisConvenzioni.Tipologia.Quota, rel.UMConvenzioni, sopz)
             p.Inserisci(". La quota di interesse (")
@@ -720,7 +720,7 @@ Public NotInheritable Class GeoPaloMetQsGenerale
             ' stress actually used.
             If zc < d1 Then
                 p.Inserisci(") è al di sotto della profondità critica, perciò nei calcoli si usa z")
-                p.Inserisci("c", RelStileTes.RelPosTesto.Indice)
+                p.Inserisci("c", RelStileTes.RelPosTesto.Pedice)
                 p.Inserisci(".")
             Else
                 p.Inserisci(") è al di sopra della profondità critica.")
@@ -729,15 +729,15 @@ Public NotInheritable Class GeoPaloMetQsGenerale
             ' table.
             If dp.Portate.QsDati(dp.QcStratoInd(iqc), ida).CuNumero = 1 Then
                 p.Inserisci(" La tensione verticale efficace vale ")
-                p.Inserisci("s", RelStileTes.RelCarTipo.GreekItalic)
+                p.Inserisci("s", RelStileTes.RelCarTipo.Greco)
                 p.Inserisci("'")
-                p.Inserisci("v", RelStileTes.RelPosTesto.Indice)
+                p.Inserisci("v", RelStileTes.RelPosTesto.Pedice)
                 p.Inserisci(" = ")
                 p.Inserisci(s1v(0), UMisConvenzioni.Tipologia.Tensione, rel.UMConvenzioni, sopz)
                 p.Inserisci(". Il coefficiente ")
-                p.Inserisci("b", RelStileTes.RelCarTipo.GreekItalic)
+                p.Inserisci("b", RelStileTes.RelCarTipo.Greco)
                 p.Inserisci(" = K tan(")
-                p.Inserisci("d", RelStileTes.RelCarTipo.GreekItalic)
+                p.Inserisci("d", RelStileTes.RelCarTipo.Greco)
                 p.Inserisci(String.Format(") vale {0:N3}. ", betac(0)))
                 p.Inserisci("L'attrito laterale calcolato è ")
                 p.Inserisci(dp.Portate.QsDati(dp.QcStratoInd(iqc), ida).QcFsc(0, iqc), UMisConvenzioni.Tipologia.Tensione, rel.UMConvenzioni, sopz)
@@ -750,14 +750,14 @@ Public NotInheritable Class GeoPaloMetQsGenerale
                 c = New RelTabCella(r)
                 c.StileCrea()
                 c.Stile.SfoColore = Drawing.Color.LightGray
-                c.Inserisci("s", RelStileTes.RelCarTipo.GreekItalic)
+                c.Inserisci("s", RelStileTes.RelCarTipo.Greco)
                 c.Inserisci("'")
-                c.Inserisci("v", RelStileTes.RelPosTesto.Indice)
+                c.Inserisci("v", RelStileTes.RelPosTesto.Pedice)
                 c.Inserisci(UMisConvenzioni.Tipologia.Tensione, rel.UMConvenzioni, sopz.OpzioniSimbolo)
                 c = New RelTabCella(r)
                 c.StileCrea()
                 c.Stile.SfoColore = Drawing.Color.LightGray
-                c.Inserisci("d", RelStileTes.RelCarTipo.GreekItalic)
+                c.Inserisci("d", RelStileTes.RelCarTipo.Greco)
                 c.Inserisci(UMisGrandezza.AngoloPiano, rel.UMSistema, sopz.OpzioniSimbolo)
                 c = New RelTabCella(r)
                 c.StileCrea()
@@ -766,7 +766,7 @@ Public NotInheritable Class GeoPaloMetQsGenerale
                 c = New RelTabCella(r)
                 c.StileCrea()
                 c.Stile.SfoColore = Drawing.Color.LightGray
-                c.Inserisci("b", RelStileTes.RelCarTipo.GreekItalic)
+                c.Inserisci("b", RelStileTes.RelCarTipo.Greco)
 
                 ' Rows follow cu index order, matching the list of friction values written
                 ' after the table.

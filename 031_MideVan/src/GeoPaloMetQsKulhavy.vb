@@ -51,9 +51,9 @@ Imports System.Xml
     rp.Inserisci(" e della tensione verticale efficace ")
     rp.Inserisci("s", RelStileTes.RelCarTipo.Greco)
     rp.Inserisci("'")
-    rp.Inserisci("v", RelStileTes.RelPosTesto.ApiceAuto)
+    rp.Inserisci("v", RelStileTes.RelPosTesto.Pedice)
     rp.Inserisci(". Viene inoltre valutata la profondità critica z")
-    rp.Inserisci("c", RelStileTes.RelPosTesto.ApiceAuto)
+    rp.Inserisci("c", RelStileTes.RelPosTesto.Pedice)
     rp.Inserisci(" oltre cui l'attrito rimane costante, secondo il diametro del palo.")
     rp.Inserisci(" I valori di queste grandezze sono stimati secondo le indicazioni di Kulhavy (1983).")
     rp.Inserisci(" Questo metodo e' applicabile a terreni non coesivi, sia per pali infissi che per pali trivellati.")
@@ -77,7 +77,7 @@ Imports System.Xml
     rt = New RelTesto()
     rt.Stringa = "s,lim"
     rt.StileCrea()
-    rt.Stile.Posizione = RelStileTes.RelPosTesto.ApiceAuto
+    rt.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
     rp.Inserisci(rt)
 
     rt = New RelTesto()
@@ -97,7 +97,7 @@ Imports System.Xml
     rt = New RelTesto()
     rt.Stringa = "v0"
     rt.StileCrea()
-    rt.Stile.Posizione = RelStileTes.RelPosTesto.ApiceAuto
+    rt.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
     rp.Inserisci(rt)
 
     rt = New RelTesto()
@@ -492,7 +492,7 @@ Imports System.Xml
 
       rp = New RelEParagrafo(rel.Relazione)
       rp.Inserisci("La quota critica z")
-      rp.Inserisci("c", RelStileTes.RelPosTesto.ApiceAuto)
+      rp.Inserisci("c", RelStileTes.RelPosTesto.Pedice)
       rp.Inserisci(" vale ")
       rp.Inserisci(z_c, UMisConvenzioni.Tipologia.Lunghezza, rel.UMConvenzioni, ump_tes)
       rp.Inserisci(". La quota di interesse (")
@@ -501,7 +501,7 @@ Imports System.Xml
       ' Lower elevation means greater depth, so z < z_c matches the stress being taken at z_c.
       If z < z_c Then
         rp.Inserisci(") è al di sotto della profondità critica, perciò nei calcoli si usa z")
-        rp.Inserisci("c", RelStileTes.RelPosTesto.ApiceAuto)
+        rp.Inserisci("c", RelStileTes.RelPosTesto.Pedice)
         rp.Inserisci(".")
       Else
         rp.Inserisci(") è al di sopra della profondità critica.")
@@ -514,7 +514,7 @@ Imports System.Xml
         rp.Inserisci(" La tensione verticale efficace è ")
         rp.Inserisci("s", RelStileTes.RelCarTipo.Greco)
         rp.Inserisci("'")
-        rp.Inserisci("v", RelStileTes.RelPosTesto.ApiceAuto)
+        rp.Inserisci("v", RelStileTes.RelPosTesto.Pedice)
         rp.Inserisci(" = ")
         rp.Inserisci(s1v_x_qs_x_cu(0), UMisConvenzioni.Tipologia.Tensione, rel.UMConvenzioni, ump_tes)
         rp.Inserisci(", e l'angolo di resistenza al taglio del terreno è ")
@@ -522,14 +522,14 @@ Imports System.Xml
         rp.Inserisci("'")
         ' The superscript shows whether the angle was corrected by FsTerreno.
         If (fsic.UsaFsTerreno) Then
-          rp.Inserisci("d", RelStileTes.RelPosTesto.ApiceAuto)
+          rp.Inserisci("d", RelStileTes.RelPosTesto.Pedice)
         Else
-          rp.Inserisci("k", RelStileTes.RelPosTesto.ApiceAuto)
+          rp.Inserisci("k", RelStileTes.RelPosTesto.Pedice)
         End If
         rp.Inserisci(" = ")
         rp.Inserisci(fi_x_qs_x_cu(0), UMisGrandezza.AngoloPiano, rel.UMSistema, ump_tes)
         rp.Inserisci(", da cui si ricava il coefficiente di spinta a riposo K")
-        rp.Inserisci("0", RelStileTes.RelPosTesto.ApiceAuto)
+        rp.Inserisci("0", RelStileTes.RelPosTesto.Pedice)
         rp.Inserisci(" = ")
         rp.Inserisci(String.Format("{0:N2}. ", k0_x_qs_x_cu(0)))
 
@@ -539,9 +539,9 @@ Imports System.Xml
         rp.Inserisci("j", RelStileTes.RelCarTipo.Greco)
         rp.Inserisci("'")
         If (fsic.UsaFsTerreno) Then
-          rp.Inserisci("d", RelStileTes.RelPosTesto.ApiceAuto)
+          rp.Inserisci("d", RelStileTes.RelPosTesto.Pedice)
         Else
-          rp.Inserisci("k", RelStileTes.RelPosTesto.ApiceAuto)
+          rp.Inserisci("k", RelStileTes.RelPosTesto.Pedice)
         End If
         rp.Inserisci(". Nel caso analizzato")
         Select Case matq1
@@ -561,7 +561,7 @@ Imports System.Xml
 
 
         rp.Inserisci("Il coefficiente di spinta orizzontale K dipende da K")
-        rp.Inserisci("0", RelStileTes.RelPosTesto.ApiceAuto)
+        rp.Inserisci("0", RelStileTes.RelPosTesto.Pedice)
 
         rp.Inserisci(". Nel caso analizzato")
         Select Case dp.Palo.Tipo
@@ -608,7 +608,7 @@ Imports System.Xml
         cel.Stile.SfoColore = Drawing.Color.LightGray
         cel.Inserisci("s", RelStileTes.RelCarTipo.Greco)
         cel.Inserisci("'")
-        cel.Inserisci("v", RelStileTes.RelPosTesto.ApiceAuto)
+        cel.Inserisci("v", RelStileTes.RelPosTesto.Pedice)
         cel.Inserisci(UMisConvenzioni.Tipologia.Tensione, rel.UMConvenzioni, ump_tes.OpzioniSimbolo)
 
         cel = New RelTabCella(riga)
@@ -617,9 +617,9 @@ Imports System.Xml
         cel.Inserisci("j", RelStileTes.RelCarTipo.Greco)
         cel.Inserisci("' ")
         If (fsic.UsaFsTerreno) Then
-          cel.Inserisci("d", RelStileTes.RelPosTesto.ApiceAuto)
+          cel.Inserisci("d", RelStileTes.RelPosTesto.Pedice)
         Else
-          cel.Inserisci("k", RelStileTes.RelPosTesto.ApiceAuto)
+          cel.Inserisci("k", RelStileTes.RelPosTesto.Pedice)
         End If
         cel.Inserisci(UMisGrandezza.AngoloPiano, rel.UMSistema, ump_tes.OpzioniSimbolo)
 
@@ -627,7 +627,7 @@ Imports System.Xml
         cel.StileCrea()
         cel.Stile.SfoColore = Drawing.Color.LightGray
         cel.Inserisci("k")
-        cel.Inserisci("0", RelStileTes.RelPosTesto.ApiceAuto)
+        cel.Inserisci("0", RelStileTes.RelPosTesto.Pedice)
 
         cel = New RelTabCella(riga)
         cel.StileCrea()

@@ -26,47 +26,47 @@ Public NotInheritable Class GeoPaloMetQsMeardi
         Return "Metodo proposto da Meardi (1983). Questo metodo e' applicabile a terreni non coesivi, solo per pali trivellati."
     End Function
 
-    Public Overloads Shared Sub Descrizione(ByVal rl As Rilevazioni.IRelInsElementi)
-        Dim par As New Relazione.RelEParagrafo(rl)
+    Public Overloads Shared Sub Descrizione(ByVal rl As IRelInsElementi)
+        Dim par As New RelEParagrafo(rl)
         par.Inserisci("L'attrito laterale è valutato in funzione della pressione del cls durante il getto e dall'angolo di resistenza al taglio del terreno, fino al raggiungimento di un valore asintotico ad una certa profondità. L'espressione proposta da Meardi (1983) è riportata di seguito.")
         par.Inserisci(" Questo metodo e' applicabile a terreni non coesivi, solo per pali trivellati.")
         RelFormula(rl)
     End Sub
 
-    Private Shared Sub RelFormula(ByVal rl As Rilevazioni.IRelInsElementi)
-        Dim par As New Relazione.RelEParagrafo
-        Dim t As Relazione.RelTesto
-        t = New Relazione.RelTesto With {.Stringa = "f"}
+    Private Shared Sub RelFormula(ByVal rl As IRelInsElementi)
+        Dim par As New RelEParagrafo
+        Dim t As RelTesto
+        t = New RelTesto With {.Stringa = "f"}
         par.Inserisci(t)
-        t = New Relazione.RelTesto With {.Stringa = "s,lim"}
+        t = New RelTesto With {.Stringa = "s,lim"}
         t.StileCrea()
-        t.Stile.Posizione = Relazione.RelStileTes.RelPosTesto.Suffisso
+        t.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
         par.Inserisci(t)
-        t = New Relazione.RelTesto With {.Stringa = " = "}
+        t = New RelTesto With {.Stringa = " = "}
         par.Inserisci(t)
-        t = New Relazione.RelTesto With {.Stringa = "g"}
+        t = New RelTesto With {.Stringa = "g"}
         t.StileCrea()
-        t.Stile.CarTipo = Relazione.RelStileTes.RelCarTipo.Simbolo
+        t.Stile.CarTipo = RelStileTes.RelCarTipo.Greco
         par.Inserisci(t)
-        t = New Relazione.RelTesto With {.Stringa = "c"}
+        t = New RelTesto With {.Stringa = "c"}
         t.StileCrea()
-        t.Stile.Posizione = Relazione.RelStileTes.RelPosTesto.Suffisso
+        t.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
         par.Inserisci(t)
-        t = New Relazione.RelTesto With {.Stringa = " z tan"}
+        t = New RelTesto With {.Stringa = " z tan"}
         par.Inserisci(t)
-        t = New Relazione.RelTesto With {.Stringa = "j"}
+        t = New RelTesto With {.Stringa = "j"}
         t.StileCrea()
-        t.Stile.CarTipo = Relazione.RelStileTes.RelCarTipo.Simbolo
+        t.Stile.CarTipo = RelStileTes.RelCarTipo.Greco
         par.Inserisci(t)
-        t = New Relazione.RelTesto With {.Stringa = "'"}
+        t = New RelTesto With {.Stringa = "'"}
         par.Inserisci(t)
-        t = New Relazione.RelTesto With {.Stringa = " (costante per z>z"}
+        t = New RelTesto With {.Stringa = " (costante per z>z"}
         par.Inserisci(t)
-        t = New Relazione.RelTesto With {.Stringa = "max"}
+        t = New RelTesto With {.Stringa = "max"}
         t.StileCrea()
-        t.Stile.Posizione = Relazione.RelStileTes.RelPosTesto.Suffisso
+        t.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
         par.Inserisci(t)
-        t = New Relazione.RelTesto With {.Stringa = ")"}
+        t = New RelTesto With {.Stringa = ")"}
         par.Inserisci(t)
         rl.Aggiungi(par)
     End Sub
@@ -189,14 +189,14 @@ Public NotInheritable Class GeoPaloMetQsMeardi
         Dim fia() As Double
         Dim pres As Double
         Dim i As Integer
-        Dim par As Relazione.RelEParagrafo
+        Dim par As RelEParagrafo
         Dim tann As Double
         Dim ft As Double
         Dim j As Integer, k As Integer
         Dim fills As Double
 
         Dim opt As UMis.OpzTesto
-        Dim relo As Relazione.RelEParagrafo
+        Dim relo As RelEParagrafo
 
         ' The slots are cleared first, so any early return leaves zeros rather than values from an
         ' earlier run.
@@ -215,7 +215,7 @@ Public NotInheritable Class GeoPaloMetQsMeardi
             ' On liquefiable soil the friction stays at the zeros written above, and the call
             ' still counts as a success.
             If rel IsNot Nothing Then
-                par = New Relazione.RelEParagrafo(rel.Relazione)
+                par = New RelEParagrafo(rel.Relazione)
                 par.Inserisci("Il terreno è soggetto a liquefazione, si assume pertanto resistenza nulla.")
             End If
             Return True
@@ -242,13 +242,13 @@ Public NotInheritable Class GeoPaloMetQsMeardi
         If rel IsNot Nothing Then
             opt = UMis.OpzTesto.Predefinito
 
-            relo = New Relazione.RelEParagrafo(rel.Relazione)
+            relo = New RelEParagrafo(rel.Relazione)
             relo.Inserisci("Il valore della pressione tra palo e terreno, funzione dell'approfondimento z, è (")
-            relo.Inserisci("g", Relazione.RelStileTes.RelCarTipo.Simbolo)
-            relo.Inserisci("cls", Relazione.RelStileTes.RelPosTesto.Suffisso)
-            relo.Inserisci(" - ", Relazione.RelStileTes.RelCarTipo.Simbolo)
-            relo.Inserisci("g", Relazione.RelStileTes.RelCarTipo.Simbolo)
-            relo.Inserisci("w", Relazione.RelStileTes.RelPosTesto.Suffisso)
+            relo.Inserisci("g", RelStileTes.RelCarTipo.Greco)
+            relo.Inserisci("cls", RelStileTes.RelPosTesto.Pedice)
+            relo.Inserisci(" - ", RelStileTes.RelCarTipo.Greco)
+            relo.Inserisci("g", RelStileTes.RelCarTipo.Greco)
+            relo.Inserisci("w", RelStileTes.RelPosTesto.Pedice)
             relo.Inserisci(")z = ")
             relo.Inserisci(pres, UMisConvenzioni.Tipologia.Pressione, rel.UMConvenzioni, opt)
             relo.Inserisci(". ")
@@ -256,14 +256,14 @@ Public NotInheritable Class GeoPaloMetQsMeardi
             ' Otherwise the values are listed and the unit symbol is written once.
             If dp.Portate.QsDati(dp.QcStratoInd(iqc), ida).CuNumero = 1 Then
                 relo.Inserisci("L'angolo di resistenza al taglio del terreno ")
-                relo.Inserisci("j", Relazione.RelStileTes.RelCarTipo.Simbolo)
+                relo.Inserisci("j", RelStileTes.RelCarTipo.Greco)
                 relo.Inserisci("'")
                 ' The subscript follows the same switch that decided whether phi was corrected
                 ' through FsTerreno.
                 If fsic.UsaFsTerreno Then
-                    relo.Inserisci("d", Relazione.RelStileTes.RelPosTesto.Suffisso)
+                    relo.Inserisci("d", RelStileTes.RelPosTesto.Pedice)
                 Else
-                    relo.Inserisci("k", Relazione.RelStileTes.RelPosTesto.Suffisso)
+                    relo.Inserisci("k", RelStileTes.RelPosTesto.Pedice)
                 End If
                 relo.Inserisci(" è ")
                 relo.Inserisci(fia(0), UMisGrandezza.AngoloPiano, rel.UMSistema, opt)
@@ -272,12 +272,12 @@ Public NotInheritable Class GeoPaloMetQsMeardi
                 relo.Inserisci(".")
             Else
                 relo.Inserisci(String.Format("L'angolo di resistenza al taglio del terreno vale ({0} valori) ", dp.Portate.QsDati(dp.QcStratoInd(iqc), ida).CuNumero))
-                relo.Inserisci("j", Relazione.RelStileTes.RelCarTipo.Simbolo)
+                relo.Inserisci("j", RelStileTes.RelCarTipo.Greco)
                 relo.Inserisci("'")
                 If fsic.UsaFsTerreno Then
-                    relo.Inserisci("d", Relazione.RelStileTes.RelPosTesto.Suffisso)
+                    relo.Inserisci("d", RelStileTes.RelPosTesto.Pedice)
                 Else
-                    relo.Inserisci("k", Relazione.RelStileTes.RelPosTesto.Suffisso)
+                    relo.Inserisci("k", RelStileTes.RelPosTesto.Pedice)
                 End If
                 relo.Inserisci(" = ")
                 For j = 0 To dp.Portate.QsDati(dp.QcStratoInd(iqc), ida).CuNumero - 1
@@ -291,7 +291,7 @@ Public NotInheritable Class GeoPaloMetQsMeardi
                 relo.Inserisci(".")
 
                 ' The friction list goes in a separate paragraph from the angle list.
-                relo = New Relazione.RelEParagrafo(rel.Relazione)
+                relo = New RelEParagrafo(rel.Relazione)
                 relo.Inserisci("I valori di attrito laterale calcolati sono: ")
                 For j = 0 To dp.Portate.QsDati(dp.QcStratoInd(iqc), ida).CuNumero - 1
                     If j > 0 Then
@@ -326,7 +326,7 @@ Public NotInheritable Class GeoPaloMetQsMeardi
     End Function
 
     Public Overrides Function Indicato(ByVal dp As Geo.GeoDatiPalo, ByVal ist As Integer, _
-                                       ByVal cdd As Boolean, ByVal rl As Rilevazioni.IRelInsElementi) As Geo.MCalIndicazione
+                                       ByVal cdd As Boolean, ByVal rl As IRelInsElementi) As Geo.MCalIndicazione
         Dim m_ind As Geo.MCalIndicazione
         Dim tp As GeoTerreno
 

@@ -17,53 +17,53 @@ Public NotInheritable Class GeoPaloMetQsMeyerhof
         Return "Correlazione empirica con i risultati di prova SPT suggerita da Meyerhof (1976). Questo metodo e' applicabile a terreni non coesivi, sia per pali infissi che per pali trivellati."
     End Function
 
-    Public Overloads Shared Sub Descrizione(ByVal rl As Rilevazioni.IRelInsElementi)
+    Public Overloads Shared Sub Descrizione(ByVal rl As IRelInsElementi)
 
-        Dim par As New Relazione.RelEParagrafo(rl)
+        Dim par As New RelEParagrafo(rl)
         par.Inserisci("La capacità portante può essere valutata in base ai risultati di prove penetrometrice dinamiche. La correlazione proposta da Meyerhof (1976) e' espressa dalle seguenti correlazioni. ")
         par.Inserisci("Questo metodo e' applicabile a terreni non coesivi, sia per pali infissi che per pali trivellati.")
 
         RelFormula(rl)
     End Sub
 
-    Private Shared Sub RelFormula(ByVal rl As Rilevazioni.IRelInsElementi)
-        Dim t As Relazione.RelTesto
-        Dim par As Relazione.RelEParagrafo
+    Private Shared Sub RelFormula(ByVal rl As IRelInsElementi)
+        Dim t As RelTesto
+        Dim par As RelEParagrafo
 
-        par = New Relazione.RelEParagrafo
+        par = New RelEParagrafo
 
-        t = New Relazione.RelTesto With {.Stringa = "f"}
+        t = New RelTesto With {.Stringa = "f"}
         par.Inserisci(t)
-        t = New Relazione.RelTesto With {.Stringa = "s,lim"}
+        t = New RelTesto With {.Stringa = "s,lim"}
         t.StileCrea()
-        t.Stile.Posizione = Relazione.RelStileTes.RelPosTesto.Suffisso
+        t.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
         par.Inserisci(t)
-        t = New Relazione.RelTesto With {.Stringa = " = "}
+        t = New RelTesto With {.Stringa = " = "}
         par.Inserisci(t)
-        t = New Relazione.RelTesto With {.Stringa = "0.002 N"}
+        t = New RelTesto With {.Stringa = "0.002 N"}
         par.Inserisci(t)
-        t = New Relazione.RelTesto With {.Stringa = "SPT"}
+        t = New RelTesto With {.Stringa = "SPT"}
         t.StileCrea()
-        t.Stile.Posizione = Relazione.RelStileTes.RelPosTesto.Suffisso
+        t.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
         par.Inserisci(t)
-        t = New Relazione.RelTesto With {.Stringa = " [MPa] (infisso), "}
+        t = New RelTesto With {.Stringa = " [MPa] (infisso), "}
         par.Inserisci(t)
 
-        t = New Relazione.RelTesto With {.Stringa = "f"}
+        t = New RelTesto With {.Stringa = "f"}
         par.Inserisci(t)
-        t = New Relazione.RelTesto With {.Stringa = "s,lim"}
+        t = New RelTesto With {.Stringa = "s,lim"}
         t.StileCrea()
-        t.Stile.Posizione = Relazione.RelStileTes.RelPosTesto.Suffisso
+        t.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
         par.Inserisci(t)
-        t = New Relazione.RelTesto With {.Stringa = " = "}
+        t = New RelTesto With {.Stringa = " = "}
         par.Inserisci(t)
-        t = New Relazione.RelTesto With {.Stringa = "0.001 N"}
+        t = New RelTesto With {.Stringa = "0.001 N"}
         par.Inserisci(t)
-        t = New Relazione.RelTesto With {.Stringa = "SPT"}
+        t = New RelTesto With {.Stringa = "SPT"}
         t.StileCrea()
-        t.Stile.Posizione = Relazione.RelStileTes.RelPosTesto.Suffisso
+        t.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
         par.Inserisci(t)
-        t = New Relazione.RelTesto With {.Stringa = " [MPa] (trivellato)."}
+        t = New RelTesto With {.Stringa = " [MPa] (trivellato)."}
         par.Inserisci(t)
 
         rl.Aggiungi(par)
@@ -134,13 +134,13 @@ Public NotInheritable Class GeoPaloMetQsMeyerhof
                                            ByVal eer As IErrAscoltatoreEsteso) As Boolean
         Dim mes As ModEsecPalo
         Dim j As Integer
-        Dim par As Relazione.RelEParagrafo
+        Dim par As RelEParagrafo
         Dim fream, ft As Double
         Dim i As Integer
         Dim nspt As Double
 
         Dim opt As UMis.OpzTesto
-        Dim relo As Relazione.RelEParagrafo
+        Dim relo As RelEParagrafo
 
         ' The slots are cleared first, so a rejected check or liquefiable soil leaves zeros.
         If dp.QcStratoInd(iqc) >= 0 Then
@@ -156,7 +156,7 @@ Public NotInheritable Class GeoPaloMetQsMeyerhof
         If Not dp.QcLiqOk(iqc) Then
             ' Liquefiable soil keeps zero friction, and the call still succeeds.
             If rel IsNot Nothing Then
-                par = New Relazione.RelEParagrafo(rel.Relazione)
+                par = New RelEParagrafo(rel.Relazione)
                 par.Inserisci("Il terreno è soggetto a liquefazione, si assume pertanto resistenza nulla.")
             End If
             Return True
@@ -180,7 +180,7 @@ Public NotInheritable Class GeoPaloMetQsMeyerhof
 
             opt = UMis.OpzTesto.Predefinito
 
-            relo = New Relazione.RelEParagrafo(rel.Relazione)
+            relo = New RelEParagrafo(rel.Relazione)
             If dp.Portate.QsDati(dp.QcStratoInd(iqc), ida).CuNumero = 1 Then
                 ' N1 formatting follows the current culture, unlike the unit-aware values written
                 ' elsewhere in the report.
@@ -254,7 +254,7 @@ Public NotInheritable Class GeoPaloMetQsMeyerhof
         Return Me.CalcolaQsConSommaFs3(dp, ist, ida, fsic, orel, eer)
     End Function
 
-    Public Overrides Function Indicato(ByVal dp As Geo.GeoDatiPalo, ByVal ist As Integer, ByVal cdd As Boolean, ByVal rl As Rilevazioni.IRelInsElementi) As Geo.MCalIndicazione
+    Public Overrides Function Indicato(ByVal dp As Geo.GeoDatiPalo, ByVal ist As Integer, ByVal cdd As Boolean, ByVal rl As IRelInsElementi) As Geo.MCalIndicazione
         Dim m_ind As Geo.MCalIndicazione
         Dim tp As GeoTerreno
 

@@ -51,7 +51,7 @@ Public NotInheritable Class GeoPaloMetQsReese
         rt = New RelTesto()
         rt.Stringa = "s,lim"
         rt.StileCrea()
-        rt.Stile.Posizione = RelStileTes.RelPosTesto.Indice
+        rt.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
         rp.Inserisci(rt)
 
         rt = New RelTesto()
@@ -65,7 +65,7 @@ Public NotInheritable Class GeoPaloMetQsReese
         rt = New RelTesto()
         rt.Stringa = "SPT"
         rt.StileCrea()
-        rt.Stile.Posizione = RelStileTes.RelPosTesto.Indice
+        rt.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
         rp.Inserisci(rt)
 
         rt = New RelTesto()

@@ -46,7 +46,7 @@ Public NotInheritable Class GeoPaloMetQsReeseONeill
         rt = New RelTesto()
         rt.Stringa = "s,lim"
         rt.StileCrea()
-        rt.Stile.Posizione = RelStileTes.RelPosTesto.Indice
+        rt.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
         rp.Inserisci(rt)
 
         rt = New RelTesto()
@@ -56,7 +56,7 @@ Public NotInheritable Class GeoPaloMetQsReeseONeill
         rt = New RelTesto()
         rt.Stringa = "0.5"
         rt.StileCrea()
-        rt.Stile.Posizione = RelStileTes.RelPosTesto.Esponente
+        rt.Stile.Posizione = RelStileTes.RelPosTesto.Apice
         rp.Inserisci(rt)
 
         rt = New RelTesto()
@@ -76,7 +76,7 @@ Public NotInheritable Class GeoPaloMetQsReeseONeill
         rt = New RelTesto()
         rt.Stringa = "v0"
         rt.StileCrea()
-        rt.Stile.Posizione = RelStileTes.RelPosTesto.Indice
+        rt.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
         rp.Inserisci(rt)
 
         rt = New RelTesto()
@@ -233,7 +233,7 @@ Public NotInheritable Class GeoPaloMetQsReeseONeill
             rp.Inserisci("La tensione verticale efficace ")
             rp.Inserisci("s", RelStileTes.RelCarTipo.Greco)
             rp.Inserisci("'")
-            rp.Inserisci("v", RelStileTes.RelPosTesto.Indice)
+            rp.Inserisci("v", RelStileTes.RelPosTesto.Pedice)
             rp.Inserisci(" è ")
             rp.Inserisci(sv, UMisConvenzioni.Tipologia.Pressione, rel.UMConvenzioni, opt)
 

@@ -105,7 +105,7 @@ Partial Public NotInheritable Class GeoPaloMetQsRoccia
     tes.Stringa = "u"
     tes.StileCrea()
     ' Subscript "u", so the header reads q with subscript u.
-    tes.Stile.Posizione = RelStileTes.RelPosTesto.Indice
+    tes.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
     tbc.Inserisci(tes)
     tes = New RelTesto
     tes.Stringa = " min. [MPa]"
@@ -120,7 +120,7 @@ Partial Public NotInheritable Class GeoPaloMetQsRoccia
     tes = New RelTesto
     tes.Stringa = "u"
     tes.StileCrea()
-    tes.Stile.Posizione = RelStileTes.RelPosTesto.Indice
+    tes.Stile.Posizione = RelStileTes.RelPosTesto.Pedice
     tbc.Inserisci(tes)
     tes = New RelTesto
     tes.Stringa = " max. [MPa]"
@@ -523,9 +523,9 @@ Partial Public NotInheritable Class GeoPaloMetQsRoccia
       If m_mfm = MetodoFsMalta.ClsFcd Then
         ' "f" followed by the subscript "cd" renders fcd in the report.
         par.Inserisci("L'attrito limite, determinato dalla resistenza del cls f")
-        par.Inserisci("cd", RelStileTes.RelPosTesto.Indice)
+        par.Inserisci("cd", RelStileTes.RelPosTesto.Pedice)
         par.Inserisci(String.Format(" è {0:N3} f", m_mfm1r))
-        par.Inserisci("cd", RelStileTes.RelPosTesto.Indice)
+        par.Inserisci("cd", RelStileTes.RelPosTesto.Pedice)
         par.Inserisci(" = ")
         ' The cap value is printed even when the rock value is lower and the cap does not
         ' govern.
@@ -540,11 +540,11 @@ Partial Public NotInheritable Class GeoPaloMetQsRoccia
                                     "L'attrito limite, determinato dalla resistenza " & _
                                     "a compressione monoassiale della roccia, è {0:N3} q", _
                                     m_rfq))
-        par.Inserisci("u", RelStileTes.RelPosTesto.Indice)
+        par.Inserisci("u", RelStileTes.RelPosTesto.Pedice)
         If fsic.UsaFsTerreno Then
-          par.Inserisci("d", RelStileTes.RelPosTesto.Indice)
+          par.Inserisci("d", RelStileTes.RelPosTesto.Pedice)
         Else
-          par.Inserisci("k", RelStileTes.RelPosTesto.Indice)
+          par.Inserisci("k", RelStileTes.RelPosTesto.Pedice)
         End If
         par.Inserisci(" = ")
         ' This is the rock-governed value before the concrete cap. When the cap applies, the
@@ -563,11 +563,11 @@ Partial Public NotInheritable Class GeoPaloMetQsRoccia
                                     "L'attrito limite, determinato dalla resistenza " & _
                                     "a compressione monoassiale della roccia, è {0:N3} q", _
                                     m_rfq))
-        par.Inserisci("u", RelStileTes.RelPosTesto.Indice)
+        par.Inserisci("u", RelStileTes.RelPosTesto.Pedice)
         If fsic.UsaFsTerreno Then
-          par.Inserisci("d", RelStileTes.RelPosTesto.Indice)
+          par.Inserisci("d", RelStileTes.RelPosTesto.Pedice)
         Else
-          par.Inserisci("k", RelStileTes.RelPosTesto.Indice)
+          par.Inserisci("k", RelStileTes.RelPosTesto.Pedice)
         End If
         par.Inserisci( _
                       String.Format(" ({0} valori) = ", _

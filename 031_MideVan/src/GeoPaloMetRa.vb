@@ -788,7 +788,7 @@ Public MustInherit Class GeoPaloMetRa
                     ' then only the larger one.
                     If csi_min <> 1.0 AndAlso csi_med <> 1.0 Then
                         r_p.Inserisci(". Si applica ")
-                        r_p.Inserisci("x", RelStileTes.RelCarTipo.Greca)
+                        r_p.Inserisci("x", RelStileTes.RelCarTipo.Greco)
                         If csi_min > csi_med Then
                             r_p.Inserisci("min", RelStileTes.RelPosTesto.Pedice)
                             r_p.Inserisci(String.Format("={0:N2}", csi_min))
@@ -811,18 +811,18 @@ Public MustInherit Class GeoPaloMetRa
                     ' Lists csi_min and csi_med because, with more than one curve,
                     ' CercaIndiceRaat receives both.
                     r_p.Inserisci(". Si sceglie il valore minore tra la resistenza minima e la resistenza media, applicando ")
-                    r_p.Inserisci("x", RelStileTes.RelCarTipo.Greca)
+                    r_p.Inserisci("x", RelStileTes.RelCarTipo.Greco)
                     r_p.Inserisci("min", RelStileTes.RelPosTesto.Pedice)
                     r_p.Inserisci(String.Format("={0:N2}", csi_min))
                     r_p.Inserisci(" e ")
-                    r_p.Inserisci("x", RelStileTes.RelCarTipo.Greca)
+                    r_p.Inserisci("x", RelStileTes.RelCarTipo.Greco)
                     r_p.Inserisci("med", RelStileTes.RelPosTesto.Pedice)
                     r_p.Inserisci(String.Format("={0:N2}", csi_med))
                 End If
             End If
             If fsic.UsaFsAncoraggio Then
                 r_p.Inserisci(". Si applica ")
-                r_p.Inserisci("g", RelStileTes.RelCarTipo.Greca)
+                r_p.Inserisci("g", RelStileTes.RelCarTipo.Greco)
                 r_p.Inserisci("b", RelStileTes.RelPosTesto.Pedice)
                 r_p.Inserisci(String.Format("={0:N2}", fsic.FsAncoraggio.GammaRap))
                 r_p.Inserisci(". ")

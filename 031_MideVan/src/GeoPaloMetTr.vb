@@ -656,7 +656,7 @@ Public MustInherit Class GeoPaloMetTr
                     ' from 1. Only the larger one is printed, labelled min or med.
                     If sr <> 1 AndAlso sp <> 1 Then
                         ro.Inserisci(". Si applica ")
-                        ro.Inserisci("x", RelStileTes.RelCarTipo.MatCar)
+                        ro.Inserisci("x", RelStileTes.RelCarTipo.Greco)
                         If sr > sp Then
                             ro.Inserisci("min", RelStileTes.RelPosTesto.Pedice)
                             ro.Inserisci(String.Format("={0:N2}", sr))
@@ -672,11 +672,11 @@ Public MustInherit Class GeoPaloMetTr
                         ro.Inserisci(dp.Portate.TrDati(ist, ida).Trc(iz), UMisConvenzioni.Tipologia.Forza, orel.UMConvenzioni, oz.OpzioniNumero)
                     Next iz
                     ro.Inserisci(". Si sceglie il valore minore tra la resistenza trasversale minima e la resistenza trasversale media, applicando ")
-                    ro.Inserisci("x", RelStileTes.RelCarTipo.MatCar)
+                    ro.Inserisci("x", RelStileTes.RelCarTipo.Greco)
                     ro.Inserisci("min", RelStileTes.RelPosTesto.Pedice)
                     ro.Inserisci(String.Format("={0:N2}", sr))
                     ro.Inserisci(" e ")
-                    ro.Inserisci("x", RelStileTes.RelCarTipo.MatCar)
+                    ro.Inserisci("x", RelStileTes.RelCarTipo.Greco)
                     ro.Inserisci("med", RelStileTes.RelPosTesto.Pedice)
                     ro.Inserisci(String.Format("={0:N2}", sp))
                 End If
@@ -685,7 +685,7 @@ Public MustInherit Class GeoPaloMetTr
                 ' These fragments begin with ". " because the previous text ends without a full
                 ' stop.
                 ro.Inserisci(". Si applica ")
-                ro.Inserisci("g", RelStileTes.RelCarTipo.MatCar)
+                ro.Inserisci("g", RelStileTes.RelCarTipo.Greco)
                 ro.Inserisci("tr", RelStileTes.RelPosTesto.Pedice)
                 ro.Inserisci(String.Format("={0:N2}", fsic.FsPalo.GammaTr(dp.Palo.Tipo)))
                 ro.Inserisci(". ")

@@ -1,3 +1,4 @@
+Namespace p_gest
 Public Module codTempo
     Function idt_tempo_(ByVal rel As Double, Optional ByVal anticipa As Integer = 0) As String
         Dim anno As Double
@@ -82,3 +83,4 @@ fine:
 
 
 End Module
+End Namespace

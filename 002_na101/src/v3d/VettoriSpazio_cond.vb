@@ -1,5 +1,4 @@
 Imports System.Math
-Imports na101.VarBan
 
 Namespace v3d
 
@@ -299,7 +298,7 @@ Module VettoriSpazio_cond
     Public Function inclinazione_vettore_(ByVal v() As Double) As Double
 
         Dim lxy As Double
-        lxy = Lunghezza_Segmento_(0, 0, v(0), v(1))
+        lxy = VarBan.VarieBanali.Lunghezza_Segmento_(0, 0, v(0), v(1))
         If lxy < NULLOLOC_geometria Then
             If v(2) < 0 Then
                 inclinazione_vettore_ = -PI / 2
@@ -563,10 +562,10 @@ Module VettoriSpazio_cond
     ''' <returns>ritorno (costante numerica intera) da passare ai metodi (e routine della dromedario classic) 1 se il segmento è verticale, 0 altrimenti.</returns>
     Public Function cad3d_astaVerticale_(ByVal p0() As Double, ByVal p1() As Double) As Integer
         Dim lbase As Double, lxy As Double
-        lbase = na101.VarBan.VarieBanali.Lunghezza_Segmento_(p0(0), p0(1), p0(2), p1(0), p1(1), p1(2))
+        lbase = VarBan.VarieBanali.Lunghezza_Segmento_(p0(0), p0(1), p0(2), p1(0), p1(1), p1(2))
         ' Only the x and y coordinates are passed, so lxy is the length of the horizontal
         ' projection.
-        lxy = na101.VarBan.VarieBanali.Lunghezza_Segmento_(p0(0), p0(1), p1(0), p1(1))
+        lxy = VarBan.VarieBanali.Lunghezza_Segmento_(p0(0), p0(1), p1(0), p1(1))
         ' A bar shorter than 1e-7 is reported as not vertical.
         If lbase < NULLOLOC_geometria Then
             Return 0 ' L'asta e` composta dalla sovrapposizione di punti ?!
@@ -654,6 +653,62 @@ Module VettoriSpazio_cond
             Call Copia(pr, versZ)
         End If
 
+    End Sub
+
+    ''' <summary>
+    ''' Vettore dal punto p0 al punto p1.
+    ''' </summary>
+    Public Sub vettore_da_segmento(ByVal p0() As Double, ByVal p1() As Double, ByVal v() As Double)
+        sottrazione(p1, p0, v)
+    End Sub
+
+    ''' <summary>
+    ''' Ruota il vettore v dell'angolo ang (radianti, antiorario guardando dalla punta del versore)
+    ''' attorno al versore vers.
+    ''' </summary>
+    Public Sub ruota_vettore_attorno_versore(ByVal v() As Double, ByVal vers() As Double, ByVal ang As Double)
+        Dim kxv(2) As Double
+        Dim kv As Double = ProdottoScalare_(vers, v)
+        ProdottoVettoriale(vers, v, kxv)
+        For i As Integer = 0 To 2
+            v(i) = v(i) * Cos(ang) + kxv(i) * Sin(ang) + vers(i) * kv * (1 - Cos(ang))
+        Next i
+    End Sub
+
+    ''' <summary>
+    ''' Angolo [0; 2PI) di cui ruotare u in senso antiorario attorno alla normale per portarlo su v;
+    ''' ritorno 0 se uno dei due vettori e` nullo.
+    ''' </summary>
+    Public Function AngoloTraDueVettorAntiorario_(ByVal u() As Double, ByVal v() As Double, ByVal normale() As Double, Optional ByRef ritorno As Int32 = 1) As Double
+        Dim uxv(2) As Double
+        Dim coseno As Double = CosenoTraDueVettoriSpazio_(u, v, ritorno)
+        If ritorno = 0 Then Return 0
+        ProdottoVettoriale(u, v, uxv)
+        Dim ang As Double = Acos(Max(-1.0, Min(1.0, coseno)))
+        If ProdottoScalare_(uxv, normale) < 0 Then ang = 2 * PI - ang
+        If ang >= 2 * PI Then ang = 0
+        Return ang
+    End Function
+
+    ''' <summary>
+    ''' Centro del cerchio per i tre punti p1, p2, p3; ritorno 0 se i punti sono allineati.
+    ''' </summary>
+    Public Sub cerchio_per_tre_punti_centro(ByVal p1() As Double, ByVal p2() As Double, ByVal p3() As Double, ByVal centro() As Double, Optional ByRef ritorno As Int32 = 1)
+        Dim a(2), b(2), axb(2), t(2), ris(2) As Double
+        ritorno = 1
+        sottrazione(p1, p3, a)
+        sottrazione(p2, p3, b)
+        ProdottoVettoriale(a, b, axb)
+        Dim den As Double = 2 * ProdottoScalare_(axb, axb)
+        If den < NULLOLOC_area * NULLOLOC_area Then
+            ritorno = 0
+            Exit Sub
+        End If
+        somma_con_moltiplicatori(b, ProdottoScalare_(a, a), a, -ProdottoScalare_(b, b), t)
+        ProdottoVettoriale(t, axb, ris)
+        For i As Integer = 0 To 2
+            centro(i) = p3(i) + ris(i) / den
+        Next i
     End Sub
     End Module
 End Namespace

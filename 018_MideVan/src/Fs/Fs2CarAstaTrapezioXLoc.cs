@@ -1,0 +1,104 @@
+using System;
+using System.Xml;
+
+namespace MideVan
+{
+    /// <summary>
+    /// Carico distribuito trapezio lungo l'asse x locale di un'asta piana (assiale): vale q0 all'inizio dell'asta e q1 alla fine, con
+    /// variazione lineare.
+    /// </summary>
+    [Serializable]
+    public sealed class Fs2CarAstaTrapezioXLoc : ICloneable, IXmlConvertibile
+    {
+        private double m_q0;
+        private double m_q1;
+
+        /// <summary>
+        /// Carico nullo, per la lettura da XML.
+        /// </summary>
+        public Fs2CarAstaTrapezioXLoc()
+            : this(0.0, 0.0)
+        {
+        }
+
+        public Fs2CarAstaTrapezioXLoc(double q0, double q1)
+        {
+            m_q0 = q0;
+            m_q1 = q1;
+        }
+
+        /// <summary>
+        /// Valore del carico all'inizio dell'asta.
+        /// </summary>
+        public double Q0
+        {
+            get { return m_q0; }
+            set { m_q0 = value; }
+        }
+
+        /// <summary>
+        /// Valore del carico alla fine dell'asta.
+        /// </summary>
+        public double Q1
+        {
+            get { return m_q1; }
+            set { m_q1 = value; }
+        }
+
+        object ICloneable.Clone()
+        {
+            return Clone();
+        }
+
+        public Fs2CarAstaTrapezioXLoc Clone()
+        {
+            return new Fs2CarAstaTrapezioXLoc(m_q0, m_q1);
+        }
+
+        public override bool Equals(object obj)
+        {
+            Fs2CarAstaTrapezioXLoc c = obj as Fs2CarAstaTrapezioXLoc;
+            if ((object)c == null)
+                return false;
+            return m_q0 == c.m_q0 && m_q1 == c.m_q1;
+        }
+
+        public override int GetHashCode()
+        {
+            return m_q0.GetHashCode() ^ m_q1.GetHashCode();
+        }
+
+        public void ConvertiInXml(XmlWriter wrt, string ns_uri)
+        {
+            wrt.WriteStartElement("Fs2CarAstaTrapezioXLoc", ns_uri);
+            wrt.WriteAttributeString("versione", ns_uri, "1.0");
+            wrt.WriteAttributeString("q0", ns_uri, XmlConvert.ToString(m_q0));
+            wrt.WriteAttributeString("q1", ns_uri, XmlConvert.ToString(m_q1));
+            wrt.WriteEndElement();
+        }
+
+        public void ConvertiDaXml(XmlReader rdr, string ns_uri)
+        {
+            if (rdr.NodeType != XmlNodeType.Element || rdr.LocalName != "Fs2CarAstaTrapezioXLoc")
+                throw new ErrXmlConvNomeElementoException("Fs2CarAstaTrapezioXLoc", rdr.LocalName);
+            if (!rdr.MoveToFirstAttribute() || rdr.LocalName != "versione")
+                throw new ErrXmlConvAttributoMancanteException("Fs2CarAstaTrapezioXLoc", "versione");
+            if (rdr.Value != "1.0")
+                throw new ErrXmlConvVersioneException("Fs2CarAstaTrapezioXLoc", rdr.Value);
+            while (rdr.MoveToNextAttribute())
+            {
+                switch (rdr.LocalName)
+                {
+                    case "q0":
+                        m_q0 = XmlConvert.ToDouble(rdr.Value);
+                        break;
+                    case "q1":
+                        m_q1 = XmlConvert.ToDouble(rdr.Value);
+                        break;
+                }
+            }
+            rdr.MoveToElement();
+            rdr.Skip();
+        }
+    }
+}

@@ -1,0 +1,117 @@
+using System;
+using System.Globalization;
+using System.IO;
+
+namespace MideVan
+{
+    /// <summary>
+    /// Funzioni di utilità: lettura di coppie e terne di numeri da testo, percorsi relativi e
+    /// comparatori a modello fisso.
+    /// </summary>
+    public static partial class Util
+    {
+        /// <summary>
+        /// Comparatore che confronta un modello fisso (fornito alla costruzione) con un oggetto:
+        /// restituisce un valore negativo se il modello precede l'oggetto, zero se coincidono,
+        /// positivo se lo segue. Serve alle ricerche binarie per chiave.
+        /// </summary>
+        public interface IFixedComparer<T>
+        {
+            int Compare(T v);
+        }
+
+        /// <summary>
+        /// Legge due numeri dal testo s, separati da sep, con la cultura corrente (come li
+        /// scrive ToString). Solleva FormatException se il testo non contiene esattamente due
+        /// numeri.
+        /// </summary>
+        public static void ParseCoppiaDouble(string s, string sep, ref double x, ref double y)
+        {
+            double[] v = ParseNumeri(s, sep, NumberStyles.Float, CultureInfo.CurrentCulture, 2);
+            x = v[0];
+            y = v[1];
+        }
+
+        /// <summary>
+        /// Legge due numeri dal testo s con lo stile e il formato dati; il separatore è ","
+        /// oppure ";" se la virgola è il separatore decimale del formato.
+        /// </summary>
+        public static void ParseCoppiaDouble(string s, NumberStyles ns, IFormatProvider fp, ref double x, ref double y)
+        {
+            double[] v = ParseNumeri(s, Separatore(fp), ns, fp, 2);
+            x = v[0];
+            y = v[1];
+        }
+
+        /// <summary>
+        /// Legge tre numeri dal testo s, separati da sep, con la cultura corrente.
+        /// </summary>
+        public static void ParseTernaDouble(string s, string sep, ref double x, ref double y, ref double z)
+        {
+            double[] v = ParseNumeri(s, sep, NumberStyles.Float, CultureInfo.CurrentCulture, 3);
+            x = v[0];
+            y = v[1];
+            z = v[2];
+        }
+
+        /// <summary>
+        /// Legge tre numeri dal testo s con lo stile e il formato dati; il separatore è come in
+        /// ParseCoppiaDouble.
+        /// </summary>
+        public static void ParseTernaDouble(string s, NumberStyles ns, IFormatProvider fp, ref double x, ref double y, ref double z)
+        {
+            double[] v = ParseNumeri(s, Separatore(fp), ns, fp, 3);
+            x = v[0];
+            y = v[1];
+            z = v[2];
+        }
+
+        /// <summary>
+        /// Percorso del file nf relativo alla cartella dir (per esempio "c:\lav" e
+        /// "c:\lav\rel\a.rtf" danno "rel\a.rtf"). Se i due non hanno radice comune restituisce nf.
+        /// </summary>
+        public static string PercorsoRelativo(string dir, string nf)
+        {
+            if (string.IsNullOrEmpty(dir) || string.IsNullOrEmpty(nf) || !Path.IsPathRooted(nf))
+                return nf;
+            try
+            {
+                string d = Path.GetFullPath(dir);
+                if (!d.EndsWith(Path.DirectorySeparatorChar.ToString()))
+                    d += Path.DirectorySeparatorChar;
+                Uri ud = new Uri(d);
+                Uri uf = new Uri(Path.GetFullPath(nf));
+                if (ud.Scheme != uf.Scheme || !string.Equals(ud.Host, uf.Host, StringComparison.OrdinalIgnoreCase))
+                    return nf;
+                Uri ur = ud.MakeRelativeUri(uf);
+                if (ur.IsAbsoluteUri)
+                    return nf;
+                return Uri.UnescapeDataString(ur.OriginalString).Replace('/', Path.DirectorySeparatorChar);
+            }
+            catch (Exception)
+            {
+                return nf;
+            }
+        }
+
+        // Separatore tra i numeri compatibile con il separatore decimale del formato
+        private static string Separatore(IFormatProvider fp)
+        {
+            NumberFormatInfo nfi = NumberFormatInfo.GetInstance(fp);
+            return nfi.NumberDecimalSeparator == "," ? ";" : ",";
+        }
+
+        private static double[] ParseNumeri(string s, string sep, NumberStyles ns, IFormatProvider fp, int n)
+        {
+            if (s == null)
+                throw new ArgumentNullException("s");
+            string[] parti = s.Split(new string[] { sep }, StringSplitOptions.None);
+            if (parti.Length != n)
+                throw new FormatException(string.Format("Il testo \"{0}\" non contiene {1} numeri separati da \"{2}\".", s, n, sep));
+            double[] v = new double[n];
+            for (int i = 0; i < n; i++)
+                v[i] = double.Parse(parti[i].Trim(), ns, fp);
+            return v;
+        }
+    }
+}
