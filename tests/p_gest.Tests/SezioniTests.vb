@@ -23,6 +23,8 @@ Public Class SezioniTests
         Assert.InRange(ds.seS_Acls, Math.PI * 400 * 0.99, Math.PI * 400)
         Assert.InRange(ds.seS_jzgcls, Math.PI * 40.0 ^ 4 / 64 * 0.98, Math.PI * 40.0 ^ 4 / 64)
         Assert.Equal(20.0, ds.seS_ymax, 6)
+        ' The bounds of the arcs themselves give the full diameter.
+        Assert.Equal(40.0, ds.dimen_(0), 6)
     End Sub
 
     <Fact>
