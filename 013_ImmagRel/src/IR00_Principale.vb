@@ -33,7 +33,9 @@ Public Class IR00_Principale
 
         'carica logo di default
         If Dir((gest.Gestionale.ge2_dir.dirTem & "\" & IR02_Module1.INP_NOMEFILEIMMATTESA)) = "" Then
-            pb_immagine.Image.Save((gest.Gestionale.ge2_dir.dirTem & "\" & IR02_Module1.INP_NOMEFILEIMMATTESA))
+            Using attesa As New IO.FileStream(gest.Gestionale.ge2_dir.dirTem & "\" & IR02_Module1.INP_NOMEFILEIMMATTESA, IO.FileMode.Create)
+                pb_immagine.Image.Save(attesa, pb_immagine.Image.RawFormat)
+            End Using
         End If
 
         'input per relazione : proveniente dal programma chiamante oppure vuoto
@@ -105,12 +107,12 @@ Public Class IR00_Principale
         If punimm = -2 Then punimm = lb_nomifileimmagini.SelectedIndex
 
         If punimm < 0 Then
-            pb_immagine.Load(gest.Gestionale.ge2_dir.dirTem & "\" & IR02_Module1.INP_NOMEFILEIMMATTESA)
+            mystream = New System.IO.FileStream(gest.Gestionale.ge2_dir.dirTem & "\" & IR02_Module1.INP_NOMEFILEIMMATTESA, System.IO.FileMode.Open, System.IO.FileAccess.Read)
         Else
             mystream = New System.IO.FileStream(nomefileimmaginecompleto_(punimm), System.IO.FileMode.Open, System.IO.FileAccess.Read)
-            pb_immagine.Image = Image.FromStream(mystream)
-            mystream.Close()
         End If
+        pb_immagine.Image = Image.FromStream(mystream)
+        mystream.Close()
     End Sub
 
     Public Sub aggiorna_pannello_campi()

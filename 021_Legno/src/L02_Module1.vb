@@ -7,6 +7,10 @@ Friend Module L02_Module1
 
     Public DatiCnd As String
 
+    'valori generici di scelta si/no
+    Public Const SI_generico As Integer = 1
+    Public Const NO_generico As Integer = 0
+
     ''' <summary>
     ''' Duration classes run 0 to 4, matching l11_cladur_descrizione_. VB sizes arrays by upper
     ''' bound, so arrays declared with this constant have six slots.

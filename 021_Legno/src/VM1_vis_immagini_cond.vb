@@ -45,7 +45,9 @@ Public Class VM1_vis_immagini_cond
 
         ' If the file fails to load, the handler jumps past VM4_interna, so no window is shown.
         On Error GoTo L0
-        PB_immagine_c.Load(nomfil)
+        Using immagine As New System.IO.FileStream(nomfil, System.IO.FileMode.Open, System.IO.FileAccess.Read)
+            PB_immagine_c.Image = Image.FromStream(immagine)
+        End Using
         On Error GoTo 0
         VM4_interna(titoloform, pos_X, pos_y)
         Exit Sub

@@ -18,16 +18,16 @@ Module varieGest_cond
         ' Unquoted, so the string starts and ends with "|".
         risu = vg4_str_root_(0)
         If gest.Gestionale.ge5_idce <> "" Then
-            Legno.VarBan.VarieBanali.aggiungi_info(risu, "IDC=" & gest.Gestionale.ge5_idce, 1, 0, 1)
-            Legno.VarBan.VarieBanali.aggiungi_info(risu, "RCO=17", 1, 0, 1)
+            VarBan.VarieBanali.aggiungi_info(risu, "IDC=" & gest.Gestionale.ge5_idce, 1, 0, 1)
+            VarBan.VarieBanali.aggiungi_info(risu, "RCO=" & gest.Gestionale.ge2_RELEASE, 1, 0, 1)
             If versioneDemo = 0 Then
-                Legno.VarBan.VarieBanali.aggiungi_info(risu, "IDM=" & gest.Gestionale.ge5_idmi, 1, 0, 1)
+                VarBan.VarieBanali.aggiungi_info(risu, "IDM=" & gest.Gestionale.ge5_idmi, 1, 0, 1)
             Else
-                Legno.VarBan.VarieBanali.aggiungi_info(risu, "IDM=_", 1, 0, 1)
+                VarBan.VarieBanali.aggiungi_info(risu, "IDM=_", 1, 0, 1)
             End If
-            Legno.VarBan.VarieBanali.aggiungi_info(risu, "IDT=" & idtempo, 1, 0, 1)
+            VarBan.VarieBanali.aggiungi_info(risu, "IDT=" & idtempo, 1, 0, 1)
         End If
-        Legno.VarBan.VarieBanali.aggiungi_info(risu, "dachi=" & dachi, 1, 0, 1)
+        VarBan.VarieBanali.aggiungi_info(risu, "dachi=" & dachi, 1, 0, 1)
 
         vg4_StringaLancioModuli_ = risu
     End Function
@@ -53,7 +53,7 @@ Module varieGest_cond
     ''' is appended to the message.
     ''' </summary>
     Public Sub vg4_infoChiave(rigacomando As String, Optional ByVal infoagg As Integer = 0)
-        Dim messa As String = Legno.VarBan.VarieBanali.estraistringadiretto_(rigacomando, "IDC", "", 0, 0)
+        Dim messa As String = VarBan.VarieBanali.estraistringadiretto_(rigacomando, "IDC", "", 0, 0)
         ' 23/02/2015=Per errore, l'estrazione è avvenuta con une prova nel programma, infatti sulla riga comando c'è IDC ma anche IDCF
         If messa = "" Then
             messa = "Chiave hardware non trovata."
@@ -124,7 +124,7 @@ Module varieGest_cond
         risu = "DOLMENWIN [QuestoProgramma=" & gest.Gestionale.ge2_TITOLOPROG & "] " & _
                "[Descrizione=" & descrizione & "] " & _
                "[Oggetto=" & oggetto & "] " & _
-               "[ReleasePrinera=" & Val("17") & "] " & _
+               "[ReleasePrinera=" & Val(gest.Gestionale.ge2_RELEASE) & "] " & _
                "[ReleaseQuestoFile=" & RelFil & "]"
         vg4_salvaFilePrimaRiga_ = risu
     End Function
@@ -171,7 +171,7 @@ Module varieGest_cond
             ' Append mode also creates the file, so entries are written even if the log was never
             ' initialised.
             Using SR As New IO.StreamWriter(fil, True)
-                Legno.VarBan.VarieBanali.SalvaDatoFile(SR, testo, descrizione, "")
+                VarBan.VarieBanali.SalvaDatoFile(SR, testo, descrizione, "")
                 SR.Close()
             End Using
         Catch ex As Exception
@@ -193,11 +193,11 @@ Module varieGest_cond
         If edStampe <> "" Then vg3_editStampe = edStampe
         wrkdat = gest.Gestionale.ge2_dir.dirimp & "\prinera.ini"
         ' wrkdat goes in as the ini file path. From here on it is treated as the editor path.
-        If Legno.VarBan.VarieBanali.impostazionesufile_(wrkdat, "MENU.editor", wrkdat, "", 0, " ") = 1 Then
+        If VarBan.VarieBanali.impostazionesufile_(wrkdat, "MENU.editor", wrkdat, "", 0, " ") = 1 Then
             ' se l'editor è previsto NEL WIND, ne cerco il nome
             daconfr = "(windir)"
             ainconfr = Environment.GetEnvironmentVariable("windir") 'pone nella metavariabile WINDIR il percorso di windows
-            Legno.VarBan.VarieBanali.sostituisci_stringa(wrkdat, daconfr, ainconfr, pos1, pos2, 1, 0)
+            VarBan.VarieBanali.sostituisci_stringa(wrkdat, daconfr, ainconfr, pos1, pos2, 1, 0)
         Else
             wrkdat = Environment.GetEnvironmentVariable("windir") & "\notepad.exe"
         End If
