@@ -51,7 +51,7 @@ Partial Module Relazione
             rig = New MideVan.RelTabRiga(tab)
             cel = New MideVan.RelTabCella(rig)
             cel.StileCrea()
-            cel.Stile.Allineamento = RelAllCella.VCentroHCentro
+            cel.Stile.Allineamento = RelStileCel.RelAllCella.VCentroHCentro
             ' The case name is followed by its type in brackets, for example "C1 (2)".
             cel.Inserisci(CAS1_nome(i) & " (" & CAS1_tipo(i).ToString & ")", stileC)
             cel.ACapo()

@@ -73,7 +73,7 @@ Partial Module Relazione
         stileTesVetr.CarColore = Color.Red
         '-----------------------
         Dim convUMis As UMisConvenzioni
-        convUMis = predefinito
+        convUMis = UMisConvenzioni.Predefinito
         Dim opzTes As OpzTesto
         opzTes = opzTesto.Predefinito
 

@@ -99,24 +99,24 @@ Friend Module Vis3d_nodacc_cond
             End If
         End If
 
-        Call Vis3d_database_cond.VIS3D_DB_50_ESTRUSO_INSERISCI(punse_dad, , puntoDadoSup, puntoDadoInt, VIS3D_NA_30_TF_COLEST, "|oggetto=" & descrizionetirafondo & "|estruso=dado|", ritorno)
-        Call Vis3d_database_cond.VIS3D_DB_50_ESTRUSO_INSERISCI(punse_dad, , puntoDadoInt, p3, VIS3D_NA_30_TF_COLEST, "|oggetto=" & descrizionetirafondo & "|estruso=dado|", ritorno)
-        Call Vis3d_database_cond.VIS3D_DB_50_ESTRUSO_INSERISCI(punse_dad, , puntoSottoPiastra, puntoSottoDado, VIS3D_NA_30_TF_COLEST, "|oggetto=" & descrizionetirafondo & "|estruso=dado|", ritorno)
+        Call Vis3d_database_cond.VIS3D_DB_50_ESTRUSO_INSERISCI(punse_dad, 0, puntoDadoSup, puntoDadoInt, VIS3D_NA_30_TF_COLEST, "|oggetto=" & descrizionetirafondo & "|estruso=dado|", ritorno)
+        Call Vis3d_database_cond.VIS3D_DB_50_ESTRUSO_INSERISCI(punse_dad, 0, puntoDadoInt, p3, VIS3D_NA_30_TF_COLEST, "|oggetto=" & descrizionetirafondo & "|estruso=dado|", ritorno)
+        Call Vis3d_database_cond.VIS3D_DB_50_ESTRUSO_INSERISCI(punse_dad, 0, puntoSottoPiastra, puntoSottoDado, VIS3D_NA_30_TF_COLEST, "|oggetto=" & descrizionetirafondo & "|estruso=dado|", ritorno)
 
-        Call Vis3d_database_cond.VIS3D_DB_50_ESTRUSO_INSERISCI(punse_gam, , puntoCima, puntoSottoMalta, VIS3D_NA_30_TF_COLEST, "|oggetto=" & descrizionetirafondo & "|estruso=gambosup|", ritorno)
+        Call Vis3d_database_cond.VIS3D_DB_50_ESTRUSO_INSERISCI(punse_gam, 0, puntoCima, puntoSottoMalta, VIS3D_NA_30_TF_COLEST, "|oggetto=" & descrizionetirafondo & "|estruso=gambosup|", ritorno)
         If spespiatto > 0 Then
-            Call Vis3d_database_cond.VIS3D_DB_50_ESTRUSO_INSERISCI(punse_gam, , puntoSottoMalta, puntoFondo, VIS3D_NA_30_TF_COLINT, "|oggetto=" & descrizionetirafondo & "|estruso=gamboinf|", ritorno)
+            Call Vis3d_database_cond.VIS3D_DB_50_ESTRUSO_INSERISCI(punse_gam, 0, puntoSottoMalta, puntoFondo, VIS3D_NA_30_TF_COLINT, "|oggetto=" & descrizionetirafondo & "|estruso=gamboinf|", ritorno)
 
             Call Vis3d_database_cond.VIS3D_DB_50_ESTRUSO_INSERISCI(punse_pia, orientamento, p7, puntoAncoraggio, VIS3D_NA_30_TF_COLINT, "|oggetto=" & descrizionetirafondo & "|estruso=piatto|", ritorno)
         ElseIf spespiatto = -1 Then
-            Call Vis3d_database_cond.VIS3D_DB_50_ESTRUSO_INSERISCI(punse_gam, , puntoSottoMalta, p7, VIS3D_NA_30_TF_COLINT, "|oggetto=" & descrizionetirafondo & "|estruso=gamboinf|", ritorno, , 2, 2)
+            Call Vis3d_database_cond.VIS3D_DB_50_ESTRUSO_INSERISCI(punse_gam, 0, puntoSottoMalta, p7, VIS3D_NA_30_TF_COLINT, "|oggetto=" & descrizionetirafondo & "|estruso=gamboinf|", ritorno, , 2, 2)
 
-            Call Vis3d_database_cond.VIS3D_DB_50_ESTRUSO_INSERISCI(punse_gam, , puntoAncoraggio, puntoFondo, VIS3D_NA_30_TF_COLINT, "|oggetto=" & descrizionetirafondo & "|estruso=gambosbo|", ritorno, , 2)
+            Call Vis3d_database_cond.VIS3D_DB_50_ESTRUSO_INSERISCI(punse_gam, 0, puntoAncoraggio, puntoFondo, VIS3D_NA_30_TF_COLINT, "|oggetto=" & descrizionetirafondo & "|estruso=gambosbo|", ritorno, , 2)
 
-            Call Vis3d_database_cond.VIS3D_DB_50_ESTRUSO_INSERISCI(punse_gam, , p7, puntoAncoraggio, VIS3D_NA_30_TF_COLINT, "|oggetto=" & descrizionetirafondo & "|estruso=gambocurvo|", ritorno, , 2, 2,,,,, 1, puntoCurva)
+            Call Vis3d_database_cond.VIS3D_DB_50_ESTRUSO_INSERISCI(punse_gam, 0, p7, puntoAncoraggio, VIS3D_NA_30_TF_COLINT, "|oggetto=" & descrizionetirafondo & "|estruso=gambocurvo|", ritorno, , 2, 2,,,,, 1, puntoCurva)
 
         Else
-            Call Vis3d_database_cond.VIS3D_DB_50_ESTRUSO_INSERISCI(punse_gam, , puntoSottoMalta, p7, VIS3D_NA_30_TF_COLINT, "|oggetto=" & descrizionetirafondo & "|estruso=gamboinf|", ritorno)
+            Call Vis3d_database_cond.VIS3D_DB_50_ESTRUSO_INSERISCI(punse_gam, 0, puntoSottoMalta, p7, VIS3D_NA_30_TF_COLINT, "|oggetto=" & descrizionetirafondo & "|estruso=gamboinf|", ritorno)
         End If
 
     End Sub
@@ -156,9 +156,9 @@ Friend Module Vis3d_nodacc_cond
             punse_dad = vis3d_db_50_sezione_puntatore_(ritorno)
             If ritorno = 0 Then Exit Sub
         End If
-        Call Vis3d_database_cond.VIS3D_DB_50_ESTRUSO_INSERISCI(punse_tes, , p3, p1, VIS3D_NA_30_BUL_COLORE, "|oggetto=" & descrzionebullone & "|estruso=testa|", ritorno)
-        Call Vis3d_database_cond.VIS3D_DB_50_ESTRUSO_INSERISCI(punse_gam, , p1, p5, VIS3D_NA_30_BUL_COLORE, "|oggetto=" & descrzionebullone & "|estruso=gambo|", ritorno)
-        Call Vis3d_database_cond.VIS3D_DB_50_ESTRUSO_INSERISCI(punse_dad, , p2, p4, VIS3D_NA_30_BUL_COLORE, "|oggetto=" & descrzionebullone & "|estruso=dado|", ritorno)
+        Call Vis3d_database_cond.VIS3D_DB_50_ESTRUSO_INSERISCI(punse_tes, 0, p3, p1, VIS3D_NA_30_BUL_COLORE, "|oggetto=" & descrzionebullone & "|estruso=testa|", ritorno)
+        Call Vis3d_database_cond.VIS3D_DB_50_ESTRUSO_INSERISCI(punse_gam, 0, p1, p5, VIS3D_NA_30_BUL_COLORE, "|oggetto=" & descrzionebullone & "|estruso=gambo|", ritorno)
+        Call Vis3d_database_cond.VIS3D_DB_50_ESTRUSO_INSERISCI(punse_dad, 0, p2, p4, VIS3D_NA_30_BUL_COLORE, "|oggetto=" & descrzionebullone & "|estruso=dado|", ritorno)
 
     End Sub
 

@@ -80,4 +80,33 @@ Public Class Vis3d_dx_20_riempi_directX
 
     End Sub
 
+    ''' <summary>
+    ''' Vertici per il vertex buffer nell'ordine in cui Vis3d_dx_10_disegna li disegna: prima i tre
+    ''' vertici di ogni triangolo, poi i due di ogni linea, con le coordinate moltiplicate.
+    ''' </summary>
+    Public Function GetVerts() As Microsoft.DirectX.Direct3D.CustomVertex.PositionNormalColored()
+        Dim verts(Vis3d_meshatore_cond.Vis3d_mh_31_tri_numero * 3 + Vis3d_meshatore_cond.Vis3d_mh_31_lin_numero * 2 - 1) As Microsoft.DirectX.Direct3D.CustomVertex.PositionNormalColored
+        Dim iv As Int32 = 0
+        For it As Int32 = 0 To Vis3d_meshatore_cond.Vis3d_mh_31_tri_numero - 1
+            For ID As Int32 = 0 To 2
+                verts(iv) = Vertice(Vis3d_meshatore_cond.Vis3d_mh_31_tri_puncor(it, ID), Vis3d_meshatore_cond.Vis3d_mh_31_tri_vetluce(it, 0), _
+                    Vis3d_meshatore_cond.Vis3d_mh_31_tri_vetluce(it, 1), Vis3d_meshatore_cond.Vis3d_mh_31_tri_vetluce(it, 2), Vis3d_meshatore_cond.Vis3d_mh_31_tri_colore(it))
+                iv = iv + 1
+            Next
+        Next
+        For il As Int32 = 0 To Vis3d_meshatore_cond.Vis3d_mh_31_lin_numero - 1
+            For ID As Int32 = 0 To 1
+                verts(iv) = Vertice(Vis3d_meshatore_cond.Vis3d_mh_31_lin_puncor(il, ID), 0, 0, 0, Vis3d_meshatore_cond.Vis3d_mh_31_lin_colore(il))
+                iv = iv + 1
+            Next
+        Next
+        Return verts
+    End Function
+
+    Private Function Vertice(ByVal punto As Int32, ByVal nx As Double, ByVal ny As Double, ByVal nz As Double, ByVal colore As Int32) As Microsoft.DirectX.Direct3D.CustomVertex.PositionNormalColored
+        Return New Microsoft.DirectX.Direct3D.CustomVertex.PositionNormalColored(CSng(Vis3d_meshatore_cond.Vis3d_mh_31_Xcoord(punto) * Xmoltipl), _
+            CSng(Vis3d_meshatore_cond.Vis3d_mh_31_Ycoord(punto) * Ymoltipl), CSng(Vis3d_meshatore_cond.Vis3d_mh_31_Zcoord(punto) * Zmoltipl), _
+            CSng(nx), CSng(ny), CSng(nz), colore)
+    End Function
+
 End Class

@@ -13,7 +13,13 @@ namespace MideVan
     {
       LimiteInf = -1,
       ValoreEsatto = 0,
-      LimiteSup = 1
+      LimiteSup = 1,
+      // Nomi usati dalle liste di quote dei sondaggi e dei pali (ordinate dall'alto): Inizio e
+      // Indipendente sono la quota esatta, Centro il limite appena sopra, Fine quello appena sotto.
+      Inizio = ValoreEsatto,
+      Indipendente = ValoreEsatto,
+      Centro = LimiteSup,
+      Fine = LimiteInf
     }
 
     public static MatCoordLim Zero

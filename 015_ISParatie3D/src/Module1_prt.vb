@@ -269,6 +269,9 @@ Module Module1_prt
     Public PR5_ssm_stpIns As Integer
     Public PR5_ssm_stpEli As Integer
 
+    Public PR5_tirDx_Vscud As Double
+    Public PR5_tirSx_Vscud As Double
+
 #End Region
 #Region "immagini"
 

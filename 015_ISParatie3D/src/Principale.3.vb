@@ -224,7 +224,7 @@ Partial Public Class Principale
         End If
     End Sub
 
-    Private Sub OpzioniToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub OpzioniToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OpzioniToolStripMenuItem1.Click
         ' Redraws only when the options dialog is confirmed with OK and events are enabled.
         ' Cancelling leaves the view unchanged.
         Dim op As New Opzioni()

@@ -15,6 +15,7 @@ Partial Class Principale
         Me.EsciToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.OpzioniToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
         Me.ContattiToolStripMenuItem = New System.Windows.Forms.ToolStripMenuItem()
+        Me.OpzioniToolStripMenuItem1 = New System.Windows.Forms.ToolStripMenuItem()
         Me.ToolStripContainer1 = New System.Windows.Forms.ToolStripContainer()
         Me.Panel2 = New System.Windows.Forms.Panel()
         Me.Panel3 = New System.Windows.Forms.Panel()
@@ -145,7 +146,7 @@ Partial Class Principale
         '
         'OpzioniToolStripMenuItem
         '
-        Me.OpzioniToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.ContattiToolStripMenuItem})
+        Me.OpzioniToolStripMenuItem.DropDownItems.AddRange(New System.Windows.Forms.ToolStripItem() {Me.OpzioniToolStripMenuItem1, Me.ContattiToolStripMenuItem})
         Me.OpzioniToolStripMenuItem.Name = "OpzioniToolStripMenuItem"
         Me.OpzioniToolStripMenuItem.Size = New System.Drawing.Size(55, 20)
         Me.OpzioniToolStripMenuItem.Text = "Opzioni"
@@ -156,6 +157,12 @@ Partial Class Principale
         Me.ContattiToolStripMenuItem.Name = "ContattiToolStripMenuItem"
         Me.ContattiToolStripMenuItem.Size = New System.Drawing.Size(110, 22)
         Me.ContattiToolStripMenuItem.Text = "Contatti"
+        '
+        'OpzioniToolStripMenuItem1
+        '
+        Me.OpzioniToolStripMenuItem1.Name = "OpzioniToolStripMenuItem1"
+        Me.OpzioniToolStripMenuItem1.Size = New System.Drawing.Size(110, 22)
+        Me.OpzioniToolStripMenuItem1.Text = "Opzioni"
         '
         'ToolStripContainer1
         '

@@ -121,7 +121,7 @@ namespace MideVan
         /// <param name="col">Colore con cui disegnare il poligono.</param>
         /// <param name="eb">Se vero, disegna i contorni del poligono.</param>
         /// <param name="ab">Se vero, abilita blending.</param>
-        public XnaEleIVBPoligono3dColori(G3dPolilinea pol, Color col, bool eb, bool ab)
+        public XnaEleIVBPoligono3dColori(G3dPolilinea pol, Color col, bool eb, bool ab = false)
             : this(pol, col, eb, ab, String.Empty)
         {
         }

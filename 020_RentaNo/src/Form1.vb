@@ -1323,7 +1323,21 @@ Public Class Form1
     Private Sub cb_09_CheckedChanged_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cb_09.CheckedChanged
         Vis_tasto()
     End Sub
+    ''' <summary>
+    ''' Opens the text of section ind, the file FileRTF gives in the custom folder, with the
+    ''' program the shell associates with its extension.
+    ''' </summary>
     Private Sub ApriFileRtf(ByVal ind As Integer)
+        Dim percorso As String = g_dp.DirCustom & "\RentaNo\" & FileRTF(ind)
+        If Not File.Exists(percorso) Then
+            MessageBox.Show("file non trovato...", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        Else
+            Try
+                System.Diagnostics.Process.Start(percorso)
+            Catch ex As Exception
+                MessageBox.Show("Errore nel caricamento del file", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            End Try
+        End If
     End Sub
 
     Private Sub cb_00_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles cb_00.MouseDown

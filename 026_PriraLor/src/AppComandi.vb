@@ -250,7 +250,7 @@ Friend Class CmdDisegnaScalaGraduata
 		m_all = m_f.c_sti_allin.Allineamento
 		' The angle is converted from degrees to radians: 90 gives π/2, about 1.5708.
 		m_f.c_cad.CadAggiungiScalaGraduata(m_p0, m_p1, m_all, m_angt * Math.PI / 180, _
-										   Cad.TipoScalaGraduata.Quantita, _
+										   MideVan.Cad.TipoScalaGraduata.Quantita, _
 										   10, 0, 0, "", m_f.c_sti_col.ColColore)
 		Return String.Empty
 	End Function
@@ -279,13 +279,13 @@ Friend Class CmdDisegnaScalaGraduata
 			m_all = m_f.c_sti_allin.Allineamento
 			' The text angle is not known yet at this step, so the preview uses 0.
 			m_f.c_cad.CadDisegnaScalaGraduata(m_p0, m_p1, m_all, 0, _
-											  Cad.TipoScalaGraduata.Quantita, _
+											  MideVan.Cad.TipoScalaGraduata.Quantita, _
 											  10, 0, 0, m_f.c_sti_col.ColColore)
 		ElseIf Passo = 2 Then
 			m_f.c_cad.CadFormRidisegna()
 			m_all = m_f.c_sti_allin.Allineamento
 			m_f.c_cad.CadDisegnaScalaGraduata(m_p0, m_p1, m_all, m_angt * Math.PI / 180, _
-											  Cad.TipoScalaGraduata.Quantita, _
+											  MideVan.Cad.TipoScalaGraduata.Quantita, _
 											  10, 0, 0, m_f.c_sti_col.ColColore)
 		End If
 		Return Risposta.Errore

@@ -543,6 +543,14 @@ Friend Class CmdNodiSposta
   Private m_p0 As G2dPunto
   Private m_p1 As G2dPunto
 
+  ''' <summary>
+  ''' (x, y) is the position of the locked nodes, the start of the preview arrow.
+  ''' </summary>
+  Friend Sub New(ByVal f As CadForm, ByVal x As Double, ByVal y As Double)
+    m_f = f
+    m_p0 = New G2dPunto(x, y)
+  End Sub
+
   Public Overrides ReadOnly Property Nome() As String
     Get
       Return "Sposta Nodi"

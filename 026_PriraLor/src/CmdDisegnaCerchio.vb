@@ -37,7 +37,7 @@ Friend Class CmdDisegnaCerchio
   End Function
 
   Protected Overrides Function OnEsegui() As String
-    Dim raggio As Double = 2 * Math.Sqrt(G2d.DistanzaPuntoPunto2(m_c, m_p0))
+    Dim raggio As Double = Math.Sqrt(G2d.DistanzaPuntoPunto2(m_c, m_p0))
     m_f.c_cad.CadAggiungiCerchio(m_c, raggio, "", m_f.c_sti_col.ColColore)
     Return String.Empty
   End Function
@@ -64,9 +64,10 @@ Friend Class CmdDisegnaCerchio
     If Me.Passo = 1 Then
       m_f.c_cad.CadFormRidisegna()
       m_p0 = e.TrappolaPuntoReale
-      ' DistanzaPuntoPunto2 is squared, so the square root is taken first. For example, a centre
-      ' at (0,0) and a pointer at (3,4) give 25, then 5, then 10.
-      Dim raggio As Double = 2 * Math.Sqrt(G2d.DistanzaPuntoPunto2(m_c, m_p0))
+      ' DistanzaPuntoPunto2 is squared, so the square root is taken. For example, a centre at
+      ' (0,0) and a pointer at (3,4) give 25, then a radius of 5: the circle passes through the
+      ' second point.
+      Dim raggio As Double = Math.Sqrt(G2d.DistanzaPuntoPunto2(m_c, m_p0))
       m_f.c_cad.CadDisegnaCerchio(New G2dCerchio(m_c, raggio), m_f.c_sti_col.ColColore)
     End If
     Return Risposta.NessunDato

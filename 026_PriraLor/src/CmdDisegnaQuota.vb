@@ -14,11 +14,11 @@ Friend Class CmdDisegnaQuota
   Private m_p1 As G2dPunto
   Private m_pt As G2dPunto
   Private m_all As G2d.Allineamento
-  Private m_taq As Cad.TipoQuota
+  Private m_taq As MideVan.Cad.TipoQuota
 #End Region ' Private
 
 #Region "Friend"
-  Friend Sub New(ByVal f As CadForm, ByVal taq As Cad.TipoQuota)
+  Friend Sub New(ByVal f As CadForm, ByVal taq As MideVan.Cad.TipoQuota)
     m_f = f
     m_taq = taq
   End Sub

@@ -71,7 +71,7 @@ Public MustOverride Overloads Function Descrizione(ByVal ino As Boolean) As Stri
 ''<summary>Controlla i parametri [AD]</summary>
 ''<param name="aee">l'oggetto che "ascolta" gli errori rilevati (<see cref="IErrAscoltatoreEsteso"/>)</param>
 ''<returns>il numero di errori trovati</returns>
-Public MustOverride Function Controlla(ByVal aee As IErrAscoltatoreEsteso) As Integer
+Public MustOverride Function Controlla(ByVal aee As IErrAscoltatoreEsteso) As Integer Implements IErrAutoDiagnosi.Controlla
 ''<summary>Clona l'oggetto [AD]</summary>
 ''<returns>una copia dell'oggetto</returns>
 ''<remarks>Non clona gli eventuali parametri NP0 e NP1</remarks>
@@ -1101,7 +1101,7 @@ End Function
 ''<summary>Controlla i parametri</summary>
 ''<returns>il numero di errori trovati</returns>
 ''<remarks>Il controllo viene fatto generando eccezioni; vengono diagnosticati eventuali errori, senza segnalarli.</remarks>
-Public Function Controlla() As Integer
+Public Function Controlla() As Integer Implements IErrAutoDiagnosi.Controlla
   ' Checks through the listener overload, using an ErrAscoltaEccezione listener, and returns its
   ' error count.
   Dim aee As New ErrAscoltaEccezione(Nothing, False)
@@ -1121,7 +1121,7 @@ End Function
 ''' Any non-null GeoPaloMetQb equals any other, whatever its derived type, because nothing beyond
 ''' the type test is compared here.
 ''' </summary>
-Public Overrides Function Equals(ByVal obj As Object) As Boolean Implements IErrAutoDiagnosi.Equals
+Public Overrides Function Equals(ByVal obj As Object) As Boolean
   If obj Is Nothing Then
     Return False
   End If

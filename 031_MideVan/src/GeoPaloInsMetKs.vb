@@ -1047,7 +1047,7 @@ Public NotInheritable Class GeoPaloInsMetKs
     ''' <summary>
     ''' Esegue il controllo di consistenza dei dati
     ''' </summary>
-    Public Function Controlla() As Integer
+    Public Function Controlla() As Integer Implements IErrAutoDiagnosi.Controlla
         Dim aee As New ErrAscoltaEccezione(Nothing, False)
         Return Controlla(aee)
     End Function

@@ -2802,7 +2802,7 @@ Option Explicit On
      End Function
      ' Procede al controllo dei dati di input
      ' Restituisce il numero di errori riscontrati
-     Overloads Function Controlla() As Integer
+     Overloads Function Controlla() As Integer Implements IErrAutoDiagnosi.Controlla
           Dim aee As New ErrAscoltaEccezione(Nothing, False)
           ' The overload without a listener supplies an ErrAscoltaEccezione built with Nothing and
           ' False.

@@ -996,7 +996,7 @@ Public NotInheritable Class GeoPaloInsMetTr
   ''' Controlla l'oggetto.
   ''' </summary>
   ''' <returns>Numero di errori trovati.</returns>
-  Public Overloads Function Controlla() As Integer
+  Public Overloads Function Controlla() As Integer Implements IErrAutoDiagnosi.Controlla
     Dim aee As New ErrAscoltaEccezione(Nothing, False)
     Return Controlla(aee)
   End Function

@@ -890,7 +890,7 @@ Imports MideVan.Err
     Return Descrizione()
   End Function
 
-  Public Overrides Function Controlla(ByVal aee As Err.IErrAscoltatoreEsteso) As Integer
+  Public Overrides Function Controlla(ByVal aee As IErrAscoltatoreEsteso) As Integer
     Dim nerr0 As Integer = aee.NumeroErrori
 
     ' Only negative values are rejected. 0 is accepted and switches the scale correction off.

@@ -310,9 +310,9 @@ Public NotInheritable Class GeoPaloMetQsMeardi
 #End Region
 
 #Region "Metodi override di GeoPaloMetQs"
-    Public Overrides Function CalcolaQs(ByVal dp As Geo.GeoDatiPalo, ByVal ist As Integer, _
-                                        ByVal fsic As Geo.GeoPalo.OpzCalcolo, _
-                                        ByVal orel As Geo.GeoPalo.OpzRelazione, _
+    Public Overrides Function CalcolaQs(ByVal dp As GeoDatiPalo, ByVal ist As Integer, _
+                                        ByVal fsic As GeoPalo.OpzCalcolo, _
+                                        ByVal orel As GeoPalo.OpzRelazione, _
                                         ByVal eer As IErrAscoltatoreEsteso) As Boolean
         Dim ida As Integer
 
@@ -325,7 +325,7 @@ Public NotInheritable Class GeoPaloMetQsMeardi
         Return Me.CalcolaQsConSommaFs3(dp, ist, ida, fsic, orel, eer)
     End Function
 
-    Public Overrides Function Indicato(ByVal dp As Geo.GeoDatiPalo, ByVal ist As Integer, _
+    Public Overrides Function Indicato(ByVal dp As GeoDatiPalo, ByVal ist As Integer, _
                                        ByVal cdd As Boolean, ByVal rl As IRelInsElementi) As Geo.MCalIndicazione
         Dim m_ind As Geo.MCalIndicazione
         Dim tp As GeoTerreno
@@ -355,7 +355,7 @@ Public NotInheritable Class GeoPaloMetQsMeardi
     ''' <summary>
     ''' Resets to the constructor defaults. The pile data, layer and level are not used.
     ''' </summary>
-    Public Overrides Sub Imposta(ByVal dp As Geo.GeoDatiPalo, ByVal ist As Integer, ByVal liv As Util.Scala5Valori)
+    Public Overrides Sub Imposta(ByVal dp As GeoDatiPalo, ByVal ist As Integer, ByVal liv As Util.Scala5Valori)
         m_gc = 0.0025
         m_zm = 1000
     End Sub
@@ -374,7 +374,7 @@ Public NotInheritable Class GeoPaloMetQsMeardi
     ''' Returns only the errors added by this call. The listener may already hold errors from
     ''' earlier checks.
     ''' </summary>
-    Public Overrides Function Controlla(ByVal aee As Errori.IErrAscoltatoreEsteso) As Integer
+    Public Overrides Function Controlla(ByVal aee As IErrAscoltatoreEsteso) As Integer
         Dim nerr As Integer
 
         nerr = aee.NumeroErrori
@@ -440,11 +440,11 @@ Public NotInheritable Class GeoPaloMetQsMeardi
     Public Overrides Sub ConvertiDaXml(ByVal rdr As System.Xml.XmlReader, ByVal ns_uri As String)
         Dim nprof As Integer
 
-        If rdr.NodeType <> XmlNodeType.Element OrElse rdr.LocalName <> "GeoPaloMetQsMeardi" Then Throw New Errori.ErrXmlConvNomeElementoException("GeoPaloMetQsMeardi", rdr.LocalName)
+        If rdr.NodeType <> XmlNodeType.Element OrElse rdr.LocalName <> "GeoPaloMetQsMeardi" Then Throw New ErrXmlConvNomeElementoException("GeoPaloMetQsMeardi", rdr.LocalName)
         ' Only version "1.0" is accepted. A missing or differently placed "versione" attribute
         ' throws.
-        If Not rdr.MoveToFirstAttribute() OrElse rdr.LocalName <> "versione" Then Throw New Errori.ErrXmlConvAttributoMancanteException("GeoPaloMetQsMeardi", "versione")
-        If rdr.Value <> "1.0" Then Throw New Errori.ErrXmlConvVersioneException("GeoPaloMetQsMeardi", rdr.Value)
+        If Not rdr.MoveToFirstAttribute() OrElse rdr.LocalName <> "versione" Then Throw New ErrXmlConvAttributoMancanteException("GeoPaloMetQsMeardi", "versione")
+        If rdr.Value <> "1.0" Then Throw New ErrXmlConvVersioneException("GeoPaloMetQsMeardi", rdr.Value)
 
         ' The loop starts on "versione", which matches no case. Unknown attributes are ignored,
         ' and a missing gc or zm keeps the current value.

@@ -239,9 +239,9 @@ Public NotInheritable Class GeoPaloMetQsMeyerhof
 #End Region
 
 #Region "Metodi override di GeoPaloMetQs"
-    Public Overrides Function CalcolaQs(ByVal dp As Geo.GeoDatiPalo, ByVal ist As Integer, _
-                                        ByVal fsic As Geo.GeoPalo.OpzCalcolo, _
-                                        ByVal orel As Geo.GeoPalo.OpzRelazione, _
+    Public Overrides Function CalcolaQs(ByVal dp As GeoDatiPalo, ByVal ist As Integer, _
+                                        ByVal fsic As GeoPalo.OpzCalcolo, _
+                                        ByVal orel As GeoPalo.OpzRelazione, _
                                         ByVal eer As IErrAscoltatoreEsteso) As Boolean
         Dim ida As Integer
 
@@ -254,7 +254,7 @@ Public NotInheritable Class GeoPaloMetQsMeyerhof
         Return Me.CalcolaQsConSommaFs3(dp, ist, ida, fsic, orel, eer)
     End Function
 
-    Public Overrides Function Indicato(ByVal dp As Geo.GeoDatiPalo, ByVal ist As Integer, ByVal cdd As Boolean, ByVal rl As IRelInsElementi) As Geo.MCalIndicazione
+    Public Overrides Function Indicato(ByVal dp As GeoDatiPalo, ByVal ist As Integer, ByVal cdd As Boolean, ByVal rl As IRelInsElementi) As Geo.MCalIndicazione
         Dim m_ind As Geo.MCalIndicazione
         Dim tp As GeoTerreno
 
@@ -286,7 +286,7 @@ Public NotInheritable Class GeoPaloMetQsMeyerhof
     ''' <summary>
     ''' No settings to reset.
     ''' </summary>
-    Public Overrides Sub Imposta(ByVal dp As Geo.GeoDatiPalo, ByVal ist As Integer, ByVal liv As Util.Scala5Valori)
+    Public Overrides Sub Imposta(ByVal dp As GeoDatiPalo, ByVal ist As Integer, ByVal liv As Util.Scala5Valori)
 
     End Sub
 
@@ -303,7 +303,7 @@ Public NotInheritable Class GeoPaloMetQsMeyerhof
     ''' <summary>
     ''' No settings of its own to check, so it always adds no errors.
     ''' </summary>
-    Public Overrides Function Controlla(ByVal aee As Errori.IErrAscoltatoreEsteso) As Integer
+    Public Overrides Function Controlla(ByVal aee As IErrAscoltatoreEsteso) As Integer
         Return 0
     End Function
 
@@ -345,11 +345,11 @@ Public NotInheritable Class GeoPaloMetQsMeyerhof
     Public Overrides Sub ConvertiDaXml(ByVal rdr As System.Xml.XmlReader, ByVal ns_uri As String)
         Dim nprof As Integer
 
-        If rdr.NodeType <> XmlNodeType.Element OrElse rdr.LocalName <> "GeoPaloMetQsMeyerhof" Then Throw New Errori.ErrXmlConvNomeElementoException("GeoPaloMetQsMeyerhof", rdr.LocalName)
+        If rdr.NodeType <> XmlNodeType.Element OrElse rdr.LocalName <> "GeoPaloMetQsMeyerhof" Then Throw New ErrXmlConvNomeElementoException("GeoPaloMetQsMeyerhof", rdr.LocalName)
         ' "versione" must be the first attribute, with the value exactly "1.0". Any other
         ' attribute is ignored.
-        If Not rdr.MoveToFirstAttribute() OrElse rdr.LocalName <> "versione" Then Throw New Errori.ErrXmlConvAttributoMancanteException("GeoPaloMetQsMeyerhof", "versione")
-        If rdr.Value <> "1.0" Then Throw New Errori.ErrXmlConvVersioneException("GeoPaloMetQsMeyerhof", rdr.Value)
+        If Not rdr.MoveToFirstAttribute() OrElse rdr.LocalName <> "versione" Then Throw New ErrXmlConvAttributoMancanteException("GeoPaloMetQsMeyerhof", "versione")
+        If rdr.Value <> "1.0" Then Throw New ErrXmlConvVersioneException("GeoPaloMetQsMeyerhof", rdr.Value)
         ' The reader returns from the attribute to the element before reading the depth.
         rdr.MoveToElement()
         nprof = rdr.Depth

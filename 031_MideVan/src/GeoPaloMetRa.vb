@@ -111,7 +111,7 @@ Public MustInherit Class GeoPaloMetRa
     ''' <returns>numero di errori rilevati, -1 per errore di chiamata o interno</returns>
     ''' <remarks>
     ''' </remarks>
-    Public MustOverride Function Controlla(ByVal aee As IErrAscoltatoreEsteso) As Integer
+    Public MustOverride Function Controlla(ByVal aee As IErrAscoltatoreEsteso) As Integer Implements IErrAutoDiagnosi.Controlla
 
     Public MustOverride Function Clone() As GeoPaloMetRa
 
@@ -842,7 +842,7 @@ Public MustInherit Class GeoPaloMetRa
     ''' <summary>
     ''' Uses an ErrAscoltaEccezione built with (Nothing, False) as the listener.
     ''' </summary>
-    Public Function Controlla() As Integer
+    Public Function Controlla() As Integer Implements IErrAutoDiagnosi.Controlla
 
         Dim oee As New ErrAscoltaEccezione(Nothing, False)
 

@@ -129,7 +129,7 @@ Public MustInherit Class GeoPaloMetTr
     ''' </summary>
     ''' <returns>Numero degli errori riscontrati</returns>
     ''' <remarks></remarks>
-    Public Function Controlla() As Integer
+    Public Function Controlla() As Integer Implements IErrAutoDiagnosi.Controlla
         Dim aee As New ErrAscoltaEccezione(Nothing, False)
         Return Controlla(aee)
     End Function

@@ -2225,7 +2225,7 @@ Partial Public Class GeoStrPiana2d
     ''' Dovrebbe controllare tutti gli aspetti dell'oggetto e quelli
     ''' tra oggetti contenuti.
     ''' </remarks>
-    Public Function Controlla() As Integer
+    Public Function Controlla() As Integer Implements IErrAutoDiagnosi.Controlla
         ' The listener is created with default settings, so only the returned error count
         ' reaches the caller.
         Dim aee As ErrAscoltaEccezione

@@ -1,6 +1,15 @@
 Public Interface IGeoProvaCPT
 
     ''' <summary>
+    ''' Quota z della lettura i (le quote decrescono con l'indice, dall'alto verso il basso).
+    ''' </summary>
+    Default ReadOnly Property Elemento(ByVal i As Integer) As Double
+    ''' <summary>
+    ''' Strumento con cui è stata eseguita la prova.
+    ''' </summary>
+    ReadOnly Property DatiStrumento() As GeoDatiStrumentoCpt
+
+    ''' <summary>
     ''' Qc, Fs, U1, U2 and U3 are indexed by reading, with i shared across all of them.
     ''' </summary>
     Property Qc(ByVal i As Integer) As Double
@@ -12,6 +21,8 @@ Public Interface IGeoProvaCPT
 
     ''' <summary>
     ''' Results come back through the ByRef i0 and i1 together with the Boolean return.
+    ''' i0 is the last reading at or above z and i1 the first at or below it (the same reading
+    ''' when one lies exactly at z, -1 where there is none); True when both exist.
     ''' </summary>
     Function TrovaIntervallo(ByVal z As Double, ByRef i0 As Integer, ByRef i1 As Integer) As Boolean
 

@@ -123,6 +123,42 @@ namespace Microsoft.Xna.Framework
             return DaValori(r);
         }
 
+        /// <summary>
+        /// Matrice vista di una camera in posizione che guarda il bersaglio, con l'alto indicato
+        /// (terna destrorsa: la camera guarda lungo il proprio -Z).
+        /// </summary>
+        public static Matrix CreateLookAt(Vector3 cameraPosition, Vector3 cameraTarget, Vector3 cameraUpVector)
+        {
+            Vector3 z = Vector3.Normalize(cameraPosition - cameraTarget);
+            Vector3 x = Vector3.Normalize(Vector3.Cross(cameraUpVector, z));
+            Vector3 y = Vector3.Cross(z, x);
+            return new Matrix(x.X, y.X, z.X, 0f,
+                              x.Y, y.Y, z.Y, 0f,
+                              x.Z, y.Z, z.Z, 0f,
+                              -Vector3.Dot(x, cameraPosition), -Vector3.Dot(y, cameraPosition), -Vector3.Dot(z, cameraPosition), 1f);
+        }
+
+        /// <summary>
+        /// Matrice di proiezione prospettica: angolo di vista verticale in radianti, rapporto
+        /// larghezza/altezza e distanze dei piani di taglio (profondità 0 sul vicino, 1 sul lontano).
+        /// </summary>
+        public static Matrix CreatePerspectiveFieldOfView(float fieldOfView, float aspectRatio,
+            float nearPlaneDistance, float farPlaneDistance)
+        {
+            if (fieldOfView <= 0f || fieldOfView >= (float)Math.PI || nearPlaneDistance <= 0f ||
+                farPlaneDistance <= nearPlaneDistance)
+            {
+                throw new ArgumentOutOfRangeException("fieldOfView");
+            }
+            float ys = 1f / (float)Math.Tan(fieldOfView * 0.5f);
+            float xs = ys / aspectRatio;
+            float d = nearPlaneDistance - farPlaneDistance;
+            return new Matrix(xs, 0f, 0f, 0f,
+                              0f, ys, 0f, 0f,
+                              0f, 0f, farPlaneDistance / d, -1f,
+                              0f, 0f, nearPlaneDistance * farPlaneDistance / d, 0f);
+        }
+
         public static bool operator ==(Matrix a, Matrix b)
         {
             float[] va = a.Valori();

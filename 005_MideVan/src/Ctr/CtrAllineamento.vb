@@ -69,6 +69,15 @@ Public Class CtrAllineamento
         End Set
     End Property
 
+    ''' <summary>
+    ''' Allineamento orizzontale e verticale scelto.
+    ''' </summary>
+    Public ReadOnly Property Allineamento() As G2d.Allineamento
+        Get
+            Return New G2d.Allineamento(m_o, m_v)
+        End Get
+    End Property
+
     Private Sub Aggiorna()
         m_int = True
         For Each kv As KeyValuePair(Of RadioButton, G2d.AllinOriz) In m_ori

@@ -278,7 +278,7 @@ Partial Public Class CtrGriStringhe
             End Get
             Set(ByVal value As String())
                 m_ele = If(value, New String() {})
-                Cambiata(m_tip = TabTipoDato.ElencoStringhe)
+                Cambiata()
             End Set
         End Property
 

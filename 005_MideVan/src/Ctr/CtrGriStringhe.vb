@@ -23,6 +23,7 @@ Partial Public Class CtrGriStringhe
 
     Private WithEvents c_gri As DataGridView
     Private WithEvents c_men As ContextMenuStrip
+    Private WithEvents c_ele As ComboBox
     Private ReadOnly m_col As TabColonne
     Private ReadOnly m_rig As New List(Of TabRiga)
     Private ReadOnly m_rro As ReadOnlyCollection(Of TabRiga)
@@ -45,6 +46,9 @@ Partial Public Class CtrGriStringhe
         m_rro = New ReadOnlyCollection(Of TabRiga)(m_rig)
         c_gri = New DataGridView()
         c_men = New ContextMenuStrip()
+        c_ele = New ComboBox()
+        c_ele.DropDownStyle = ComboBoxStyle.DropDownList
+        c_ele.Visible = False
         Me.SuspendLayout()
         With c_gri
             .Dock = DockStyle.Fill
@@ -64,6 +68,8 @@ Partial Public Class CtrGriStringhe
             .ContextMenuStrip = c_men
         End With
         Me.Controls.Add(c_gri)
+        c_gri.Controls.Add(c_ele)
+        ColoriSelezione(False)
         Me.Size = New Size(200, 150)
         Me.ResumeLayout(False)
     End Sub
@@ -133,6 +139,7 @@ Partial Public Class CtrGriStringhe
         End Get
         Set(ByVal value As Boolean)
             c_gri.ReadOnly = value
+            ApplicaColonne()
         End Set
     End Property
 
@@ -361,10 +368,6 @@ Partial Public Class CtrGriStringhe
     Private Function NuovaColonna(ByVal tc As TabColonna) As DataGridViewColumn
         Dim dc As DataGridViewColumn
         Select Case tc.TipoDato
-            Case TabTipoDato.ElencoStringhe
-                Dim cc As New DataGridViewComboBoxColumn()
-                cc.Items.AddRange(tc.TipoDatoElenco)
-                dc = cc
             Case TabTipoDato.Booleano
                 dc = New DataGridViewCheckBoxColumn()
             Case Else
@@ -388,34 +391,17 @@ Partial Public Class CtrGriStringhe
             Dim est As Boolean = (m_modo = TabModo.EstesaColonna AndAlso j = m_col.Count - 1)
             dc.AutoSizeMode = If(est, DataGridViewAutoSizeColumnMode.Fill, DataGridViewAutoSizeColumnMode.NotSet)
             If Not est Then dc.Width = Math.Max(dc.MinimumWidth, tc.Larghezza)
-            ' Le caselle di spunta e i colori si cambiano solo con un click (CambiaConClick).
-            dc.ReadOnly = tc.SolaLettura OrElse tc.TipoDato = TabTipoDato.Etichetta OrElse tc.TipoDato = TabTipoDato.PittoGrafica _
-                OrElse tc.TipoDato = TabTipoDato.Booleano OrElse tc.TipoDato = TabTipoDato.Colore
+            ' Caselle di spunta, elenchi e colori si cambiano solo con un click (CambiaConClick).
+            Dim sl As Boolean = tc.SolaLettura OrElse tc.TipoDato = TabTipoDato.Etichetta OrElse tc.TipoDato = TabTipoDato.PittoGrafica _
+                OrElse tc.TipoDato = TabTipoDato.Booleano OrElse tc.TipoDato = TabTipoDato.Colore OrElse tc.TipoDato = TabTipoDato.ElencoStringhe
+            If Not c_gri.ReadOnly AndAlso dc.ReadOnly <> sl Then dc.ReadOnly = sl
             If tc.Allineamento <> DataGridViewContentAlignment.NotSet Then
                 dc.DefaultCellStyle.Alignment = tc.Allineamento
             ElseIf tc.TipoDato = TabTipoDato.Numero OrElse tc.TipoDato = TabTipoDato.TestoNumero Then
                 dc.DefaultCellStyle.Alignment = DataGridViewContentAlignment.MiddleRight
             End If
-            If tc.TipoDato = TabTipoDato.ElencoStringhe Then
-                Dim cc As DataGridViewComboBoxColumn = CType(dc, DataGridViewComboBoxColumn)
-                If Not ElencoUguale(cc, tc.TipoDatoElenco) Then
-                    For Each r As DataGridViewRow In c_gri.Rows
-                        If Array.IndexOf(tc.TipoDatoElenco, r.Cells(j).Value) < 0 Then r.Cells(j).Value = Nothing
-                    Next
-                    cc.Items.Clear()
-                    cc.Items.AddRange(tc.TipoDatoElenco)
-                End If
-            End If
         Next
     End Sub
-
-    Private Shared Function ElencoUguale(ByVal cc As DataGridViewComboBoxColumn, ByVal ele As String()) As Boolean
-        If cc.Items.Count <> ele.Length Then Return False
-        For i As Integer = 0 To ele.Length - 1
-            If Not Object.Equals(cc.Items(i), ele(i)) Then Return False
-        Next
-        Return True
-    End Function
 
     Private Sub ApplicaRiga(ByVal i As Integer)
         Dim tr As TabRiga = m_rig(i)
@@ -425,7 +411,7 @@ Partial Public Class CtrGriStringhe
         r.HeaderCell.Style.BackColor = tr.ColSfondo
         r.DefaultCellStyle.ForeColor = If(tr.UsaColoriCelle, tr.ColTestoCelle, Color.Empty)
         r.DefaultCellStyle.BackColor = If(tr.UsaColoriCelle, tr.ColSfondoCelle, Color.Empty)
-        If r.ReadOnly <> tr.SolaLettura Then r.ReadOnly = tr.SolaLettura
+        If Not c_gri.ReadOnly AndAlso r.ReadOnly <> tr.SolaLettura Then r.ReadOnly = tr.SolaLettura
         If tr.Altezza > 0 Then r.Height = tr.Altezza
     End Sub
 
@@ -688,6 +674,9 @@ Partial Public Class CtrGriStringhe
                 If doppio Then Exit Sub
                 Dim b As Boolean = Not GriValoreBooleano(r, c)
                 nuovo = Consenti(New ISGriTextChangingEventArgs(r, c, b.ToString, If(b, 1, 0), -1, b, Color.Empty), b)
+            Case TabTipoDato.ElencoStringhe
+                If Not doppio Then MostraElenco(r, c)
+                Exit Sub
             Case TabTipoDato.Colore
                 If Not doppio Then Exit Sub
                 Using dlg As New ColorDialog()
@@ -699,6 +688,36 @@ Partial Public Class CtrGriStringhe
         If nuovo Is Nothing Then Exit Sub
         cella.Value = nuovo
         RaiseEvent ISGriTextChanged(Me, New ISGriIndexEventArgs(r, c))
+    End Sub
+
+    ' Elenco di stringhe: una casella a discesa sopra la cella; la scelta è proposta come se
+    ' fosse scritta.
+    Private Sub MostraElenco(ByVal r As Integer, ByVal c As Integer)
+        c_ele.Items.Clear()
+        c_ele.Items.AddRange(m_col(c).TipoDatoElenco)
+        c_ele.SelectedIndex = GriValoreIndice(r, c)
+        c_ele.Bounds = c_gri.GetCellDisplayRectangle(c, r, False)
+        c_ele.Tag = New Point(c, r)
+        c_ele.Visible = True
+        c_ele.Focus()
+    End Sub
+
+    Private Sub c_ele_SelectionChangeCommitted(ByVal sender As Object, ByVal e As EventArgs) Handles c_ele.SelectionChangeCommitted
+        Dim p As Point = CType(c_ele.Tag, Point)
+        c_ele.Visible = False
+        If c_ele.SelectedIndex < 0 OrElse c_ele.Text = GriValoreStringa(p.Y, p.X) Then Exit Sub
+        Dim nuovo As Object = Proponi(p.Y, p.X, c_ele.Text)
+        If nuovo Is Nothing Then Exit Sub
+        c_gri.Rows(p.Y).Cells(p.X).Value = nuovo
+        RaiseEvent ISGriTextChanged(Me, New ISGriIndexEventArgs(p.Y, p.X))
+    End Sub
+
+    Private Sub c_ele_Leave(ByVal sender As Object, ByVal e As EventArgs) Handles c_ele.Leave
+        c_ele.Visible = False
+    End Sub
+
+    Private Sub c_gri_Scroll(ByVal sender As Object, ByVal e As ScrollEventArgs) Handles c_gri.Scroll
+        c_ele.Visible = False
     End Sub
 
     Private Sub c_gri_CellMouseClick(ByVal sender As Object, ByVal e As DataGridViewCellMouseEventArgs) Handles c_gri.CellMouseClick

@@ -110,15 +110,15 @@ Partial Public Class EstDatiProgramma
 #Region "Relazione"
     ''' <summary>
     ''' Chiede il file della relazione, fa comporre la relazione alla routine del programma e la
-    ''' scrive in quel file (RTF); con apri la mostra poi con il programma associato.
+    ''' scrive in quel file (pagina HTML); con apri la mostra poi con il programma associato.
     ''' </summary>
     Public Function ProgSalvaRelazione(ByVal dlg As SaveFileDialog, ByVal genera As Rel.GeneraRelazione, _
                                        ByVal apri As Boolean, ByVal chiedisovrascrittura As Boolean, ByVal nomefile As String) As Boolean
         If Not ConsentitoInDemo(PRV_RELAZIONE) Then Return False
-        If String.IsNullOrEmpty(nomefile) Then nomefile = Path.GetFileNameWithoutExtension(m_nomefile) & ".rtf"
-        dlg.Filter = "Relazione (*.rtf)|*.rtf|Tutti i file (*.*)|*.*"
+        If String.IsNullOrEmpty(nomefile) Then nomefile = Path.GetFileNameWithoutExtension(m_nomefile) & ".htm"
+        dlg.Filter = "Relazione (*.htm)|*.htm|Tutti i file (*.*)|*.*"
         dlg.FilterIndex = 1
-        dlg.DefaultExt = "rtf"
+        dlg.DefaultExt = "htm"
         dlg.AddExtension = True
         dlg.OverwritePrompt = chiedisovrascrittura
         dlg.InitialDirectory = m_ddol.dirlav
@@ -127,7 +127,8 @@ Partial Public Class EstDatiProgramma
         Try
             Dim rl As RelRelazione = genera()
             If rl Is Nothing Then Return False
-            App.RelGeneraRtf(rl, dlg.FileName, apri)
+            rl.Esegui(New RelScrittoreHtml(dlg.FileName))
+            If apri Then Process.Start(dlg.FileName)
         Catch ex As Exception
             MessageBox.Show("Impossibile salvare la relazione: " & ex.Message, m_titolo, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False

@@ -58,6 +58,8 @@ Namespace Global.IS_MideVanBase
         Sub TitoloApri(ByVal liv As LivelloTitolo)
         Sub TitoloChiudi()
         Sub InserisciTesto(ByVal testo As String, Optional ByVal tipo As TipoTesto = Nothing)
+        ''' <summary>Inserisce un testo con il carattere dato.</summary>
+        Sub InserisciTesto(ByVal testo As String, ByVal nomefont As String)
         Sub InserisciImmagine(ByVal nomefile As String)
 
         ''' <summary>Apre una tabella con il bordo (in pixel) e la larghezza (in % della pagina) dati.</summary>
@@ -65,7 +67,7 @@ Namespace Global.IS_MideVanBase
         Sub TabellaChiudi()
         Sub TabellaApriRiga()
         Sub TabellaChiudiRiga()
-        Sub TabellaApriCella(ByVal al As Allineamento)
+        Sub TabellaApriCella(Optional ByVal al As Allineamento = Allineamento.Centrato)
         ''' <summary>Apre una cella che occupa il numero di colonne dato.</summary>
         Sub TabellaApriCella(ByVal colonne As Integer, ByVal al As Allineamento)
         Sub TabellaChiudiCella()

@@ -95,6 +95,12 @@ Namespace Global.IS_MideVanBase
             End If
         End Sub
 
+        Public Sub InserisciTesto(ByVal testo As String, ByVal nomefont As String) Implements IScrittore.InserisciTesto
+            Dim tipo As New IScrittore.TipoTesto
+            tipo.NomeFont = nomefont
+            InserisciTesto(testo, tipo)
+        End Sub
+
         Public Sub InserisciImmagine(ByVal nomefile As String) Implements IScrittore.InserisciImmagine
             Dim nf As String = Path.GetFullPath(nomefile)
             Dim src As String
@@ -123,7 +129,7 @@ Namespace Global.IS_MideVanBase
             m_wrt.WriteLine("</tr>")
         End Sub
 
-        Public Sub TabellaApriCella(ByVal al As IScrittore.Allineamento) Implements IScrittore.TabellaApriCella
+        Public Sub TabellaApriCella(Optional ByVal al As IScrittore.Allineamento = IScrittore.Allineamento.Centrato) Implements IScrittore.TabellaApriCella
             TabellaApriCella(1, al)
         End Sub
 

@@ -124,6 +124,15 @@ namespace MideVan
         /// <summary>
         /// Testo dell'errore di testo che contiene caratteri vietati.
         /// </summary>
+        /// <summary>
+        /// Ricevitore che conta gli errori e non li inoltra (uno nuovo a ogni lettura), per i
+        /// metodi che non hanno a chi segnalarli.
+        /// </summary>
+        public static IErrAscoltatoreEsteso PattumieraErroriEsteso
+        {
+            get { return new ErrAscoltaEccezione(null, false); }
+        }
+
         public static string StringaErrTestoInadatto(string s)
         {
             return string.Format("Testo \"{0}\" non valido.", s);

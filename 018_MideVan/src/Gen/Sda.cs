@@ -74,5 +74,40 @@ namespace MideVan
                 v[i0 + j] = a[k];
             }
         }
-    }
+    
+        /// <summary>
+        /// Nuovo vettore con gli elementi di a seguiti da n elementi con il valore predefinito.
+        /// </summary>
+        public static T[] ArrayAggiungiCodaN<T>(T[] a, int n)
+        {
+            T[] r = new T[a.Length + Math.Max(n, 0)];
+            Array.Copy(a, r, a.Length);
+            return r;
+        }
+
+        /// <summary>
+        /// Nuovo vettore con gli elementi di a tranne gli n a partire dall'indice i0.
+        /// </summary>
+        public static T[] ArrayEliminaN<T>(T[] a, int n, int i0)
+        {
+            n = Math.Max(0, Math.Min(n, a.Length - i0));
+            T[] r = new T[a.Length - n];
+            Array.Copy(a, 0, r, 0, i0);
+            Array.Copy(a, i0 + n, r, i0, a.Length - i0 - n);
+            return r;
+        }
+
+        /// <summary>
+        /// Elimina da v gli elementi uguali (Equals) al precedente, lasciandone uno per ogni
+        /// gruppo di elementi consecutivi uguali.
+        /// </summary>
+        public static void VetEliminaUgualiConsecutivi<T>(IList<T> v)
+        {
+            for (int i = v.Count - 1; i > 0; i--)
+            {
+                if (Equals(v[i], v[i - 1]))
+                    v.RemoveAt(i);
+            }
+        }
+}
 }

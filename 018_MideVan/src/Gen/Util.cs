@@ -94,6 +94,34 @@ namespace MideVan
             }
         }
 
+        /// <summary>
+        /// Scala a cinque livelli (da MoltoBasso a Max) con cui si sceglie quanto prudenti o
+        /// spinte siano le opzioni proposte; PiuCHMax sta oltre la scala. Media e Normale sono
+        /// altri nomi del livello centrale.
+        /// </summary>
+        public enum Scala5Valori
+        {
+            MoltoBasso = 0,
+            Basso = 1,
+            Medio = 2,
+            Alto = 3,
+            Max = 4,
+            PiuCHMax = 5,
+            Media = Medio,
+            Normale = Medio
+        }
+
+        /// <summary>
+        /// Valore tra vmin (livello MoltoBasso) e vmax (livello Max) in proporzione lineare al
+        /// livello: per esempio 8 e 16 al livello Medio danno 12. PiuCHMax, oltre la scala, dà
+        /// vmax.
+        /// </summary>
+        public static double CalcolaLivello(double vmin, double vmax, Scala5Valori liv)
+        {
+            int l = Math.Max((int)Scala5Valori.MoltoBasso, Math.Min((int)Scala5Valori.Max, (int)liv));
+            return vmin + (vmax - vmin) * l / (double)Scala5Valori.Max;
+        }
+
         // Separatore tra i numeri compatibile con il separatore decimale del formato
         private static string Separatore(IFormatProvider fp)
         {

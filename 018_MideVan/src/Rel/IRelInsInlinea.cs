@@ -1,7 +1,8 @@
 namespace MideVan
 {
     /// <summary>
-    /// Contenitore di elementi in linea (paragrafo, cella di tabella).
+    /// Contenitore di elementi in linea (paragrafo, cella di tabella), letti dagli
+    /// scrittori nell'ordine di inserimento.
     /// </summary>
     public interface IRelInsInlinea
     {
@@ -14,25 +15,5 @@ namespace MideVan
         /// Restituisce l'i-esimo elemento in linea.
         /// </summary>
         IRelInlinea Leggi(int i);
-
-        /// <summary>
-        /// Accoda un testo.
-        /// </summary>
-        void Inserisci(RelTesto t);
-
-        /// <summary>
-        /// Accoda un testo senza stile proprio.
-        /// </summary>
-        void Inserisci(string testo);
-
-        /// <summary>
-        /// Accoda un testo con lo stile dato.
-        /// </summary>
-        void Inserisci(string testo, RelStileTes sti);
-
-        /// <summary>
-        /// Accoda un a capo.
-        /// </summary>
-        void ACapo();
     }
 }

@@ -272,6 +272,7 @@ namespace MideVan
                 case "RelETabella": return new RelETabella();
                 case "RelEImmagine": return new RelEImmagine();
                 case "RelEInsElementi": return new RelEInsElementi();
+                case "RelELista": return new RelELista();
             }
             return null;
         }

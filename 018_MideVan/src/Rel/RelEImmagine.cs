@@ -65,6 +65,14 @@ namespace MideVan
             m_did.Aggiungi(testo);
         }
 
+        /// <summary>
+        /// Accoda alla didascalia un testo con lo stile dato.
+        /// </summary>
+        public void DidInserisci(string testo, RelStileTes sti)
+        {
+            m_did.Aggiungi(testo, sti);
+        }
+
         public void Esegui(IRelScrittore s, RelOpzRelazione opr, RelOpzScrittore ops)
         {
             s.ScriviImmagine(this, opr);

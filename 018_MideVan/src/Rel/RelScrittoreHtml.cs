@@ -147,14 +147,9 @@ namespace MideVan
 
         public void ScriviParagrafo(RelEParagrafo p, RelOpzRelazione opr)
         {
-            int i;
             string cls = Classe("sp", m_par, p.Stile);
-            StringBuilder sb = new StringBuilder();
-            for (i = 0; i < p.NumeroInlinea; i++)
-            {
-                sb.Append(Inlinea(p.Leggi(i), GrecoClasse(cls), opr));
-            }
-            m_wrt.WriteLine("<p" + AttrClasse(cls) + ">" + (sb.Length == 0 ? "&#160;" : sb.ToString()) + "</p>");
+            string s = Contenuto(p, GrecoClasse(cls), opr);
+            m_wrt.WriteLine("<p" + AttrClasse(cls) + ">" + (s.Length == 0 ? "&#160;" : s) + "</p>");
         }
 
         public void ScriviTabella(RelETabella t, RelOpzRelazione opr)
@@ -228,11 +223,18 @@ namespace MideVan
                 sb.Append(" colspan=\"" + colspan + "\"");
             }
             sb.Append(" style=\"" + CssCella(s) + "\">");
-            for (int i = 0; i < cel.NumeroInlinea; i++)
-            {
-                sb.Append(Inlinea(cel.Leggi(i), greco, opr));
-            }
+            sb.Append(Contenuto(cel, greco, opr));
             sb.Append("</td>");
+            return sb.ToString();
+        }
+
+        private string Contenuto(IRelInsInlinea ins, bool greco, RelOpzRelazione opr)
+        {
+            StringBuilder sb = new StringBuilder();
+            for (int i = 0; i < ins.NumeroInlinea; i++)
+            {
+                sb.Append(Inlinea(ins.Leggi(i), greco, opr));
+            }
             return sb.ToString();
         }
 

@@ -118,11 +118,7 @@ namespace MideVan
             RelStilePar sp = StilePar(p.Stile);
             RelStileTes st = (object)sp == null ? null : sp.StileTesto;
             m_rtf.Append(@"\pard\plain\f0\fs22\sa60" + Allineamento((object)sp == null ? RelStilePar.RelAllTesto.Giustificato : sp.Allineamento) + Formato(st) + " ");
-            for (int i = 0; i < p.NumeroInlinea; i++)
-            {
-                m_rtf.Append(Inlinea(p.Leggi(i), Greco(st), opr));
-            }
-            m_rtf.Append("\\par\r\n");
+            m_rtf.Append(Contenuto(p, Greco(st), opr) + "\\par\r\n");
         }
 
         public void ScriviTabella(RelETabella t, RelOpzRelazione opr)
@@ -166,11 +162,7 @@ namespace MideVan
                             x += w * Math.Min(span, c0 + max - col);
                             def.Append(DefCella(s) + @"\cellx" + x);
                             cel.Append(@"\pard\intbl\plain\f0\fs22" + AllCella(s.Allineamento, true) + Formato(stp) + Formato(stt) + " ");
-                            for (int i = 0; i < tc.NumeroInlinea; i++)
-                            {
-                                cel.Append(Inlinea(tc.Leggi(i), greco, opr));
-                            }
-                            cel.Append("\\cell\r\n");
+                            cel.Append(Contenuto(tc, greco, opr) + "\\cell\r\n");
                         }
                         col += span;
                     }
@@ -212,6 +204,16 @@ namespace MideVan
         // ********************************************************************
         // Contenuti
         // ********************************************************************
+
+        private string Contenuto(IRelInsInlinea ins, bool greco, RelOpzRelazione opr)
+        {
+            StringBuilder sb = new StringBuilder();
+            for (int i = 0; i < ins.NumeroInlinea; i++)
+            {
+                sb.Append(Inlinea(ins.Leggi(i), greco, opr));
+            }
+            return sb.ToString();
+        }
 
         private string Inlinea(IRelInlinea e, bool greco, RelOpzRelazione opr)
         {

@@ -80,12 +80,7 @@ namespace MideVan
         public void ScriviParagrafo(RelEParagrafo p, RelOpzRelazione opr)
         {
             RelStilePar sp = String.IsNullOrEmpty(p.Stile) ? null : m_sti[p.Stile];
-            StringBuilder sb = new StringBuilder();
-            for (int i = 0; i < p.NumeroInlinea; i++)
-            {
-                sb.Append(Inlinea(p.Leggi(i), (object)sp != null && Greco(sp.StileTesto), opr));
-            }
-            m_wrt.WriteLine(sb.ToString());
+            m_wrt.WriteLine(Contenuto(p, (object)sp != null && Greco(sp.StileTesto), opr));
         }
 
         public void ScriviTabella(RelETabella t, RelOpzRelazione opr)
@@ -98,16 +93,12 @@ namespace MideVan
                 StringBuilder sb = new StringBuilder();
                 for (int c = 0; c < t[r].Numero; c++)
                 {
-                    RelTabCella cel = t[r][c];
                     if (c > 0)
                     {
                         sb.Append('\t');
                     }
-                    for (int i = 0; i < cel.NumeroInlinea; i++)
-                    {
-                        // Un a capo dentro una cella resta sulla stessa riga
-                        sb.Append(cel.Leggi(i) is RelACapo ? " " : Inlinea(cel.Leggi(i), greco, opr));
-                    }
+                    // Un a capo dentro una cella resta sulla stessa riga
+                    sb.Append(Contenuto(t[r][c], greco, opr).Replace("\r\n", " "));
                 }
                 m_wrt.WriteLine(sb.ToString());
             }
@@ -127,6 +118,16 @@ namespace MideVan
             {
                 m_wrt.WriteLine(sb.ToString());
             }
+        }
+
+        private static string Contenuto(IRelInsInlinea ins, bool greco, RelOpzRelazione opr)
+        {
+            StringBuilder sb = new StringBuilder();
+            for (int i = 0; i < ins.NumeroInlinea; i++)
+            {
+                sb.Append(Inlinea(ins.Leggi(i), greco, opr));
+            }
+            return sb.ToString();
         }
 
         private static string Inlinea(IRelInlinea e, bool greco, RelOpzRelazione opr)

@@ -23,6 +23,7 @@ namespace MideVan
             Adimensionale = 0,
             Uno = 0,
             AngoloPiano = 1,
+            Angolo = 1,
             Lunghezza = 2,
             LengthL = 2,
             Area = 3,

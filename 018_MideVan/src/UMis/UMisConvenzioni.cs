@@ -26,6 +26,7 @@ namespace MideVan
             Tensione,
             PesoDiVolume,
             CaricoLineare,
+            Angolo,
             // Altri nomi con cui i programmi indicano le stesse tipologie.
             Unità = NonDefinito,
             LungFondo = Lunghezza, Millimetro = Lunghezza, longRidotta = Lunghezza, Lunghezza_Media = Lunghezza,
@@ -61,6 +62,7 @@ namespace MideVan
             m_gr[Tipologia.Tensione] = UMisGrandezza.Pressione;
             m_gr[Tipologia.PesoDiVolume] = UMisGrandezza.PesoDiVolume;
             m_gr[Tipologia.CaricoLineare] = UMisGrandezza.CaricoLineare;
+            m_gr[Tipologia.Angolo] = UMisGrandezza.AngoloPiano;
         }
 
         /// <summary>

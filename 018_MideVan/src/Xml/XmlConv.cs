@@ -81,6 +81,16 @@ namespace MideVan
         }
 
         /// <summary>
+        /// Legge gli elementi scritti da XmlTCollectionSalva e li restituisce in un vettore.
+        /// </summary>
+        public static T[] XmlTCollectionLeggi<T>(XmlReader rdr, string ns_uri) where T : IXmlConvertibile
+        {
+            List<T> l = new List<T>();
+            XmlTCollectionLeggi<T>(rdr, ns_uri, l);
+            return l.ToArray();
+        }
+
+        /// <summary>
         /// Porta il lettore oltre la fine dell'elemento di profondità depth nel quale si trova.
         /// Se il lettore è già fuori dall'elemento non lo sposta.
         /// </summary>
@@ -154,6 +164,129 @@ namespace MideVan
             for (int i = 0; i < n; i++)
                 v[i] = XmlConvert.ToDouble(vls[i]);
             return v;
+        }
+
+        /// <summary>
+        /// Scrive un vettore di interi (anche null) come testo di un elemento.
+        /// </summary>
+        public static void XmlArrayIntegerSalva(XmlWriter wrt, string ns_uri, int[] v)
+        {
+            wrt.WriteStartElement("XmlArrayInteger", ns_uri);
+            wrt.WriteAttributeString("versione", ns_uri, "1.0");
+            wrt.WriteAttributeString("n", ns_uri, XmlConvert.ToString(v == null ? -1 : v.Length));
+            if (v != null && v.Length > 0)
+            {
+                StringBuilder sb = new StringBuilder();
+                for (int i = 0; i < v.Length; i++)
+                {
+                    if (i > 0)
+                        sb.Append(' ');
+                    sb.Append(XmlConvert.ToString(v[i]));
+                }
+                wrt.WriteString(sb.ToString());
+            }
+            wrt.WriteEndElement();
+        }
+
+        /// <summary>
+        /// Legge un vettore di interi scritto da XmlArrayIntegerSalva.
+        /// </summary>
+        public static int[] XmlArrayIntegerLeggi(XmlReader rdr, string ns_uri)
+        {
+            int n = XmlArrayLeggiNumero(rdr, "XmlArrayInteger");
+            string s = rdr.ReadElementContentAsString();
+            if (n < 0)
+                return null;
+            string[] vls = s.Split(new char[] { ' ', '\t', '\r', '\n' }, StringSplitOptions.RemoveEmptyEntries);
+            if (vls.Length != n)
+                throw new XmlException(string.Format("Elemento XML \"XmlArrayInteger\": attesi {0} valori, trovati {1}.", n, vls.Length));
+            int[] v = new int[n];
+            for (int i = 0; i < n; i++)
+                v[i] = XmlConvert.ToInt32(vls[i]);
+            return v;
+        }
+
+        /// <summary>
+        /// Scrive un vettore di testi (anche null), ciascuno in un elemento XmlEleString.
+        /// </summary>
+        public static void XmlArrayStringSalva(XmlWriter wrt, string ns_uri, string[] v)
+        {
+            wrt.WriteStartElement("XmlArrayString", ns_uri);
+            wrt.WriteAttributeString("versione", ns_uri, "1.0");
+            wrt.WriteAttributeString("n", ns_uri, XmlConvert.ToString(v == null ? -1 : v.Length));
+            if (v != null)
+            {
+                foreach (string t in v)
+                    XmlEleStringSalva(wrt, ns_uri, t);
+            }
+            wrt.WriteEndElement();
+        }
+
+        /// <summary>
+        /// Legge un vettore di testi scritto da XmlArrayStringSalva.
+        /// </summary>
+        public static string[] XmlArrayStringLeggi(XmlReader rdr, string ns_uri)
+        {
+            int n = XmlArrayLeggiNumero(rdr, "XmlArrayString");
+            int depth = rdr.Depth;
+            if (n < 0 || rdr.IsEmptyElement)
+            {
+                rdr.Read();
+                return n < 0 ? null : new string[0];
+            }
+            string[] v = new string[n];
+            rdr.Read();
+            for (int i = 0; i < n; i++)
+            {
+                while (rdr.NodeType != XmlNodeType.Element)
+                    rdr.Read();
+                v[i] = XmlEleStringLeggi(rdr, ns_uri);
+            }
+            XmlEsciDaElemento(rdr, depth);
+            return v;
+        }
+
+        /// <summary>
+        /// Scrive un intero come contenuto di un elemento.
+        /// </summary>
+        public static void XmlEleIntegerSalva(XmlWriter wrt, string ns_uri, int i)
+        {
+            wrt.WriteStartElement("XmlEleInteger", ns_uri);
+            wrt.WriteAttributeString("versione", ns_uri, "1.0");
+            wrt.WriteString(XmlConvert.ToString(i));
+            wrt.WriteEndElement();
+        }
+
+        /// <summary>
+        /// Legge un intero scritto da XmlEleIntegerSalva.
+        /// </summary>
+        public static int XmlEleIntegerLeggi(XmlReader rdr, string ns_uri)
+        {
+            if (rdr.NodeType != XmlNodeType.Element || rdr.LocalName != "XmlEleInteger")
+                throw new ErrXmlConvNomeElementoException("XmlEleInteger", rdr.LocalName);
+            if (!rdr.MoveToFirstAttribute() || rdr.LocalName != "versione")
+                throw new ErrXmlConvAttributoMancanteException("XmlEleInteger", "versione");
+            if (rdr.Value != "1.0")
+                throw new ErrXmlConvVersioneException("XmlEleInteger", rdr.Value);
+            rdr.MoveToElement();
+            return XmlConvert.ToInt32(rdr.ReadElementContentAsString());
+        }
+
+        // Controlla nome e versione di un vettore e ne legge il numero di elementi, lasciando il
+        // lettore sull'elemento.
+        private static int XmlArrayLeggiNumero(XmlReader rdr, string nome)
+        {
+            if (rdr.NodeType != XmlNodeType.Element || rdr.LocalName != nome)
+                throw new ErrXmlConvNomeElementoException(nome, rdr.LocalName);
+            if (!rdr.MoveToFirstAttribute() || rdr.LocalName != "versione")
+                throw new ErrXmlConvAttributoMancanteException(nome, "versione");
+            if (rdr.Value != "1.0")
+                throw new ErrXmlConvVersioneException(nome, rdr.Value);
+            if (!rdr.MoveToNextAttribute() || rdr.LocalName != "n")
+                throw new ErrXmlConvAttributoMancanteException(nome, "n");
+            int n = XmlConvert.ToInt32(rdr.Value);
+            rdr.MoveToElement();
+            return n;
         }
 
         /// <summary>

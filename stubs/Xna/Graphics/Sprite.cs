@@ -49,6 +49,28 @@ namespace Microsoft.Xna.Framework.Graphics
 
         public GraphicsDevice GraphicsDevice { get; private set; }
 
+        bool m_iniziato;
+
+        /// <summary>Inizio di un gruppo di disegni 2D.</summary>
+        public void Begin()
+        {
+            if (m_iniziato)
+            {
+                throw new InvalidOperationException("Begin chiamato due volte senza End.");
+            }
+            m_iniziato = true;
+        }
+
+        /// <summary>Fine del gruppo di disegni 2D.</summary>
+        public void End()
+        {
+            if (!m_iniziato)
+            {
+                throw new InvalidOperationException("End chiamato senza Begin.");
+            }
+            m_iniziato = false;
+        }
+
         public void Draw(Texture2D texture, Rectangle destinationRectangle, Color color)
         {
             if (texture == null)

@@ -1,0 +1,2 @@
+Public Class SR20_struttura
+End Class

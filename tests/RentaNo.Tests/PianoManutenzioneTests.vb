@@ -1,0 +1,51 @@
+Imports System.IO
+Imports Xunit
+
+Public Class PianoManutenzioneTests
+
+    ''' <summary>
+    ''' Copia nella cartella dati root i file che accompagnano il programma (cartella cart
+    ''' accanto all'eseguibile, bas).
+    ''' </summary>
+    Private Shared Sub CopiaDati(ByVal bas As String, ByVal cart As String, ByVal root As String)
+        For Each f As String In Directory.GetFiles(Path.Combine(bas, cart), "*", SearchOption.AllDirectories)
+            Dim dst As String = Path.Combine(root, f.Substring(bas.Length).TrimStart(Path.DirectorySeparatorChar))
+            Directory.CreateDirectory(Path.GetDirectoryName(dst))
+            File.Copy(f, dst)
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub DueSezioniSpuntate_IlDocumentoLeHaInOrdine_SalvatoERiletto()
+        Dim root As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Dim bas As String = Path.GetDirectoryName(GetType(Form1).Assembly.Location)
+        CopiaDati(bas, "Custom", root)
+        CopiaDati(bas, "Lavoro", root)
+        ' Dati del programma senza protezione: il modulo si apre direttamente, dietro la verifica.
+        g_dp = New MideVan.EstDatiProgramma("|diroot=" & root & "|", MideVan.Est.LivelloProtezione.Nessuna, "IS Pdm", "pm", "pdm", "15",
+                                            {MideVan03.Chiave.IndiceModulo.base}, "0001", Nothing, {"Generali"}, Nothing, Nothing)
+        Assert.True(g_dp.AvvioProgramma())
+        Dim nf As String = Path.Combine(g_dp.DirLavoro, "pdm nuovo.rtf")
+
+        Using f As New Form1
+            f.Show()
+            f.cb_07.Checked = True
+            f.cb_03.Checked = True
+            f.bt_vis.PerformClick()
+            f.RTB_1.SaveFile(nf)
+        End Using
+
+        Using rtb As New RichTextBox
+            rtb.LoadFile(nf)
+            Dim i3 As Integer = rtb.Text.IndexOf("Struttura in c.a. faccia vista")
+            Dim i7 As Integer = rtb.Text.IndexOf("Struttura in c.a. fondazioni")
+            Assert.True(rtb.Text.IndexOf("Piano di manutenzione") = 0)
+            Assert.True(i3 > 0 AndAlso i7 > i3)
+            Assert.Contains("[Elemento 1]", rtb.Text.Substring(0, i3))
+            Assert.Contains("[Elemento 2]", rtb.Text.Substring(i3, i7 - i3))
+            Assert.DoesNotContain("tinteggiata", rtb.Text)
+        End Using
+        Directory.Delete(root, True)
+    End Sub
+
+End Class
