@@ -203,9 +203,9 @@ Partial Module Module1
         pilA_ba_05 = bmin_a_mu05.b200a25
         pilA_ba_07 = bmin_a_mu07_pl.b200a32
         pilA_ba_1l = bmin_a_mu07_1l.b155a25
-        pilA_cls_ec = ClasseCLS.Rck35
+        pilA_cls_ec = ClasseCLS.C28_35
         pilA_cls_ac = 1200
-        pilA_acc_ec = ClasseBar.FeB38k
+        pilA_acc_ec = ClasseBar.C
         pilA_acc_as = 9.048
         pilA_lunghe = 4
         pilA_larghe = 400
@@ -218,9 +218,9 @@ Partial Module Module1
 
         pilB_nfuoco = 50000
         pilB_calcol = 1
-        pilB_cls_ec = ClasseCLS.Rck55
+        pilB_cls_ec = ClasseCLS.C45_55
         pilB_cls_ac = 1200
-        pilB_acc_ec = ClasseBar.FeB44k
+        pilB_acc_ec = ClasseBar.C
         pilB_acc_as = 9.048
         pilB_descri = "Pilastro n. 01 piano terra ..."
 

@@ -221,11 +221,11 @@ Public Class MuriPortanti
         rb_calcola_resist.Enabled = True
         rb_calcola_dimensioni.Enabled = True
 
-        If pilA_calcol = 1 Then
+        If murP_calcol = 1 Then
             gb_calcola_resist.Enabled = True
             gb_calcola_dimensioni.Enabled = False
             Carica_smin_a(murP_muutil)
-        ElseIf pilA_calcol = 2 Then
+        ElseIf murP_calcol = 2 Then
             gb_calcola_dimensioni.Enabled = True
             gb_calcola_resist.Enabled = False
             CaricaResistenza()

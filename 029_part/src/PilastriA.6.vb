@@ -19,8 +19,8 @@ Partial Public Class PilastriA
 
         ' Mul is assigned in both branches of the side test before any comparison below reads it.
         Dim Mul As Double
-        Dim uMisOpz As UMis.OpzTesto
-        uMisOpz = UMis.OpzTesto.Predefinito
+        Dim uMisOpz As MideVan.UMis.OpzTesto
+        uMisOpz = MideVan.UMis.OpzTesto.Predefinito
 
         Dim rel As New RelRelazione
 

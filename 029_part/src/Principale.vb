@@ -322,4 +322,58 @@ Public Class Principale
         End If
     End Sub
 
+    ''' <summary>
+    ''' Relazione di tutto il programma: le relazioni degli elementi calcolati (*_fatto), nell'ordine
+    ''' dei pulsanti, ciascuna scritta dalla sua finestra. Per i pilastri col metodo A si usa quella
+    ''' della vista confermata: tabella (pilA_tabell) o formula.
+    ''' </summary>
+    Function CreaRelazione() As MideVan.RelRelazione
+        Dim rel As New MideVan.RelRelazione
+        If pilA_fatto Then
+            Using frm As New PilastriA
+                If pilA_tabell Then
+                    rel.Incorpora(frm.CreaRelazioneTabella(), 0, False)
+                Else
+                    rel.Incorpora(frm.CreaRelazioneFormula(), 0, False)
+                End If
+            End Using
+        End If
+        If pilB_fatto Then
+            Using frm As New PilastriB
+                rel.Incorpora(frm.CreaRelazioneTabella(), 0, False)
+            End Using
+        End If
+        If murN_fatto Then
+            Using frm As New MuriNonPortanti
+                rel.Incorpora(frm.CreaRelazione(), 0, False)
+            End Using
+        End If
+        If murP_fatto Then
+            Using frm As New MuriPortanti
+                rel.Incorpora(frm.CreaRelazione(), 0, False)
+            End Using
+        End If
+        If trav_fatto Then
+            Using frm As New Travi
+                rel.Incorpora(frm.CreaRelazione(), 0, False)
+            End Using
+        End If
+        If sola_fatto Then
+            Using frm As New Solai
+                rel.Incorpora(frm.CreaRelazione(), 0, False)
+            End Using
+        End If
+        If piap_fatto Then
+            Using frm As New Piastre_piane
+                rel.Incorpora(frm.CreaRelazione(), 0, False)
+            End Using
+        End If
+        If nerv_fatto Then
+            Using frm As New PiastreNervate
+                rel.Incorpora(frm.CreaRelazione(), 0, False)
+            End Using
+        End If
+        Return rel
+    End Function
+
 End Class
