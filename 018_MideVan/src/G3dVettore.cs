@@ -863,7 +863,7 @@ namespace MideVan
 		void Attiva(string nome);
 
 		// crea un nuovo livello
-		void Crea(string nome, bool attiva);
+		void Crea(string nome, bool attiva = false);
 
 		// elimina un livello
 		void Elimina(string nome);

@@ -272,6 +272,19 @@ Friend Class CmdDisegnaScalaGraduata
 			Return Risposta.Errore
 		End If
 	End Function
+	''' <summary>
+	''' The text angle asked for after the second point is typed in degrees and ends the command.
+	''' </summary>
+	Protected Overrides Function OnCmdTestoInvio(sender As Object, e As CtrTestoComandi.ISCtrComandiEventArgs, info As IAppInfoComandi) As AppComando.Risposta
+		If Passo <> 2 Then Return Risposta.Errore
+		Try
+			m_angt = Double.Parse(e.Testo)
+		Catch ex As Exception
+			info.InviaMessaggio(ex.Message, "IS Cad", Msg.TipoMessaggio.Errore)
+			Return Risposta.Errore
+		End Try
+		Return Risposta.Esegui
+	End Function
 	Protected Overrides Function OnCadMouseMove(sender As Object, e As PriraLorMouseEventArgs, info As IAppInfoComandi) As AppComando.Risposta
 		If Passo = 1 Then
 			m_f.c_cad.CadFormRidisegna()

@@ -164,7 +164,7 @@ Public Class CPTbegemann
     End Sub
 
     Private Sub CreaStratigrafia_Click(sender As System.Object, e As System.EventArgs) Handles CreaStratigrafia.Click
-        gs_punclass = CPTclassificazione.begemann
+        gs_punclass = Module1.CPTclassificazione.begemann
         gs_classif = True
         Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()

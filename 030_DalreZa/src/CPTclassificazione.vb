@@ -165,9 +165,9 @@ Public Class CPTclassificazione
             Else : gri_cpt_classificaz.GriValoreStringa(i, 4) = "Non identificata"
             End If
             If gs_punstru = TipoPenetrometroCPT.meccan Then
-                ' Identifica is given MPa. 1 daN/cm² is 0.1 MPa, so gs_qc = 2 becomes 0.2.
-                qc = UMis.ConvertiPressione(gs_qc(i), UMis.UnitaPressione.daN_cmq, UMis.UnitaPressione.MPa)
-                fs = UMis.ConvertiPressione(gs_fs(i), UMis.UnitaPressione.daN_cmq, UMis.UnitaPressione.MPa)
+                ' Identifica is given kg/cm²; gs_qc is in MPa, so gs_qc = 2 becomes 20.4.
+                qc = UMis.ConvertiPressione(gs_qc(i), UMis.UnitaPressione.MPa, UMis.UnitaPressione.kg_cmq)
+                fs = UMis.ConvertiPressione(gs_fs(i), UMis.UnitaPressione.MPa, UMis.UnitaPressione.kg_cmq)
                 ris = st.Identifica(qc, fs)
                 ' A Litologia value not listed in this chain leaves the cell with the text it had
                 ' before.
@@ -201,8 +201,8 @@ Public Class CPTclassificazione
                     gri_cpt_classificaz.GriValoreStringa(i, 5) = "SabbieFossilRocce"
                 End If
             ElseIf gs_punstru = TipoPenetrometroCPT.elettr Then
-                qc = UMis.ConvertiPressione(gs_qc(i), UMis.UnitaPressione.daN_cmq, UMis.UnitaPressione.MPa)
-                fs = UMis.ConvertiPressione(gs_fs(i), UMis.UnitaPressione.daN_cmq, UMis.UnitaPressione.MPa)
+                qc = UMis.ConvertiPressione(gs_qc(i), UMis.UnitaPressione.MPa, UMis.UnitaPressione.kg_cmq)
+                fs = UMis.ConvertiPressione(gs_fs(i), UMis.UnitaPressione.MPa, UMis.UnitaPressione.kg_cmq)
                 ris_do_ = do_.Identifica(qc, fs)
                 If ris_do_ = GeoClaDouglasOlsen81.Litologia.ArgillaSensitiva Then
                     gri_cpt_classificaz.GriValoreStringa(i, 5) = "ArgilleSensitive"
@@ -309,8 +309,8 @@ Public Class CPTclassificazione
         If gs_punstru = TipoPenetrometroCPT.meccan Then
             testo(1, 5) = "Schmertmann"
             For i = 2 To rig - 1
-                qc = UMis.ConvertiPressione(gs_qc(i - 2), UMis.UnitaPressione.daN_cmq, UMis.UnitaPressione.MPa)
-                fs = UMis.ConvertiPressione(gs_fs(i - 2), UMis.UnitaPressione.daN_cmq, UMis.UnitaPressione.MPa)
+                qc = UMis.ConvertiPressione(gs_qc(i - 2), UMis.UnitaPressione.MPa, UMis.UnitaPressione.kg_cmq)
+                fs = UMis.ConvertiPressione(gs_fs(i - 2), UMis.UnitaPressione.MPa, UMis.UnitaPressione.kg_cmq)
                 ris = st.Identifica(qc, fs)
                 If ris = GeoClaSchmertmann78.Litologia.ArgillaInorganicaCompatta Then
                     testo(i, 5) = "ArgInorgCompatto"
@@ -347,8 +347,8 @@ Public Class CPTclassificazione
         ElseIf gs_punstru = TipoPenetrometroCPT.elettr Then
             testo(1, 5) = "Douglas e Olsen"
             For i = 2 To rig - 1
-                qc = UMis.ConvertiPressione(gs_qc(i - 2), UMis.UnitaPressione.daN_cmq, UMis.UnitaPressione.MPa)
-                fs = UMis.ConvertiPressione(gs_fs(i - 2), UMis.UnitaPressione.daN_cmq, UMis.UnitaPressione.MPa)
+                qc = UMis.ConvertiPressione(gs_qc(i - 2), UMis.UnitaPressione.MPa, UMis.UnitaPressione.kg_cmq)
+                fs = UMis.ConvertiPressione(gs_fs(i - 2), UMis.UnitaPressione.MPa, UMis.UnitaPressione.kg_cmq)
                 ris_do_ = do_.Identifica(qc, fs)
                 If ris_do_ = GeoClaDouglasOlsen81.Litologia.ArgillaSensitiva Then
                     testo(i, 5) = "ArgilleSensitive"

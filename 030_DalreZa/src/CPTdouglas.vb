@@ -196,7 +196,7 @@ Public Class CPTdouglas
     Private Sub CreaStratigrafia_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CreaStratigrafia.Click
         ' These globals carry the chosen classification out of the dialog. DialogResult OK
         ' separates this exit from c_ok, whose Close leaves Cancel.
-        gs_punclass = CPTclassificazione.doubglas
+        gs_punclass = Module1.CPTclassificazione.doubglas
         gs_classif = True
         DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()

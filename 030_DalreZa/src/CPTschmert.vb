@@ -174,7 +174,7 @@ Public Class CPTschmert
     ''' c_ok_Click.
     ''' </summary>
     Private Sub CreaStratigrafia_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CreaStratigrafia.Click
-        gs_punclass = CPTclassificazione.schmertm
+        gs_punclass = Module1.CPTclassificazione.schmertm
         gs_classif = True
         Me.DialogResult = Windows.Forms.DialogResult.OK
         Me.Close()

@@ -15,7 +15,7 @@ Public Class DPdati2_bis
     '
     Public Sub AggiornaControlli()
         num_zultima.NumIndiceUnita = g_dp.UnitaMisura.IndiceTipologia(UMisConvenzioni.Tipologia.Lunghezza)
-        num_zultima.NumValore = UMisLunghezza.Termine.Converti(gs_zultim, gs_zultim.Unita, num_zultima.NumGrandezza.Unita)
+        num_zultima.NumValore = UMis.ConvertiLunghezza(gs_zultim, UMis.UnitaLunghezza.Metri, UMis.UnitaLunghezza.Centimetri)
         err_prov.SetError(num_zultima, "")
     End Sub
     '
@@ -50,26 +50,26 @@ Public Class DPdati2_bis
             gri_dp.GriTitoloRigAlt = 24
             gri_dp.GriTitoloColLar = 60
             gri_dp.GriImposta(gs_numdp, 2)
-            gri_dp.Tabella.Colonne(0).Larghezza = 91
-            gri_dp.Tabella.Colonne(0).ColSfondo = Color.FromArgb(255, 232, 255, 232)
-            gri_dp.Tabella.Colonne(0).Titolo = "Z"
-            gri_dp.Tabella.Colonne(0).Descrizione = "|Profondità sondaggio|"
-            gri_dp.Tabella.Colonne(0).TipoDato = CtrGriStringhe.TabTipoDato.TestoNumero
-            gri_dp.Tabella.Colonne(0).TipoDatoGrandezza = gs_zultim_grandezza
-            gri_dp.Tabella.Colonne(0).TipoDatoIndiceUnita = g_dp.UnitaMisura.IndiceTipologia(UMisConvenzioni.Tipologia.Lunghezza)
-            gri_dp.Tabella.Colonne(0).TipoDatoOpzioniNumero.Arrotondamento = OpzTestoNumero.MetodoArrotondamento.Intelligente
-            gri_dp.Tabella.Colonne(0).TipoDatoOpzioniNumero.Decimali = 2
-            gri_dp.Tabella.Colonne(1).Larghezza = 91
-            gri_dp.Tabella.Colonne(1).ColSfondo = Color.FromArgb(255, 232, 255, 232)
-            gri_dp.Tabella.Colonne(1).Titolo = "Ndp"
-            gri_dp.Tabella.Colonne(1).Descrizione = "|Numero di colpi|"
-            gri_dp.Tabella.Colonne(1).TipoDato = CtrGriStringhe.TabTipoDato.TestoNumero
-            gri_dp.Tabella.Colonne(1).TipoDatoGrandezza = UMisGrandezza.Nessuna
+            gri_dp.GriTitoloColonne(0).Larghezza = 91
+            gri_dp.GriTitoloColonne(0).ColSfondo = Color.FromArgb(255, 232, 255, 232)
+            gri_dp.GriTitoloColonne(0).Titolo = "Z"
+            gri_dp.GriTitoloColonne(0).Descrizione = "|Profondità sondaggio|"
+            gri_dp.GriTitoloColonne(0).TipoDato = CtrGriStringhe.TabTipoDato.TestoNumero
+            gri_dp.GriTitoloColonne(0).TipoDatoGrandezza = UMisGrandezza.Lunghezza
+            gri_dp.GriTitoloColonne(0).TipoDatoIndiceUnita = g_dp.UnitaMisura.IndiceTipologia(UMisConvenzioni.Tipologia.Lunghezza)
+            gri_dp.GriTitoloColonne(0).TipoDatoOpzioniNumero.Arrotondamento = UMis.OpzTestoNumero.MetodoArrotondamento.Intelligente
+            gri_dp.GriTitoloColonne(0).TipoDatoOpzioniNumero.Decimali = 2
+            gri_dp.GriTitoloColonne(1).Larghezza = 91
+            gri_dp.GriTitoloColonne(1).ColSfondo = Color.FromArgb(255, 232, 255, 232)
+            gri_dp.GriTitoloColonne(1).Titolo = "Ndp"
+            gri_dp.GriTitoloColonne(1).Descrizione = "|Numero di colpi|"
+            gri_dp.GriTitoloColonne(1).TipoDato = CtrGriStringhe.TabTipoDato.TestoNumero
+            gri_dp.GriTitoloColonne(1).TipoDatoGrandezza = UMisGrandezza.Nessuna
         End If
         For i = 0 To gs_numdp - 1
-            gri_dp.Tabella.Righe(i).ColSfondo = Color.FromArgb(255, 232, 255, 232)
-            gri_dp.Tabella.Righe(i).Titolo = i + 1
-            gri_dp.Tabella.Righe(i).Descrizione = "Punto " & (i + 1)
+            gri_dp.GriTitoloRighe(i).ColSfondo = Color.FromArgb(255, 232, 255, 232)
+            gri_dp.GriTitoloRighe(i).Titolo = i + 1
+            gri_dp.GriTitoloRighe(i).Descrizione = "Punto " & (i + 1)
             ' Stored metres are shown as centimetres: -1.5 becomes -150.
             gri_dp.GriValoreNumero(i, 0) = gs_zdp(i) * 100.0#
             gri_dp.GriValoreNumero(i, 1) = gs_ndp(i)

@@ -126,10 +126,8 @@ Public Class ModelloDP1
         grafico.Dispose()
         Dta = New DataObject()
         Dta.SetData(img.GetType, img)
-        With Clipboard
-            ' With True, the data stays on the clipboard after the program exits.
-            .SetDataObject(Dta, True)
-        End With
+        ' With True, the data stays on the clipboard after the program exits.
+        Clipboard.SetDataObject(Dta, True)
     End Sub
 
     Private Sub SalvaDisegno(ByVal nf As String)

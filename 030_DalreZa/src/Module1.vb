@@ -13,6 +13,11 @@ Public Module Module1
     ''' </summary>
     Friend g_dp As EstDatiProgramma
 
+    ''' <summary>
+    ''' Delimits the tooltip text of a grid title (Descrizione), as in "|Profondità sondaggio|".
+    ''' </summary>
+    Public Const cg_a As String = "|"
+
 #End Region
 
 #Region "Dimensionamenti"
@@ -2876,6 +2881,13 @@ Public Module Module1
         begemann
         schmertm
         doubglas
+    End Enum
+    ''' <summary>
+    ''' Result depths of Elabora (gs_pundov): cpass gives the top and the centre of each layer;
+    ''' any other value (1, the default) gives depths at constant step gs_pascal from the top.
+    ''' </summary>
+    Public Enum TipoOrizz
+        cpass
     End Enum
     Public Enum TipoPenetrometroCPT
         meccan

@@ -2362,10 +2362,10 @@ Public Sub CreaRelazioneCpt(ByVal scr As IScrittore)
                 'Per calcolare l'indice devo convertire qc e fs in bar
                 Dim fs_kg_cm2 As Double
                 Dim qc_kg_cm2 As Double
-                ' Identifica is given kg/cm² values, and the stored qc and fs are converted
-                ' treating them as kPa. The classifier object is created again for every reading.
-                qc_kg_cm2 = MideVan.UMis.ConvertiPressione(gs_qc(i), MideVan.UMis.UnitaPressione.kPa, MideVan.UMis.UnitaPressione.kg_cmq)
-                fs_kg_cm2 = MideVan.UMis.ConvertiPressione(gs_fs(i), MideVan.UMis.UnitaPressione.kPa, MideVan.UMis.UnitaPressione.kg_cmq)
+                ' Identifica is given kg/cm² values; the stored qc and fs are in MPa. The
+                ' classifier object is created again for every reading.
+                qc_kg_cm2 = MideVan.UMis.ConvertiPressione(gs_qc(i), MideVan.UMis.UnitaPressione.MPa, MideVan.UMis.UnitaPressione.kg_cmq)
+                fs_kg_cm2 = MideVan.UMis.ConvertiPressione(gs_fs(i), MideVan.UMis.UnitaPressione.MPa, MideVan.UMis.UnitaPressione.kg_cmq)
 
                 ' There is no Case Else, so a result not listed here leaves the text empty. The
                 ' cell is still opened and closed, so the row keeps the same column count as the
@@ -2411,8 +2411,8 @@ Public Sub CreaRelazioneCpt(ByVal scr As IScrittore)
                 'Per calcolare l'indice devo convertire qc e fs in bar
                 Dim fs_kg_cm2 As Double
                 Dim qc_kg_cm2 As Double
-                qc_kg_cm2 = MideVan.UMis.ConvertiPressione(gs_qc(i), MideVan.UMis.UnitaPressione.kPa, MideVan.UMis.UnitaPressione.kg_cmq)
-                fs_kg_cm2 = MideVan.UMis.ConvertiPressione(gs_fs(i), MideVan.UMis.UnitaPressione.kPa, MideVan.UMis.UnitaPressione.kg_cmq)
+                qc_kg_cm2 = MideVan.UMis.ConvertiPressione(gs_qc(i), MideVan.UMis.UnitaPressione.MPa, MideVan.UMis.UnitaPressione.kg_cmq)
+                fs_kg_cm2 = MideVan.UMis.ConvertiPressione(gs_fs(i), MideVan.UMis.UnitaPressione.MPa, MideVan.UMis.UnitaPressione.kg_cmq)
 
                 ' As above, a result missing from this list leaves the cell empty but keeps the
                 ' row aligned with the header.

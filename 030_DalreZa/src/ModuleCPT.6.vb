@@ -9,7 +9,7 @@ Partial Module ModuleCPT
 
         ' With no classification method the routine returns before resetting gs_nrostr, so any
         ' layer profile already built stays as it was.
-        If gs_punclass = CPTclassificazione.nessuno Then Exit Sub
+        If gs_punclass = Module1.CPTclassificazione.nessuno Then Exit Sub
 
         gs_nrostr = 0
         'Inserimento del primo strato in parallelo al livello metrico del terreno
@@ -77,7 +77,7 @@ Partial Module ModuleCPT
         lit = CPTlitologia.NonIdentificato
         desc = "Litologia non identificata"
         Select Case gs_punclass
-            Case CPTclassificazione.begemann
+            Case Module1.CPTclassificazione.begemann
                 ' Friction ratio qc/fs with inclusive upper bounds. For example, qc 30 and fs 1.5
                 ' give 20, which is silts and clays. A ratio of exactly 15 is still peat and
                 ' organic clay.
@@ -96,15 +96,15 @@ Partial Module ModuleCPT
                         desc = "Sabbie e sabbia con ghiaia"
                 End Select
 
-            Case CPTclassificazione.schmertm
+            Case Module1.CPTclassificazione.schmertm
                 ' Schmertmann is applied only to mechanical penetrometer data; other data stays
                 ' unidentified.
                 If gs_punstru <> TipoPenetrometroCPT.meccan Then Exit Select
                 Dim litlit As New GeoClaSchmertmann78()
                 'C.m.6.7
-                Dim qcKPa As Double = UMis.ConvertiPressione(gs_qc(indson), UMis.UnitaPressione.kgcm2, UMis.UnitaPressione.kPa)
-                Dim fsKPa As Double = UMis.ConvertiPressione(gs_fs(indson), UMis.UnitaPressione.kgcm2, UMis.UnitaPressione.kPa)
-                Select Case litlit.Identifica(qcKPa, fsKPa)
+                Dim qcKgCm2 As Double = UMis.ConvertiPressione(gs_qc(indson), UMis.UnitaPressione.MPa, UMis.UnitaPressione.kgcm2)
+                Dim fsKgCm2 As Double = UMis.ConvertiPressione(gs_fs(indson), UMis.UnitaPressione.MPa, UMis.UnitaPressione.kgcm2)
+                Select Case litlit.Identifica(qcKgCm2, fsKgCm2)
                     Case GeoClaSchmertmann78.Litologia.Argilla_inorganica_non_sensitiva_non_fessurata_compatta
                         lit = CPTlitologia.Argilla
                         desc = "Argilla inorganica non sensitiva non fessurata compatto"
@@ -146,15 +146,15 @@ Partial Module ModuleCPT
                         desc = "Sabbie fossilifere rocce carbonatiche"
                 End Select
 
-            Case CPTclassificazione.doubglas
+            Case Module1.CPTclassificazione.doubglas
                 ' Douglas-Olsen is applied only to electric penetrometer data; other data stays
                 ' unidentified.
                 If gs_punstru <> TipoPenetrometroCPT.elettr Then Exit Select
                 Dim Litolo As New GeoClaDouglasOlsen81()
                 'C.m.6.7
-                Dim qcKPa As Double = UMis.ConvertiPressione(gs_qc(indson), UMis.UnitaPressione.kgcm2, UMis.UnitaPressione.kPa)
-                Dim fsKPa As Double = UMis.ConvertiPressione(gs_fs(indson), UMis.UnitaPressione.kgcm2, UMis.UnitaPressione.kPa)
-                Select Case Litolo.Identifica(qcKPa, fsKPa)
+                Dim qcKgCm2 As Double = UMis.ConvertiPressione(gs_qc(indson), UMis.UnitaPressione.MPa, UMis.UnitaPressione.kgcm2)
+                Dim fsKgCm2 As Double = UMis.ConvertiPressione(gs_fs(indson), UMis.UnitaPressione.MPa, UMis.UnitaPressione.kgcm2)
+                Select Case Litolo.Identifica(qcKgCm2, fsKgCm2)
                     Case GeoClaDouglasOlsen81.Litologia.ArgilleSensitive
                         lit = CPTlitologia.Argilla
                         desc = "ArgilleSensitive"

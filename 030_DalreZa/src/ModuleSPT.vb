@@ -435,10 +435,10 @@ Module ModuleSPT
         ' PmHCS: prodotto tra Peso del maglio, altezza di caduta libera 
         '        e Gc Standard
 
-        PmHCG = gs_diamco * gs_diamco * Pi / 4 * gs_pesmag * _
+        PmHCG = gs_diamco * gs_diamco * Math.PI / 4 * gs_pesmag * _
                 gs_altcad * gs_penetr
 
-        PmHCS = 5.1 * 5.1 * Pi / 4 * 63.5 * 75 * 30 'unita' Metriche
+        PmHCS = 5.1 * 5.1 * Math.PI / 4 * 63.5 * 75 * 30 'unita' Metriche
 
         ' Example: a 73 kg hammer, with all other data standard, gives 73 / 63.5 = 1.15. Any
         ' input of 0 gives a factor of 0 and a corrected count of 0.
@@ -1247,7 +1247,7 @@ Module ModuleSPT
         ' 40.3°, so 40.
         Fi = Math.Atan((Nspt / (12.2 + 20.3 * (ten / 100))) ^ 0.34)
         ' Math.Atan returns radians; this converts to degrees.
-        Fi = Fi * 180 / Pi
+        Fi = Fi * 180 / Math.PI
 
         If Fi < 0 Then
             Fi = 0

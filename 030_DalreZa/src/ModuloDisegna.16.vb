@@ -105,7 +105,7 @@ Partial Public Module ModuloDisegna
         g.DrawRectangle(pen, rgr)
 
         'Disegno la densità relativa
-        DisegnaGraficoDP(gs_risdp_dr, rgdr, g, Color.FromArgb(255, 0, 168, 168))
+        DisegnaGrafico(gs_risdp_dr, rgdr, g, Color.FromArgb(255, 0, 168, 168))
         g.DrawRectangle(pen, rgdr)
 
         br.Dispose()
@@ -151,12 +151,12 @@ Partial Public Module ModuloDisegna
                 DisegnaImmagineCentrata(g, b_img, ra)
                 b_img.Dispose()
             Catch ex As Exception
-                b_img = LogoCalrara()
+                b_img = LogoOmnia()
                 DisegnaImmagineCentrata(g, b_img, ra)
                 b_img.Dispose()
             End Try
         Else
-            b_img = LogoCalrara()
+            b_img = LogoOmnia()
             DisegnaImmagineCentrata(g, b_img, ra)
             b_img.Dispose()
         End If
@@ -274,7 +274,7 @@ Partial Public Module ModuloDisegna
 
         g.FillRectangle(System.Drawing.Brushes.White, Rstrumento)
         'logo
-        b_img = LogoCalraraPiccolo()
+        b_img = LogoOmniaPiccolo()
         DisegnaImmagineCentrata(g, b_img, Rstrumento)
         b_img.Dispose()
         pen = New System.Drawing.Pen(System.Drawing.Color.Black, 0.2F)

@@ -393,7 +393,7 @@ Partial Class Risultati_utente_media
                         dsoma(imis_z(i)) += 0
                     End If
 
-                Case ECorrelCPT.normal
+                Case ECorrelCPT.nessun
                     dsoma(imis_z(i)) += 0
 
                 Case ECorrelCPT.schmer

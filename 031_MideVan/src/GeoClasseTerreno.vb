@@ -130,6 +130,14 @@ Public Structure GeoClasseTerreno
     Return m_sg.GetHashCode()
   End Function
 
+  Public Shared Operator =(ByVal a As GeoClasseTerreno, ByVal b As GeoClasseTerreno) As Boolean
+    Return a.m_sg = b.m_sg
+  End Operator
+
+  Public Shared Operator <>(ByVal a As GeoClasseTerreno, ByVal b As GeoClasseTerreno) As Boolean
+    Return a.m_sg <> b.m_sg
+  End Operator
+
   Public Sub ConvertiInXml(ByVal wrt As XmlWriter, ByVal ns_uri As String) Implements IXmlConvertibile.ConvertiInXml
     wrt.WriteStartElement("GeoClasseTerreno", ns_uri)
     wrt.WriteAttributeString("versione", ns_uri, "1.0")
@@ -218,6 +226,14 @@ Public Structure GeoClasseRoccia
   Public Overrides Function GetHashCode() As Integer
     Return CInt(m_res) * 16 + CInt(m_con)
   End Function
+
+  Public Shared Operator =(ByVal a As GeoClasseRoccia, ByVal b As GeoClasseRoccia) As Boolean
+    Return a.m_res = b.m_res AndAlso a.m_con = b.m_con
+  End Operator
+
+  Public Shared Operator <>(ByVal a As GeoClasseRoccia, ByVal b As GeoClasseRoccia) As Boolean
+    Return Not (a = b)
+  End Operator
 
   Public Sub ConvertiInXml(ByVal wrt As XmlWriter, ByVal ns_uri As String) Implements IXmlConvertibile.ConvertiInXml
     wrt.WriteStartElement("GeoClasseRoccia", ns_uri)

@@ -195,7 +195,7 @@ Partial Public NotInheritable Class GeoIntCptVs
           If val Is Nothing Then
             val = Caratteristico05(mv(i))
           Else
-            val = Math.Min(val, Caratteristico05(mv(i)))
+            val = Math.Min(val.Value, Caratteristico05(mv(i)))
           End If
         End If
 
@@ -233,7 +233,7 @@ Partial Public NotInheritable Class GeoIntCptVs
           If val Is Nothing Then
             val = Caratteristico95(mv(i))
           Else
-            val = Math.Max(val, Caratteristico95(mv(i)))
+            val = Math.Max(val.Value, Caratteristico95(mv(i)))
           End If
         End If
       Next
@@ -268,7 +268,7 @@ Partial Public NotInheritable Class GeoIntCptVs
           If val Is Nothing Then
             val = IndiciStatistici(mv(i)).IndiciPosizione.MediaAritmetica
           Else
-            val = Math.Min(val, IndiciStatistici(mv(i)).IndiciPosizione.MediaAritmetica)
+            val = Math.Min(val.Value, IndiciStatistici(mv(i)).IndiciPosizione.MediaAritmetica)
           End If
         End If
       Next

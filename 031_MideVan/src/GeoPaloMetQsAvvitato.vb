@@ -814,9 +814,9 @@ Public NotInheritable Class GeoPaloMetQsAvvitato
                 rp.Inserisci("La quota critica z")
                 rp.Inserisci("c", RelStileTes.RelPosTesto.Pedice)
                 rp.Inserisci(" vale ")
-                rp.Inserisci(zc, VisMat.MatCoord, rel.UMConvenzioni, op)
+                rp.Inserisci(zc, UMisConvenzioni.Tipologia.Quota, rel.UMConvenzioni, op)
                 rp.Inserisci(". La quota di interesse (")
-                rp.Inserisci(zvis, VisMat.MatCoord, rel.UMConvenzioni, op)
+                rp.Inserisci(zvis, UMisConvenzioni.Tipologia.Quota, rel.UMConvenzioni, op)
                 ' A lower coordinate is reported as below the critical depth. This is the same
                 ' test that fixes the stress at zc in CalcolaFiK0S1vNon.
                 If zvis < zc Then
@@ -871,10 +871,10 @@ Public NotInheritable Class GeoPaloMetQsAvvitato
                 rp.Inserisci("'")
                 rp.Inserisci("v", RelStileTes.RelPosTesto.Pedice)
                 rp.Inserisci(" = ")
-                rp.Inserisci(s1v(0), VisMat.MatForza, rel.UMConvenzioni, op)
+                rp.Inserisci(s1v(0), UMisConvenzioni.Tipologia.Pressione, rel.UMConvenzioni, op)
                 rp.Inserisci(". ")
                 rp.Inserisci("L'attrito laterale calcolato vale ")
-                rp.Inserisci(dp.Portate.QsDati(dp.QcStratoInd(iqc), ida).QcFsc(0, iqc), VisMat.MatForza, rel.UMConvenzioni, op)
+                rp.Inserisci(dp.Portate.QsDati(dp.QcStratoInd(iqc), ida).QcFsc(0, iqc), UMisConvenzioni.Tipologia.Pressione, rel.UMConvenzioni, op)
                 rp.Inserisci(".")
 
             Else
@@ -915,7 +915,7 @@ Public NotInheritable Class GeoPaloMetQsAvvitato
                 ct.Inserisci("s", RelStileTes.RelCarTipo.Greco)
                 ct.Inserisci("'")
                 ct.Inserisci("v", RelStileTes.RelPosTesto.Pedice)
-                ct.Inserisci(VisMat.MatForza, rel.UMConvenzioni, op.OpzioniSimbolo)
+                ct.Inserisci(UMisConvenzioni.Tipologia.Pressione, rel.UMConvenzioni, op.OpzioniSimbolo)
                 '
                 ' Ciclo sui terreni
                 '
@@ -930,16 +930,16 @@ Public NotInheritable Class GeoPaloMetQsAvvitato
                     ct = New RelTabCella(rg)
                     ct.Inserisci(String.Format("{0:N3}", k0c * k0(i)))
                     ct = New RelTabCella(rg)
-                    ct.Inserisci(s1v(i), VisMat.MatForza, rel.UMConvenzioni, op.OpzioniNumero)
+                    ct.Inserisci(s1v(i), UMisConvenzioni.Tipologia.Pressione, rel.UMConvenzioni, op.OpzioniNumero)
                 Next i
                 rp = New RelEParagrafo(rel.Relazione)
                 rp.Inserisci("I valori di attrito laterale calcolati sono: ")
                 For i = 0 To dp.Portate.QsDati(dp.QcStratoInd(iqc), ida).CuNumero - 1
                     If i > 0 Then rp.Inserisci(", ")
-                    rp.Inserisci(dp.Portate.QsDati(dp.QcStratoInd(iqc), ida).QcFsc(i, iqc), VisMat.MatForza, rel.UMConvenzioni, op.OpzioniNumero)
+                    rp.Inserisci(dp.Portate.QsDati(dp.QcStratoInd(iqc), ida).QcFsc(i, iqc), UMisConvenzioni.Tipologia.Pressione, rel.UMConvenzioni, op.OpzioniNumero)
                 Next i
                 rp.Inserisci(" ")
-                rp.Inserisci(VisMat.MatForza, rel.UMConvenzioni, op.OpzioniSimbolo)
+                rp.Inserisci(UMisConvenzioni.Tipologia.Pressione, rel.UMConvenzioni, op.OpzioniSimbolo)
                 rp.Inserisci(".")
             End If
 
@@ -1019,11 +1019,11 @@ Public NotInheritable Class GeoPaloMetQsAvvitato
                     rp.Inserisci(",k", RelStileTes.RelPosTesto.Pedice)
                 End If
                 rp.Inserisci(" = ")
-                rp.Inserisci(su(0), VisMat.MatForza, rel.UMConvenzioni, op)
+                rp.Inserisci(su(0), UMisConvenzioni.Tipologia.Pressione, rel.UMConvenzioni, op)
                 rp.Inserisci(". ")
 
                 rp.Inserisci("L'attrito laterale calcolato vale ")
-                rp.Inserisci(dp.Portate.QsDati(dp.QcStratoInd(iqc), ida).QcFsc(0, iqc), VisMat.MatForza, rel.UMConvenzioni, op)
+                rp.Inserisci(dp.Portate.QsDati(dp.QcStratoInd(iqc), ida).QcFsc(0, iqc), UMisConvenzioni.Tipologia.Pressione, rel.UMConvenzioni, op)
                 rp.Inserisci(".")
             Else
                 Dim tbl As RelETabella
@@ -1045,22 +1045,22 @@ Public NotInheritable Class GeoPaloMetQsAvvitato
                 Else
                     ct.Inserisci(",k", RelStileTes.RelPosTesto.Pedice)
                 End If
-                ct.Inserisci(VisMat.MatForza, rel.UMConvenzioni, op.OpzioniSimbolo)
+                ct.Inserisci(UMisConvenzioni.Tipologia.Pressione, rel.UMConvenzioni, op.OpzioniSimbolo)
                 For i = 0 To dp.Portate.QsDati(dp.QcStratoInd(iqc), ida).CuNumero - 1
                     rg = New RelTabRiga(tbl)
                     ct = New RelTabCella(rg)
                     ct.Inserisci(String.Format("{0:N3}", aac(i)))
                     ct = New RelTabCella(rg)
-                    ct.Inserisci(su(i), VisMat.MatForza, rel.UMConvenzioni, op.OpzioniNumero)
+                    ct.Inserisci(su(i), UMisConvenzioni.Tipologia.Pressione, rel.UMConvenzioni, op.OpzioniNumero)
                 Next
                 rp = New RelEParagrafo(rel.Relazione)
                 rp.Inserisci("I valori di attrito laterale calcolati sono: ")
                 For i = 0 To dp.Portate.QsDati(dp.QcStratoInd(iqc), ida).CuNumero - 1
                     If i > 0 Then rp.Inserisci(", ")
-                    rp.Inserisci(dp.Portate.QsDati(dp.QcStratoInd(iqc), ida).QcFsc(i, iqc), VisMat.MatForza, rel.UMConvenzioni, op.OpzioniNumero)
+                    rp.Inserisci(dp.Portate.QsDati(dp.QcStratoInd(iqc), ida).QcFsc(i, iqc), UMisConvenzioni.Tipologia.Pressione, rel.UMConvenzioni, op.OpzioniNumero)
                 Next
                 rp.Inserisci(" ")
-                rp.Inserisci(VisMat.MatForza, rel.UMConvenzioni, op.OpzioniSimbolo)
+                rp.Inserisci(UMisConvenzioni.Tipologia.Pressione, rel.UMConvenzioni, op.OpzioniSimbolo)
                 rp.Inserisci(".")
             End If
         End If

@@ -61,7 +61,7 @@ Partial Public Class NI00_principale
     ''' The panel is saved to ni_pannello.ni0 before the application ends. The save result is not
     ''' checked, so the program ends even if writing fails.
     ''' </summary>
-    Private Sub chiudi_c_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub chiudi_c_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles chiudi_c.Click
         Dim whe As Integer
         '
         ' '-scrive il file relativo  che cotiene i dati di input, di default: NI_pannello.ni0
@@ -73,14 +73,14 @@ Partial Public Class NI00_principale
     ''' <summary>
     ''' The application ends without saving the panel, unlike chiudi_c_Click.
     ''' </summary>
-    Private Sub annulla_c_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub annulla_c_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles annulla_c.Click
         End
     End Sub
 
     ''' <summary>
     ''' The scrollbar position is passed to the panel refresh as the value to display from.
     ''' </summary>
-    Private Sub c_Vscroll1_Scroll(ByVal sender As Object, ByVal e As System.Windows.Forms.ScrollEventArgs)
+    Private Sub c_Vscroll1_Scroll(ByVal sender As Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles c_Vscroll1.Scroll
         Dim val_ As Integer
 
         '----------------------------------------------------------
@@ -90,7 +90,7 @@ Partial Public Class NI00_principale
     End Sub
 
 
-    Private Sub selezPerDescr_c_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub selezPerDescr_c_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles selezPerDescr_c.CheckedChanged
         ' While ni41_disattivaclick is 1 this handler does nothing. Controls changed by code with
         ' the flag raised do not set off a panel refresh or overwrite the ni31 settings.
         If ni41_disattivaclick = 1 Then Exit Sub
@@ -98,7 +98,7 @@ Partial Public Class NI00_principale
         Call ni10_pnn2_aggiornatiposelezione()
     End Sub
 
-    Private Sub selezPerNome_c_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub selezPerNome_c_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles selezPerNome_c.CheckedChanged
         If ni41_disattivaclick = 1 Then Exit Sub
 
         Call ni10_pnn2_aggiornatiposelezione()
@@ -109,7 +109,7 @@ Partial Public Class NI00_principale
     ''' The temporary database is rebuilt from the panel before the diagram opens. If that fails, no
     ''' dialog is shown.
     ''' </summary>
-    Private Sub c_dischema_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_dischema_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_dischema.Click
         Dim wok As Integer
 
         Call ni10_riempi_database_temporaneo(wok)
@@ -121,7 +121,7 @@ Partial Public Class NI00_principale
 
 
     '-riferimento per definire le risultanti
-    Private Sub c_rifris_globale_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_rifris_globale_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_rifris_globale.CheckedChanged
         If ni41_disattivaclick = 1 Then Exit Sub
 
         Call NI10_pnn2_aggiorna_pannello_riferimento_risultati()
@@ -132,14 +132,14 @@ Partial Public Class NI00_principale
     ''' ni31_assiris_fineasta is 1 only when the end option is checked, whichever control raised the
     ''' event.
     ''' </summary>
-    Private Sub c_rifris_inizio_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_rifris_inizio_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_rifris_inizio.CheckedChanged
         If ni41_disattivaclick = 1 Then Exit Sub
 
         ni31_assiris_fineasta = InteroDaBooleano_(c_rifris_fine.Checked)
 
     End Sub
 
-    Private Sub c_rifris_fine_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_rifris_fine_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_rifris_fine.CheckedChanged
         If ni41_disattivaclick = 1 Then Exit Sub
 
         ni31_assiris_fineasta = InteroDaBooleano_(c_rifris_fine.Checked)
@@ -152,7 +152,7 @@ Partial Public Class NI00_principale
     ''' results. Any step returning 0 stops the rest, so the calculation never runs on a database
     ''' that was not rebuilt from the current panel.
     ''' </summary>
-    Private Sub esegui_c_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub esegui_c_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles esegui_c.Click
         Dim whe As Integer
         Dim database_err As Integer
 
@@ -170,19 +170,19 @@ Partial Public Class NI00_principale
         Call ni10_risultati()
     End Sub
 
-    Private Sub soloNodoBase_c_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub soloNodoBase_c_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles soloNodoBase_c.CheckedChanged
         If ni41_disattivaclick = 1 Then Exit Sub
 
         Call ni10_pnn2_aggiornatiposelezione()
     End Sub
 
-    Private Sub c_rifris_astapilota_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_rifris_astapilota_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_rifris_astapilota.CheckedChanged
         If ni41_disattivaclick = 1 Then Exit Sub
 
         Call NI10_pnn2_aggiorna_pannello_riferimento_risultati()
     End Sub
 
-    Private Sub c_rifris_dato_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_rifris_dato_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_rifris_dato.CheckedChanged
         If ni41_disattivaclick = 1 Then Exit Sub
 
         Call NI10_pnn2_aggiorna_pannello_riferimento_risultati()
@@ -414,51 +414,51 @@ Partial Public Class NI00_principale
     ''' All combo boxes share cmbChanged, so behavior for every combo lives in that one routine and
     ''' each handler only passes its sender.
     ''' </summary>
-    Private Sub c_sesOper_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_sesOper_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_sesOper.SelectedIndexChanged
         Dim combo_chiamante As System.Windows.Forms.ComboBox
         combo_chiamante = CType(sender, System.Windows.Forms.ComboBox)
         Call cmbChanged(combo_chiamante)
     End Sub
 
-    Private Sub nroastebase_c_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim combo_chiamante As System.Windows.Forms.ComboBox
-        combo_chiamante = CType(sender, System.Windows.Forms.ComboBox)
-        Call cmbChanged(combo_chiamante)
-
-    End Sub
-
-    Private Sub c_nodipundes_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
-        Dim combo_chiamante As System.Windows.Forms.ComboBox
-        combo_chiamante = CType(sender, System.Windows.Forms.ComboBox)
-        Call cmbChanged(combo_chiamante)
-    End Sub
-
-    Private Sub c_astepundes00_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub nroastebase_c_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_nroastebase.SelectedIndexChanged
         Dim combo_chiamante As System.Windows.Forms.ComboBox
         combo_chiamante = CType(sender, System.Windows.Forms.ComboBox)
         Call cmbChanged(combo_chiamante)
 
     End Sub
 
-    Private Sub c_astepundes01_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_nodipundes_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_nodipundes.SelectedIndexChanged
         Dim combo_chiamante As System.Windows.Forms.ComboBox
         combo_chiamante = CType(sender, System.Windows.Forms.ComboBox)
         Call cmbChanged(combo_chiamante)
     End Sub
 
-    Private Sub c_astepundes02_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_astepundes00_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_astepundes00.SelectedIndexChanged
+        Dim combo_chiamante As System.Windows.Forms.ComboBox
+        combo_chiamante = CType(sender, System.Windows.Forms.ComboBox)
+        Call cmbChanged(combo_chiamante)
+
+    End Sub
+
+    Private Sub c_astepundes01_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_astepundes01.SelectedIndexChanged
         Dim combo_chiamante As System.Windows.Forms.ComboBox
         combo_chiamante = CType(sender, System.Windows.Forms.ComboBox)
         Call cmbChanged(combo_chiamante)
     End Sub
 
-    Private Sub c_astepundes03_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_astepundes02_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_astepundes02.SelectedIndexChanged
         Dim combo_chiamante As System.Windows.Forms.ComboBox
         combo_chiamante = CType(sender, System.Windows.Forms.ComboBox)
         Call cmbChanged(combo_chiamante)
     End Sub
 
-    Private Sub c_astepundes04_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_astepundes03_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_astepundes03.SelectedIndexChanged
+        Dim combo_chiamante As System.Windows.Forms.ComboBox
+        combo_chiamante = CType(sender, System.Windows.Forms.ComboBox)
+        Call cmbChanged(combo_chiamante)
+    End Sub
+
+    Private Sub c_astepundes04_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_astepundes04.SelectedIndexChanged
         Dim combo_chiamante As System.Windows.Forms.ComboBox
         combo_chiamante = CType(sender, System.Windows.Forms.ComboBox)
         Call cmbChanged(combo_chiamante)
@@ -469,70 +469,70 @@ Partial Public Class NI00_principale
     ''' All case check boxes share chbChanged in the same way, so a change to case-selection
     ''' behavior belongs there.
     ''' </summary>
-    Private Sub c_selCas00_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_selCas00_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_selCas00.CheckedChanged
         Dim checkbox_chiamante As System.Windows.Forms.CheckBox
 
         checkbox_chiamante = CType(sender, System.Windows.Forms.CheckBox)
         Call chbChanged(checkbox_chiamante)
     End Sub
 
-    Private Sub c_selCas01_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_selCas01_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_selCas01.CheckedChanged
         Dim checkbox_chiamante As System.Windows.Forms.CheckBox
 
         checkbox_chiamante = CType(sender, System.Windows.Forms.CheckBox)
         Call chbChanged(checkbox_chiamante)
     End Sub
 
-    Private Sub c_selCas02_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_selCas02_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_selCas02.CheckedChanged
         Dim checkbox_chiamante As System.Windows.Forms.CheckBox
 
         checkbox_chiamante = CType(sender, System.Windows.Forms.CheckBox)
         Call chbChanged(checkbox_chiamante)
     End Sub
 
-    Private Sub c_selCas03_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_selCas03_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_selCas03.CheckedChanged
         Dim checkbox_chiamante As System.Windows.Forms.CheckBox
 
         checkbox_chiamante = CType(sender, System.Windows.Forms.CheckBox)
         Call chbChanged(checkbox_chiamante)
     End Sub
 
-    Private Sub c_selCas04_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_selCas04_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_selCas04.CheckedChanged
         Dim checkbox_chiamante As System.Windows.Forms.CheckBox
 
         checkbox_chiamante = CType(sender, System.Windows.Forms.CheckBox)
         Call chbChanged(checkbox_chiamante)
     End Sub
 
-    Private Sub c_selCas05_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_selCas05_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_selCas05.CheckedChanged
         Dim checkbox_chiamante As System.Windows.Forms.CheckBox
 
         checkbox_chiamante = CType(sender, System.Windows.Forms.CheckBox)
         Call chbChanged(checkbox_chiamante)
     End Sub
 
-    Private Sub c_selCas06_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_selCas06_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_selCas06.CheckedChanged
         Dim checkbox_chiamante As System.Windows.Forms.CheckBox
 
         checkbox_chiamante = CType(sender, System.Windows.Forms.CheckBox)
         Call chbChanged(checkbox_chiamante)
     End Sub
 
-    Private Sub c_selCas07_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_selCas07_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_selCas07.CheckedChanged
         Dim checkbox_chiamante As System.Windows.Forms.CheckBox
 
         checkbox_chiamante = CType(sender, System.Windows.Forms.CheckBox)
         Call chbChanged(checkbox_chiamante)
     End Sub
 
-    Private Sub c_selCas08_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_selCas08_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_selCas08.CheckedChanged
         Dim checkbox_chiamante As System.Windows.Forms.CheckBox
 
         checkbox_chiamante = CType(sender, System.Windows.Forms.CheckBox)
         Call chbChanged(checkbox_chiamante)
     End Sub
 
-    Private Sub c_selCas09_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_selCas09_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_selCas09.CheckedChanged
         Dim checkbox_chiamante As System.Windows.Forms.CheckBox
 
         checkbox_chiamante = CType(sender, System.Windows.Forms.CheckBox)
@@ -566,168 +566,168 @@ Partial Public Class NI00_principale
         Call TbMouseDown(textbox_chiamante, e)
     End Sub
 
-    Private Sub c_nomenodobase_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_nomenodobase_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles c_nomenodobase.KeyDown
         Dim textbox_chiamante As System.Windows.Forms.TextBox
 
         textbox_chiamante = CType(sender, System.Windows.Forms.TextBox)
         Call TbKeyDown(textbox_chiamante, e)
     End Sub
 
-    Private Sub c_nomenodobase_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_nomenodobase_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_nomenodobase.LostFocus
         Dim textbox_chiamante As System.Windows.Forms.TextBox
 
         textbox_chiamante = CType(sender, System.Windows.Forms.TextBox)
         Call TbValuta(textbox_chiamante)
     End Sub
 
-    Private Sub c_nomenodobase_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub c_nomenodobase_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles c_nomenodobase.MouseDown
         Dim textbox_chiamante As System.Windows.Forms.TextBox
 
         textbox_chiamante = CType(sender, System.Windows.Forms.TextBox)
         Call TbMouseDown(textbox_chiamante, e)
     End Sub
 
-    Private Sub c_stringanominodi_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_stringanominodi_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles c_stringanominodi.KeyDown
         Dim textbox_chiamante As System.Windows.Forms.TextBox
 
         textbox_chiamante = CType(sender, System.Windows.Forms.TextBox)
         Call TbKeyDown(textbox_chiamante, e)
     End Sub
 
-    Private Sub c_stringanominodi_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_stringanominodi_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_stringanominodi.LostFocus
         Dim textbox_chiamante As System.Windows.Forms.TextBox
 
         textbox_chiamante = CType(sender, System.Windows.Forms.TextBox)
         Call TbValuta(textbox_chiamante)
     End Sub
 
-    Private Sub c_stringanominodi_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub c_stringanominodi_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles c_stringanominodi.MouseDown
         Dim textbox_chiamante As System.Windows.Forms.TextBox
 
         textbox_chiamante = CType(sender, System.Windows.Forms.TextBox)
         Call TbMouseDown(textbox_chiamante, e)
     End Sub
 
-    Private Sub c_nomeastabase00_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_nomeastabase00_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles c_nomeastabase00.KeyDown
         Dim textbox_chiamante As System.Windows.Forms.TextBox
 
         textbox_chiamante = CType(sender, System.Windows.Forms.TextBox)
         Call TbKeyDown(textbox_chiamante, e)
     End Sub
 
-    Private Sub c_nomeastabase00_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_nomeastabase00_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_nomeastabase00.LostFocus
         Dim textbox_chiamante As System.Windows.Forms.TextBox
 
         textbox_chiamante = CType(sender, System.Windows.Forms.TextBox)
         Call TbValuta(textbox_chiamante)
     End Sub
 
-    Private Sub c_nomeastabase00_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub c_nomeastabase00_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles c_nomeastabase00.MouseDown
         Dim textbox_chiamante As System.Windows.Forms.TextBox
 
         textbox_chiamante = CType(sender, System.Windows.Forms.TextBox)
         Call TbMouseDown(textbox_chiamante, e)
     End Sub
 
-    Private Sub c_nomeastabase01_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_nomeastabase01_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles c_nomeastabase01.KeyDown
         Dim textbox_chiamante As System.Windows.Forms.TextBox
 
         textbox_chiamante = CType(sender, System.Windows.Forms.TextBox)
         Call TbKeyDown(textbox_chiamante, e)
     End Sub
 
-    Private Sub c_nomeastabase01_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_nomeastabase01_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_nomeastabase01.LostFocus
         Dim textbox_chiamante As System.Windows.Forms.TextBox
 
         textbox_chiamante = CType(sender, System.Windows.Forms.TextBox)
         Call TbValuta(textbox_chiamante)
     End Sub
 
-    Private Sub c_nomeastabase01_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub c_nomeastabase01_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles c_nomeastabase01.MouseDown
         Dim textbox_chiamante As System.Windows.Forms.TextBox
 
         textbox_chiamante = CType(sender, System.Windows.Forms.TextBox)
         Call TbMouseDown(textbox_chiamante, e)
     End Sub
 
-    Private Sub c_nomeastabase02_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_nomeastabase02_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles c_nomeastabase02.KeyDown
         Dim textbox_chiamante As System.Windows.Forms.TextBox
 
         textbox_chiamante = CType(sender, System.Windows.Forms.TextBox)
         Call TbKeyDown(textbox_chiamante, e)
     End Sub
 
-    Private Sub c_nomeastabase02_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_nomeastabase02_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_nomeastabase02.LostFocus
         Dim textbox_chiamante As System.Windows.Forms.TextBox
 
         textbox_chiamante = CType(sender, System.Windows.Forms.TextBox)
         Call TbValuta(textbox_chiamante)
     End Sub
 
-    Private Sub c_nomeastabase02_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub c_nomeastabase02_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles c_nomeastabase02.MouseDown
         Dim textbox_chiamante As System.Windows.Forms.TextBox
 
         textbox_chiamante = CType(sender, System.Windows.Forms.TextBox)
         Call TbMouseDown(textbox_chiamante, e)
     End Sub
 
-    Private Sub c_nomeastabase03_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_nomeastabase03_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles c_nomeastabase03.KeyDown
         Dim textbox_chiamante As System.Windows.Forms.TextBox
 
         textbox_chiamante = CType(sender, System.Windows.Forms.TextBox)
         Call TbKeyDown(textbox_chiamante, e)
     End Sub
 
-    Private Sub c_nomeastabase03_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_nomeastabase03_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_nomeastabase03.LostFocus
         Dim textbox_chiamante As System.Windows.Forms.TextBox
 
         textbox_chiamante = CType(sender, System.Windows.Forms.TextBox)
         Call TbValuta(textbox_chiamante)
     End Sub
 
-    Private Sub c_nomeastabase03_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub c_nomeastabase03_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles c_nomeastabase03.MouseDown
         Dim textbox_chiamante As System.Windows.Forms.TextBox
 
         textbox_chiamante = CType(sender, System.Windows.Forms.TextBox)
         Call TbMouseDown(textbox_chiamante, e)
     End Sub
 
-    Private Sub c_nomeastabase04_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_nomeastabase04_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles c_nomeastabase04.KeyDown
         Dim textbox_chiamante As System.Windows.Forms.TextBox
 
         textbox_chiamante = CType(sender, System.Windows.Forms.TextBox)
         Call TbKeyDown(textbox_chiamante, e)
     End Sub
 
-    Private Sub c_nomeastabase04_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_nomeastabase04_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_nomeastabase04.LostFocus
         Dim textbox_chiamante As System.Windows.Forms.TextBox
 
         textbox_chiamante = CType(sender, System.Windows.Forms.TextBox)
         Call TbValuta(textbox_chiamante)
     End Sub
 
-    Private Sub c_nomeastabase04_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub c_nomeastabase04_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles c_nomeastabase04.MouseDown
         Dim textbox_chiamante As System.Windows.Forms.TextBox
 
         textbox_chiamante = CType(sender, System.Windows.Forms.TextBox)
         Call TbMouseDown(textbox_chiamante, e)
     End Sub
 
-    Private Sub c_stringanomiaste00_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_stringanomiaste00_KeyDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles c_stringanomiaste00.KeyDown
         Dim textbox_chiamante As System.Windows.Forms.TextBox
 
         textbox_chiamante = CType(sender, System.Windows.Forms.TextBox)
         Call TbKeyDown(textbox_chiamante, e)
     End Sub
 
-    Private Sub c_stringanomiaste00_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub c_stringanomiaste00_LostFocus(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_stringanomiaste00.LostFocus
         Dim textbox_chiamante As System.Windows.Forms.TextBox
 
         textbox_chiamante = CType(sender, System.Windows.Forms.TextBox)
         Call TbValuta(textbox_chiamante)
     End Sub
 
-    Private Sub c_stringanomiaste00_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs)
+    Private Sub c_stringanomiaste00_MouseDown(ByVal sender As System.Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles c_stringanomiaste00.MouseDown
         Dim textbox_chiamante As System.Windows.Forms.TextBox
 
         textbox_chiamante = CType(sender, System.Windows.Forms.TextBox)

@@ -14,131 +14,131 @@ Partial Public Class NI00_principale
     ''' Each per-box handler only casts the sender and forwards it, so the behaviour of every box
     ''' lives in TbKeyDown, TbValuta and TbMouseDown.
     ''' </summary>
-    Private Sub c_stringanomiaste01_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_stringanomiaste01_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles c_stringanomiaste01.KeyDown
         Dim ThisTextBox As System.Windows.Forms.TextBox = DirectCast(sender, System.Windows.Forms.TextBox)
         TbKeyDown(ThisTextBox, e)
     End Sub
-    Private Sub c_stringanomiaste01_LostFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub c_stringanomiaste01_LostFocus(sender As System.Object, e As System.EventArgs) Handles c_stringanomiaste01.LostFocus
         Dim ThisTextBox As System.Windows.Forms.TextBox = DirectCast(sender, System.Windows.Forms.TextBox)
         TbValuta(ThisTextBox)
     End Sub
-    Private Sub c_stringanomiaste01_MouseDown(sender As System.Object, e As System.Windows.Forms.MouseEventArgs)
+    Private Sub c_stringanomiaste01_MouseDown(sender As System.Object, e As System.Windows.Forms.MouseEventArgs) Handles c_stringanomiaste01.MouseDown
         Dim ThisTextBox As System.Windows.Forms.TextBox = DirectCast(sender, System.Windows.Forms.TextBox)
         TbMouseDown(ThisTextBox, e)
     End Sub
-    Private Sub c_stringanomiaste02_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_stringanomiaste02_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles c_stringanomiaste02.KeyDown
         Dim ThisTextBox As System.Windows.Forms.TextBox = DirectCast(sender, System.Windows.Forms.TextBox)
         TbKeyDown(ThisTextBox, e)
     End Sub
-    Private Sub c_stringanomiaste02_LostFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub c_stringanomiaste02_LostFocus(sender As System.Object, e As System.EventArgs) Handles c_stringanomiaste02.LostFocus
         Dim ThisTextBox As System.Windows.Forms.TextBox = DirectCast(sender, System.Windows.Forms.TextBox)
         TbValuta(ThisTextBox)
     End Sub
-    Private Sub c_stringanomiaste02_MouseDown(sender As System.Object, e As System.Windows.Forms.MouseEventArgs)
+    Private Sub c_stringanomiaste02_MouseDown(sender As System.Object, e As System.Windows.Forms.MouseEventArgs) Handles c_stringanomiaste02.MouseDown
         Dim ThisTextBox As System.Windows.Forms.TextBox = DirectCast(sender, System.Windows.Forms.TextBox)
         TbMouseDown(ThisTextBox, e)
     End Sub
-    Private Sub c_stringanomiaste03_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_stringanomiaste03_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles c_stringanomiaste03.KeyDown
         Dim ThisTextBox As System.Windows.Forms.TextBox = DirectCast(sender, System.Windows.Forms.TextBox)
         TbKeyDown(ThisTextBox, e)
     End Sub
-    Private Sub c_stringanomiaste03_LostFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub c_stringanomiaste03_LostFocus(sender As System.Object, e As System.EventArgs) Handles c_stringanomiaste03.LostFocus
         Dim ThisTextBox As System.Windows.Forms.TextBox = DirectCast(sender, System.Windows.Forms.TextBox)
         TbValuta(ThisTextBox)
     End Sub
-    Private Sub c_stringanomiaste03_MouseDown(sender As System.Object, e As System.Windows.Forms.MouseEventArgs)
+    Private Sub c_stringanomiaste03_MouseDown(sender As System.Object, e As System.Windows.Forms.MouseEventArgs) Handles c_stringanomiaste03.MouseDown
         Dim ThisTextBox As System.Windows.Forms.TextBox = DirectCast(sender, System.Windows.Forms.TextBox)
         TbMouseDown(ThisTextBox, e)
     End Sub
-    Private Sub c_stringanomiaste04_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_stringanomiaste04_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles c_stringanomiaste04.KeyDown
         Dim ThisTextBox As System.Windows.Forms.TextBox = DirectCast(sender, System.Windows.Forms.TextBox)
         TbKeyDown(ThisTextBox, e)
     End Sub
-    Private Sub c_stringanomiaste04_LostFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub c_stringanomiaste04_LostFocus(sender As System.Object, e As System.EventArgs) Handles c_stringanomiaste04.LostFocus
         Dim ThisTextBox As System.Windows.Forms.TextBox = DirectCast(sender, System.Windows.Forms.TextBox)
         TbValuta(ThisTextBox)
     End Sub
-    Private Sub c_stringanomiaste04_MouseDown(sender As System.Object, e As System.Windows.Forms.MouseEventArgs)
+    Private Sub c_stringanomiaste04_MouseDown(sender As System.Object, e As System.Windows.Forms.MouseEventArgs) Handles c_stringanomiaste04.MouseDown
         Dim ThisTextBox As System.Windows.Forms.TextBox = DirectCast(sender, System.Windows.Forms.TextBox)
         TbMouseDown(ThisTextBox, e)
     End Sub
-    Private Sub c_assiris_ori0_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_assiris_ori0_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles c_assiris_ori0.KeyDown
         Dim ThisTextBox As System.Windows.Forms.TextBox = DirectCast(sender, System.Windows.Forms.TextBox)
         TbKeyDown(ThisTextBox, e)
     End Sub
-    Private Sub c_assiris_ori1_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_assiris_ori1_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles c_assiris_ori1.KeyDown
         Dim ThisTextBox As System.Windows.Forms.TextBox = DirectCast(sender, System.Windows.Forms.TextBox)
         TbKeyDown(ThisTextBox, e)
     End Sub
-    Private Sub c_assiris_ori2_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_assiris_ori2_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles c_assiris_ori2.KeyDown
         Dim ThisTextBox As System.Windows.Forms.TextBox = DirectCast(sender, System.Windows.Forms.TextBox)
         TbKeyDown(ThisTextBox, e)
     End Sub
-    Private Sub c_assiris_ori0_LostFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub c_assiris_ori0_LostFocus(sender As System.Object, e As System.EventArgs) Handles c_assiris_ori0.LostFocus
         Dim ThisTextBox As System.Windows.Forms.TextBox = DirectCast(sender, System.Windows.Forms.TextBox)
         TbValuta(ThisTextBox)
     End Sub
-    Private Sub c_assiris_ori1_LostFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub c_assiris_ori1_LostFocus(sender As System.Object, e As System.EventArgs) Handles c_assiris_ori1.LostFocus
         Dim ThisTextBox As System.Windows.Forms.TextBox = DirectCast(sender, System.Windows.Forms.TextBox)
         TbValuta(ThisTextBox)
     End Sub
-    Private Sub c_assiris_ori2_LostFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub c_assiris_ori2_LostFocus(sender As System.Object, e As System.EventArgs) Handles c_assiris_ori2.LostFocus
         Dim ThisTextBox As System.Windows.Forms.TextBox = DirectCast(sender, System.Windows.Forms.TextBox)
         TbValuta(ThisTextBox)
     End Sub
-    Private Sub c_assiris_X0_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_assiris_X0_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles c_assiris_X0.KeyDown
         Dim ThisTextBox As System.Windows.Forms.TextBox = DirectCast(sender, System.Windows.Forms.TextBox)
         TbKeyDown(ThisTextBox, e)
     End Sub
-    Private Sub c_assiris_X1_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_assiris_X1_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles c_assiris_X1.KeyDown
         Dim ThisTextBox As System.Windows.Forms.TextBox = DirectCast(sender, System.Windows.Forms.TextBox)
         TbKeyDown(ThisTextBox, e)
     End Sub
-    Private Sub c_assiris_X2_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_assiris_X2_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles c_assiris_X2.KeyDown
         Dim ThisTextBox As System.Windows.Forms.TextBox = DirectCast(sender, System.Windows.Forms.TextBox)
         TbKeyDown(ThisTextBox, e)
     End Sub
-    Private Sub c_assiris_X0_LostFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub c_assiris_X0_LostFocus(sender As System.Object, e As System.EventArgs) Handles c_assiris_X0.LostFocus
         Dim ThisTextBox As System.Windows.Forms.TextBox = DirectCast(sender, System.Windows.Forms.TextBox)
         TbValuta(ThisTextBox)
     End Sub
-    Private Sub c_assiris_X1_LostFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub c_assiris_X1_LostFocus(sender As System.Object, e As System.EventArgs) Handles c_assiris_X1.LostFocus
         Dim ThisTextBox As System.Windows.Forms.TextBox = DirectCast(sender, System.Windows.Forms.TextBox)
         TbValuta(ThisTextBox)
     End Sub
-    Private Sub c_assiris_X2_LostFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub c_assiris_X2_LostFocus(sender As System.Object, e As System.EventArgs) Handles c_assiris_X2.LostFocus
         Dim ThisTextBox As System.Windows.Forms.TextBox = DirectCast(sender, System.Windows.Forms.TextBox)
         TbValuta(ThisTextBox)
     End Sub
-    Private Sub c_assiris_Y0_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_assiris_Y0_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles c_assiris_Y0.KeyDown
         Dim ThisTextBox As System.Windows.Forms.TextBox = DirectCast(sender, System.Windows.Forms.TextBox)
         TbKeyDown(ThisTextBox, e)
     End Sub
-    Private Sub c_assiris_Y1_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_assiris_Y1_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles c_assiris_Y1.KeyDown
         Dim ThisTextBox As System.Windows.Forms.TextBox = DirectCast(sender, System.Windows.Forms.TextBox)
         TbKeyDown(ThisTextBox, e)
     End Sub
-    Private Sub c_assiris_Y2_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_assiris_Y2_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles c_assiris_Y2.KeyDown
         Dim ThisTextBox As System.Windows.Forms.TextBox = DirectCast(sender, System.Windows.Forms.TextBox)
         TbKeyDown(ThisTextBox, e)
     End Sub
-    Private Sub c_assiris_Y0_LostFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub c_assiris_Y0_LostFocus(sender As System.Object, e As System.EventArgs) Handles c_assiris_Y0.LostFocus
         Dim ThisTextBox As System.Windows.Forms.TextBox = DirectCast(sender, System.Windows.Forms.TextBox)
         TbValuta(ThisTextBox)
     End Sub
-    Private Sub c_assiris_Y1_LostFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub c_assiris_Y1_LostFocus(sender As System.Object, e As System.EventArgs) Handles c_assiris_Y1.LostFocus
         Dim ThisTextBox As System.Windows.Forms.TextBox = DirectCast(sender, System.Windows.Forms.TextBox)
         TbValuta(ThisTextBox)
     End Sub
-    Private Sub c_assiris_Y2_LostFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub c_assiris_Y2_LostFocus(sender As System.Object, e As System.EventArgs) Handles c_assiris_Y2.LostFocus
         Dim ThisTextBox As System.Windows.Forms.TextBox = DirectCast(sender, System.Windows.Forms.TextBox)
         TbValuta(ThisTextBox)
     End Sub
-    Private Sub c_rifris_nomeasta_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs)
+    Private Sub c_rifris_nomeasta_KeyDown(sender As System.Object, e As System.Windows.Forms.KeyEventArgs) Handles c_rifris_nomeasta.KeyDown
         Dim ThisTextBox As System.Windows.Forms.TextBox = DirectCast(sender, System.Windows.Forms.TextBox)
         TbKeyDown(ThisTextBox, e)
     End Sub
-    Private Sub c_rifris_nomeasta_LostFocus(sender As System.Object, e As System.EventArgs)
+    Private Sub c_rifris_nomeasta_LostFocus(sender As System.Object, e As System.EventArgs) Handles c_rifris_nomeasta.LostFocus
         Dim ThisTextBox As System.Windows.Forms.TextBox = DirectCast(sender, System.Windows.Forms.TextBox)
         TbValuta(ThisTextBox)
     End Sub

@@ -85,6 +85,8 @@ Module NI02_Module1
     ' le descrizioni dei nodi 3D
     Public ni32_casi3d As New LegCas
     ' il tipo e il numero delle sollecitazioni agenti
+    Public dqf As dbGrafico_cond
+    ' gli stili di testo dei disegni
 
     Function ni11_nromaxSes_() As Integer
 

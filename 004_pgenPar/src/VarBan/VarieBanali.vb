@@ -262,8 +262,18 @@ Namespace VarBan
         End Sub
 
         ''' <summary>
+        ''' Which occurrences sostituisci_stringa replaces (its last argument): solo_DESTRA only those
+        ''' that stand right after a letter or figure, as a separator written after a value ("12-"),
+        ''' not a sign in front of one ("-12").
+        ''' </summary>
+        Public Enum QualeOUT
+            solo_DESTRA = 2
+        End Enum
+
+        ''' <summary>
         ''' Replaces da with a in testo: all occurrences, or only the first with soloPrima = 1; with
-        ''' ripeti = 1 again until none is left (e.g. runs of blanks). trovato counts the
+        ''' ripeti = 1 again until none is left (e.g. runs of blanks), with ripeti = 2
+        ''' (QualeOUT.solo_DESTRA) only where da follows a letter or figure. trovato counts the
         ''' replacements, posizione is where the first stood (1-based, 0 if none).
         ''' </summary>
         Public Sub sostituisci_stringa(ByRef testo As String, ByVal da As String, ByVal a As String, _
@@ -282,6 +292,10 @@ Namespace VarBan
                         Continue Do
                     End If
                     Exit Do
+                End If
+                If ripeti = QualeOUT.solo_DESTRA AndAlso Not (pos > 0 AndAlso Char.IsLetterOrDigit(testo.Chars(pos - 1))) Then
+                    inizio = pos + da.Length
+                    Continue Do
                 End If
                 If trovato = 0 Then posizione = pos + 1
                 testo = testo.Substring(0, pos) & a & testo.Substring(pos + da.Length)

@@ -645,8 +645,8 @@ Friend NotInheritable Class CadEleQuota
       Cad.DisegnaSegmento(dis, New G2dSegmento(a, b), tr_rf, tr_fd, col, sttl, opzd)
       Dim lf As Double = CadGrafica.RealeDaStile(stq.DimensioniPuntaFreccia, dm, tr_rf)
       If G2d.DistanzaPuntoPunto(a, b) > 0 Then
-        CadGrafica.Freccia(dis, a, New G2dVettore(b, a), lf, tr_rf, tr_fd, col, sttl, opzd)
-        CadGrafica.Freccia(dis, b, New G2dVettore(a, b), lf, tr_rf, tr_fd, col, sttl, opzd)
+        CadGrafica.Freccia(dis, a, New G2dVettore(b, a), lf, tr_rf, tr_fd, col, sttl, opzd, stq.StilePuntaFreccia)
+        CadGrafica.Freccia(dis, b, New G2dVettore(a, b), lf, tr_rf, tr_fd, col, sttl, opzd, stq.StilePuntaFreccia)
       End If
     End If
     ' testo sulla linea, dal lato opposto ai punti quotati, mai capovolto
@@ -886,7 +886,7 @@ Friend NotInheritable Class CadEleVettore
     Asta(stv, tr_rf, c, p)
     Dim stt As CadStileTratto = CadGrafica.Tratto(stv.Asta, dm)
     Cad.DisegnaSegmento(dis, New G2dSegmento(c, p), tr_rf, tr_fd, Colore, stt, opzd)
-    CadGrafica.Freccia(dis, p, New G2dVettore(c, p), CadGrafica.RealeDaStile(stv.DimensioniPuntaFreccia, dm, tr_rf), tr_rf, tr_fd, Colore, stt, opzd)
+    CadGrafica.Freccia(dis, p, New G2dVettore(c, p), CadGrafica.RealeDaStile(stv.DimensioniPuntaFreccia, dm, tr_rf), tr_rf, tr_fd, Colore, stt, opzd, stv.StilePuntaFreccia)
     Dim s As String = m_s
     If s.Length = 0 Then s = Math.Round(New G2dVettore(m_p(0), m_p(1)).Modulo, stv.NumeroDecimali).ToString("F" & stv.NumeroDecimali.ToString())
     Dim d As New G2dVettore(c, p)

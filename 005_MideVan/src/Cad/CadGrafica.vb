@@ -109,20 +109,35 @@ Friend Module CadGrafica
   End Function
 
   ''' <summary>
-  ''' Freccia piena con la punta in p, rivolta nella direzione d, lunga l (reale).
+  ''' Punta di freccia in p, rivolta nella direzione d, lunga l (reale), del tipo dato: piena,
+  ''' aperta (due linee), tacca obliqua o pallino.
   ''' </summary>
   Friend Sub Freccia(ByVal dis As WGdiDisegnatore, ByVal p As G2dPunto, ByVal d As G2dVettore, ByVal l As Double, _
                      ByVal tr_rf As G2dTrasf, ByVal tr_fd As G2dTrasf, ByVal col As Color, ByVal stt As CadStileTratto, _
-                     ByVal opzd As Cad.OpzDisegno)
+                     ByVal opzd As Cad.OpzDisegno, Optional ByVal tipo As Cad.TipoPuntaFreccia = Cad.TipoPuntaFreccia.FrecciaPiena)
     If d.Nullo() OrElse l <= 0 Then Exit Sub
     d.Versore()
     Dim n As G2dVettore = d.Ruotato90a()
     Dim b As G2dPunto = p - l * d
-    Dim v As New List(Of G2dPunto)
-    v.Add(p)
-    v.Add(b + (l / 6.0) * n)
-    v.Add(b - (l / 6.0) * n)
-    Cad.DisegnaPolilinea(dis, v, True, tr_rf, tr_fd, col, stt, RetinoPieno(If(col.IsEmpty, Color.Black, col)), opzd)
+    Select Case tipo
+      Case Cad.TipoPuntaFreccia.Obliqua
+        Dim o As G2dVettore = d + n
+        o.Versore()
+        Cad.DisegnaSegmento(dis, New G2dSegmento(p - (l / 2) * o, p + (l / 2) * o), tr_rf, tr_fd, col, stt, opzd)
+      Case Cad.TipoPuntaFreccia.Pallino, Cad.TipoPuntaFreccia.PuntoQuota
+        Cad.DisegnaCerchio(dis, New G2dCerchio(p, l / 4), tr_rf, tr_fd, col, stt, RetinoPieno(col), opzd)
+      Case Cad.TipoPuntaFreccia.daDxSoloDuaLinee
+        Cad.DisegnaSegmento(dis, New G2dSegmento(p, b + (l / 4) * n), tr_rf, tr_fd, col, stt, opzd)
+        Cad.DisegnaSegmento(dis, New G2dSegmento(p, b - (l / 4) * n), tr_rf, tr_fd, col, stt, opzd)
+      Case Else
+        ' piena; chiusa a 30 gradi: semiapertura di 15 gradi
+        Dim h As Double = If(tipo = Cad.TipoPuntaFreccia.Chiusa_30_deg, l * Math.Tan(Math.PI / 12), l / 6.0)
+        Dim v As New List(Of G2dPunto)
+        v.Add(p)
+        v.Add(b + h * n)
+        v.Add(b - h * n)
+        Cad.DisegnaPolilinea(dis, v, True, tr_rf, tr_fd, col, stt, RetinoPieno(col), opzd)
+    End Select
   End Sub
 
   ''' <summary>

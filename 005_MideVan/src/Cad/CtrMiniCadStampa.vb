@@ -42,10 +42,16 @@ Public Class CtrMiniCadStampa
   ''' <summary>
   ''' Dimensioni della pagina e area stampabile [centesimi di pollice].
   ''' </summary>
+  ''' <remarks>Senza stampanti installate vale un foglio A4 orizzontale con margini di un pollice.</remarks>
   Private Sub Pagina(ByRef pag As Rectangle, ByRef area As Rectangle)
-    Dim ps As PageSettings = m_doc.DefaultPageSettings
-    pag = ps.Bounds
-    area = New Rectangle(ps.Margins.Left, ps.Margins.Top, pag.Width - ps.Margins.Left - ps.Margins.Right, pag.Height - ps.Margins.Top - ps.Margins.Bottom)
+    Try
+      Dim ps As PageSettings = m_doc.DefaultPageSettings
+      pag = ps.Bounds
+      area = New Rectangle(ps.Margins.Left, ps.Margins.Top, pag.Width - ps.Margins.Left - ps.Margins.Right, pag.Height - ps.Margins.Top - ps.Margins.Bottom)
+    Catch ex As InvalidPrinterException
+      pag = New Rectangle(0, 0, 1169, 827)
+      area = New Rectangle(100, 100, 969, 627)
+    End Try
   End Sub
 
   ''' <summary>
@@ -84,12 +90,12 @@ Public Class CtrMiniCadStampa
   End Sub
 
   Private Sub c_stampa_Click(ByVal sender As Object, ByVal e As EventArgs) Handles c_stampa.Click
-    Using dlg As New PrintDialog()
-      dlg.Document = m_doc
-      dlg.UseEXDialog = True
-      If dlg.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
-    End Using
     Try
+      Using dlg As New PrintDialog()
+        dlg.Document = m_doc
+        dlg.UseEXDialog = True
+        If dlg.ShowDialog(Me) <> DialogResult.OK Then Exit Sub
+      End Using
       m_doc.Print()
     Catch ex As Exception
       MessageBox.Show(ex.Message, "Stampa", MessageBoxButtons.OK, MessageBoxIcon.Error)
@@ -97,10 +103,14 @@ Public Class CtrMiniCadStampa
   End Sub
 
   Private Sub c_pagina_Click(ByVal sender As Object, ByVal e As EventArgs) Handles c_pagina.Click
-    Using dlg As New PageSetupDialog()
-      dlg.Document = m_doc
-      If dlg.ShowDialog(Me) = DialogResult.OK Then Anteprima()
-    End Using
+    Try
+      Using dlg As New PageSetupDialog()
+        dlg.Document = m_doc
+        If dlg.ShowDialog(Me) = DialogResult.OK Then Anteprima()
+      End Using
+    Catch ex As Exception
+      MessageBox.Show(ex.Message, "Pagina", MessageBoxButtons.OK, MessageBoxIcon.Error)
+    End Try
   End Sub
 
 End Class

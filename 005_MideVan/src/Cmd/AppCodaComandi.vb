@@ -2,8 +2,8 @@ Imports System.ComponentModel
 
 ''' <summary>
 ''' Coda dei comandi interattivi: avvia i comandi, passa loro i dati dell'utente e li esegue.
-''' Il comando attivo è l'ultimo avviato; un comando che può essere sospeso resta nella coda
-''' sotto quello avviato dopo di lui e riprende quando questo termina.
+''' Il comando attivo è l'ultimo avviato; un comando che può sospendere gli altri (come quelli
+''' della vista) lascia nella coda il comando che era attivo, che riprende quando lui termina.
 ''' </summary>
 <DefaultEvent("IsCmdEseguito")> _
 Public Class AppCodaComandi
@@ -135,16 +135,12 @@ Public Class AppCodaComandi
 #Region "Comandi"
 
   ''' <summary>
-  ''' Avvia il comando cmd. Il comando attivo che non può essere sospeso è annullato, come
-  ''' tutti quelli sospesi quando la coda è piena.
+  ''' Avvia il comando cmd. Un comando che può sospendere gli altri si pone sopra quelli nella
+  ''' coda; altrimenti, o con la coda piena, i comandi nella coda sono annullati.
   ''' </summary>
   Public Sub Avvia(ByVal cmd As AppComando)
     If m_coda.Count > 0 Then
-      If m_coda.Count >= m_nmax Then
-        AnnullaTutto(True)
-      ElseIf Not Attivo.PuoSospendere(Me) Then
-        Annulla(True)
-      End If
+      If m_coda.Count >= m_nmax OrElse Not cmd.PuoSospendere(Me) Then AnnullaTutto(True)
     End If
     m_coda.Add(cmd)
     RaiseEvent IsCmdAvviato(Me, New AppComandoEventArgs(cmd))

@@ -16,7 +16,7 @@ Public Interface IAppCmdMessaggi
 End Interface
 
 ''' <summary>
-''' Informazioni sulla coda che esegue il comando, per decidere se può essere sospeso.
+''' Informazioni sulla coda che esegue il comando, per decidere se può sospendere gli altri.
 ''' </summary>
 Public Interface IAppCmdInformazioni
 End Interface
@@ -82,8 +82,8 @@ Public MustInherit Class AppComando
   End Property
 
   ''' <summary>
-  ''' Stabilisce se il comando può essere sospeso per eseguirne un altro, che gli si pone sopra
-  ''' nella coda.
+  ''' Stabilisce se il comando, avviato mentre altri sono nella coda, li sospende (e quelli
+  ''' riprendono quando termina) invece di annullarli.
   ''' </summary>
   Public MustOverride Function PuoSospendere(ByVal info As IAppCmdInformazioni) As Boolean
 

@@ -26,7 +26,7 @@ Public Class CtrAllineamento
         gv.Dock = DockStyle.Fill
         Aggiungi(go, m_ori, New String() {"Sinistra", "Centro", "Destra"}, _
                  New G2d.AllinOriz() {G2d.AllinOriz.Sinistra, G2d.AllinOriz.Centro, G2d.AllinOriz.Destra}, AddressOf Oriz_Click)
-        Aggiungi(gv, m_ver, New String() {"Sopra", "Centro", "Base", "Sotto"}, _
+        Aggiungi(gv, m_ver, New String() {"Su", "Centro", "Base", "Giù"}, _
                  New G2d.AllinVert() {G2d.AllinVert.Sopra, G2d.AllinVert.Centro, G2d.AllinVert.Base, G2d.AllinVert.Sotto}, AddressOf Vert_Click)
         Me.Controls.Add(gv)
         Me.Controls.Add(go)
@@ -38,10 +38,12 @@ Public Class CtrAllineamento
     Private Shared Sub Aggiungi(Of T)(ByVal g As GroupBox, ByVal d As Dictionary(Of RadioButton, T), ByVal testi As String(), ByVal valori As T(), ByVal clic As EventHandler)
         Dim p As New FlowLayoutPanel()
         p.Dock = DockStyle.Fill
+        p.WrapContents = False
         For i As Integer = 0 To testi.Length - 1
             Dim r As New RadioButton()
             r.Text = testi(i)
             r.AutoSize = True
+            r.Margin = New Padding(0, 0, 4, 0)
             AddHandler r.Click, clic
             d.Add(r, valori(i))
             p.Controls.Add(r)

@@ -63,7 +63,7 @@ namespace MideVan {
         /// <summary>
         /// Crea un livello; se esiste già, lo attiva soltanto (se richiesto).
         /// </summary>
-        public void Crea(String nome, Boolean attiva) {
+        public void Crea(String nome, Boolean attiva = false) {
             int i = IndiceDi(nome);
             if (i < 0) {
                 m_liv.Add(new CadLivello(nome));

@@ -89,6 +89,7 @@ namespace MideVan
             }
 
             public static Allineamento Centrato { get { return new Allineamento(AllinOriz.Centro, AllinVert.Centro); } }
+            public static Allineamento CentroSinistra { get { return new Allineamento(AllinOriz.Sinistra, AllinVert.Centro); } }
             public static Allineamento SopraSinistra { get { return new Allineamento(AllinOriz.Sinistra, AllinVert.Sopra); } }
             public static Allineamento SopraCentro { get { return new Allineamento(AllinOriz.Centro, AllinVert.Sopra); } }
             public static Allineamento SopraDestra { get { return new Allineamento(AllinOriz.Destra, AllinVert.Sopra); } }

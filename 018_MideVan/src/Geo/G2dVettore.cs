@@ -200,11 +200,13 @@ namespace MideVan
         }
 
         /// <summary>
-        /// Angolo in senso antiorario dal vettore vr al vettore, in [0, 2pi).
+        /// Angolo in senso antiorario dal vettore al vettore vr, in [0, 2pi): per esempio
+        /// (1, -1).Angolo(VersoreIx) vale pi/4. Così lo leggono i profili del cuneo di spinta
+        /// (031 GeoMuroSpintaCuneo: mensole, inclinazione del muro e della base delle strisce).
         /// </summary>
         public double Angolo(G2dVettore vr)
         {
-            return G2d.Angolo(vr.u, vr.v, m_u, m_v);
+            return G2d.Angolo(m_u, m_v, vr.u, vr.v);
         }
 
         public bool Nullo()

@@ -311,6 +311,15 @@ namespace MideVan
             return IndiceTipologia(tip);
         }
 
+        /// <summary>
+        /// Indice dell'unità in cui le convenzioni scrivono la dimensione data (il tipo
+        /// accompagna la dimensione e non cambia l'unità).
+        /// </summary>
+        public int IndiceTipologia(UMis.Dimensione dim, UMis.TipoDimensione tipo)
+        {
+            return UMis.IndiceUnita(dim, m_sis.Simbolo(new UMisGrandezza(string.Empty, dim, tipo, 1.0)));
+        }
+
         /// <summary>Unità delle tensioni.</summary>
         public UMis.UnitaPressione UMTensioni
         {

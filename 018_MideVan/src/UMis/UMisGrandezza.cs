@@ -77,6 +77,12 @@ namespace MideVan
             return !(a == b);
         }
 
+        /// <summary>Indice della dimensione della grandezza.</summary>
+        public static explicit operator int(UMisGrandezza g)
+        {
+            return (int)g.m_dim;
+        }
+
         public override string ToString()
         {
             return m_dim.ToString();

@@ -17,5 +17,13 @@ namespace MideVan
         /// URI dello spazio di nomi XML dei dati.
         /// </summary>
         public const string XmlNsURIOmnia = "urn:MideVan:Omnia";
+
+        /// <summary>
+        /// Colore chiaro di sfondo delle finestre delle applicazioni (campiture "vuote", legende).
+        /// </summary>
+        public static System.Drawing.Color ColoreSfondoOmniaChiaro
+        {
+            get { return System.Drawing.Color.FromArgb(255, 235, 242, 250); }
+        }
     }
 }

@@ -1,0 +1,167 @@
+Imports System.Xml
+
+
+''' <summary>
+''' Portata di base con portata unitaria assegnata dall'utente.
+''' </summary>
+<Serializable()> _
+Public NotInheritable Class GeoPaloMetQbAssegnato
+  Inherits GeoPaloMetQb
+
+  Private m_qb As Double
+
+  Public Overloads Shared Function Nome() As String
+    Return "Assegnato"
+  End Function
+
+  Public Sub New()
+    MyBase.New()
+  End Sub
+
+  Public Sub New(ByVal m As GeoPaloMetQbAssegnato)
+    MyBase.New(m)
+    m_qb = m.m_qb
+  End Sub
+
+  ''' <summary>Portata di base unitaria.</summary>
+  Public Property PortataUnitaria As Double
+    Get
+      Return m_qb
+    End Get
+    Set(ByVal value As Double)
+      m_qb = value
+    End Set
+  End Property
+
+
+  ''' <summary>Portata di base unitaria della curva k alla quota di calcolo iqc.</summary>
+  Private Function Qlim(ByVal dp As GeoDatiPalo, ByVal iqc As Integer, ByVal k As Integer, ByVal fsic As GeoPalo.OpzCalcolo) As Double
+    Return m_qb
+  End Function
+
+  ''' <summary>Origine delle curve di calcolo per il terreno alla quota iqc.</summary>
+  Private Function Mnc(ByVal dp As GeoDatiPalo, ByVal iqc As Integer) As Integer
+    Return 0
+  End Function
+
+  ' Riempie le portate unitarie delle curve e ne scrive i valori nella relazione.
+  Private Function CalcolaUnitarie(ByVal dp As GeoDatiPalo, ByVal d As GeoDatiPaloPortate.DatiQb, ByVal iqc As Integer, ByVal liq As Boolean, _
+                                   ByVal fsic As GeoPalo.OpzCalcolo, ByVal orel As GeoPalo.OpzRelazione) As Boolean
+    If Not liq Then
+      If orel IsNot Nothing Then
+        Dim pl As New RelEParagrafo(orel.Relazione)
+        pl.Inserisci("Il terreno è soggetto a liquefazione, si assume pertanto resistenza nulla.")
+      End If
+      Return True
+    End If
+    For k As Integer = 0 To d.CuNumero - 1
+      d(k) = Qlim(dp, iqc, k, fsic)
+    Next
+    If orel IsNot Nothing Then
+      Dim p As New RelEParagrafo(orel.Relazione)
+      p.Inserisci("La portata unitaria di base vale ")
+      For k As Integer = 0 To d.CuNumero - 1
+        If k > 0 Then p.Inserisci(", ")
+        p.Inserisci(d(k), UMisConvenzioni.Tipologia.Pressione, orel.UMConvenzioni, UMis.OpzTesto.Predefinito)
+      Next
+      p.Inserisci(".")
+    End If
+    Return True
+  End Function
+
+  Protected Overrides Function CalcolaPl(ByVal dp As GeoDatiPalo, ByVal ida As Integer, ByVal fsic As GeoPalo.OpzCalcolo, ByVal orel As GeoPalo.OpzRelazione, ByVal eer As IErrAscoltatoreEsteso) As Boolean
+    Dim d As GeoDatiPaloPortate.DatiQb = dp.Portate.QbDati(ida)
+    d.AzzeraPortate()
+    If Not ControllaDatiPerQb(dp, ida, Mnc(dp, dp.PaQc1), orel, eer) Then Return False
+    Return CalcolaUnitarie(dp, d, dp.PaQc1, dp.QcMedLiqOk(dp.PaQcZInfQb0, dp.PaQcZInfQb1), fsic, orel)
+  End Function
+
+  Protected Overrides Function CalcolaPlaac(ByVal dp As GeoDatiPalo, ByVal ida As Integer, ByVal iaac As Integer, ByVal fsic As GeoPalo.OpzCalcolo, ByVal orel As GeoPalo.OpzRelazione, ByVal eer As IErrAscoltatoreEsteso) As Boolean
+    Dim d As GeoDatiPaloPortate.DatiQb = dp.Portate.QaacDati(iaac, ida)
+    d.AzzeraPortate()
+    If Not ControllaDatiPerQaac(dp, ida, iaac, Mnc(dp, dp.QaacQc(iaac)), orel, eer) Then Return False
+    Return CalcolaUnitarie(dp, d, dp.QaacQc(iaac), dp.QcMedLiqOk(dp.QaacQcQb0(iaac), dp.QaacQcQb1(iaac)), fsic, orel)
+  End Function
+
+  Public Overrides Function CalcolaQb(ByVal dp As GeoDatiPalo, ByVal fsic As GeoPalo.OpzCalcolo, ByVal orel As GeoPalo.OpzRelazione, ByVal eer As IErrAscoltatoreEsteso) As Boolean
+    If dp.PaQc1 < 0 Then
+      GeoPalo.SegnalaErroreRelMsg(Nome(True), "terreno non presente alla quota di base del palo", orel, eer)
+      Return False
+    End If
+    Dim ida As Integer = CalcolaQbConAreaBase1(dp, Geo.MCalPaloQb.Assegnato, Mnc(dp, dp.PaQc1), fsic, orel, eer)
+    If ida < 0 Then Return False
+    If Not CalcolaQbConAreaBase2(dp, ida, fsic, orel, eer) Then Return False
+    Return CalcolaQbConAreaBase3(dp, ida, fsic, orel, eer)
+  End Function
+
+  Public Overrides Function CalcolaQaac(ByVal dp As GeoDatiPalo, ByVal iaac As Integer, ByVal fsic As GeoPalo.OpzCalcolo, ByVal orel As GeoPalo.OpzRelazione, ByVal eer As IErrAscoltatoreEsteso) As Boolean
+    If dp.QaacQc(iaac) < 0 Then
+      GeoPalo.SegnalaErroreRelMsg(Nome(True), "terreno non presente alla quota dell'allargamento anulare", orel, eer)
+      Return False
+    End If
+    Dim ida As Integer = CalcolaQaacConAreaBase1(dp, iaac, Geo.MCalPaloQb.Assegnato, Mnc(dp, dp.QaacQc(iaac)), fsic, orel, eer)
+    If ida < 0 Then Return False
+    If Not CalcolaQaacConAreaBase2(dp, iaac, ida, fsic, orel, eer) Then Return False
+    Return CalcolaQaacConAreaBase3(dp, iaac, ida, fsic, orel, eer)
+  End Function
+
+  Public Overrides Function Indicato(ByVal dp As GeoDatiPalo, ByVal ist As Integer, ByVal cdd As Boolean, ByVal rl As IRelInsElementi) As Geo.MCalIndicazione
+    GeoPalo.AggiungiTestoRelMetodo(Nome(True), rl)
+    Dim t As GeoTerreno = dp.StTerreno(ist)
+    If t Is Nothing Then
+      GeoPalo.AggiungiTestoRelErrore(String.Format("Terreno non definito per lo strato {0}.", ist + 1), rl)
+      Return Geo.MCalIndicazione.NonIndicato
+    End If
+    GeoPalo.AggiungiTestoRelIdoneita(Geo.MCalIndicazione.Indicato, rl)
+    Return Geo.MCalIndicazione.Indicato
+  End Function
+
+  Public Overrides Sub Imposta(ByVal dp As GeoDatiPalo, ByVal ist As Integer, ByVal liv As Util.Scala5Valori)
+
+  End Sub
+
+  Public Overrides Function Nome(ByVal ns As Boolean) As String
+    If ns Then Return Nome()
+    Return String.Format("Metodo ""{0}"".", Nome())
+  End Function
+
+  Public Overrides Function Descrizione(ByVal ino As Boolean) As String
+    Dim d As String = "Portata di base unitaria assegnata."
+    If ino Then Return "Metodo " & Nome() & ". " & d
+    Return d
+  End Function
+
+  Public Overrides Function Controlla(ByVal aee As IErrAscoltatoreEsteso) As Integer
+    Dim n0 As Integer = aee.NumeroErrori
+    If m_qb < 0 Then aee.ErroreNumeroOltreLimiteInf("Portata di base unitaria non valida.", m_qb, 0.0, UMisGrandezza.Pressione, Err.LivelloErrore.Errore)
+    Return aee.NumeroErrori - n0
+  End Function
+
+  Public Overrides Function Clone() As GeoPaloMetQb
+    Return New GeoPaloMetQbAssegnato(Me)
+  End Function
+
+  Public Overrides Function Equals(ByVal obj As Object) As Boolean
+    If Not MyBase.Equals(obj) OrElse Not (TypeOf obj Is GeoPaloMetQbAssegnato) Then Return False
+    Dim o As GeoPaloMetQbAssegnato = CType(obj, GeoPaloMetQbAssegnato)
+    Return m_qb = o.m_qb
+  End Function
+
+  Public Overrides Sub ConvertiInXml(ByVal wrt As XmlWriter, ByVal ns_uri As String)
+    GeoPaloMetXml.ScriviInizio(wrt, ns_uri, "GeoPaloMetQbAssegnato")
+    GeoPaloMetXml.ScriviAttributo(wrt, ns_uri, "qb", m_qb)
+    MyBase.ConvertiInXml(wrt, ns_uri)
+    wrt.WriteEndElement()
+  End Sub
+
+  Public Overrides Sub ConvertiDaXml(ByVal rdr As XmlReader, ByVal ns_uri As String)
+    GeoPaloMetXml.Leggi(rdr, "GeoPaloMetQbAssegnato", _
+      Sub(n As String, v As String)
+        Select Case n
+          Case "qb" : m_qb = XmlConvert.ToDouble(v)
+        End Select
+      End Sub, _
+      Sub(r As XmlReader) MyBase.ConvertiDaXml(r, ns_uri))
+  End Sub
+
+End Class
