@@ -339,4 +339,22 @@ Partial Public Class ModelloCPT1
         ImpostaScala()
         Me.foglio.Invalidate()
     End Sub
+    ''' <summary>
+    ''' Draws the sheet from orig [mm]: stratigraphy, water tables, cone resistance qc and sleeve
+    ''' friction fs of the test.
+    ''' </summary>
+    Private Sub Disegna(ByVal g As Graphics, ByVal orig As PointF)
+        Dim rd() As Rectangle = DisegnaModello(g, orig, gs_zcpt(gs_numcpt - 1), "qc " & umis_tens_scritta, "fs " & umis_tens_scritta)
+        DisegnaGraficoqc(gs_qc, rd(0), g)
+        DisegnaGraficofs(gs_fs, rd(1), g)
+    End Sub
+
+    ''' <summary>
+    ''' As Disegna, for a test without sleeve friction (gs_cpt_attfs off): qc only.
+    ''' </summary>
+    Private Sub DisegnaNoFs(ByVal g As Graphics, ByVal orig As PointF)
+        Dim rd() As Rectangle = DisegnaModello(g, orig, gs_zcpt(gs_numcpt - 1), "qc " & umis_tens_scritta)
+        DisegnaGraficoqc(gs_qc, rd(0), g)
+    End Sub
+
 End Class

@@ -275,4 +275,19 @@ Public Class ModelloCPT2
         Disegna(e.Graphics, New PointF(rct.X, rct.Y))
     End Sub
 
+    ''' <summary>
+    ''' Draws the sheet from orig [mm]: stratigraphy, water tables and the test readings, qc and,
+    ''' when the test has it (gs_cpt_attfs), fs.
+    ''' </summary>
+    Private Sub Disegna(ByVal g As Graphics, ByVal orig As PointF)
+        Dim rd() As Rectangle
+        If gs_cpt_attfs Then
+            rd = DisegnaModello(g, orig, gs_zcpt(gs_numcpt - 1), "qc " & umis_tens_scritta, "fs " & umis_tens_scritta)
+            DisegnaGraficofs(gs_fs, rd(1), g)
+        Else
+            rd = DisegnaModello(g, orig, gs_zcpt(gs_numcpt - 1), "qc " & umis_tens_scritta)
+        End If
+        DisegnaGraficoqc(gs_qc, rd(0), g)
+    End Sub
+
 End Class

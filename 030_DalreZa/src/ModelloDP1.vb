@@ -197,4 +197,13 @@ Public Class ModelloDP1
 
 #End Region
 
+    ''' <summary>
+    ''' Draws the sheet from orig [mm]: stratigraphy, water tables and the blow counts Ndp of the
+    ''' test.
+    ''' </summary>
+    Private Sub Disegna(ByVal g As Graphics, ByVal orig As PointF)
+        Dim rd() As Rectangle = DisegnaModello(g, orig, gs_zdp(gs_numdp - 1), "Ndp")
+        DisegnaGraficoNdp2(gs_ndp, rd(0), g, Color.FromArgb(255, 0, 168, 168))
+    End Sub
+
 End Class

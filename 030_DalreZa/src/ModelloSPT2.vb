@@ -161,4 +161,12 @@ Public Class ModelloSPT2
         btmSourceArea.Dispose()
     End Sub
 
+    ''' <summary>
+    ''' Draws the sheet from orig [mm]: stratigraphy, water tables and the blow counts of the test.
+    ''' </summary>
+    Private Sub Disegna(ByVal g As Graphics, ByVal orig As PointF)
+        Dim rd() As Rectangle = DisegnaModello(g, orig, gs_zspt(gs_numspt - 1) - gs_pascal, "Nspt")
+        DisegnaGraficoNspt(rd(0), g, Color.FromArgb(255, 148, 21, 232))
+    End Sub
+
 End Class

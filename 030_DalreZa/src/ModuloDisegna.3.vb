@@ -504,7 +504,7 @@ Partial Public Module ModuloDisegna
         g.DrawRectangle(penna, rmeyerh1gr)
         If gs_spt_fi_meyer2 Then
             If gs_spt_fimeyer2_sisab Then
-                Call DisegnaGrafico(gs_risspt_fi_meyer1, rmeyerh2gr, g, Drawing.Color.FromArgb(255, 113, 255, 113))
+                Call DisegnaGrafico(gs_risspt_fi_meyer2, rmeyerh2gr, g, Drawing.Color.FromArgb(255, 113, 255, 113))
             Else
                 Call DisegnaGraficoNoSabbia(rmeyerh2gr, g)
             End If

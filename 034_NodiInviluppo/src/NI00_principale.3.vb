@@ -157,7 +157,7 @@ Partial Public Class NI00_principale
             ' text, is the value in use.
             TbRipristina(Tb)
             ' CTRL-Q
-        ElseIf e.Control And e.KeyValue = Asc("Q") Then
+        ElseIf e.Control And e.KeyCode = Keys.Q Then
             TbIncolla3D(Tb)
         End If
 

@@ -319,9 +319,9 @@ Partial Public Class NI00_principale
         formlettura.ShowDialog()
         nomscelto = formlettura.FileName
 
-        ' A cancelled dialog leaves the preset name with no backslash, so this check is the only
-        ' cancel test. The dialog result is not used.
-        If InStr(nomscelto, "\") = 0 Then Exit Sub
+        ' A cancelled dialog leaves the preset name with no folder separator, so this check is the
+        ' only cancel test. The dialog result is not used.
+        If InStr(nomscelto, IO.Path.DirectorySeparatorChar) = 0 Then Exit Sub
         ni10_fil_aprifile(nomscelto, ris)
         If ris = 0 Then Exit Sub
 
@@ -348,8 +348,8 @@ Partial Public Class NI00_principale
         formlettura.ShowDialog()
         nomscelto = formlettura.FileName
 
-        ' Cancelling leaves "ni_backup.nin" with no backslash, so nothing is saved.
-        If InStr(nomscelto, "\") = 0 Then Exit Sub
+        ' Cancelling leaves "ni_backup.nin" with no folder separator, so nothing is saved.
+        If InStr(nomscelto, IO.Path.DirectorySeparatorChar) = 0 Then Exit Sub
         ni10_fil_salvafile(nomscelto, ris)
         ' The result is not checked here, because a write error has already been shown in a
         ' message box.

@@ -1,3 +1,4 @@
+<Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class NI00_schemanodo
     Inherits System.Windows.Forms.Form
 

@@ -81,8 +81,9 @@ Public Class InviluppoTests
         Return f
     End Function
 
-    Private Shared Sub Clic(ByVal f As Form, ByVal gestore As String)
-        f.GetType().GetMethod(gestore, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(f, New Object() {f, EventArgs.Empty})
+    ''' <summary>Il clic sul pulsante (la form resta nascosta, dove PerformClick non agisce).</summary>
+    Private Shared Sub Clic(ByVal pulsante As Control)
+        GetType(Control).GetMethod("OnClick", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(pulsante, New Object() {EventArgs.Empty})
     End Sub
 
     Private Shared Function Riga(ByVal caso As Integer, ByVal ses As Integer) As Integer
@@ -95,7 +96,7 @@ Public Class InviluppoTests
     <Fact>
     Public Sub Esegui_InviluppoAlNodoSuiCasiSLU()
         Dim f = Apri()
-        Clic(f, "esegui_c_Click")
+        Clic(f.esegui_c)
 
         ' casi SLU 1 (due sestetti) e 3; le azioni delle aste sul nodo dal loro secondo estremo
         Assert.Equal(3, n33_nrosol)
@@ -121,13 +122,13 @@ Public Class InviluppoTests
     Public Sub CasiSLU_EscludonoLaCombinazioneRara()
         Dim f = Apri("ni31_cas_attivo 0 = 1", "ni31_cas_attivo 1 = 1", "ni31_cas_attivo 2 = 1")
         Assert.True(f.c_selCas01.Checked)
-        Clic(f, "esegui_c_Click")
+        Clic(f.esegui_c)
         Assert.Equal(4, n33_nrosol)
         Assert.Equal(-900.0, n33_sollec(0, n33_punmax(0, 0)))
 
-        Clic(f, "c_casi_slu_Click")
+        Clic(f.c_casi_slu)
         Assert.False(f.c_selCas01.Checked)
-        Clic(f, "esegui_c_Click")
+        Clic(f.esegui_c)
         Assert.Equal(3, n33_nrosol)
         Assert.Equal(-250.0, n33_sollec(0, n33_punmax(0, 0)))
     End Sub
@@ -135,7 +136,7 @@ Public Class InviluppoTests
     <Fact>
     Public Sub PannelloSalvatoDaEsegui_RilettoAllAvvio()
         Dim f = Apri("ni31_cas_attivo 0 = 0", "ni31_cas_attivo 1 = 1", "ni31_cas_attivo 2 = 0", "ni31_descrizione = nodo di gronda")
-        Clic(f, "esegui_c_Click")
+        Clic(f.esegui_c)
         ni10_azzera()
 
         Dim g = Riapri()
@@ -156,9 +157,9 @@ Public Class InviluppoTests
     <Fact>
     Public Sub CopiaExcelETesto_TabellaNegliAppunti()
         Dim f = Apri()
-        Clic(f, "esegui_c_Click")
+        Clic(f.esegui_c)
 
-        Clic(f, "c_copiaExcel_Click")
+        Clic(f.c_copiaExcel)
         Dim righe() As String = Clipboard.GetText().Split(New String() {vbCrLf}, StringSplitOptions.None)
         Assert.Equal(4, righe.Length)
         Assert.Equal("N" & vbTab & "Caso" & vbTab & "Sestetto" & vbTab & "Nodo" & vbTab & "Fx", righe(0).Substring(0, 23))
@@ -166,23 +167,25 @@ Public Class InviluppoTests
         Dim celle() As String = righe(1 + Riga(1, 1)).Split(CChar(vbTab))
         Assert.Equal({"2", "1", "2", "3", "-250.0", "0.0", "-40.0", "-25.0", "0.0", "-4.0"}, celle.Take(10).ToArray())
 
-        Clic(f, "c_copTesto_Click")
+        Clic(f.c_copTesto)
         righe = Clipboard.GetText().Split(New String() {vbCrLf}, StringSplitOptions.None)
         Assert.Equal(4, righe.Length)
-        Assert.Equal(RTrim(CStr(f.c_tabellarisultati.Items(2))), righe(3))
+        ' senza minimi e massimi: le ultime 26 colonne tolte
+        Dim voce As String = CStr(f.c_tabellarisultati.Items(2))
+        Assert.Equal(RTrim(voce.Substring(0, voce.Length - 26)), righe(3))
     End Sub
 
     <Fact>
     Public Sub RiferimentoDatoEReazioni_MomentiTrasportatiESegniOpposti()
         ' origine 100 sopra il nodo: il momento My cresce di (nodo - origine) x F
         Dim f = Apri("ni31_assiris_tipo = 0", "ni31_assiris_origine 2 = 100", "ni31_assiris_X 0 = 1", "ni31_assiris_Y 1 = 1")
-        Clic(f, "esegui_c_Click")
+        Clic(f.esegui_c)
         Dim k As Integer = Riga(1, 1)
         Assert.Equal(-250.0, n33_sollec(0, k), 9)
-        Assert.Equal(-100 * 250.0, n33_sollec(4, k), 9)
+        Assert.Equal(100 * 250.0, n33_sollec(4, k), 9)
 
         f = Apri("ni31_assiris_reazioni = 1")
-        Clic(f, "esegui_c_Click")
+        Clic(f.esegui_c)
         Assert.Equal(250.0, n33_sollec(0, Riga(1, 1)), 9)
         Assert.Equal(4.0, n33_sollec(5, Riga(1, 1)), 9)
     End Sub
@@ -191,7 +194,7 @@ Public Class InviluppoTests
     Public Sub AltriNodiPerNome_UnaRigaPerNodo()
         ' al nodo 2 la trave 2 parte (primo estremo), il pilastro 1 arriva
         Dim f = Apri("ni31_sel_tiposelezione = 0", "ni31_sel_stringanominodi = 2", "ni31_sel_stringanomiaste 0 = 2", "ni31_sel_stringanomiaste 1 = 1")
-        Clic(f, "esegui_c_Click")
+        Clic(f.esegui_c)
         Assert.Equal(6, n33_nrosol)
         Assert.Equal({3, 2}, {ni31_nomnod(0), ni31_nomnod(1)})
         Assert.Equal({2, 1}, {ni31_nomast(1, 0), ni31_nomast(1, 1)})
@@ -210,10 +213,6 @@ Public Class InviluppoTests
         Dim f = Apri()
         Scrivi("clip_prinera_3d.tmp", "NomeLavoro = telaio", "Formato = selezione_oggetti_struttura", "NumeroNodi = 3",
                "NomeNodo 0 = 2", "NomeNodo 1 = 3", "NomeNodo 2 = 4", "NumeroAste = 1", "NomeAsta 0 = 3")
-        Dim nn As Integer, pp(100) As Integer, st As String = ""
-        Incolla_3d.inll1_nodi_tutti(nn, pp)
-        Incolla_3d.inll1_nodi_stringa(ni32_str3d.m3d_nronod, ni32_str3d.m3d_nomnod, st)
-        IO.File.WriteAllText("/tmp/dbg.txt", nn & " " & pp(0) & " " & pp(1) & " " & pp(2) & " [" & st & "] " & ni32_str3d.m3d_nronod & " " & ni32_str3d.m3d_nomnod(3))
         f.TbKeyDown(f.c_stringanominodi, New KeyEventArgs(Keys.Control Or Keys.Q))
         Assert.Equal("2-4", f.c_stringanominodi.Text)
         Assert.Equal("2-4", ni31_sel_stringanominodi)

@@ -343,7 +343,8 @@ Public Class CadDisegno
   End Function
 
   ''' <summary>
-  ''' Scrive il disegno nel file DXF nf, con le coordinate reali e un livello DXF per livello.
+  ''' Scrive il disegno nel file DXF nf (testo ANSI), con le coordinate reali e un livello DXF
+  ''' per livello.
   ''' </summary>
   Public Sub EsportaDxf(ByVal nf As String, ByVal opz As Cad.OpzEsportaDxf) Implements ICadDisegno.EsportaDxf
     If opz Is Nothing Then opz = New Cad.OpzEsportaDxf
@@ -351,7 +352,7 @@ Public Class CadDisegno
     For i As Integer = 0 To m_liv.Numero - 1
       nomi.Add(m_liv(i))
     Next
-    Using w As New StreamWriter(nf, False, System.Text.Encoding.Default)
+    Using w As New StreamWriter(nf, False, System.Text.Encoding.GetEncoding(1252))
       Dim dis As New WGdiDisegnatore(w, nomi, opz.EsportaRetini)
       ' il dispositivo del DXF è il riferimento reale
       Dim tr_fd As New G2dTrasf

@@ -137,6 +137,30 @@ Partial Public Class EstDatiProgramma
     End Function
 #End Region
 
+#Region "Disegno"
+    ''' <summary>
+    ''' Chiede il file DXF e vi esporta il disegno con le opzioni date.
+    ''' </summary>
+    Public Function ProgSalvaDXF(ByVal dlg As SaveFileDialog, ByVal dis As ICadDisegno, ByVal opz As Cad.OpzEsportaDxf) As Boolean
+        If Not ConsentitoInDemo(PRV_DXF) Then Return False
+        dlg.Filter = "Disegno DXF (*.dxf)|*.dxf|Tutti i file (*.*)|*.*"
+        dlg.FilterIndex = 1
+        dlg.DefaultExt = "dxf"
+        dlg.AddExtension = True
+        dlg.OverwritePrompt = True
+        dlg.InitialDirectory = m_ddol.dirlav
+        dlg.FileName = Path.GetFileNameWithoutExtension(m_nomefile) & ".dxf"
+        If dlg.ShowDialog() <> DialogResult.OK Then Return False
+        Try
+            dis.EsportaDxf(dlg.FileName, opz)
+        Catch ex As Exception
+            MessageBox.Show("Impossibile salvare il disegno: " & ex.Message, m_titolo, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Return False
+        End Try
+        Return True
+    End Function
+#End Region
+
 #Region "Versione dimostrativa"
     ' Vero quando la funzione è concessa: sempre fuori dalla versione dimostrativa, altrimenti
     ' secondo i privilegi.

@@ -1,0 +1,2 @@
+Public Class NA1_00_immagini
+End Class

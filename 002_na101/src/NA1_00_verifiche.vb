@@ -1,0 +1,2 @@
+Public Class NA1_00_verifiche
+End Class
