@@ -2461,22 +2461,22 @@ Module ModuleTesti
                 ' Only terrain and barrier events get a surface type. Any other event type shows
                 ' "-".
                 Select Case cm_cin_rm.DatiTraiettorie.Traiettoria(t0).Evento(j).Tipo
-                    Case GeoCadutaMassi2D.TipoEvento.Terreno
+                    Case GeoCadutaMassi2D.TipoEvento.CollisioneSuSegmento
                         tps = "Terreno"
-                    Case GeoCadutaMassi2D.TipoEvento.Barriera
+                    Case GeoCadutaMassi2D.TipoEvento.CollisioneSuBarriera
                         tps = "Barriera"
                 End Select
                 c.Inserisci(tps)
                 tps = " - "
                 Select Case cm_cin_rm.DatiTraiettorie.Traiettoria(t0).Evento(j).Tipo
-                    Case GeoCadutaMassi2D.TipoEvento.Terreno
+                    Case GeoCadutaMassi2D.TipoEvento.CollisioneSuSegmento
                         ' For a terrain event, Indice is a profile segment, and its soil comes
                         ' from cm_vrs_PunTer. A negative soil index means no soil is assigned.
                         p = cm_vrs_PunTer(cm_cin_rm.DatiTraiettorie.Traiettoria(t0).Evento(j).Indice)
                         ' The nested If checks p >= 0 before cm_ter_desc(p) is read, and a blank
                         ' description keeps "-".
                         If p >= 0 Then If Not String.IsNullOrWhiteSpace(cm_ter_desc(p)) Then tps = cm_ter_desc(p)
-                    Case GeoCadutaMassi2D.TipoEvento.Barriera
+                    Case GeoCadutaMassi2D.TipoEvento.CollisioneSuBarriera
                         li = cm_cin_rm.DatiTraiettorie.Traiettoria(t0).Evento(j).Indice
                         ' AndAlso checks li >= 0 before cm_bar_desc(li) is indexed. With plain
                         ' And, a negative index would be read.
@@ -2491,7 +2491,7 @@ Module ModuleTesti
                 ' Motion after the event: flight or friction sliding. Anything else shows "-".
                 If cm_cin_rm.DatiTraiettorie.Traiettoria(t0).Evento(j).Moto1 = GeoCadutaMassi2D.TipoMoto.Volo Then
                     c.Inserisci("volo")
-                ElseIf cm_cin_rm.DatiTraiettorie.Traiettoria(t0).Evento(j).Moto1 = GeoCadutaMassi2D.TipoMoto.Attrito Then
+                ElseIf cm_cin_rm.DatiTraiettorie.Traiettoria(t0).Evento(j).Moto1 = GeoCadutaMassi2D.TipoMoto.Attritivo Then
                     c.Inserisci("attrito")
                 Else
                     c.Inserisci(" - ")

@@ -1,3 +1,4 @@
+Namespace Global.MideVan
 <Global.Microsoft.VisualBasic.CompilerServices.DesignerGenerated()> _
 Partial Class EstFrmNaviGeoImporta
     Inherits System.Windows.Forms.Form
@@ -243,3 +244,4 @@ Partial Class EstFrmNaviGeoImporta
     Friend WithEvents c_carlav As System.Windows.Forms.TextBox
     Friend WithEvents c_msg As MideVan.CtrMsgEsecuzioneBgt
 End Class
+End Namespace

@@ -1,4 +1,5 @@
 Imports MideVan.ProGeo
+Namespace Global.MideVan
 
 Public Class EstFrmNaviGeoImporta
 
@@ -408,3 +409,4 @@ Public Class EstFrmNaviGeoImporta
 #End Region
 
 End Class
+End Namespace

@@ -1,4 +1,4 @@
-Namespace MideVan
+﻿Namespace MideVan
 
 ''' <summary>
 ''' Stile di testi, linee e riempimenti, utilizzate dai vettori.
@@ -744,5 +744,26 @@ Public NotInheritable Class CadStileVettore
 #End Region
 
 End Class
+
+''' <summary>
+''' Stili vettore dell'insieme degli stili di un disegno: la classe dello stile è di questo
+''' progetto, così lo crea qui e lo inserisce con CadInsStili.Aggiungi.
+''' </summary>
+Public Module CadInsStiliVettore
+
+  ''' <summary>
+  ''' Aggiunge uno stile vettore con testo di altezza alt e carattere nf; con attiva diventa lo
+  ''' stile vettore attivo.
+  ''' </summary>
+  <System.Runtime.CompilerServices.Extension()> _
+  Public Function AggiungiStileVettore(ByVal stili As CadInsStili, ByVal alt As Single, ByVal nf As String, ByVal attiva As Boolean) As CadStileVettore
+    Dim st As New CadStileVettore(String.Empty, -1, True, False)
+    st.Testo.Altezza = alt
+    st.Testo.NomeFont = nf
+    stili.Aggiungi(st, attiva)
+    Return st
+  End Function
+
+End Module
 
 End Namespace

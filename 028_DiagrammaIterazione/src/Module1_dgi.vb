@@ -283,7 +283,7 @@ Module Module1_dgi
             fw.WriteLine(MideVan03.FunzioniBanali.SalvaDatoFile(DI1_dessez, "Descrizione_Sezione"))
             fw.WriteLine(MideVan03.FunzioniBanali.SalvaDatoFile(DI1_tipsez, "Tipo_Diagramma"))
             fw.WriteLine(MideVan03.FunzioniBanali.SalvaDatoFile(DI1_numgru.ToString, "Numero_Gruppi"))
-            For ii = 0 To DI1_numgru
+            For ii = 0 To DI1_numgru - 1
                 fw.WriteLine(MideVan03.FunzioniBanali.SalvaDatoFile(DI1_desgru(ii).ToString, String.Format("Descrizione_Gruppo {0}", ii)))
             Next
             For ii = 0 To DI1_numgru
@@ -301,7 +301,7 @@ Module Module1_dgi
             Next
             For ii = 0 To DI1_numgru - 1
                 For iii = 0 To DI1_numpgr(ii) - 1
-                    fw.WriteLine(MideVan03.FunzioniBanali.SalvaDatoFile(DI1_infpun(ii, iii).ToString, String.Format("Informazione_Punto {0} {1}", ii, iii)))
+                    fw.WriteLine(MideVan03.FunzioniBanali.SalvaDatoFile(DI1_infpun(ii, iii).ToString, String.Format("Info_Punto {0} {1}", ii, iii)))
                 Next
             Next
             For ii = 0 To DI1_numgru

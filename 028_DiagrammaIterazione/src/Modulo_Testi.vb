@@ -46,7 +46,7 @@ Module Modulo_Testi
 
         pn_bk = New Pen(Color.Black, 0.2)
 
-        Dim logo As Image = LogoCalraraPiccolo()
+        Dim logo As Image = LogoOmniaPiccolo()
         DisegnaImmagineCentrata(g, logo, ritaste)
         logo.Dispose()
 

@@ -11,7 +11,7 @@ Partial Public Class Principale
     ''' Opens the parameter dialog that matches the current test type. SPT and the four SPT-style DP
     ''' types share SPTparametri, and CPT has its own form CPTparametri.
     ''' </summary>
-    Private Sub SceltaParametriToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SceltaParametriToolStripMenuItem.Click
+    Private Sub SceltaParametriToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SceltaParametriToolStripMenuItem.Click, tsb_parametri.Click
 
         ' gs_punpro selects the branch. A value other than spt, dp or cpt matches none of them, so
         ' the click does nothing and shows no message. The same holds for every handler in this
@@ -47,7 +47,7 @@ Partial Public Class Principale
     ''' Opens the processing dialog without checking gs_punpro. It is therefore available for every
     ''' test type, unlike the model, chart and summary items.
     ''' </summary>
-    Private Sub ElaboraToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ElaboraToolStripMenuItem.Click
+    Private Sub ElaboraToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ElaboraToolStripMenuItem.Click, tsb_elabora.Click
         Dim ofrm As New Elabora
         Call ofrm.ShowDialog(Me)
 
@@ -246,7 +246,7 @@ Partial Public Class Principale
         End If
     End Sub
 
-    Private Sub VelocitàOndeDiTaglioToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub VelocitàOndeDiTaglioToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VelocitàOndeDiTaglioToolStripMenuItem.Click
 
         If gs_punpro = TipoProva.spt Then
             Dim ofrm As New GraficoSptVs
@@ -574,7 +574,7 @@ Partial Public Class Principale
         End If
     End Sub
 
-    Private Sub VelocitàOndeDiTaglioToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub VelocitàOndeDiTaglioToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VelocitàOndeDiTaglioToolStripMenuItem1.Click
 
         If gs_punpro = TipoProva.dp Then
             If gs_pundp = TipoDP.dpsh Or gs_pundp = TipoDP.meardi Or gs_pundp = TipoDP.medleg Or gs_pundp = TipoDP.utente Then

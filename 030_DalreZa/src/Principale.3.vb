@@ -19,7 +19,7 @@ Partial Public Class Principale
 
 #Region "EDITING"
     '-----FUNZIONE STRATIGRAFIA
-    Private Sub tsb_straxstra_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub tsb_straxstra_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsb_straxstra.Click
         ' Chooses the correlation dialog by test type; a type matching no branch opens nothing.
         If gs_punpro = TipoProva.spt Then
             Dim stratoxstrato_spt As New Correl_strxstr
@@ -42,7 +42,7 @@ Partial Public Class Principale
     ''' <summary>
     ''' Same logic as tsb_straxstra_Click; change both handlers together.
     ''' </summary>
-    Private Sub CorrelazStratoPerStratoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CorrelazStratoPerStratoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CorrelazStratoPerStratoToolStripMenuItem.Click
         If gs_punpro = TipoProva.spt Then
             Dim stratoxstrato_spt As New Correl_strxstr
             stratoxstrato_spt.ShowDialog()
@@ -59,7 +59,7 @@ Partial Public Class Principale
         End If
     End Sub
 
-    Private Sub of_stratigrafia_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs)
+    Private Sub of_stratigrafia_FormClosed(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosedEventArgs) Handles of_stratigrafia.FormClosed
         ' The drawing is redrawn only when the dialog closed with OK.
         If of_stratigrafia.DialogResult = DialogResult.OK Then
             CadDisegnaTutto(True)

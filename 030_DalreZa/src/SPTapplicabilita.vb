@@ -20,7 +20,7 @@ Public Class SPTapplicabilita
 
     End Sub
 
-    Private Sub wb_spt_DocumentCompleted(sender As Object, e As System.Windows.Forms.WebBrowserDocumentCompletedEventArgs)
+    Private Sub wb_spt_DocumentCompleted(sender As Object, e As System.Windows.Forms.WebBrowserDocumentCompletedEventArgs) Handles wb_spt.DocumentCompleted
         wb_spt.AllowNavigation = False
         wb_spt.AllowWebBrowserDrop = False
     End Sub

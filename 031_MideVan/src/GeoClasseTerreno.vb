@@ -1,5 +1,3 @@
-Imports System.Xml
-
 ''' <summary>
 ''' Classificazione di un terreno secondo il sistema unificato (USCS): il sottogruppo determina la
 ''' categoria (grana grossa, grana fine, altamente organico).

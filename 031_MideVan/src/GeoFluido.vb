@@ -1,5 +1,3 @@
-Imports System.Xml
-
 ''' <summary>
 ''' Fluido di una falda: nome e peso di volume, ciascuno con l'indicazione se è definito.
 ''' </summary>

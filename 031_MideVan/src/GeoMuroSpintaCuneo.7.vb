@@ -1,6 +1,3 @@
-Option Strict On
-Option Explicit On
-
 ''' <summary>
 ''' Spinta delle terre su un muro con il metodo del cuneo di tentativo.
 ''' </summary>
@@ -240,6 +237,7 @@ Partial Public NotInheritable Class GeoMuroSpintaCuneo
       sp.CalcolaSpinta(prf_mur, prf_ter, sds, sdr, fal_df, car_co, car_di, daz, prof, pc, ic, New OpzioniSpinta(tsc, k * passo), prec)
       If sp.Cuneo Is Nothing OrElse sp.Forze Is Nothing Then Continue For
       Dim u As Double = sp.ForzaRisultante().u
+      If tsc = TipoSpinta.Passiva AndAlso Not CuneoPassivoAmmissibile(sp, u) Then Continue For
       If best Is Nothing OrElse (tsc = TipoSpinta.Passiva AndAlso u < bestu) OrElse (tsc <> TipoSpinta.Passiva AndAlso u > bestu) Then
         best = sp
         bestu = u
@@ -250,6 +248,18 @@ Partial Public NotInheritable Class GeoMuroSpintaCuneo
       best.CalcolaSpinta(prf_mur, prf_ter, sds, sdr, fal_df, car_co, car_di, daz, prof, pc, ic, New OpzioniSpinta(tsc, 0.0), prec)
     End If
     Return best
+  End Function
+
+  ''' <summary>
+  ''' Un cuneo passivo conta solo se il muro lo spinge (u &gt; 0) e la base di ogni striscia è
+  ''' compressa: oltre φ + inclinazione = 90° le equazioni danno forze senza significato.
+  ''' </summary>
+  Private Shared Function CuneoPassivoAmmissibile(ByVal sp As DatiSpinta, ByVal u As Double) As Boolean
+    If u <= 0.0 Then Return False
+    For j As Integer = 0 To sp.Forze.TerrenoNumeroStrisce - 1
+      If sp.Forze(j).ForzaReazioneBase.v < 0.0 Then Return False
+    Next
+    Return True
   End Function
 
   ''' <summary>

@@ -1,5 +1,3 @@
-Imports System.Xml
-
 ''' <summary>
 ''' Curva di trasferimento del carico di un palo: frazione della resistenza limite mobilitata
 ''' (da 0 a 1) in funzione dello spostamento rapportato al diametro (s/D). Le curve predefinite

@@ -1,5 +1,3 @@
-Imports System.Xml
-
 ''' <summary>
 ''' Metodo di calcolo del modulo di reazione orizzontale del terreno lungo il fusto del palo,
 ''' strato per strato: i valori alle quote di calcolo e il valore medio nello strato.

@@ -1,6 +1,3 @@
-Imports System.Xml
-
-
 ''' <summary>
 ''' Modulo di reazione orizzontale assegnato dall'utente, costante nello strato.
 ''' </summary>

@@ -1,6 +1,3 @@
-Imports System.Xml
-
-
 ''' <summary>
 ''' Modulo di reazione orizzontale crescente linearmente con la profondità, kh = nh z/D. Con il
 ''' gradiente indicativo nh va da 0.22 a 1.8 kg/cm³ nei terreni a grana grossa (secondo la

@@ -1,6 +1,3 @@
-Imports System.Xml
-
-
 ''' <summary>
 ''' Modulo di reazione orizzontale secondo Palmer e Thompson (1948): kh = kL (z/L)^n, con kL
 ''' valore alla base del palo e n tra 0 (terreni coesivi, kh costante) e 1 (terreni non coesivi,

@@ -1,6 +1,3 @@
-Imports System.Xml
-
-
 ''' <summary>
 ''' Portata di base secondo le raccomandazioni AGI (1984): nei terreni a grana grossa qb = Nq
 ''' s'v con Nq di Berezantzev (fi ridotto di 3° per i pali non infissi), negli altri qb = 9 Su + sv.

@@ -1,6 +1,3 @@
-Imports System.Xml
-
-
 ''' <summary>
 ''' Portata di base con portata unitaria assegnata dall'utente.
 ''' </summary>

@@ -1,6 +1,3 @@
-Imports System.Xml
-
-
 ''' <summary>
 ''' Portata di base dei pali avvitati: l'elica alla base lavora come una piastra, con qb = Nq s'v
 ''' (Nq di Berezantzev) nei terreni a grana grossa e qb = 9 Su + sv negli altri.

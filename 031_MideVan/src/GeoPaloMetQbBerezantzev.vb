@@ -1,6 +1,3 @@
-Imports System.Xml
-
-
 ''' <summary>
 ''' Portata di base nei terreni non coesivi secondo Berezantzev: qb = Nq s'v, con Nq funzione
 ''' dell'angolo di resistenza al taglio, ridotto di dfi per i pali non infissi.

@@ -1,6 +1,3 @@
-Imports System.Xml
-
-
 ''' <summary>
 ''' Portata di base in condizioni non drenate: qb = Nc Su + sv, con Nc = 9.
 ''' </summary>

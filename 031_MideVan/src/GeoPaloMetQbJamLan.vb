@@ -1,6 +1,3 @@
-Imports System.Xml
-
-
 ''' <summary>
 ''' Portata di base dei pali nei terreni non coesivi dalle prove CPT secondo Jamiolkowski e
 ''' Lancellotta (1988): qb = kc qc, con qc alla base, kc = 0.1 per i pali trivellati e 0.3

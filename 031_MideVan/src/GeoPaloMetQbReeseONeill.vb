@@ -1,6 +1,3 @@
-Imports System.Xml
-
-
 ''' <summary>
 ''' Portata di base dei pali trivellati secondo Reese e O'Neill (1988): nei terreni a grana
 ''' grossa qb = 0.586 Nspt (kg/cm²) fino a 43.8 kg/cm², con Nspt medio nella zona di influenza;

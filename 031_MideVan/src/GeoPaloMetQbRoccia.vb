@@ -1,6 +1,3 @@
-Imports System.Xml
-
-
 ''' <summary>
 ''' Portata di base in roccia: qb = kr qu, con qu resistenza a compressione monoassiale e kr
 ''' decrescente con la fratturazione dell'ammasso (2.5 per la roccia intatta, 0.5 per quella

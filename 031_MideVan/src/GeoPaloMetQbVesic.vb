@@ -1,6 +1,3 @@
-Imports System.Xml
-
-
 ''' <summary>
 ''' Portata di base secondo Vesic (1977), con la teoria dell'espansione di cavità: qb = c Nc* +
 ''' s'm Ns*, con s'm = (1 + 2 K0)/3 s'v, Nc* = (Ns* - 1) cot fi e l'indice di rigidezza dal

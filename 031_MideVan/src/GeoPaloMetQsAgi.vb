@@ -1,6 +1,3 @@
-Imports System.Xml
-
-
 ''' <summary>
 ''' Portata laterale secondo le raccomandazioni AGI (1984). Nei terreni a grana grossa fs = K
 ''' s'v tan(delta), con K = 1 per i pali infissi e 0.5 per gli altri e delta pari a 3/4 fi per
@@ -55,7 +52,13 @@ Public NotInheritable Class GeoPaloMetQsAgi
 
 
   Protected Overrides Function CalcolaFs(ByVal dp As GeoDatiPalo, ByVal ida As Integer, ByVal iqc As Integer, ByVal fsic As GeoPalo.OpzCalcolo, ByVal orel As GeoPalo.OpzRelazione, ByVal eer As IErrAscoltatoreEsteso) As Boolean
-    If dp.QcStratoInd(iqc) >= 0 Then dp.Portate.QsDati(dp.QcStratoInd(iqc), ida).AzzeraPortate()
+    ' Solo i valori di questa quota sono azzerati: le altre quote della stessa portata restano.
+    If dp.QcStratoInd(iqc) >= 0 Then
+      For i As Integer = 0 To dp.Portate.QsDati(dp.QcStratoInd(iqc), ida).CuNumero - 1
+        dp.Portate.QsDati(dp.QcStratoInd(iqc), ida).QcFsc(i, iqc) = 0
+        dp.Portate.QsDati(dp.QcStratoInd(iqc), ida).QcFst(i, iqc) = 0
+      Next
+    End If
     Dim t As GeoTerreno = dp.QcStrato(iqc)
     If Not ControllaDatiPerQs(dp, ida, iqc, Mnc(t), orel, eer) Then Return False
     Dim d As GeoDatiPaloPortate.DatiQs = dp.Portate.QsDati(dp.QcStratoInd(iqc), ida)

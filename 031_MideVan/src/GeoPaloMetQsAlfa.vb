@@ -1,6 +1,3 @@
-Imports System.Xml
-
-
 ''' <summary>
 ''' Metodo alfa (tensioni totali, terreni coesivi): attrito laterale unitario fs = alfa Su, con
 ''' alfa = 0.5 psi^-0.5 per psi = Su/s'v fino a 1 e 0.5 psi^-0.25 oltre (API), non oltre 1.
@@ -23,8 +20,8 @@ Public NotInheritable Class GeoPaloMetQsAlfa
 
   ''' <summary>Coefficiente alfa dal rapporto psi tra resistenza non drenata e tensione verticale efficace.</summary>
   Public Shared Function Alfa(ByVal su As Double, ByVal s1v As Double) As Double
-    If su <= 0 Then Return 0.0
-    If s1v <= 0 Then Return 1.0
+    ' Senza tensione verticale psi è infinito e alfa tende a zero.
+    If su <= 0 OrElse s1v <= 0 Then Return 0.0
     Dim psi As Double = su / s1v
     Dim a As Double
     If psi <= 1.0 Then
@@ -37,7 +34,13 @@ Public NotInheritable Class GeoPaloMetQsAlfa
 
 
   Protected Overrides Function CalcolaFs(ByVal dp As GeoDatiPalo, ByVal ida As Integer, ByVal iqc As Integer, ByVal fsic As GeoPalo.OpzCalcolo, ByVal orel As GeoPalo.OpzRelazione, ByVal eer As IErrAscoltatoreEsteso) As Boolean
-    If dp.QcStratoInd(iqc) >= 0 Then dp.Portate.QsDati(dp.QcStratoInd(iqc), ida).AzzeraPortate()
+    ' Solo i valori di questa quota sono azzerati: le altre quote della stessa portata restano.
+    If dp.QcStratoInd(iqc) >= 0 Then
+      For i As Integer = 0 To dp.Portate.QsDati(dp.QcStratoInd(iqc), ida).CuNumero - 1
+        dp.Portate.QsDati(dp.QcStratoInd(iqc), ida).QcFsc(i, iqc) = 0
+        dp.Portate.QsDati(dp.QcStratoInd(iqc), ida).QcFst(i, iqc) = 0
+      Next
+    End If
     If Not ControllaDatiPerQs(dp, ida, iqc, 2, orel, eer) Then Return False
     Dim d As GeoDatiPaloPortate.DatiQs = dp.Portate.QsDati(dp.QcStratoInd(iqc), ida)
 

@@ -1,6 +1,3 @@
-Imports System.Xml
-
-
 ''' <summary>
 ''' Portata laterale con attrito laterale unitario assegnato dall'utente, in compressione e in
 ''' trazione, uguale a tutte le quote del fusto.

@@ -1,6 +1,3 @@
-Imports System.Xml
-
-
 ''' <summary>
 ''' Portata laterale dalle prove CPT secondo De Beer: attrito laterale unitario pari alla
 ''' resistenza di punta divisa per un coefficiente che dipende dal terreno e dalla modalità
@@ -45,7 +42,13 @@ Public NotInheritable Class GeoPaloMetQsDeBeer
 
 
   Protected Overrides Function CalcolaFs(ByVal dp As GeoDatiPalo, ByVal ida As Integer, ByVal iqc As Integer, ByVal fsic As GeoPalo.OpzCalcolo, ByVal orel As GeoPalo.OpzRelazione, ByVal eer As IErrAscoltatoreEsteso) As Boolean
-    If dp.QcStratoInd(iqc) >= 0 Then dp.Portate.QsDati(dp.QcStratoInd(iqc), ida).AzzeraPortate()
+    ' Solo i valori di questa quota sono azzerati: le altre quote della stessa portata restano.
+    If dp.QcStratoInd(iqc) >= 0 Then
+      For i As Integer = 0 To dp.Portate.QsDati(dp.QcStratoInd(iqc), ida).CuNumero - 1
+        dp.Portate.QsDati(dp.QcStratoInd(iqc), ida).QcFsc(i, iqc) = 0
+        dp.Portate.QsDati(dp.QcStratoInd(iqc), ida).QcFst(i, iqc) = 0
+      Next
+    End If
     If Not ControllaDatiPerQs(dp, ida, iqc, 4, orel, eer) Then Return False
     Dim d As GeoDatiPaloPortate.DatiQs = dp.Portate.QsDati(dp.QcStratoInd(iqc), ida)
 

@@ -1,6 +1,3 @@
-Imports System.Xml
-
-
 ''' <summary>
 ''' Resistenza trasversale con resistenza limite per unità di superficie assegnata dall'utente.
 ''' </summary>

@@ -1,6 +1,3 @@
-Imports System.Xml
-
-
 ''' <summary>
 ''' Resistenza trasversale secondo Brinch Hansen (1961): pu = Kq s'v + Kc c', con coefficienti
 ''' che dipendono dall'angolo di resistenza al taglio e dalla profondità relativa.

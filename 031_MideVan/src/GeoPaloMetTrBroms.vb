@@ -1,6 +1,3 @@
-Imports System.Xml
-
-
 ''' <summary>
 ''' Resistenza trasversale secondo Broms (1964): 3 Kp s'v nei terreni non coesivi, 9 Su sotto
 ''' 1.5 diametri nei terreni coesivi; il terreno si sceglie dalla classificazione o è imposto.

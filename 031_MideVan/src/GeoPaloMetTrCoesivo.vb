@@ -1,6 +1,3 @@
-Imports System.Xml
-
-
 ''' <summary>
 ''' Resistenza trasversale nei terreni coesivi: 9 Su sotto la profondità di 1.5 diametri, con
 ''' crescita lineare da 2 Su alla superficie.

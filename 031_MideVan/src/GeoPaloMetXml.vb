@@ -1,5 +1,3 @@
-Imports System.Xml
-
 ''' <summary>
 ''' Lettura e scrittura in XML dei metodi di calcolo dei pali: elemento con l'attributo della
 ''' versione 1.0 e i dati del metodo come attributi, seguito dall'elemento della classe base.

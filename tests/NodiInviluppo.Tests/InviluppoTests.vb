@@ -74,6 +74,7 @@ Public Class InviluppoTests
     Private Function Riapri() As NI00_principale
         Dim f As New NI00_principale
         m_form.Add(f)
+        n33_nrosol = 0
         Dim r As Integer
         f.ni10_impostazioni_iniziali(r)
         Assert.Equal(1, r)
@@ -135,9 +136,10 @@ Public Class InviluppoTests
 
     <Fact>
     Public Sub PannelloSalvatoDaEsegui_RilettoAllAvvio()
-        Dim f = Apri("ni31_cas_attivo 0 = 0", "ni31_cas_attivo 1 = 1", "ni31_cas_attivo 2 = 0", "ni31_descrizione = nodo di gronda")
+        Dim f = Apri("ni31_cas_attivo 0 = 0", "ni31_cas_attivo 1 = 1", "ni31_cas_attivo 2 = 0")
+        f.c_descrizione.Text = "nodo di gronda"
+        f.TbKeyDown(f.c_descrizione, New KeyEventArgs(Keys.Enter))
         Clic(f.esegui_c)
-        ni10_azzera()
 
         Dim g = Riapri()
         Assert.Equal("nodo di gronda", g.c_descrizione.Text)
@@ -146,12 +148,6 @@ Public Class InviluppoTests
         Assert.False(g.c_selCas00.Checked)
         Assert.True(g.c_selCas01.Checked)
         Assert.True(g.c_rifris_globale.Checked)
-    End Sub
-
-    ''' <summary>Rimette i dati del pannello come prima di una lettura.</summary>
-    Private Shared Sub ni10_azzera()
-        ni31_descrizione = "" : ni31_nomenodobase = 0 : ni31_numeroastebase = 0 : ni31_assiris_tipo = 0
-        Array.Clear(ni31_cas_attivo, 0, ni31_cas_attivo.Length)
     End Sub
 
     <Fact>

@@ -566,6 +566,8 @@ Partial Public Class CtrGriStringhe
     End Sub
 
     Private Sub c_gri_SelectionChanged(ByVal sender As Object, ByVal e As EventArgs) Handles c_gri.SelectionChanged
+        ' Mono svuota la selezione mentre distrugge la griglia: non è una scelta dell'utente.
+        If Disposing OrElse IsDisposed Then Exit Sub
         ControllaSelezione()
     End Sub
 

@@ -1,7 +1,7 @@
 Imports MideVan.AppSalvaFile, MideVan.Model
 Imports p_leggi3D
 
-Namespace ProGeo
+Namespace Global.MideVan.ProGeo
 ''' <summary>
 ''' Pairs the settlement model with the user data that record which structural element it was
 ''' imported from. The import methods fill both.

@@ -1,6 +1,6 @@
 Imports MideVan.ProGeo
 
-Namespace ProGeo
+Namespace Global.MideVan.ProGeo
     ''' <summary>
     ''' Classe per aggregare modello e dati per sistema ProGeo Esterni di porta pali.
     ''' </summary>

@@ -1,6 +1,6 @@
 Imports p_leggi3D
 
-Namespace ProGeo
+Namespace Global.MideVan.ProGeo
   <Serializable()> _
   Public NotInheritable Class DBIperFond
     Implements ICloneable

@@ -1,0 +1,219 @@
+Imports DalreZa
+Imports Xunit
+
+''' <summary>
+''' The program as Main starts it (g_dp at level Libero, data folders under a temporary root),
+''' then the main window and each job through its forms and modules.
+''' </summary>
+Public Class DalreZaTests
+    Implements IDisposable
+
+    Private Shared ReadOnly s_root As String = IO.Path.Combine(IO.Path.GetTempPath(), "dalreza_" & Guid.NewGuid.ToString("N"))
+    Private ReadOnly m_dir As String = IO.Path.Combine(IO.Path.GetTempPath(), "dalreza_" & Guid.NewGuid.ToString("N"))
+
+    Public Sub New()
+        If Module1.g_dp Is Nothing Then
+            Module1.g_dp = New MideVan.EstDatiProgramma("|diroot=" & s_root & "|", MideVan.Est.LivelloProtezione.Libero, "IS GeoStrati", "gs", "gst", "", "19", _
+                                                        New MideVan03.Chiave.IndiceModulo() {MideVan03.Chiave.IndiceModulo.DalreZa}, "0001", Nothing, Nothing, Nothing, Nothing)
+            Assert.True(Module1.g_dp.AvvioProgramma())
+        End If
+        IO.Directory.CreateDirectory(m_dir)
+        GeneraDatiEsempio()
+        ImpostaUnitaMisura()
+    End Sub
+
+    Public Sub Dispose() Implements IDisposable.Dispose
+        IO.Directory.Delete(m_dir, True)
+    End Sub
+
+    ''' <summary>
+    ''' One sand layer (gamma 18, dry) with blow counts of 20 at -1, -2 and -3 m, results every
+    ''' metre from the top.
+    ''' </summary>
+    Private Shared Sub ProfiloSpt()
+        gs_nrostr = 1
+        gs_quosup(0) = 0
+        gs_litolo(0) = "Sabbia fine"
+        gs_punret(0) = 37
+        gs_gamma(0) = 18
+        gs_hultst = 5
+        gs_numfal = 0
+        gs_punpro = TipoProva.spt
+        gs_numspt = 3
+        For i As Integer = 0 To 2
+            gs_zspt(i) = -(i + 1)
+            gs_nspt(i) = 20
+        Next
+        ' Raw blow counts, without the apparatus corrections.
+        gs_puncor = 0
+        gs_pundov = 1
+        gs_pascal = 1
+    End Sub
+
+    ''' <summary>
+    ''' Shows Elabora and lets its timer run the calculation until OK is enabled.
+    ''' </summary>
+    Private Shared Sub Elabora()
+        Using f As New Elabora
+            f.Show()
+            Dim t As Date = Now.AddSeconds(30)
+            While Not f.c_ok.Enabled And Now < t
+                Application.DoEvents()
+                Threading.Thread.Sleep(20)
+            End While
+            Assert.True(f.c_ok.Enabled, "calcolo non terminato")
+        End Using
+    End Sub
+
+    Private Shared Function IndiceQuota(ByVal z As Double) As Integer
+        For i As Integer = 0 To gs_numris - 1
+            If Math.Abs(gs_risz(i) - z) < 0.0001 Then Return i
+        Next
+        Return -1
+    End Function
+
+    <Fact>
+    Public Sub FinestraPrincipale_ApreMenuEDisegno()
+        Using f As New Principale
+            f.Show()
+            Application.DoEvents()
+            Dim menu As New List(Of String)
+            For Each it As ToolStripItem In f.MenuStrip1.Items
+                menu.Add(it.Text)
+            Next
+            Assert.Equal(New String() {"&File", "&Dati", "&Interpretazioni", "&Visualizza grafica", "&Classificazione C.P.T.", "&?"}, menu.ToArray())
+            Assert.True(f.tsb_elabora.Visible)
+            Assert.False(f.m_minicad.CadVuoto)
+            f.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ProvaSpt_Elabora_DensitaRelativaSkempton()
+        ProfiloSpt()
+        Elabora()
+        Dim i As Integer = IndiceQuota(-2)
+        Assert.True(i >= 0)
+        ' sigma'v = 36 kPa: Dr = 100 * sqrt(20 * sqrt(98 / 36) / (32 + 0.288 * 36)) = 88 %
+        Assert.Equal(88, gs_risspt_dr_skempt(i))
+    End Sub
+
+    ''' <summary>
+    ''' C.P.T. readings (qc and fs in MPa) whose Begemann ratios qc/fs are 10, 10, 40 and 80.
+    ''' </summary>
+    Private Shared Sub ProfiloCpt()
+        gs_punpro = TipoProva.cpt
+        gs_punstru = TipoPenetrometroCPT.meccan
+        gs_numcpt = 4
+        Dim z() As Double = {0, -0.2, -0.4, -0.6}
+        Dim qc() As Double = {1, 1, 4, 8}
+        For i As Integer = 0 To 3
+            gs_zcpt(i) = z(i)
+            gs_qc(i) = qc(i)
+            gs_fs(i) = 0.1
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub ClassificazioneBegemann_CreaLaStratigrafia()
+        ProfiloCpt()
+        Using p As New Principale
+            p.Show()
+            Using f As New CPTbegemann
+                f.Show()
+                f.CreaStratigrafia.PerformClick()
+                Assert.Equal(DialogResult.OK, f.DialogResult)
+            End Using
+            ' As the main window does after the classification: the stratigraphy opens and builds
+            ' the layers from it.
+            p.StratigrafiaToolStripMenuItem.PerformClick()
+            Assert.Equal("", String.Join("|", gs_litolo.Take(gs_nrostr)) & "|" & String.Join("|", gs_quosup.Take(gs_nrostr)))
+            Assert.Equal(3, gs_nrostr)
+            Assert.Equal(New String() {"Torbe ed argille organiche", "Limi sabbiosi e sabbie limose", "Sabbie e sabbia con ghiaia"}, _
+                         New String() {gs_litolo(0), gs_litolo(1), gs_litolo(2)})
+            Assert.Equal(-0.4, gs_quosup(1), 6)
+            p.of_stratigrafia.Close()
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub ClassificazioneContinua_SchmertmannPerPuntaMeccanica()
+        ProfiloCpt()
+        ' 5 MPa is 51 kg/cm2 and fs / qc is 0.8 %: sand on the Schmertmann chart.
+        gs_qc(3) = 5
+        gs_fs(3) = 0.04
+        Using f As New CPTclassificazione
+            f.Show()
+            Assert.Equal("Sabbia", f.gri_cpt_classificaz.GriValoreStringa(3, 5))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub FileGst_SalvatoERiaperto()
+        ProfiloSpt()
+        gs_nomcom = "Comune di prova"
+        gs_nspt(1) = 27
+        Dim nf As String = IO.Path.Combine(m_dir, "prova.gst")
+        FileSalva(nf)
+        GeneraDatiEsempio()
+        gs_nspt(1) = 0
+        FileApri(nf)
+        Assert.Equal("Comune di prova", gs_nomcom)
+        Assert.Equal(TipoProva.spt, gs_punpro)
+        Assert.Equal(3, gs_numspt)
+        Assert.Equal(27.0, gs_nspt(1))
+        Assert.Equal("Sabbia fine", gs_litolo(0))
+    End Sub
+
+    <Fact>
+    Public Sub Relazione_ProvaSpt()
+        ProfiloSpt()
+        Elabora()
+        Dim nf As String = IO.Path.Combine(m_dir, "relazione.htm")
+        Using p As New Principale
+            p.CreaRelazione(nf)
+        End Using
+        Dim testo As String = IO.File.ReadAllText(nf)
+        Assert.Contains("Relazione Prova S.P.T.", testo)
+        Assert.Contains("Skempton", testo)
+        Assert.True(IO.File.Exists(IO.Path.Combine(m_dir, "relazione_intestazione.jpg")))
+    End Sub
+
+    <Fact>
+    Public Sub GraficoDensitaRelativa_DisegnaLeBarre()
+        ProfiloSpt()
+        Elabora()
+        Dim nf As String = IO.Path.Combine(m_dir, "dr.jpg")
+        SalvaDisegnoSptDr(nf, 800, 600)
+        ' The Skempton column is drawn in (170, 0, 0): its bars must show in the picture.
+        Using b As New Bitmap(nf)
+            Dim trovati As Integer = 0
+            For x As Integer = 0 To b.Width - 1 Step 2
+                For y As Integer = 0 To b.Height - 1 Step 2
+                    Dim c As Color = b.GetPixel(x, y)
+                    If Math.Abs(c.R - 170) < 20 And c.G < 30 And c.B < 30 Then trovati += 1
+                Next
+            Next
+            Assert.True(trovati > 50, "barre Skempton non disegnate: " & trovati)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PenetrometroUtente_SuggerimentoApplicato()
+        ' The suggestions sit in the energy ratio group, enabled in that conversion mode.
+        gs_dp_coeff = 1
+        Using u As New DPutente
+            u.Show()
+            u.Button1.PerformClick()
+            Dim s As DPsuggerimenti = u.OwnedForms.OfType(Of DPsuggerimenti)().Single()
+            s.lb_penetrometri.SelectedIndex = 1
+            s.Applica.PerformClick()
+            Assert.Equal("DPH", gs_dp_nommag)
+            Assert.Equal(50.0, gs_dp_pesmag)
+            Assert.Equal(15.0, gs_dp_areaba)
+            Assert.Equal("DPH", u.txt_nome.Text)
+            Assert.Equal(50.0, u.num_pesomaglio.NumValore, 6)
+        End Using
+    End Sub
+
+End Class
