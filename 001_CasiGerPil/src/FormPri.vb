@@ -931,6 +931,10 @@ Public Class FormPri
             nomeAstaPilSotto = 0
         End If
 
+        ' Agli estremi della pilastrata il nodo ha una sola estremita' di pilastro: non c'e' nulla da
+        ' ripartire e l'asta che manca non ha sollecitazioni da leggere.
+        If (pos = "INI" And nomeAstaPilSopra = 0) Or (pos <> "INI" And nomeAstaPilSotto = 0) Then Exit Sub
+
         If pos = "INI" Then
 
             ' For orientation 0 or 180, bending for the X case is in momz and for the Y case in

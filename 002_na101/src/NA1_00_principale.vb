@@ -1,7 +1,3 @@
-Imports p_gest
-Imports p_gest.gest.Gestionale
-Imports p_gest.codTempo
-
 ''' <summary>
 ''' Pannello principale del nodo trave su trave con fazzoletti: dati del nodo, sollecitazioni
 ''' (locali o dal modello 3D), controlli geometrici e disegno; lancia verifiche, relazione e vista 3D.
@@ -119,7 +115,6 @@ Public Class NA1_00_principale
         For i = 0 To NA1_32_casi3d.nrocas_cas - 1
             casi3d_c.Items.Add(NA1_32_casi3d.nomcas_cas(i) & " - " & NA1_32_casi3d.descas_cas(i), NA1_32_sol(0).cas_attivo_3d(i) = 1)
         Next i
-        gb_sollecitazioni_c.Enabled = True
         nodi3d_c.Enabled = (NA1_34_inp3d = 1)
         casi3d_c.Enabled = (NA1_34_inp3d = 1)
         sol_da3d_c.Enabled = (NA1_34_inp3d = 1)

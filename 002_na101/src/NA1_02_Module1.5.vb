@@ -1,6 +1,3 @@
-Imports System.Math
-Imports na101.frm.formatta
-
 Partial Module NA1_02_Module1
 
     ' ROUTINE DI VERIFICA: CONTROLLI GEOMETRICI, SALDATURE, FAZZOLETTI, ANIMA E FLANGIA DELLA TRAVE
@@ -49,7 +46,7 @@ Partial Module NA1_02_Module1
 
         d0 = NA1_50_bul_foro_(-1)
         ' Spessore minimo dei piatti serrati dai bulloni: piastra e ala della trave.
-        tmin = Min(NA1_31_pia_spe, NA1_32_trv.e)
+        tmin = Math.Min(NA1_31_pia_spe, NA1_32_trv.e)
 
         testo(0) = "Par.   valore  [  min  -  max ] VE"
         numero = 1
@@ -57,14 +54,14 @@ Partial Module NA1_02_Module1
         '------------------------------------------------------ NTC08 Tabella 4.2.XIII
         Call NA1_50_ver_controllo_geom_riga(numero, testo, "e1", NA1_31_bul_e1, 1.2 * d0, 4.0 * tmin + 40.0, 12)
         Call NA1_50_ver_controllo_geom_riga(numero, testo, "e2", NA1_31_bul_e2, 1.2 * d0, 4.0 * tmin + 40.0, 13)
-        Call NA1_50_ver_controllo_geom_riga(numero, testo, "p2", NA1_31_pia_alt - 2.0 * NA1_31_bul_e2, 2.4 * d0, Min(14.0 * tmin, 200.0), 14)
+        Call NA1_50_ver_controllo_geom_riga(numero, testo, "p2", NA1_31_pia_alt - 2.0 * NA1_31_bul_e2, 2.4 * d0, Math.Min(14.0 * tmin, 200.0), 14)
 
         '------------------------------------------------------ saldature dei fazzoletti
-        Call NA1_50_ver_controllo_geom_riga(numero, testo, "a", NA1_31_sald_lato1, 0.5 * Min(NA1_31_faz_spe, NA1_31_pia_spe), Min(NA1_31_faz_spe, NA1_31_pia_spe), 15)
+        Call NA1_50_ver_controllo_geom_riga(numero, testo, "a", NA1_31_sald_lato1, 0.5 * Math.Min(NA1_31_faz_spe, NA1_31_pia_spe), Math.Min(NA1_31_faz_spe, NA1_31_pia_spe), 15)
 
         '------------------------------------------------------ nervature
         If NA1_31_nerv_num > 0 Then
-            Call NA1_50_ver_controllo_geom_riga(numero, testo, "tn", NA1_31_nerv_spe, Min(NA1_32_trv.a, 10.0), -1, 16)
+            Call NA1_50_ver_controllo_geom_riga(numero, testo, "tn", NA1_31_nerv_spe, Math.Min(NA1_32_trv.a, 10.0), -1, 16)
             Call NA1_50_ver_controllo_geom_riga(numero, testo, "tn/tf", NA1_31_nerv_spe, NA1_31_faz_spe, -1, 17)
         End If
 
@@ -85,9 +82,9 @@ Partial Module NA1_02_Module1
             esito = "NO"
             NA1_34_ver_msg_attivo(messaggio) = 2
         End If
-        testo(numero) = VarBan.VarieBanali.StringaLungFissa_(nome, 6) & formatta2_(valore, "(FD_07)(DV_01)") & " [" & formatta2_(minimo, "(FD_06)(DV_01)") & " -"
+        testo(numero) = VarBan.VarieBanali.StringaLungFissa_(nome, 6) & frm.formatta.formatta2_(valore, "(FD_07)(DV_01)") & " [" & frm.formatta.formatta2_(minimo, "(FD_06)(DV_01)") & " -"
         If massimo >= 0 Then
-            testo(numero) = testo(numero) & formatta2_(massimo, "(FD_06)(DV_01)") & "] " & esito
+            testo(numero) = testo(numero) & frm.formatta.formatta2_(massimo, "(FD_06)(DV_01)") & "] " & esito
         Else
             testo(numero) = testo(numero) & "   ---] " & esito
         End If
@@ -129,7 +126,7 @@ Partial Module NA1_02_Module1
 
         ritorno = 1
         incl = angoloDaGradiARad_(NA1_31_faz_incl)
-        If Abs(incl) > NA1_30_MAX_INCLINAZIONE_ARCARECCIO Then
+        If Math.Abs(incl) > NA1_30_MAX_INCLINAZIONE_ARCARECCIO Then
             MsgBox("Inclinazione dell'arcareccio eccessiva (massimo 60 gradi).", MsgBoxStyle.Exclamation, p_gest.gest.Gestionale.ge2_TITOLOPROG)
             ritorno = 0
             Exit Sub
@@ -137,7 +134,7 @@ Partial Module NA1_02_Module1
 
         NA1_32_rif_sald_arcareccio.SR33_imposta_A0(NA1_31_faz_incl, 0.0, 0.0)
         NA1_32_rif_sald_arcareccio.SR33_imposta_Xo1_daX1o((NA1_31_pia_spe + NA1_50_faz_altmedia_()) * UML, 0.0, 0.0)
-        Call NA1_50_ver_saldature_nucleo(1, NA1_31_faz_lung / Cos(incl) * UML)
+        Call NA1_50_ver_saldature_nucleo(1, NA1_31_faz_lung / Math.Cos(incl) * UML)
 
     End Sub
 
@@ -147,7 +144,7 @@ Partial Module NA1_02_Module1
     ''' </summary>
     Public Function NA1_50_faz_altmedia_() As Double
 
-        NA1_50_faz_altmedia_ = NA1_31_faz_alt - NA1_31_faz_lung / 2.0 * Tan(angoloDaGradiARad_(NA1_31_faz_incl))
+        NA1_50_faz_altmedia_ = NA1_31_faz_alt - NA1_31_faz_lung / 2.0 * Math.Tan(angoloDaGradiARad_(NA1_31_faz_incl))
 
     End Function
 
@@ -186,14 +183,14 @@ Partial Module NA1_02_Module1
             For k = 0 To 1
                 If k = 0 Then zpun = zfaz Else zpun = -zfaz
                 taglio = NA1_32_sol(0).Ty(punses) / 2.0 + NA1_32_sol(0).MomT(punses) / (2.0 * zpun)
-                tau = Sqrt(taglio ^ 2 + (NA1_32_sol(0).Tz(punses) / 2.0) ^ 2) / (lung * spe)
+                tau = Math.Sqrt(taglio ^ 2 + (NA1_32_sol(0).Tz(punses) / 2.0) ^ 2) / (lung * spe)
                 For i = 0 To 2
                     ypun = lung / 2.0 * (1 - i)
                     j = 3 * k + i
                     sigma = NA1_32_sol(0).Nr(punses) / area - NA1_32_sol(0).MomZ(punses) * ypun / inerz_z + NA1_32_sol(0).MomY(punses) * zpun / inerz_y
                     NA1_34_ver_faz_sigma(punses, j) = sigma
                     NA1_34_ver_faz_tau(punses, j) = tau
-                    NA1_34_ver_faz_sigid(punses, j) = Sqrt(sigma ^ 2 + 3.0 * tau ^ 2)
+                    NA1_34_ver_faz_sigid(punses, j) = Math.Sqrt(sigma ^ 2 + 3.0 * tau ^ 2)
                 Next i
             Next k
         Next punses
@@ -243,8 +240,8 @@ Partial Module NA1_02_Module1
 
         For contSol = 0 To NA1_32_sol(0).Numero - 1
             For contnod = 0 To ultimoPunto
-                If valore_massimo < Abs(tabella(contSol, contnod)) Then
-                    valore_massimo = Abs(tabella(contSol, contnod))
+                If valore_massimo < Math.Abs(tabella(contSol, contnod)) Then
+                    valore_massimo = Math.Abs(tabella(contSol, contnod))
                     punsol = contSol
                     punnod = contnod
                 End If
@@ -272,9 +269,9 @@ Partial Module NA1_02_Module1
             MsgBox("Spessore dell'anima della trave non valido.", MsgBoxStyle.Exclamation, p_gest.gest.Gestionale.ge2_TITOLOPROG)
             Return 0
         End If
-        beff_faz = NA1_31_faz_spe + 2.0 * Sqrt(2.0) * NA1_31_sald_lato1 / Sqrt(2.0) + 5.0 * (NA1_32_trv.e + NA1_32_trv.R) + 2.0 * NA1_31_pia_spe
+        beff_faz = NA1_31_faz_spe + 2.0 * Math.Sqrt(2.0) * NA1_31_sald_lato1 / Math.Sqrt(2.0) + 5.0 * (NA1_32_trv.e + NA1_32_trv.R) + 2.0 * NA1_31_pia_spe
         interasse = NA1_32_arc.b - 2.0 * NA1_31_faz_rientr - NA1_31_faz_spe
-        NA1_34_ver_anima_beff_com = Min(2.0 * beff_faz, interasse + beff_faz)
+        NA1_34_ver_anima_beff_com = Math.Min(2.0 * beff_faz, interasse + beff_faz)
         ' Collegamento saldato: la larghezza a trazione e' quella a compressione [EC3-1-8 6.2.6.3(2)].
         NA1_34_ver_anima_beff_tra = NA1_34_ver_anima_beff_com
         Return 1
@@ -286,7 +283,7 @@ Partial Module NA1_02_Module1
     ''' </summary>
     Private Function NA1_50_ver_anima_omega_(ByVal beff As Double) As Double
 
-        NA1_50_ver_anima_omega_ = 1.0 / Sqrt(1.0 + 1.3 * (beff * UML * NA1_34_ver_anima_twc * UML / NA1_50_pro_I_area_taglio_anima_(NA1_32_trv)) ^ 2)
+        NA1_50_ver_anima_omega_ = 1.0 / Math.Sqrt(1.0 + 1.3 * (beff * UML * NA1_34_ver_anima_twc * UML / NA1_50_pro_I_area_taglio_anima_(NA1_32_trv)) ^ 2)
 
     End Function
 
@@ -309,14 +306,14 @@ Partial Module NA1_02_Module1
 
         '------------------------------------------------------------- compressione
         NA1_34_ver_anima_omega_com = NA1_50_ver_anima_omega_(beff)
-        NA1_34_ver_anima_lambda_p = 0.932 * Sqrt(beff * dwc * fy / (NA1_30_YOUNG * NA1_34_ver_anima_twc ^ 2))
+        NA1_34_ver_anima_lambda_p = 0.932 * Math.Sqrt(beff * dwc * fy / (NA1_30_YOUNG * NA1_34_ver_anima_twc ^ 2))
         If NA1_34_ver_anima_lambda_p <= 0.72 Then
             NA1_34_ver_anima_Ro = 1.0
         Else
             NA1_34_ver_anima_Ro = (NA1_34_ver_anima_lambda_p - 0.2) / NA1_34_ver_anima_lambda_p ^ 2
         End If
         ' kwc = 1
-        NA1_34_ver_anima_FcwcRd = -Min(NA1_34_ver_anima_omega_com * beff * UML * NA1_34_ver_anima_twc * UML * fy / MA4_gammaM0_(), _
+        NA1_34_ver_anima_FcwcRd = -Math.Min(NA1_34_ver_anima_omega_com * beff * UML * NA1_34_ver_anima_twc * UML * fy / MA4_gammaM0_(), _
                                        NA1_34_ver_anima_omega_com * NA1_34_ver_anima_Ro * beff * UML * NA1_34_ver_anima_twc * UML * fy / MA4_gammaM1_())
 
         '------------------------------------------------------------- trazione
@@ -384,11 +381,11 @@ Partial Module NA1_02_Module1
                 NA1_34_ver_ani_1ne_sigma(punses, j) = NA1_32_sol(0).Nr(punses) / area + NA1_32_sol(0).MomY(punses) * zpun(j) / inerz_y - NA1_32_sol(0).MomZ(punses) * ypun(j) / inerz_z
             Next j
             ' Al centro il taglio di Ty (sulle nervature) e di Tz (sull'anima) piu' la torsione.
-            NA1_34_ver_ani_1ne_tau(punses) = Sqrt((NA1_32_sol(0).Ty(punses) / (bs * ts)) ^ 2 + (NA1_32_sol(0).Tz(punses) / (beff * tw)) ^ 2) + _
-                                             Abs(NA1_32_sol(0).MomT(punses)) * Max(tw, ts) / inerz_t
+            NA1_34_ver_ani_1ne_tau(punses) = Math.Sqrt((NA1_32_sol(0).Ty(punses) / (bs * ts)) ^ 2 + (NA1_32_sol(0).Tz(punses) / (beff * tw)) ^ 2) + _
+                                             Math.Abs(NA1_32_sol(0).MomT(punses)) * Math.Max(tw, ts) / inerz_t
             NA1_34_ver_ani_1ne_sigid(punses) = 0.0
             For j = 0 To 4
-                NA1_34_ver_ani_1ne_sigid(punses) = Max(NA1_34_ver_ani_1ne_sigid(punses), NA1_50_ver_ani_1ne_sigid_(punses, j))
+                NA1_34_ver_ani_1ne_sigid(punses) = Math.Max(NA1_34_ver_ani_1ne_sigid(punses), NA1_50_ver_ani_1ne_sigid_(punses, j))
             Next j
         Next punses
 
@@ -409,13 +406,13 @@ Partial Module NA1_02_Module1
 
     Public Function NA1_50_ver_ani_1ne_sigid_(ByVal punses As Integer, ByVal punnod As Integer) As Double
 
-        NA1_50_ver_ani_1ne_sigid_ = Sqrt(NA1_34_ver_ani_1ne_sigma(punses, punnod) ^ 2 + 3.0 * NA1_50_ver_ani_1ne_tau_(punses, punnod) ^ 2)
+        NA1_50_ver_ani_1ne_sigid_ = Math.Sqrt(NA1_34_ver_ani_1ne_sigma(punses, punnod) ^ 2 + 3.0 * NA1_50_ver_ani_1ne_tau_(punses, punnod) ^ 2)
 
     End Function
 
     Public Function NA1_50_ver_ani_1ne_fs_(ByVal punses As Integer, ByVal punnod As Integer) As Double
 
-        NA1_50_ver_ani_1ne_fs_ = NA1_50_fs_(MA4_acc_fyk_eff_(Min(NA1_31_nerv_spe, NA1_32_trv.a), -1, 0) / MA4_gammaM0_(), NA1_50_ver_ani_1ne_sigid_(punses, punnod))
+        NA1_50_ver_ani_1ne_fs_ = NA1_50_fs_(MA4_acc_fyk_eff_(Math.Min(NA1_31_nerv_spe, NA1_32_trv.a), -1, 0) / MA4_gammaM0_(), NA1_50_ver_ani_1ne_sigid_(punses, punnod))
 
     End Function
 
@@ -444,8 +441,8 @@ Partial Module NA1_02_Module1
 
         ' Solo il centro porta tensioni tangenziali.
         For contSol = 0 To NA1_32_sol(0).Numero - 1
-            If valore_massimo < Abs(NA1_34_ver_ani_1ne_tau(contSol)) Then
-                valore_massimo = Abs(NA1_34_ver_ani_1ne_tau(contSol))
+            If valore_massimo < Math.Abs(NA1_34_ver_ani_1ne_tau(contSol)) Then
+                valore_massimo = Math.Abs(NA1_34_ver_ani_1ne_tau(contSol))
                 punsol = contSol
                 punnod = 0
             End If
@@ -499,7 +496,7 @@ Partial Module NA1_02_Module1
             ritorno = 0
             Exit Sub
         End If
-        enne = Min(e0, 1.25 * emme)
+        enne = Math.Min(e0, 1.25 * emme)
         NA1_34_ver_flangia_leff_emme = emme
         NA1_34_ver_flangia_leff_enne = enne
         NA1_34_ver_flangia_leff_e0 = e0
@@ -511,14 +508,14 @@ Partial Module NA1_02_Module1
 
         If NA1_31_nerv_num = 0 Then
             '----------------------------------------------------- prospetto 6.4
-            NA1_34_ver_flangia_leff_val(0) = 2.0 * PI * emme
+            NA1_34_ver_flangia_leff_val(0) = 2.0 * Math.PI * emme
             NA1_34_ver_flangia_leff_val(1) = 4.0 * emme + 1.25 * e0
-            NA1_34_ver_flangia_leff_val(2) = PI * emme + p
+            NA1_34_ver_flangia_leff_val(2) = Math.PI * emme + p
             NA1_34_ver_flangia_leff_val(3) = 2.0 * emme + 0.625 * e0 + 0.5 * p
-            NA1_34_ver_flangia_leff_val(4) = Min(2.0 * PI * emme, PI * emme + 2.0 * e1)
-            NA1_34_ver_flangia_leff_val(5) = Min(4.0 * emme + 1.25 * e0, 2.0 * emme + 0.625 * e0 + e1)
-            NA1_34_ver_flangia_leff_val(6) = Min(PI * emme + p, 2.0 * e1 + p)
-            NA1_34_ver_flangia_leff_val(7) = Min(2.0 * emme + 0.625 * e0 + 0.5 * p, e1 + 0.5 * p)
+            NA1_34_ver_flangia_leff_val(4) = Math.Min(2.0 * Math.PI * emme, Math.PI * emme + 2.0 * e1)
+            NA1_34_ver_flangia_leff_val(5) = Math.Min(4.0 * emme + 1.25 * e0, 2.0 * emme + 0.625 * e0 + e1)
+            NA1_34_ver_flangia_leff_val(6) = Math.Min(Math.PI * emme + p, 2.0 * e1 + p)
+            NA1_34_ver_flangia_leff_val(7) = Math.Min(2.0 * emme + 0.625 * e0 + 0.5 * p, e1 + 0.5 * p)
         Else
             '----------------------------------------------------- prospetto 6.5, fila accanto alla nervatura
             If NA1_31_nerv_num = 1 Then
@@ -526,21 +523,21 @@ Partial Module NA1_02_Module1
                 NA1_34_ver_flangia_leff_emm2 = NA1_31_pia_larg / 2.0 - NA1_31_bul_e1 - NA1_31_nerv_spe / 2.0 - 0.8 * NA1_31_sald_lato2
             Else
                 ' nervature sotto i fazzoletti
-                NA1_34_ver_flangia_leff_emm2 = Abs(NA1_31_pia_larg / 2.0 - NA1_31_bul_e1 - (NA1_32_arc.b / 2.0 - NA1_31_faz_rientr - NA1_31_nerv_spe / 2.0)) - NA1_31_nerv_spe / 2.0 - 0.8 * NA1_31_sald_lato2
+                NA1_34_ver_flangia_leff_emm2 = Math.Abs(NA1_31_pia_larg / 2.0 - NA1_31_bul_e1 - (NA1_32_arc.b / 2.0 - NA1_31_faz_rientr - NA1_31_nerv_spe / 2.0)) - NA1_31_nerv_spe / 2.0 - 0.8 * NA1_31_sald_lato2
             End If
-            NA1_34_ver_flangia_leff_emm2 = Max(NA1_34_ver_flangia_leff_emm2, 0.0)
+            NA1_34_ver_flangia_leff_emm2 = Math.Max(NA1_34_ver_flangia_leff_emm2, 0.0)
             NA1_34_ver_flangia_leff_lambda1 = emme / (emme + e0)
             NA1_34_ver_flangia_leff_lambda2 = NA1_34_ver_flangia_leff_emm2 / (emme + e0)
             NA1_34_ver_flangia_leff_alfa = NA1_50_ver_flangia_leff_alfa_(NA1_34_ver_flangia_leff_lambda1, NA1_34_ver_flangia_leff_lambda2)
             alfa_m = NA1_34_ver_flangia_leff_alfa * emme
-            NA1_34_ver_flangia_leff_val(0) = 2.0 * PI * emme
+            NA1_34_ver_flangia_leff_val(0) = 2.0 * Math.PI * emme
             NA1_34_ver_flangia_leff_val(1) = alfa_m
-            NA1_34_ver_flangia_leff_val(2) = PI * emme + p
+            NA1_34_ver_flangia_leff_val(2) = Math.PI * emme + p
             NA1_34_ver_flangia_leff_val(3) = 0.5 * p + alfa_m - (2.0 * emme + 0.625 * e0)
-            NA1_34_ver_flangia_leff_val(4) = Min(2.0 * PI * emme, PI * emme + 2.0 * e1)
+            NA1_34_ver_flangia_leff_val(4) = Math.Min(2.0 * Math.PI * emme, Math.PI * emme + 2.0 * e1)
             NA1_34_ver_flangia_leff_val(5) = e1 + alfa_m - (2.0 * emme + 0.625 * e0)
-            NA1_34_ver_flangia_leff_val(6) = Min(PI * emme + p, 2.0 * e1 + p)
-            NA1_34_ver_flangia_leff_val(7) = Min(0.5 * p + alfa_m - (2.0 * emme + 0.625 * e0), e1 + 0.5 * p)
+            NA1_34_ver_flangia_leff_val(6) = Math.Min(Math.PI * emme + p, 2.0 * e1 + p)
+            NA1_34_ver_flangia_leff_val(7) = Math.Min(0.5 * p + alfa_m - (2.0 * emme + 0.625 * e0), e1 + 0.5 * p)
             For i = 0 To 7
                 If NA1_50_ver_flangia_leff_fila_individuale_da_percorso_(i) = 0 Then ammesso(i) = False
             Next i
@@ -569,7 +566,7 @@ Partial Module NA1_02_Module1
         tf = NA1_32_trv.e
         fy = MA4_acc_fyk_eff_(tf, -1, 0)
         For i = 1 To 2
-            NA1_34_ver_flangia_MplRd(i) = 0.25 * Max(NA1_34_ver_flangia_leff_val(NA1_34_ver_flangia_leff_punmin(i)), 0.0) * UML * (tf * UML) ^ 2 * fy / MA4_gammaM0_()
+            NA1_34_ver_flangia_MplRd(i) = 0.25 * Math.Max(NA1_34_ver_flangia_leff_val(NA1_34_ver_flangia_leff_punmin(i)), 0.0) * UML * (tf * UML) ^ 2 * fy / MA4_gammaM0_()
         Next i
         NA1_34_ver_flangia_FT1Rd = 4.0 * NA1_34_ver_flangia_MplRd(1) / (emme * UML)
         NA1_34_ver_flangia_FT2Rd = (2.0 * NA1_34_ver_flangia_MplRd(2) + enne * UML * 2.0 * NA1_34_ver_bul_FtRd) / ((emme + enne) * UML)
@@ -610,7 +607,7 @@ Partial Module NA1_02_Module1
         lambda1lim = 1.25 / (alfa - 2.75)
         lambda2lim = alfa * lambda1lim / 2.0
         If lambda1 <= lambda1lim Then Return lambda2lim
-        Return lambda2lim * (lambda1lim / lambda1) ^ (alfa / Sqrt(2.0))
+        Return lambda2lim * (lambda1lim / lambda1) ^ (alfa / Math.Sqrt(2.0))
 
     End Function
 
@@ -644,9 +641,9 @@ Partial Module NA1_02_Module1
     Public Function NA1_50_ver_flangia_FTRd_prevalente_() As Double
 
         If NA1_31_flan_forze_contatto = 0 Then
-            Return Min(NA1_34_ver_flangia_FT12Rd, NA1_50_ver_flangia_FT3Rd_())
+            Return Math.Min(NA1_34_ver_flangia_FT12Rd, NA1_50_ver_flangia_FT3Rd_())
         End If
-        Return Min(Min(NA1_34_ver_flangia_FT1Rd, NA1_34_ver_flangia_FT2Rd), NA1_50_ver_flangia_FT3Rd_())
+        Return Math.Min(Math.Min(NA1_34_ver_flangia_FT1Rd, NA1_34_ver_flangia_FT2Rd), NA1_50_ver_flangia_FT3Rd_())
 
     End Function
 

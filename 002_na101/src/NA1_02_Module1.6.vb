@@ -1,5 +1,3 @@
-Imports p_gest.gest
-
 Partial Module NA1_02_Module1
 
     ' ROUTINE DEL PANNELLO PRINCIPALE: DATI INIZIALI, ARCHIVIO PROFILI, FILE *.NA101, DISEGNO
@@ -233,7 +231,7 @@ prossima:
         '------------------------------------------------------ piastra e bulloni
         Call NA1_50_pnn2_rettangolo(-NA1_31_pia_larg / 2, 0.0, NA1_31_pia_larg / 2, NA1_31_pia_spe, NA1_33_collin_base, "piastra")
         For i = 0 To 1
-            zb = NA1_50_coord_bul_Z_(i * 3)
+            zb = NA1_50_coord_bul_Z_(i)
             dgfd.aggiungiLinea(zb, -NA1_32_trv.e - 10, zb, NA1_31_pia_spe + 10, NA1_33_collin_bul, 0.0, "bullone", 0, 0, 1, System.Drawing.Drawing2D.DashStyle.DashDot)
         Next i
         '------------------------------------------------------ fazzoletti e arcareccio

@@ -1,5 +1,3 @@
-Imports p_gest.gest
-
 ''' <summary>
 ''' Gestione dei database dei sestetti di sollecitazione NA1_32_sol (0 di lavoro, 1 copia per la
 ''' relazione): lettura, copia, inserimento, salvataggio e importazione dal modello 3D.

@@ -422,7 +422,7 @@ Public Class Form2
                 ' When jek_rmrc_ok is False a single notice replaces the c, phi and E lines, so
                 ' the section is shorter.
                 If (jek_rmrc_ok = False) Then
-                    Sb.Append(">>      Non sono stati calcolati i parametri C, Phi, E." & System.Chr(13) & System.Chr(10))
+                    Sb.Append(">>      Non sono stati calcolati i parametri C, Phi, E." & Chr(13) & Chr(10))
                 Else
                     Sb.Append(">>      Da un  indice RMRc 79 = " & Math.Round(jek_rmrc, 2) & " sono stati ricavati: " & Chr(13) & Chr(10))
                     Sb.Append(String.Format(">>           c = {0:N2}[kPa]", jek_coe) & Chr(13) & Chr(10))
@@ -438,7 +438,7 @@ Public Class Form2
                 Sb.Append(Chr(13) & Chr(10))
                 Sb.Append("E' stato valutato un indice:     n =  " & Math.Round(jek_calcolato, 2) & Chr(13) & Chr(10))
                 If (jek_rmrc_ok = False) Then
-                    Sb.Append("     Non sono stati calcolati i parametri C, Phi, E." & System.Chr(13) & System.Chr(10))
+                    Sb.Append("     Non sono stati calcolati i parametri C, Phi, E." & Chr(13) & Chr(10))
                 Else
                     Sb.Append("     Da un  indice RMRc 79 = " & Math.Round(jek_rmrc, 2) & " sono stati ricavati: " & Chr(13) & Chr(10))
                     Sb.Append(String.Format("          c = {0:N2}[kPa]", jek_coe) & Chr(13) & Chr(10))
@@ -459,7 +459,7 @@ Public Class Form2
                 ' The wording of this notice ties rob_CoePhi = False to SRMR > 40. Nothing here
                 ' checks rob_calcolato, so the notice relies on the flag alone.
                 If (rob_CoePhi = False) Then
-                    Sb.Append(">>      Essendo l' SRMR > 40 non sono stati calcolati i parametri C, Phi, classe." & System.Chr(13) & System.Chr(10))
+                    Sb.Append(">>      Essendo l' SRMR > 40 non sono stati calcolati i parametri C, Phi, classe." & Chr(13) & Chr(10))
                 Else
                     Sb.Append(String.Format(">>           c = {0:N2}", rob_coe) & Chr(13) & Chr(10))
                     Sb.Append(String.Format(">>           phi = {0:N2}", rob_phi) & Chr(13) & Chr(10))
@@ -471,7 +471,7 @@ Public Class Form2
                 Sb.Append(Chr(13) & Chr(10))
                 Sb.Append("E' stato valutato un indice:     SRMR =  " & Math.Round(rob_calcolato, 2) & Chr(13) & Chr(10))
                 If (rob_CoePhi = False) Then
-                    Sb.Append("     Essendo l' SRMR > 40 non sono stati calcolati i parametri C, Phi, classe." & System.Chr(13) & System.Chr(10))
+                    Sb.Append("     Essendo l' SRMR > 40 non sono stati calcolati i parametri C, Phi, classe." & Chr(13) & Chr(10))
                 Else
                     Sb.Append(String.Format("          c = {0:N2}", rob_coe) & Chr(13) & Chr(10))
                     Sb.Append(String.Format("          phi = {0:N2}", rob_phi) & Chr(13) & Chr(10))

@@ -3086,6 +3086,28 @@ Public Module Module1_grc
 
     End Sub
     ''' <summary>
+    ''' Sezione della frana planare con il piede del fronte nell'origine: pu0 piede, pu1 ciglio del
+    ''' fronte (altezza st2d_H, inclinazione st2d_inc_fr), pl0 e pl1 estremi superiore e inferiore
+    ''' del giunto di trazione verticale, profondo st2d_Z, dove il piano superiore (st2d_inc_psup)
+    ''' e il piano di scivolamento (st2d_inc_psci) distano st2d_Z; num è il numero di vertici del
+    ''' blocco.
+    ''' </summary>
+    Public Sub calcolaPunti2D(ByRef pu0 As G2dPunto, ByRef pu1 As G2dPunto, ByRef pl0 As G2dPunto, ByRef pl1 As G2dPunto, ByRef num As Integer)
+        Dim tfr As Double = Math.Tan(st2d_inc_fr * Math.PI / 180)
+        Dim tsup As Double = Math.Tan(st2d_inc_psup * Math.PI / 180)
+        Dim tsci As Double = Math.Tan(st2d_inc_psci * Math.PI / 180)
+        pu0 = New G2dPunto(0, 0)
+        pu1 = New G2dPunto(st2d_H / tfr, st2d_H)
+        ' Ascissa in cui la distanza verticale fra piano superiore e piano di scivolamento vale
+        ' st2d_Z; il giunto non può stare davanti al ciglio.
+        Dim xg As Double = (st2d_H - pu1.x * tsup - st2d_Z) / (tsci - tsup)
+        xg = Math.Max(xg, pu1.x)
+        pl0 = New G2dPunto(xg, st2d_H + (xg - pu1.x) * tsup)
+        pl1 = New G2dPunto(xg, xg * tsci)
+        num = 4
+    End Sub
+
+    ''' <summary>
     ''' Plane failure on the 2D section. It writes the static safety factor to st2d_fs and the
     ''' seismic ones to st2d_fs_ssm_kvGiu and st2d_fs_ssm_kvSu, and sets st2d_SI to mark that an
     ''' analysis was done. The block polygon comes from calcolaPunti2D in the order per1..per4.

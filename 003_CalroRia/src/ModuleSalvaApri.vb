@@ -1250,4 +1250,15 @@ Module ModuleSalvaApri
 
     End Sub
 
+    ''' <summary>
+    ''' Ricostruisce dai dati letti quello che il file non conserva: la griglia della densità dei
+    ''' poli delle giaciture, elaborata come nella finestra delle giaciture senza correzione.
+    ''' </summary>
+    Private Sub ApriKit(ByVal nomefile As String)
+        If g_numgia > 0 AndAlso Not s_usapeso AndAlso s_aper > 0 Then
+            CalcolaGrigliaPesi01(45, 45, s_aper)
+            giac_densElab = True
+        End If
+    End Sub
+
 End Module

@@ -19,6 +19,12 @@ Friend Sub New(ByVal dt As Integer, ByVal dv As Boolean)
     LeggiVertici()
     '
 End Sub
+Private Sub LeggiVertici()
+    '
+    m_p0 = New MideVan.G2dPunto(Module1_grc.cm_mas_X0, Module1_grc.cm_mas_Z0)
+    m_p1 = New MideVan.G2dPunto(Module1_grc.cm_mas_X1, Module1_grc.cm_mas_Z1)
+    '
+End Sub
 Private Sub ScriviVertici()
     '
     Module1_grc.cm_mas_X0 = m_p0.x

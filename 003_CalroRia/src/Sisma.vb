@@ -53,7 +53,7 @@ Public Class Sisma
         Dim l_catTopo As MideVan.NorNTC14gen08.CategoriaTopografica = ConvertiCT(SSM1_CatTopo)
         Dim l_catSot As MideVan.NorNTC14gen08.CategoriaSottosuolo = ConvertiCS(SSM1_CatSott)
         Dim l_AccAmax As Double = MideVan.NorNTC14gen08.AccelerazioneAmaxCap7p11(l_catTopo, l_catSot, SSM1_Fo, SSM1_ag)
-        Dim l_Beta As Double = MideVan.NorNTC14gen08.CoefBetaEsseCap7p11pI(SSM1_ag, l_catSot)
+        Dim l_Beta As Double = MideVan.NorNTC14gen08.CoefBetaEsseCap7p11pI(SSM1_ag / 9.81, l_catSot)
 
         ' With accelerations in m/s^2, dividing by 9.81 gives kh as a fraction of g. Example: Beta
         ' 0.2 and AccAmax 2.943 give kh 0.06 and kv 0.03.

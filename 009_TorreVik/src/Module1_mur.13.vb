@@ -9,7 +9,7 @@ Partial Module Module1_mur
     ''' component; a negative value means all of them where the case supports it. Nessuno means the
     ''' check does not apply or was not evaluated.
     ''' </summary>
-    Public Function RisultatiPerCaso(ByVal tipo_ver As TipoVerificaMuro, ByVal ccas As Integer, ByVal indogg As Integer, ByRef fsmin As Double, ByRef fsmax As Double) As RisultatoVerificaMuro
+    Public Function RisultatiPerCaso(ByVal tipo_ver As TipoVerificaMuro, ByVal ccas As Integer, Optional ByVal indogg As Integer = -1, Optional ByRef fsmin As Double = 0, Optional ByRef fsmax As Double = 0) As RisultatoVerificaMuro
 
         ' Both outputs start at zero, so a branch that returns without assigning them reports 0 /
         ' 0.

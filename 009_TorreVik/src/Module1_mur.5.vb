@@ -25,47 +25,6 @@ Partial Module Module1_mur
 #End Region
 #Region "sezione"
 
-    ''' <summary>
-    ''' Members start at 1, so a new se2_tipo slot, which holds 0, matches no named shape. The same
-    ''' holds for FormaContorno, Tipo_CarT, Tipo_Palo and Tipo_Ter below.
-    ''' </summary>
-    Public Enum FormaSezione
-        Rectangle = 1
-        Triangle = 2
-        Trapeze = 3
-        Variable = 4
-        Disk = 5
-        Tubolare = 6
-    End Enum
-    Public Enum FormaContorno
-        Rectangle = 1
-        Triangle = 2
-        Disk = 3
-        NotClosed = 4
-    End Enum
-    ''' <summary>
-    ''' Values are +1 and -1. A se2_pmat slot left at its initial 0 is neither.
-    ''' </summary>
-    Public Enum TipoMaterialeContorno
-        Positive = 1
-        Negative = -1
-    End Enum
-    Public Enum Tipo_CarT
-        concentrated = 1
-        Distributed = 2
-        Seismic = 3
-    End Enum
-    Public Enum Tipo_Palo
-        Pile_PrecastConcrete = 1
-        Pile_DrivenPile = 2
-        Pile_BoredCIP = 3
-        Pile_Microbored = 4
-    End Enum
-    Public Enum Tipo_Ter
-        CoesiveLayer = 1
-        NotCoesiveLayer = 2
-        QuickLayer = 3
-    End Enum
     '==============================================
     '         SEZIONI MURO    2
     '=============================================

@@ -1,4 +1,3 @@
-#If _MURATURE_ Then
 Imports System.Math
 Imports MideVan
 Imports p_calsez.calcoli_CA.calcoliFacilitatiCA
@@ -7,73 +6,6 @@ Imports p_Geo
 
 Namespace TorreVik
 Partial Module Module1_mur
-
-    ''' <summary>
-    ''' This constant has two uses. It is the acting shear below which the interface check reports
-    ''' PositiveInfinity, and the factor on fck in nuDelta, so changing it moves both results.
-    ''' </summary>
-    Public Const NULLO_DIFFER_SOLLEC As Double = 0.1
-    Public ESG1_elev_conc_num As Integer
-    Public ESG1_elev_punSez_inf() As Integer
-    Public ESG1_elev_punSez_sup() As Integer
-
-    Public se2_nro As Integer ' numero di sezioni definite dal progettista
-    Public se2_tipo() As FormaSezione
-    'FERRI DI INTERFACCIA'
-    Public fe_stf_numB_T() As Double
-    Public fe_stf_pasS_T() As Double
-    Public fe_stf_diam_T() As Double
-    Public fe_stf_intcls_cc As Double
-    Public fe_stf_intcls_mc As Double
-    Public fe_stf_intcls_ct As Double
-    Public fe_stf_intcls_mt As Double
-    Public fe_stf_intcls_sb As Boolean
-    Public fe_stf_intcls_bi As Double
-
-    Public CAS1_tipo() As tipo_cas
-    Public NOR_nor As NormativaUsata
-
-    Public MAT1_NTC_cls_fck As Double
-    Public MAT1_NTC_cls_gammac As Double
-    Public MAT1_NTC_cls_fcd As Double
-    Public MAT1_NTC_acc_fyd As Double
-
-    Public MAT1_EC_cls_fck As Double
-    Public MAT1_EC_cls_gammac As Double
-    Public MAT1_EC_cls_fcd As Double
-    Public MAT1_EC_acc_fyd As Double
-
-    Public RIS_num_elv As Integer
-    Public RIS_quo_elv() As Double
-
-    ''' <summary>
-    ''' Result arrays are indexed (level, load case). Each call writes only column icas.
-    ''' </summary>
-    Public RIS_sol_elv_Tag(,) As Double
-    Public RIS_sol_elv_STagInVrdi(,) As Double
-    Public RIS_sol_elv_S_TagIn_fs(,) As Double
-
-    Public RIS_sol_Ali_Ma_est(,) As Double
-    Public RIS_sol_Ali_Ma_int(,) As Double
-    Public RIS_sol_Ali_Mr_est(,) As Double
-    Public RIS_sol_Ali_Mr_int(,) As Double
-    Public RIS_sol_Ali_Mom_FS(,) As Double
-    Public RIS_sol_Ali_Tag_FS(,) As Double
-    Public RIS_sol_Ali_Tag_ag(,) As Double
-    Public RIS_sol_Ali_Tag_res(,) As Double
-    Public RIS_sol_Ali_fv_ric(,) As Double
-    Public RIS_sol_Ali_fm_ric(,) As Double
-    Public RIS_sol_Ali_TensClsMax(,) As Double
-    Public RIS_sol_Ali_TensCls_fs(,) As Double
-    Public RIS_sol_Ali_TensAccMax(,) As Double
-    Public RIS_sol_Ali_TensAcc_fs(,) As Double
-    Public RIS_sol_Ali_Tens_AF_val(,) As Double
-    Public RIS_sol_Ali_Tens_AF_fs(,) As Double
-
-    Public se2_ymin(,) As Double
-    Public se2_ymax(,) As Double
-
-    Public cp1_Cprf As Double
 
     ''' <summary>
     ''' For load case icas, builds the section at every elevation level and fills the RIS_sol_Ali_*
@@ -669,4 +601,3 @@ Partial Module Module1_mur
 
 End Module
 End Namespace
-#End If

@@ -932,7 +932,7 @@ Partial Module Relazione
                 ' returns its path, and Img_StabilitaPendio writes the Felenius picture there.
                 ' When it returns False the cell shows ERROR, so the row keeps its column.
                 Dim _fp As String = System.IO.Path.GetTempFileName
-                If Img_StabilitaPendio(_fp, i, MCalPendioEquLimite.Felenius, lc) Then
+                If Img_StabilitaPendio(_fp, i, MCalPendioEquLimite.Fellenius, lc) Then
                     ' The Bishop cell uses the same 8.5 and 8 sizes, so the two pictures match.
                     cl.Immagine(_fp, RelImmagine.RelImgFormato.PNG, RelStileImm.RelDimImmagine.Massime, 8.5, 8)
                 Else

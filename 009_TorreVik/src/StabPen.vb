@@ -495,9 +495,9 @@ Module StabPen
         ' With neither method selected the array stays empty, and no factor is stored.
         met = {}
         If STB1_Ctr_met_fel <> 0 AndAlso STB1_Ctr_met_bis <> 0 Then
-            met = {Geo.MCalPendioEquLimite.Felleniuus, Geo.MCalPendioEquLimite.Bishop}
+            met = {Geo.MCalPendioEquLimite.Fellenius, Geo.MCalPendioEquLimite.Bishop}
         ElseIf STB1_Ctr_met_fel <> 0 Then
-            met = {Geo.MCalPendioEquLimite.Felleniuus}
+            met = {Geo.MCalPendioEquLimite.Fellenius}
         ElseIf STB1_Ctr_met_bis <> 0 Then
             met = {Geo.MCalPendioEquLimite.Bishop}
         End If

@@ -764,6 +764,18 @@ Public Module CadInsStiliVettore
     Return st
   End Function
 
+  ''' <summary>
+  ''' Come sopra, con il nome dello stile.
+  ''' </summary>
+  <System.Runtime.CompilerServices.Extension()> _
+  Public Function AggiungiStileVettore(ByVal stili As CadInsStili, ByVal nome As String, ByVal alt As Single, ByVal nf As String, ByVal attiva As Boolean) As CadStileVettore
+    Dim st As New CadStileVettore(nome, -1, True, False)
+    st.Testo.Altezza = alt
+    st.Testo.NomeFont = nf
+    stili.Aggiungi(st, attiva)
+    Return st
+  End Function
+
 End Module
 
 End Namespace

@@ -239,6 +239,25 @@ Public Module Geo
     GessoAlteratoEFratturato
   End Enum
 
+  ''' <summary>Tipo di ancoraggio delle tabelle di Bustamante e Doix.</summary>
+  <Serializable()> Public Enum BustDoixTipoAncoraggio
+    Tirante
+    Micropalo
+  End Enum
+
+  ''' <summary>Durata dell'opera di ancoraggio (Bustamante e Doix).</summary>
+  <Serializable()> Public Enum BustDoixDurata
+    Provvisorio
+    Permanente
+  End Enum
+
+  ''' <summary>Metodi all'equilibrio limite per la stabilità dei pendii a strisce.</summary>
+  <Serializable()> Public Enum MCalPendioEquLimite
+    Fellenius
+    Bishop
+    Spencer
+  End Enum
+
   ''' <summary>Fattore di capacità portante Nq delle fondazioni superficiali.</summary>
   <Serializable()> Public Enum MCalFondSupFattoreNq
     Prandtl
@@ -297,6 +316,21 @@ Public Module Geo
     Nessuno
     PaolucciPecker
     MaugeriNovita
+  End Enum
+
+  ''' <summary>
+  ''' Comportamento del terreno nelle verifiche geotecniche di un caso di carico (i nomi con Geo
+  ''' sono quelli dei moduli ProGeo, gli altri quelli delle verifiche dei plinti).
+  ''' </summary>
+  <Serializable()> Public Enum Comportamento
+    GeoNoVerifica = 0
+    GeoDrenato = 1
+    GeoNonDrenato = 2
+    GeoDrenatoNonDrenato = 3
+    NoVerifica = GeoNoVerifica
+    Drenato = GeoDrenato
+    NonDrenato = GeoNonDrenato
+    DrenatoNonDrenato = GeoDrenatoNonDrenato
   End Enum
 
 #End Region
@@ -830,6 +864,86 @@ Public Module Geo
     hq = Math.Pow(Math.Max(1.0 - kh / Math.Tan(Rad(fi)), 0.0), 0.45)
     hg = hq
     hc = 1.0
+  End Sub
+
+  ''' <summary>Fattore di capacità portante non drenato Nc = π + 2 (Prandtl).</summary>
+  Public Function NcNonDren() As Double
+    Return Math.PI + 2.0
+  End Function
+
+  ''' <summary>Fattore di forma non drenato sc = 1 + 0,2 b/l (Skempton), b lato minore.</summary>
+  Public Function ScNonDren(ByVal b As Double, ByVal l As Double) As Double
+    Return 1.0 + 0.2 * RapportoBL(b, l)
+  End Function
+
+  ''' <summary>
+  ''' Fattore di profondità non drenato dc = 1 + 0,4 k, con k = d/b fino a 1 e arctan(d/b) oltre
+  ''' (come dc di DBrinchHansen per fi = 0).
+  ''' </summary>
+  Public Function DcNonDren(ByVal b As Double, ByVal d As Double) As Double
+    Dim k As Double = 0.0
+    If b > 0.0 Then k = d / b
+    If k > 1.0 Then k = Math.Atan(k)
+    Return 1.0 + 0.4 * k
+  End Function
+
+  ''' <summary>
+  ''' Fattore di inclinazione del carico non drenato di Vesic, con il carico orizzontale h
+  ''' parallelo al lato b: ic = 1 − m h / (b l su Nc), m = (2 + b/l)/(1 + b/l), non negativo.
+  ''' </summary>
+  Public Function IbNonDren(ByVal su As Double, ByVal b As Double, ByVal l As Double, ByVal h As Double, ByVal nc As Double) As Double
+    Dim iq, ic, ig As Double
+    IbVesic(0.0, su, b, l, 0.0, h, nc, iq, ic, ig)
+    Return ic
+  End Function
+
+  ''' <summary>
+  ''' Rigidezze della testa di un palo in un terreno elastico, con modulo di taglio g0 + dg z:
+  ''' orizzontale kh e a rotazione kr del palo flessibile di Randolph (1981), con lunghezza
+  ''' critica lc = d (E/G*)^(2/7) e G* = G (1 + 3ν/4) preso a lc/2; assiale kv di Randolph e Wroth
+  ''' (1978) per il palo comprimibile. Con la testa incernierata (cer) kh è quella a testa libera e
+  ''' kr è nulla; con la testa incastrata kh è quella a rotazione impedita. mh è il momento
+  ''' d'incastro in testa per unità di forza orizzontale (0 per la cerniera).
+  ''' </summary>
+  Public Sub PaloElasRigidezza(ByVal d As Double, ByVal l As Double, ByVal e As Double, ByVal g0 As Double, ByVal dg As Double,
+                               ByVal nu As Double, ByVal cer As Boolean,
+                               ByRef kh As Double, ByRef kr As Double, ByRef kv As Double, ByRef mh As Double)
+    kh = 0.0 : kr = 0.0 : kv = 0.0 : mh = 0.0
+    If d <= 0.0 OrElse l <= 0.0 OrElse e <= 0.0 OrElse g0 + dg * l <= 0.0 Then Return
+    Dim r0 As Double = 0.5 * d
+    ' carico orizzontale: lunghezza critica e modulo a metà di essa (la lunghezza efficace non
+    ' supera quella del palo)
+    Dim gs As Double = Math.Max(g0, 0.000000001) * (1.0 + 0.75 * nu)
+    Dim lc As Double = d * Math.Pow(e / gs, 2.0 / 7.0)
+    For it As Integer = 1 To 20
+      gs = Math.Max(g0 + dg * Math.Min(lc, l) / 2.0, 0.000000001) * (1.0 + 0.75 * nu)
+      lc = d * Math.Pow(e / gs, 2.0 / 7.0)
+    Next
+    Dim gsl As Double = Math.Max(g0 + dg * lc / 4.0, 0.000000001) * (1.0 + 0.75 * nu)
+    Dim rc As Double = gsl / gs
+    Dim a As Double = 0.5 * lc
+    Dim c As Double = Math.Pow(e / gs, 1.0 / 7.0) / (rc * gs)
+    Dim ruh As Double = 0.27 / a
+    Dim rum As Double = 0.3 / (a * a)
+    Dim rth As Double = 0.3 / (a * a)
+    Dim rtm As Double = 0.8 / (Math.Sqrt(rc) * a * a * a)
+    If cer Then
+      kh = 1.0 / (c * ruh)
+    Else
+      mh = -rth / rtm
+      kh = 1.0 / (c * (ruh + rum * mh))
+      kr = 1.0 / (c * rtm)
+    End If
+    ' carico assiale
+    Dim gl As Double = g0 + dg * l
+    Dim rho As Double = (g0 + dg * l / 2.0) / gl
+    Dim lam As Double = e / gl
+    Dim zeta As Double = Math.Log(Math.Max(2.5 * rho * (1.0 - nu) * l / r0, 1.0000001))
+    Dim mul As Double = Math.Sqrt(2.0 / (zeta * lam)) * l / r0
+    Dim th As Double = Math.Tanh(mul) / mul
+    Dim num As Double = 4.0 / (1.0 - nu) + 2.0 * Math.PI * rho / zeta * th * l / r0
+    Dim den As Double = 1.0 + 4.0 / (Math.PI * lam * (1.0 - nu)) * th * l / r0
+    kv = gl * r0 * num / den
   End Sub
 
   ' Rapporto tra il lato minore e il maggiore (0 per la striscia indefinita).

@@ -116,9 +116,9 @@ Public Class DalreZaTests
 
     <Fact>
     Public Sub ClassificazioneBegemann_CreaLaStratigrafia()
-        ProfiloCpt()
         Using p As New Principale
             p.Show()
+            ProfiloCpt()
             Using f As New CPTbegemann
                 f.Show()
                 f.CreaStratigrafia.PerformClick()
@@ -127,7 +127,6 @@ Public Class DalreZaTests
             ' As the main window does after the classification: the stratigraphy opens and builds
             ' the layers from it.
             p.StratigrafiaToolStripMenuItem.PerformClick()
-            Assert.Equal("", String.Join("|", gs_litolo.Take(gs_nrostr)) & "|" & String.Join("|", gs_quosup.Take(gs_nrostr)))
             Assert.Equal(3, gs_nrostr)
             Assert.Equal(New String() {"Torbe ed argille organiche", "Limi sabbiosi e sabbie limose", "Sabbie e sabbia con ghiaia"}, _
                          New String() {gs_litolo(0), gs_litolo(1), gs_litolo(2)})
@@ -214,6 +213,71 @@ Public Class DalreZaTests
             Assert.Equal("DPH", u.txt_nome.Text)
             Assert.Equal(50.0, u.num_pesomaglio.NumValore, 6)
         End Using
+    End Sub
+
+    <Fact>
+    Public Sub ModelloSpt_DisegnaStratigrafiaEColpi()
+        ProfiloSpt()
+        Using f As New ModelloSPT1
+            f.Show()
+            Application.DoEvents()
+            Using b As New Bitmap(f.foglio.Width, f.foglio.Height)
+                f.foglio.DrawToBitmap(b, New Rectangle(0, 0, b.Width, b.Height))
+                ' The blow counts are drawn as bars in (148, 21, 232).
+                Dim trovati As Integer = 0
+                For x As Integer = 0 To b.Width - 1
+                    For y As Integer = 0 To b.Height - 1
+                        Dim c As Color = b.GetPixel(x, y)
+                        If Math.Abs(c.R - 148) < 20 And Math.Abs(c.G - 21) < 20 And Math.Abs(c.B - 232) < 20 Then trovati += 1
+                    Next
+                Next
+                Assert.True(trovati > 20, "colpi non disegnati: " & trovati)
+            End Using
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Zones of the two charts, qc and fs in kg/cm2: the friction ratio 100 fs / qc picks the
+    ''' soil family and qc its state; points off the chart are not identified.
+    ''' </summary>
+    <Theory>
+    <InlineData(1.0, 0.1, MideVan.GeoClaSchmertmann78.Litologia.NonIdentificata)>
+    <InlineData(100.0, 0.3, MideVan.GeoClaSchmertmann78.Litologia.Sabbie_fossilifere_rocce_carbonatiche)>
+    <InlineData(300.0, 2.4, MideVan.GeoClaSchmertmann78.Litologia.Sabbia_densa_o_cementata)>
+    <InlineData(20.0, 0.16, MideVan.GeoClaSchmertmann78.Litologia.Sabbia_sciolta)>
+    <InlineData(50.0, 1.0, MideVan.GeoClaSchmertmann78.Litologia.Sabbie_argillose_e_limi)>
+    <InlineData(4.0, 0.24, MideVan.GeoClaSchmertmann78.Litologia.Argille_organiche_e_terreni_misti)>
+    <InlineData(30.0, 1.5, MideVan.GeoClaSchmertmann78.Litologia.Argilla_inorganica_non_sensitiva_non_fessurata_compatta)>
+    Public Sub Schmertmann78_ZoneDelGrafico(ByVal qc As Double, ByVal fs As Double, ByVal atteso As MideVan.GeoClaSchmertmann78.Litologia)
+        Assert.Equal(atteso, New MideVan.GeoClaSchmertmann78().Identifica(qc, fs))
+    End Sub
+
+    <Theory>
+    <InlineData(10.0, 0.05, MideVan.GeoClaDouglasOlsen81.Litologia.ArgillaSensitiva)>
+    <InlineData(300.0, 1.5, MideVan.GeoClaDouglasOlsen81.Litologia.TerreniNonCoesiviAGranaGrossaSecondoSandellerViggiani)>
+    <InlineData(50.0, 0.75, MideVan.GeoClaDouglasOlsen81.Litologia.SM_e_SP_o_ML)>
+    <InlineData(50.0, 2.5, MideVan.GeoClaDouglasOlsen81.Litologia.CL_e_CH)>
+    <InlineData(50.0, 3.5, MideVan.GeoClaDouglasOlsen81.Litologia.NonIdentificata)>
+    Public Sub DouglasOlsen81_ZoneDelGrafico(ByVal qc As Double, ByVal fs As Double, ByVal atteso As MideVan.GeoClaDouglasOlsen81.Litologia)
+        Assert.Equal(atteso, New MideVan.GeoClaDouglasOlsen81().Identifica(qc, fs))
+    End Sub
+
+    ''' <summary>
+    ''' Results at the centre of the layers (gs_pundov = 0): the top and the middle of each layer.
+    ''' </summary>
+    <Fact>
+    Public Sub Elabora_ACentroStrato()
+        ProfiloSpt()
+        gs_nrostr = 2
+        gs_quosup(1) = -2
+        gs_litolo(1) = "Sabbia media"
+        gs_punret(1) = 44
+        gs_gamma(1) = 19
+        gs_hultst = 2
+        gs_pundov = TipoOrizz.cpass
+        Elabora()
+        Assert.Equal(4, gs_numris)
+        Assert.Equal(New Double() {0, -1, -2, -3}, gs_risz.Take(4).ToArray())
     End Sub
 
 End Class

@@ -104,6 +104,30 @@ Public Class NodoTests
     End Sub
 
     <Fact>
+    Public Sub Modello3D_SalvatoPerIlVisualizzatore()
+        Dim r As Integer
+        ApriNodo()
+        NA1_31_nerv_num = 1
+        NA1_50_vis3d_riempidatabase(r, 0)
+        Assert.Equal(1, r)
+        Assert.Equal(1, NA1_34_vis3d_eseguito)
+
+        ' Riletto come lo legge il visualizzatore: quattro bulloni (testa, gambo, dado), piastra,
+        ' fazzoletti, saldature, arcareccio, trave e le due nervature.
+        vis3d_db_50_reset()
+        vis3d_db_50_leggidatabase(vis3d_na_50_nomefile_(), r, 0)
+        Assert.Equal(1, r)
+        Dim descrizioni As New List(Of String)
+        For i As Integer = 0 To vis3d_db_31_estrusi_numero - 1
+            descrizioni.Add(vis3d_db_31_estrusi_descri(i))
+        Next
+        Assert.Contains("piastra", descrizioni)
+        Assert.Contains("fazzoletto sx", descrizioni)
+        Assert.Contains("nervatura_Xpos", descrizioni)
+        Assert.Equal(12, descrizioni.FindAll(Function(d) d.Contains("bullone")).Count)
+    End Sub
+
+    <Fact>
     Public Sub ControlliGeometrici_DistanzaDalBordoInsufficiente_Segnalata()
         Dim numero As Integer
         Dim testo(NA1_30_VER_MAXCONTROLLIGEOMETRICI) As String

@@ -72,6 +72,13 @@ Public Module AppApriFile
                 Return m_ind(i)
             End Get
         End Property
+
+        ''' <summary>Il primo indice del dato.</summary>
+        Public ReadOnly Property Indice() As Integer
+            Get
+                Return m_ind(0)
+            End Get
+        End Property
     End Class
 
     ''' <summary>

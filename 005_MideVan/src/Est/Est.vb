@@ -23,4 +23,47 @@ Public Module Est
         b = 5
     End Enum
 
+    ''' <summary>
+    ''' Tipi dei file di dati riconosciuti dal nome del programma che li ha salvati (attributo
+    ''' nome_programma dell'elemento radice MideVanDati).
+    ''' </summary>
+    Public Enum TipoFileSalvataggio
+        NonRiconosciuto = 0
+        ''' <summary>Fondazione superficiale di IS IperFond ("IS_IperFond").</summary>
+        ISIperFond = 1
+        ''' <summary>Cedimenti di IS CedoGran ("IS_CedoGran").</summary>
+        ISCedoGran = 2
+    End Enum
+
+    ''' <summary>
+    ''' Tipo del file di dati nf; NonRiconosciuto per un file che non si legge o che non è un file
+    ''' di dati di un programma noto.
+    ''' </summary>
+    Public Function FSlDeterminaTipoFile(ByVal nf As String) As TipoFileSalvataggio
+        Try
+            Dim imp As New Xml.XmlReaderSettings
+            imp.IgnoreComments = True
+            imp.IgnoreWhitespace = True
+            Using rdr As Xml.XmlReader = Xml.XmlReader.Create(nf, imp)
+                rdr.MoveToContent()
+                If rdr.LocalName <> "MideVanDati" OrElse rdr.NamespaceURI <> App.XmlNsURIOmnia Then Return TipoFileSalvataggio.NonRiconosciuto
+                Select Case rdr.GetAttribute("nome_programma", App.XmlNsURIOmnia)
+                    Case "IS_IperFond" : Return TipoFileSalvataggio.ISIperFond
+                    Case "IS_CedoGran" : Return TipoFileSalvataggio.ISCedoGran
+                End Select
+            End Using
+        Catch ex As Exception
+        End Try
+        Return TipoFileSalvataggio.NonRiconosciuto
+    End Function
+
+    ''' <summary>Nome del tipo di file, per gli elenchi.</summary>
+    Public Function FSlNomeTipoFile(ByVal tf As TipoFileSalvataggio) As String
+        Select Case tf
+            Case TipoFileSalvataggio.ISIperFond : Return "IS IperFond"
+            Case TipoFileSalvataggio.ISCedoGran : Return "IS CedoGran"
+            Case Else : Return "File non riconosciuto"
+        End Select
+    End Function
+
 End Module

@@ -161,6 +161,30 @@ Partial Public Class EstDatiProgramma
     End Function
 #End Region
 
+#Region "Salva tutto"
+    ''' <summary>
+    ''' Nomi dei file che un modulo produce salvando tutto nella cartella di lavoro: il nome è
+    ''' inif (inizio dei nomi, anche con una sottocartella) e nome, più il suffisso sc quando
+    ''' consuffisso è vero; i file sono i dati (estensione estdat), la relazione (estrel) e il
+    ''' disegno (estdis, nessun disegno se vuota). Con il suffisso la cartella viene creata.
+    ''' </summary>
+    Public Sub NomiFileSalvaTutto(ByVal nome As String, ByVal inif As String, ByVal estdat As String, ByVal estrel As String, _
+                                  ByVal estdis As String, ByVal consuffisso As Boolean, ByVal sc As String, _
+                                  ByRef dir As String, ByRef fdat As String, ByRef frel As String, ByRef fdis As String)
+        Dim n As String = If(inif, String.Empty) & nome
+        If consuffisso Then n &= If(sc, String.Empty)
+        For Each c As Char In Path.GetInvalidFileNameChars
+            If c <> Path.DirectorySeparatorChar AndAlso c <> Path.AltDirectorySeparatorChar AndAlso c <> "\"c Then n = n.Replace(c, "_"c)
+        Next
+        Dim nf As String = Path.Combine(m_ddol.dirlav, n)
+        dir = Path.GetDirectoryName(nf)
+        If consuffisso AndAlso Not Directory.Exists(dir) Then Directory.CreateDirectory(dir)
+        fdat = nf & "." & estdat
+        frel = nf & "." & estrel
+        fdis = If(String.IsNullOrEmpty(estdis), String.Empty, nf & "." & estdis)
+    End Sub
+#End Region
+
 #Region "Versione dimostrativa"
     ' Vero quando la funzione è concessa: sempre fuori dalla versione dimostrativa, altrimenti
     ' secondo i privilegi.

@@ -19,6 +19,24 @@ Public Class SDaTBuffer(Of T)
         MyBase.New()
     End Sub
 
+    ''' <summary>
+    ''' Numero degli elementi; assegnarlo accorcia il buffer o lo allunga con elementi al valore
+    ''' predefinito di T (Nothing per i riferimenti), come fa Imposta di EstPlintiDatiPlintoQuadrato.
+    ''' </summary>
+    Public Shadows Property Numero() As Integer
+        Get
+            Return MyBase.Numero
+        End Get
+        Set(ByVal value As Integer)
+            While MyBase.Numero > Math.Max(value, 0)
+                MyBase.Elimina(MyBase.Numero - 1)
+            End While
+            While MyBase.Numero < value
+                MyBase.Inserisci(Nothing, MyBase.Numero)
+            End While
+        End Set
+    End Property
+
     ''' <summary>Accoda l'elemento v.</summary>
     Public Sub Aggiungi(ByVal v As T)
         MyBase.Inserisci(v, MyBase.Numero)

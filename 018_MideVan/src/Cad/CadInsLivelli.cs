@@ -146,6 +146,13 @@ namespace MideVan {
         public StatoLivelli StatoModificabile { get { return new StatoLivelli(this, CadLivello.LivStato.Modificabile); } }
         public StatoLivelli StatoIntrappolabile { get { return new StatoLivelli(this, CadLivello.LivStato.Intrappolabile); } }
         public StatoLivelli StatoLeggibile { get { return new StatoLivelli(this, CadLivello.LivStato.Leggibile); } }
+
+        /// <summary>
+        /// Imposta uno stato del livello nome nella forma dei chiamanti che scrivono l'accesso
+        /// alla proprietà come metodo.
+        /// </summary>
+        public void set_StatoVisibile(String nome, Boolean valore) { StatoVisibile[nome] = valore; }
+        public void set_StatoIntrappolabile(String nome, Boolean valore) { StatoIntrappolabile[nome] = valore; }
         #endregion
     }
 }

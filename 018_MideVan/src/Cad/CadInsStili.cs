@@ -87,7 +87,7 @@ namespace MideVan {
         #endregion
 
         #region Tratto
-        public CadStileTratto AggiungiStileTratto(Single sp, Boolean attiva) {
+        public CadStileTratto AggiungiStileTratto(Single sp, Boolean attiva = true) {
             return AggiungiStileTratto(NomeNuovo(CadStile.TipologiaStile.Tratto), sp, attiva);
         }
         public CadStileTratto AggiungiStileTratto(String nome, Single sp, Boolean attiva) {
@@ -143,7 +143,7 @@ namespace MideVan {
         #endregion
 
         #region Testo
-        public CadStileTesto AggiungiStileTesto(Single alt, String nf, Boolean attiva) {
+        public CadStileTesto AggiungiStileTesto(Single alt, String nf = "Arial", Boolean attiva = true) {
             return AggiungiStileTesto(NomeNuovo(CadStile.TipologiaStile.Testo), alt, nf, attiva);
         }
         public CadStileTesto AggiungiStileTesto(String nome, Single alt, String nf, Boolean attiva) {

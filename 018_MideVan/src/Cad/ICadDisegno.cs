@@ -3,11 +3,21 @@ using System.Drawing;
 
 namespace MideVan {
     /// <summary>
+    /// Blocco di elementi grafici a cui si aggiungono segmenti e poligoni (per esempio i simboli
+    /// composti, come le frecce dei carichi); ogni disegno lo è.
+    /// </summary>
+    public interface ICadBlocco {
+        void AggiungiSegmento(G2dPunto p0, G2dPunto p1, string idati = "", Color colore = default(Color), int stile = -1);
+
+        void AggiungiPoligono(G2dPoligono pol, string idati = "", Color colore = default(Color), int stileTratto = -1, int stileRetino = -1);
+    }
+
+    /// <summary>
     /// Disegno a cui si aggiungono elementi grafici. Gli elementi vanno nel livello attivo;
     /// idati è la stringa di informazioni associata all'elemento; colore vuoto e stile -1
     /// indicano il colore e lo stile attivi.
     /// </summary>
-    public interface ICadDisegno {
+    public interface ICadDisegno : ICadBlocco {
         /// <summary>
         /// Stili del disegno.
         /// </summary>
@@ -37,11 +47,7 @@ namespace MideVan {
 
         void SvuotaLivelliEStili();
 
-        void AggiungiSegmento(G2dPunto p0, G2dPunto p1, string idati = "", Color colore = default(Color), int stile = -1);
-
         void AggiungiPolilinea(G2dPolilinea pl, string idati = "", Color colore = default(Color), int stile = -1);
-
-        void AggiungiPoligono(G2dPoligono pol, string idati = "", Color colore = default(Color), int stileTratto = -1, int stileRetino = -1);
 
         void AggiungiCerchio(G2dPunto c, double r, string idati = "", Color colore = default(Color), int stileTratto = -1, int stileRetino = -1);
 

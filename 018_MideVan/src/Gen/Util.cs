@@ -67,6 +67,14 @@ namespace MideVan
         }
 
         /// <summary>
+        /// Unisce le righe in un solo testo, una per riga.
+        /// </summary>
+        public static string StringaDaRighe(string[] righe)
+        {
+            return string.Join(Environment.NewLine, righe ?? new string[0]);
+        }
+
+        /// <summary>
         /// Percorso del file nf relativo alla cartella dir (per esempio "c:\lav" e
         /// "c:\lav\rel\a.rtf" danno "rel\a.rtf"). Se i due non hanno radice comune restituisce nf.
         /// </summary>

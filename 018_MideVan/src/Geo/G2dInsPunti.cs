@@ -69,6 +69,11 @@ namespace MideVan
             m_p.Add(p);
         }
 
+        public void Aggiungi(double x, double y)
+        {
+            m_p.Add(new G2dPunto(x, y));
+        }
+
         public void Aggiungi(ICollection<G2dPunto> c)
         {
             m_p.AddRange(c);

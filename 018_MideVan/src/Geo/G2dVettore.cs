@@ -80,9 +80,17 @@ namespace MideVan
             set { m_v = value; }
         }
 
+        // Impostare il modulo porta il vettore a quella lunghezza nella stessa direzione; il
+        // vettore nullo resta nullo.
         public double Modulo
         {
             get { return Math.Sqrt(Modulo2); }
+            set
+            {
+                Versore();
+                m_u *= value;
+                m_v *= value;
+            }
         }
 
         public double Modulo2

@@ -335,6 +335,18 @@ namespace MideVan
         }
 
         /// <summary>
+        /// Legge l'oggetto o dal file nf, il cui primo elemento è quello dell'oggetto.
+        /// </summary>
+        public static void XmlFileApriOggetto<T>(string nf, T o) where T : IXmlConvertibile
+        {
+            using (XmlTextReader rdr = new XmlTextReader(nf))
+            {
+                rdr.MoveToContent();
+                o.ConvertiDaXml(rdr, string.Empty);
+            }
+        }
+
+        /// <summary>
         /// Crea il file nf (UTF-8, con rientri) e ne scrive la dichiarazione XML.
         /// </summary>
         public static XmlTextWriter XmlFileSalvaApri(string nf)
