@@ -15,6 +15,8 @@ Public Module Geo
   <Serializable()> Public Enum TipoTerreno
     Terreno = 1
     Roccia = 2
+    ''' <summary>Strato di terreno sciolto (nome usato da IS Plinti).</summary>
+    Coesivo = Terreno
   End Enum
 
   ''' <summary>Modalità esecutiva del palo.</summary>
