@@ -112,6 +112,8 @@ Partial Public Class CadutaMassi
 
         DisegnaBarriera(cad_cm, cb_coordVert.Checked, cb_numVert.Checked)
 
+        If cb_griglia.Checked Then DisegnaGriglia()
+
         If cb_traiett.Checked Then
             ' Trajectories are drawn only once cm_cin_rm holds results.
             If cm_cin_rm IsNot Nothing Then

@@ -226,8 +226,8 @@ Partial Public Class CadutaMassi
         c_bar_Rn_sdv.NumValore = cm_bar_Rn_Sdv
         c_bar_Rt.NumValore = cm_bar_Rt
         c_bar_Rt_sdv.NumValore = cm_bar_Rt_Sdv
-        c_bar_De.NumValore = cm_bar_Rt
-        c_bar_De_sdv.NumValore = cm_bar_Rt_Sdv
+        c_bar_De.NumValore = cm_bar_De
+        c_bar_De_sdv.NumValore = cm_bar_De_Sdv
 
 
         'Traiettorie blocco

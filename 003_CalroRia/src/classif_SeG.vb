@@ -569,6 +569,58 @@ Public Class classif_SeG
     End Sub
 
     ''' <summary>
+    ''' Valore del parametro scelto fra i tasti di opzione rb, dalla tabella di Barton: il primo
+    ''' tasto selezionato dà il suo valore, 0 se nessuno lo è.
+    ''' </summary>
+    Private Shared Function ValoreScelto(ByVal rb() As RadioButton, ByVal v() As Double) As Double
+        For i As Integer = 0 To rb.Length - 1
+            If rb(i).Checked Then Return v(i)
+        Next i
+        Return 0
+    End Function
+
+    ''' <summary>
+    ''' Indice N = (RQD / Jn) * (Jr / Ja) * Jw, l'indice Q di Barton senza il fattore SRF, con i
+    ''' valori di Jn, Jr, Ja e Jw della tabella di Barton nell'ordine delle scelte.
+    ''' </summary>
+    Friend Function CalcolaN() As Double
+        Dim jn As Double = ValoreScelto({rb_jn_1, rb_jn_2, rb_jn_3, rb_jn_4, rb_jn_5, rb_jn_6, rb_jn_7, rb_jn_8, rb_jn_9}, _
+                                        {0.75, 2, 3, 4, 6, 9, 12, 15, 20})
+        Dim jr As Double = ValoreScelto({rb_jr_1, rb_jr_2, rb_jr_3, rb_jr_4, rb_jr_5, rb_jr_6, rb_jr_7, rb_jr_8, rb_jr_9}, _
+                                        {4, 3, 2, 1.5, 1.5, 1, 0.5, 1, 1})
+        ' Ja: pareti a contatto, contatto prima di 10 cm di scorrimento, nessun contatto (gli
+        ' intervalli 8-12 e 13-20 della tabella danno le scelte ai loro estremi).
+        Dim ja As Double = ValoreScelto({rb_ja_1_1, rb_ja_1_2, rb_ja_1_3, rb_ja_1_4, rb_ja_1_5, rb_ja_2_1, rb_ja_2_2, rb_ja_2_3, rb_ja_2_4, _
+                                         rb_ja_3_1, rb_ja_3_2, rb_ja_3_3, rb_ja_3_4, rb_ja_3_5, rb_ja_3_6, rb_ja_3_7, rb_ja_3_8}, _
+                                        {0.75, 1, 2, 3, 4, 4, 6, 8, 12, 6, 8, 8, 12, 5, 10, 13, 20})
+        Dim jw As Double = ValoreScelto({rb_jw_1, rb_jw_2, rb_jw_3, rb_jw_4, rb_jw_5, rb_jw_6}, {1, 0.66, 0.5, 0.33, 0.2, 0.1})
+        If jn <= 0 OrElse ja <= 0 Then Return 0
+        Return (ctr_a2_rqd.NumValore / jn) * (jr / ja) * jw
+    End Function
+
+    Private Sub bt_elabora_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_elabora.Click
+        If g_dp.DemoAttiva Then
+            MessageBox.Show("In modalità DEMO è possibile eseguire solamente la Classificazione GSI.", "versione DEMO", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+            Me.Close()
+            Exit Sub
+        End If
+        MessageBox.Show(String.Format("N = {0:N3}", CalcolaN()), "N Calcolato", MessageBoxButtons.OK, MessageBoxIcon.Information)
+    End Sub
+
+    ''' <summary>Riporta tutte le scelte e i valori a quelli iniziali della finestra.</summary>
+    Private Sub bt_azzera_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_azzera.Click
+        ctr_a2_rqd.NumValore = 70.0
+        ctr_a1_Is.NumValore = 5.0
+        ctr_a1_r.NumValore = 1.0
+        rb_A1_K.Checked = True
+        rb_A6_1_1.Checked = True
+        rb_jn_1.Checked = True
+        rb_jr_1.Checked = True
+        rb_ja_1_1.Checked = True
+        rb_jw_1.Checked = True
+    End Sub
+
+    ''' <summary>
     ''' If the dialog was opened with ShowDialog, closing it this way leaves DialogResult as Cancel.
     ''' </summary>
     Private Sub bt_annulla_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_annulla.Click

@@ -102,6 +102,7 @@ Public Module Module1_plt
         b_centro = 1
         c_sotto = 2
         d_quota = 3
+        e_bicchiereCima = 4
     End Enum
 
     Public Enum tipo_ferro_sup
@@ -173,6 +174,15 @@ Public Module Module1_plt
     Public Enum ApprocciNTC
         approccio1 = 1
         approccio2 = 2
+    End Enum
+
+    ''' <summary>
+    ''' Comportamento del terreno nelle verifiche geotecniche di un caso (bit di
+    ''' MideVan.Geo.Comportamento): a lungo termine (drenato) e a breve termine (non drenato).
+    ''' </summary>
+    <Flags()> Public Enum TipoCombTrave1
+        CarCompLung = MideVan.Geo.Comportamento.Drenato
+        CarCompNonLung = MideVan.Geo.Comportamento.NonDrenato
     End Enum
 #End Region
 
@@ -679,7 +689,7 @@ Public Module Module1_plt
     Public PL4_DM_acc_gammaS As Double
     Public PL4_DM_acc_nOmol As Double
     Public PL4_DM_acc_sigmaAmm As Double
-    Public PL4_DM_acc_tipoAcc As Double
+    Public PL4_DM_acc_tipoAcc As Integer
     Public PL4_DM_cls_alfacc(2) As Double
     Public PL4_DM_cls_alphaT(2) As Double
     Public PL4_DM_cls_descr(2) As String
@@ -706,7 +716,7 @@ Public Module Module1_plt
     Public PL4_EC_acc_fyd As Double
     Public PL4_EC_acc_fyk As Double
     Public PL4_EC_acc_gammaS As Double
-    Public PL4_EC_acc_tipoAcc As Double
+    Public PL4_EC_acc_tipoAcc As Integer
     Public PL4_EC_cls_alfacc(2) As Double
     Public PL4_EC_cls_alphaT(2) As Double
     Public PL4_EC_cls_descr(2) As String
@@ -866,6 +876,82 @@ Public Module Module1_plt
     Public PL9_ver(MAX_PM) As VerifichePuntoMaglia
     Public PL9_tra(MAX_TRAVI) As VerificheTrave
     Public PL9_Volum(MAX_PM) As VolumiPuntoMaglia
+#End Region
+
+#Region "Stato del lavoro e opzioni"
+    ' stato delle analisi e della relazione
+    Public RelazioneOk As Boolean
+    Public AnalisiGeoOK As Boolean
+    Public AnalisiStrOK As Boolean
+    ''' <summary>Vero quando l'armatura dei plinti è definita (le verifiche strutturali la richiedono).</summary>
+    Public armOk As Boolean = True
+    ''' <summary>Perimetro di punzonamento DM a metà altezza (45°) invece che all'altezza utile.</summary>
+    Public MetaAltPunz As Boolean
+    ''' <summary>Interpolazione dei dati delle prove penetrometriche nei cedimenti.</summary>
+    Public SptInterpola As Boolean
+    ''' <summary>Vero mentre si disegna la distinta delle armature.</summary>
+    Public Distinta As Boolean
+    ''' <summary>Punto maglia con terreno coesivo sotto la fondazione (capacità portante anche non drenata).</summary>
+    Public capor_VerCoe(MAX_PM) As Boolean
+    ''' <summary>Nodo base del modello da cui sono stati importati i sestetti (-1: nessuna importazione).</summary>
+    Public imp_dw_nodobase As Integer = -1
+
+    ' intestazione della relazione
+    Public pl_filogo As String = String.Empty
+    Public pl_commit As String = String.Empty
+    Public pl_descprg As String = String.Empty
+    Public pl_dirlav As String = String.Empty
+    Public pl_impresa As String = String.Empty
+    Public pl_locsito As String = String.Empty
+    Public pl_proget As String = String.Empty
+
+    ' computo metrico: costi unitari (cls a mc, acciaio a daN) e risultati
+    Public pl1_cmp_cuCls As Double
+    Public pl1_cmp_cuClsMgr As Double
+    Public pl1_cmp_cuAcc As Double
+    Public cmp_v_pl, cmp_p_pl, cmp_v_mgr, cmp_p_mgr, cmp_v_tot, cmp_p_tot As Double
+    Public cmp_p_acc_pl, cmp_p_acc_mgr, cmp_p_acc_tot As Double
+    Public cmp_c_cls_tot, cmp_c_clsmgr_tot, cmp_c_acc_tot, cmp_c_tot As Double
+
+    ' capitoli della relazione (OpzRelazione) e casi della relazione delle tensioni (OpzRelSigma)
+    Public rel_cb_1, rel_cb_2, rel_cb_3, rel_cb_4, rel_cb_5, rel_cb_6, rel_cb_7, rel_cb_8, rel_cb_9, rel_cb_10 As Boolean
+    Public rel_cb_11, rel_cb_11b, rel_cb_12, rel_cb_13, rel_cb_14, rel_cb_15, rel_cb_16, rel_cb_17, rel_cb_18 As Boolean
+    Public rel_cb_19, rel_cb_20, rel_cb_21, rel_cb_22, rel_cb_23, rel_cb_24 As Boolean
+    Public rel_sig_cb_1, rel_sig_cb_2, rel_sig_cb_3, rel_sig_cb_4, rel_sig_cb_5, rel_sig_cb_6 As Boolean
+    Public rel_sig_cb_7, rel_sig_cb_8, rel_sig_cb_9, rel_sig_cb_10, rel_sig_cb_11, rel_sig_cb_12 As Boolean
+
+    ' tabella riassuntiva delle verifiche nella relazione: nomi delle verifiche e colori
+    Public tabvertot_nomi As Boolean = True
+    Public tmp_col1 As Color = Color.Green
+    Public tmp_col2 As Color = Color.Red
+    Public tmp_col3 As Color = Color.Orange
+    Public tmp_col4 As Color = Color.Gray
+    Public tmp_col5 As Color = Color.Black
+    Public tmp_col6 As Color = Color.White
+#End Region
+
+#Region "Risultati dei pali"
+    ' capacità portante di ogni palo dei punti maglia: fattore di sicurezza, sforzo normale,
+    ' portate a compressione e a trazione, caso e sestetto
+    Public ris_cp_pal_Fs(MAX_PM, MAX_PALI) As Double
+    Public ris_cp_pal_N(MAX_PM, MAX_PALI) As Double
+    Public ris_cp_pal_Qc(MAX_PM, MAX_PALI) As Double
+    Public ris_cp_pal_Qt(MAX_PM, MAX_PALI) As Double
+    Public ris_cp_pal_ic(MAX_PM, MAX_PALI) As Integer
+    Public ris_cp_pal_is(MAX_PM, MAX_PALI) As Integer
+
+    ' sollecitazioni massime e minime per tipo di palo: punto maglia, caso, sestetto e palo
+    ' (-1: nessuno)
+    Public SMTP_NorMax_ipm(MAX_TIPI), SMTP_NorMax_icas(MAX_TIPI), SMTP_NorMax_ises(MAX_TIPI), SMTP_NorMax_ipal(MAX_TIPI) As Integer
+    Public SMTP_NorMin_ipm(MAX_TIPI), SMTP_NorMin_icas(MAX_TIPI), SMTP_NorMin_ises(MAX_TIPI), SMTP_NorMin_ipal(MAX_TIPI) As Integer
+    Public SMTP_MomXMax_ipm(MAX_TIPI), SMTP_MomXMax_icas(MAX_TIPI), SMTP_MomXMax_ises(MAX_TIPI), SMTP_MomXMax_ipal(MAX_TIPI) As Integer
+    Public SMTP_MomXMin_ipm(MAX_TIPI), SMTP_MomXMin_icas(MAX_TIPI), SMTP_MomXMin_ises(MAX_TIPI), SMTP_MomXMin_ipal(MAX_TIPI) As Integer
+    Public SMTP_MomYMax_ipm(MAX_TIPI), SMTP_MomYMax_icas(MAX_TIPI), SMTP_MomYMax_ises(MAX_TIPI), SMTP_MomYMax_ipal(MAX_TIPI) As Integer
+    Public SMTP_MomYMin_ipm(MAX_TIPI), SMTP_MomYMin_icas(MAX_TIPI), SMTP_MomYMin_ises(MAX_TIPI), SMTP_MomYMin_ipal(MAX_TIPI) As Integer
+    Public SMTP_TagXMax_ipm(MAX_TIPI), SMTP_TagXMax_icas(MAX_TIPI), SMTP_TagXMax_ises(MAX_TIPI), SMTP_TagXMax_ipal(MAX_TIPI) As Integer
+    Public SMTP_TagXMin_ipm(MAX_TIPI), SMTP_TagXMin_icas(MAX_TIPI), SMTP_TagXMin_ises(MAX_TIPI), SMTP_TagXMin_ipal(MAX_TIPI) As Integer
+    Public SMTP_TagYMax_ipm(MAX_TIPI), SMTP_TagYMax_icas(MAX_TIPI), SMTP_TagYMax_ises(MAX_TIPI), SMTP_TagYMax_ipal(MAX_TIPI) As Integer
+    Public SMTP_TagYMin_ipm(MAX_TIPI), SMTP_TagYMin_icas(MAX_TIPI), SMTP_TagYMin_ises(MAX_TIPI), SMTP_TagYMin_ipal(MAX_TIPI) As Integer
 #End Region
 
 End Module

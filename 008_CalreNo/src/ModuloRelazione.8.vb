@@ -12,7 +12,7 @@ Partial Module ModuloRelazione
         Dim contaPunt, i As Integer
 
         Dim UMis As UMisConvenzioni = UMisConvenzioni.Predefinito
-        Dim OpzTesto As UMis.OpzTesto = UMis.OpzTesto.Predefinito
+        Dim OpzTesto As UMis.OpzTesto = MideVan.UMis.OpzTesto.Predefinito
         Dim pr As RelEParagrafo, tit As RelETitolo, vuoto As RelEImmagine
 
         contaPunt = 0

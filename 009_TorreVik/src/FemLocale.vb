@@ -2037,7 +2037,7 @@ riprova_fondazione:
         If MuroBloccatoKa() = True Then Return 1
 
         Dim cats As NorNTC14gen08.CategoriaSottosuolo = ConvertiCS_NTC(SSM1_CatSott)
-        Dim betam As Double = NorNTC14gen08.CoefBetaEmmeCap7p11pII(SSM1_ag, cats)
+        Dim betam As Double = NorNTC14gen08.CoefBetaEmmeCap7p11pII(SSM1_ag / 9.81, cats)
 
         Return betam
 
@@ -2046,7 +2046,7 @@ riprova_fondazione:
     Public Function CalcolaBetaS_NTC() As Double
 
         Dim cats As NorNTC14gen08.CategoriaSottosuolo = ConvertiCS_NTC(SSM1_CatSott)
-        Dim betas As Double = NorNTC14gen08.CoefBetaEsseCap7p11pI(SSM1_ag, cats)
+        Dim betas As Double = NorNTC14gen08.CoefBetaEsseCap7p11pI(SSM1_ag / 9.81, cats)
 
         Return betas
 

@@ -467,7 +467,7 @@ Partial Module Module1_mur
                     Return "Marl"
                 Case BustDoixTipoSuolo.CalcariMarnosi
                     Return "Marly limestone"
-                Case BustDoixTipoSuolo.GessoAlteratoFratturato
+                Case BustDoixTipoSuolo.GessoAlteratoEFratturato
                     Return "Weathered or Fragmented Chalk"
                 Case BustDoixTipoSuolo.RocciaAlterataFratturata
                     Return "Weathered or Fragmented Rock"
@@ -496,7 +496,7 @@ Partial Module Module1_mur
                 Return "Marna"
             Case BustDoixTipoSuolo.CalcariMarnosi
                 Return "CalcariMarnosi"
-            Case BustDoixTipoSuolo.GessoAlteratoFratturato
+            Case BustDoixTipoSuolo.GessoAlteratoEFratturato
                 Return "Gesso Alterato e Fratturato"
             Case BustDoixTipoSuolo.RocciaAlterataFratturata
                 Return "Roccia Alterata e Fratturata"

@@ -943,66 +943,66 @@ Partial Module Module1_mur
     '-                                      STATICO                                                              -
     '-------------------------------------------------------------------------------------------------------------
     '
-    Public RIS_D_Ma() As Double
-    Public RIS_D_Na() As Double
-    Public RIS_D_Ta() As Double
-    Public RIS_D_Mr() As Double
-    Public RIS_D_Nr() As Double
-    Public RIS_D_Tr() As Double
-    Public RIS_D_FS() As Double
+    Public RIS_D_Ma(50) As Double
+    Public RIS_D_Na(50) As Double
+    Public RIS_D_Ta(50) As Double
+    Public RIS_D_Mr(50) As Double
+    Public RIS_D_Nr(50) As Double
+    Public RIS_D_Tr(50) As Double
+    Public RIS_D_FS(50) As Double
     '
-    Public RIS_Cp_QappD() As Double
-    Public RIS_Cp_QappND() As Double
-    Public RIS_Cp_QlimD() As Double
-    Public RIS_Cp_QlimND() As Double
-    Public RIS_Cp_BridD() As Double
-    Public RIS_Cp_BridND() As Double
-    Public RIS_Cp_NlimD() As Double
-    Public RIS_Cp_NlimND() As Double
-    Public RIS_Cp_Fs_d() As Double
-    Public RIS_Cp_Fs_nd() As Double
-    Public RIS_Cp_pal_Fsc(,) As Double
-    Public RIS_Cp_pal_Fst(,) As Double
-    Public RIS_Cp_pal_N(,) As Double
-    Public RIS_Cp_pal_NTot() As Double
-    Public RIS_Cp_pal_Qc(,) As Double
-    Public RIS_Cp_pal_Qt(,) As Double
-    Public RIS_Cp_pal_QcTot() As Double
-    Public RIS_Cp_pal_QtTot() As Double
-    Public RIS_Cp_pal_Fstr(,) As Double
-    Public RIS_Cp_pal_T(,) As Double
-    Public RIS_Cp_pal_Tr(,) As Double
-    Public RIS_Cp_fpp_NTot() As Double
-    Public RIS_Cp_fpp_NlimD() As Double
-    Public RIS_Cp_fpp_NlimND() As Double
-    Public RIS_Cp_fpp_Fs_d() As Double
-    Public RIS_Cp_fpp_Fs_nd() As Double
+    Public RIS_Cp_QappD(50) As Double
+    Public RIS_Cp_QappND(50) As Double
+    Public RIS_Cp_QlimD(50) As Double
+    Public RIS_Cp_QlimND(50) As Double
+    Public RIS_Cp_BridD(50) As Double
+    Public RIS_Cp_BridND(50) As Double
+    Public RIS_Cp_NlimD(50) As Double
+    Public RIS_Cp_NlimND(50) As Double
+    Public RIS_Cp_Fs_d(50) As Double
+    Public RIS_Cp_Fs_nd(50) As Double
+    Public RIS_Cp_pal_Fsc(50, 20) As Double
+    Public RIS_Cp_pal_Fst(50, 20) As Double
+    Public RIS_Cp_pal_N(50, 20) As Double
+    Public RIS_Cp_pal_NTot(50) As Double
+    Public RIS_Cp_pal_Qc(50, 20) As Double
+    Public RIS_Cp_pal_Qt(50, 20) As Double
+    Public RIS_Cp_pal_QcTot(50) As Double
+    Public RIS_Cp_pal_QtTot(50) As Double
+    Public RIS_Cp_pal_Fstr(50, 20) As Double
+    Public RIS_Cp_pal_T(50, 20) As Double
+    Public RIS_Cp_pal_Tr(50, 20) As Double
+    Public RIS_Cp_fpp_NTot(50) As Double
+    Public RIS_Cp_fpp_NlimD(50) As Double
+    Public RIS_Cp_fpp_NlimND(50) As Double
+    Public RIS_Cp_fpp_Fs_d(50) As Double
+    Public RIS_Cp_fpp_Fs_nd(50) As Double
     '
-    Public RIS_Sc_VappD() As Double
-    Public RIS_Sc_VappND() As Double
-    Public RIS_Sc_VlimND() As Double
-    Public RIS_Sc_VlimD() As Double
-    Public RIS_Sc_Fs_d() As Double
-    Public RIS_Sc_Fs_nd() As Double
+    Public RIS_Sc_VappD(50) As Double
+    Public RIS_Sc_VappND(50) As Double
+    Public RIS_Sc_VlimND(50) As Double
+    Public RIS_Sc_VlimD(50) As Double
+    Public RIS_Sc_Fs_d(50) As Double
+    Public RIS_Sc_Fs_nd(50) As Double
     '
-    Public RIS_ER_fs() As Double
-    Public RIS_ER_Mmom_pp_s() As Double
-    Public RIS_ER_Mmom_pt_s() As Double
-    Public RIS_ER_Mmom_am_s() As Double
-    Public RIS_ER_Mmom_am_r() As Double
-    Public RIS_ER_Mmom_an_s() As Double
-    Public RIS_ER_Mmom_st_s() As Double
-    Public RIS_ER_Mmom_st_r() As Double
-    Public RIS_ER_Mmom_s() As Double
-    Public RIS_ER_Mmom_r() As Double
-    Public RIS_Sp_FsCen(,) As Double
-    Public RIS_Sp_Ic() As Integer
+    Public RIS_ER_fs(50) As Double
+    Public RIS_ER_Mmom_pp_s(50) As Double
+    Public RIS_ER_Mmom_pt_s(50) As Double
+    Public RIS_ER_Mmom_am_s(50) As Double
+    Public RIS_ER_Mmom_am_r(50) As Double
+    Public RIS_ER_Mmom_an_s(50) As Double
+    Public RIS_ER_Mmom_st_s(50) As Double
+    Public RIS_ER_Mmom_st_r(50) As Double
+    Public RIS_ER_Mmom_s(50) As Double
+    Public RIS_ER_Mmom_r(50) As Double
+    Public RIS_Sp_FsCen(50, 150) As Double
+    Public RIS_Sp_Ic(50) As Integer
     '
-    Public RIS_Sp_Mc() As MCalPendioEquLimite
+    Public RIS_Sp_Mc(50) As MCalPendioEquLimite
     '
-    Public RIS_Sp_spnpt() As Integer
-    Public RIS_Sp_spcx(,) As Double
-    Public RIS_Sp_spcz(,) As Double
+    Public RIS_Sp_spnpt(50) As Integer
+    Public RIS_Sp_spcx(50, 500) As Double
+    Public RIS_Sp_spcz(50, 500) As Double
 
     Public dxfl As DXFLettoreGeometria
 
@@ -1069,24 +1069,24 @@ Partial Module Module1_mur
     Public poldb_prfVi_muro As G2dPolilinea
 
     Public poldb_muro As G2dPoligono
-    Public strdb_pint() As SDaTVector(Of InfoPuntoIntersezione)
-    Public strdb_pm() As G2dPunto
-    Public strdb_p1mi() As InfoPuntoIntersezione
-    Public strdb_p2me() As InfoPuntoIntersezione
-    Public strdb_p1vi() As InfoPuntoIntersezione
-    Public strdb_p2ve() As InfoPuntoIntersezione
-    Public poldb_str(,) As G2dPoligono
-    Public poldb_str_n() As Integer
-    Public poldb_str_pt(,) As G2dPunto
+    Public strdb_pint(10) As SDaTVector(Of InfoPuntoIntersezione)
+    Public strdb_pm(10) As G2dPunto
+    Public strdb_p1mi(10) As InfoPuntoIntersezione
+    Public strdb_p2me(10) As InfoPuntoIntersezione
+    Public strdb_p1vi(10) As InfoPuntoIntersezione
+    Public strdb_p2ve(10) As InfoPuntoIntersezione
+    Public poldb_str(20, 10) As G2dPoligono
+    Public poldb_str_n(10) As Integer
+    Public poldb_str_pt(20, 10) As G2dPunto
     Public strdb_f1mi As G2dPunto
     Public strdb_f2me As G2dPunto
     Public strdb_f1vi As G2dPunto
     Public strdb_f2ve As G2dPunto
 
     Public poldb_falda As G2dPoligono
-    Public poldb_zona1() As G2dPoligono
+    Public poldb_zona1(20) As G2dPoligono
     Public poldb_zona1_n As Integer
-    Public poldb_zona2() As G2dPoligono
+    Public poldb_zona2(20) As G2dPoligono
     Public poldb_zona2_n As Integer
 
     ''' <summary>
@@ -1095,22 +1095,23 @@ Partial Module Module1_mur
     ''' </summary>
     Public f2d As MideVan2.fem2d
     ''' <summary>
-    ''' The FEM_p arrays are Nothing until sized. Their Integer elements start at 0, and FEM_pFc and
-    ''' the other scalar FEM_p fields also start at 0 until assigned.
+    ''' The FEM_p arrays hold one node index per concio, anchor, load, restraint or pile. Their
+    ''' Integer elements start at 0, and FEM_pFc and the other scalar FEM_p fields also start at 0
+    ''' until assigned.
     ''' </summary>
-    Public FEM_pSup() As Integer
-    Public FEM_pInf() As Integer
-    Public FEM_pTir() As Integer
-    Public FEM_pTi2() As Integer
-    Public FEM_pCsc() As Integer
-    Public FEM_pVin() As Integer
+    Public FEM_pSup(16) As Integer
+    Public FEM_pInf(16) As Integer
+    Public FEM_pTir(20) As Integer
+    Public FEM_pTi2(20) As Integer
+    Public FEM_pCsc(40) As Integer
+    Public FEM_pVin(10) As Integer
     Public FEM_pFc As Integer
     Public FEM_pFdx0 As Integer
     Public FEM_pFdx1 As Integer
 
     Public FEM_pFsx0 As Integer
     Public FEM_pFsx1 As Integer
-    Public FEM_pPal() As Integer
+    Public FEM_pPal(20) As Integer
     Public FEM_pDnt_S As Integer
     Public FEM_pDnt_I As Integer
 

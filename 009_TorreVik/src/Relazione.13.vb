@@ -338,7 +338,7 @@ Partial Module Relazione
             For i As Integer = 0 To ESG1_tirt_num - 1
                 ' All front-view pieces use the x of the last vertex of poldb_prfM as their
                 ' reference, so that polygon must hold at least one vertex.
-                Disegni.DisegnaTirante_Prospetto(dcd, i, poldb_prfM.get_Vertice(poldb_prfM.NumVertici - 1).x)
+                Disegni.DisegnaTirante_Prospetto(dcd, i, poldb_prfM.Vertice(poldb_prfM.NumVertici - 1).x)
             Next
         End If
 
@@ -354,22 +354,22 @@ Partial Module Relazione
             ss.Ordina(New GenCoppiaStr(Of Integer, Double).ConfrontaPerEle2Decr())
             For i As Integer = 0 To ESG1_pali_num - 1
                 ' Ele1 is the original pile index. The loop position i is only the sorted order.
-                Disegni.DisegnaPalo_Prospetto(dcd, ss(i).Ele1, poldb_prfM.get_Vertice(poldb_prfM.NumVertici - 1).x)
+                Disegni.DisegnaPalo_Prospetto(dcd, ss(i).Ele1, poldb_prfM.Vertice(poldb_prfM.NumVertici - 1).x)
             Next
         End If
 
         If ESG1_dent_si Then
             dcd.Livelli.Attiva("Dente_p")
-            Disegni.DisegnaDente_Prospetto(dcd, poldb_prfM.get_Vertice(poldb_prfM.NumVertici - 1).x)
+            Disegni.DisegnaDente_Prospetto(dcd, poldb_prfM.Vertice(poldb_prfM.NumVertici - 1).x)
         End If
 
         dcd.Livelli.Attiva("Fondazione")
-        Disegni.DisegnaFondazione_Prospetto(dcd, Disegni.Tipo_Disegno.Standard, poldb_prfM.get_Vertice(poldb_prfM.NumVertici - 1).x, 0)
+        Disegni.DisegnaFondazione_Prospetto(dcd, Disegni.Tipo_Disegno.Standard, poldb_prfM.Vertice(poldb_prfM.NumVertici - 1).x, 0)
 
         dcd.Livelli.Attiva("Conci")
         ' As in plan, conci are drawn from the last index down to 0.
         For ic As Integer = ESG1_elev_conc_num - 1 To 0 Step -1
-            Disegni.DisegnaConcio_Prospetto(dcd, ic, Disegni.Tipo_Disegno.Standard, poldb_prfM.get_Vertice(poldb_prfM.NumVertici - 1).x, 0)
+            Disegni.DisegnaConcio_Prospetto(dcd, ic, Disegni.Tipo_Disegno.Standard, poldb_prfM.Vertice(poldb_prfM.NumVertici - 1).x, 0)
         Next
         Try
             Dim img = Cad.ImmagineBitmap(dcd, 1000)

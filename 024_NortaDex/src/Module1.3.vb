@@ -11,7 +11,7 @@ Partial Public Module Module1
     ''' ottengono ripetendo generazione e calcolo.
     ''' </summary>
     Private ReadOnly NomiDati() As String = { _
-        "gp_norma", "gp_attsis", "gp_kh", "gp_kv", "gp_fellen", "gp_bishop", "gp_janbus", "gp_janbuc", "gp_morpri", "gp_spence", "gp_sarma", _
+        "gp_titolo", "gp_commit", "gp_locali", "gp_proget", "gp_norma", "gp_attsis", "gp_kh", "gp_kv", "gp_fellen", "gp_bishop", "gp_janbus", "gp_janbuc", "gp_morpri", "gp_spence", "gp_sarma", _
         "gp_attcar", "gp_attfal", "gp_attint", "gp_attgra", "gp_attrin", _
         "gp_numstra", "gp_punstr", "gp_xistra", "gp_yistra", "gp_terstr", "gp_nomstr", _
         "gp_numter", "gp_nomter", "gp_colore", "gp_punret", "gp_gamter", "gp_gamsat", "gp_coeter", "gp_fiater", "gp_cunter", "gp_nondre", _

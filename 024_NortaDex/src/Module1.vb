@@ -191,6 +191,9 @@ Public Module Module1
     Public gp_profil As InserimStrati
     Public gp_verso As Integer = 1              ' +1 il pendio scende verso x crescenti, -1 verso x decrescenti
 
+    ' dati generali del progetto
+    Public gp_titolo, gp_commit, gp_locali, gp_proget As String
+
     ' normativa, sisma e fattori parziali
     Public gp_norma As Norma
     Public gp_attsis As Boolean, gp_kh As Double, gp_kv As Double

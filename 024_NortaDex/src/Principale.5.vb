@@ -6,7 +6,7 @@ Partial Public Class Principale
 	Inherits Form
 
 	' Disegna tutto.
-	Public Sub CadDisegnaTutto(ByVal ottim As Boolean)
+	Public Sub CadDisegnaTutto(Optional ByVal ottim As Boolean = False)
 		' Drawing stays suspended until the end of the method, so the control never paints the
 		' half-rebuilt section.
 		m_minicad.CadSospendiDisegno = True
@@ -437,7 +437,7 @@ Partial Public Class Principale
 		FunzMouseClick(e)
 	End Sub
 
-	Private Sub ChiudiFunzioneToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub ChiudiFunzioneToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ChiudiFunzioneToolStripMenuItem.Click
 		If f_funatt = NumeroFunzione.Nessuna Then
 			ChiudiFunzioneToolStripMenuItem.Visible = False
 		Else
@@ -456,20 +456,20 @@ Partial Public Class Principale
 		End If
 	End Sub
 
-	Private Sub ZoomFinestraToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub ZoomFinestraToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ZoomFinestraToolStripMenuItem.Click
 		FunzAvvia(NumeroFunzione.ZoomFinestra)
 	End Sub
 
-	Private Sub OttimizzaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub OttimizzaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles OttimizzaToolStripMenuItem.Click
 		m_minicad.CadVistaOttimizza()
 	End Sub
 
-	Private Sub MisuraDistanzaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub MisuraDistanzaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MisuraDistanzaToolStripMenuItem.Click
 		FunzAvvia(NumeroFunzione.MisuraDistanza)
 
 	End Sub
 
-	Private Sub ProprietàStratoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub ProprietàStratoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ProprietàStratoToolStripMenuItem.Click
 		' gp_strclik comes from the last mouse move over the drawing.
 		If gp_strclik = -1 Then
 			MessageBox.Show("Punto al di fuori della stratigrafia.", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -484,7 +484,7 @@ Partial Public Class Principale
 
 	End Sub
 
-	Private Sub ProprietàTiranteToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub ProprietàTiranteToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ProprietàTiranteToolStripMenuItem.Click
 		Dim Location As New G2dPunto(MousePosition.X, MousePosition.Y)
 		Dim propStati As New ProprTirante
 		propStati.StartPosition = FormStartPosition.Manual
@@ -496,7 +496,7 @@ Partial Public Class Principale
 		End If
 	End Sub
 
-	Private Sub CancellaTiranteToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub CancellaTiranteToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CancellaTiranteToolStripMenuItem.Click
 		' The backup is taken before deleting so the deletion can be undone; gp_tirind is the
 		' anchor last hovered.
 		BackUpCrea()
@@ -504,7 +504,7 @@ Partial Public Class Principale
 		CadDisegnaTutto(False)
 	End Sub
 
-	Private Sub ProprietàTerraRinforzataToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub ProprietàTerraRinforzataToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ProprietàTerraRinforzataToolStripMenuItem.Click
 		Dim Location As New G2dPunto(MousePosition.X, MousePosition.Y)
 		Dim proprTerraRinforzata As New ProprTerreRin
 		proprTerraRinforzata.StartPosition = FormStartPosition.Manual
@@ -523,7 +523,7 @@ Partial Public Class Principale
 
 	End Sub
 
-	Private Sub CancellaTerraRinforzataToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+	Private Sub CancellaTerraRinforzataToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CancellaTerraRinforzataToolStripMenuItem.Click
 		' The backup is taken before deleting; gp_terind is the reinforced earth last hovered.
 		BackUpCrea()
 		CancellaTerrarinf(gp_terind)

@@ -11,7 +11,7 @@ Imports MideVan.Conv
 Partial Public Class Principale
     Inherits System.Windows.Forms.Form
 
-    Private Sub ProprietàMuroToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ProprietàMuroToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ProprietàMuroToolStripMenuItem.Click
         ' MousePosition is in screen coordinates, which is what Location expects for a top-level
         ' dialog with Manual start position, so the dialog opens at the cursor.
         Dim PuntoC As New G2dPunto(Control.MousePosition.X, Control.MousePosition.Y)
@@ -39,14 +39,14 @@ Partial Public Class Principale
         End If
     End Sub
 
-    Private Sub CancellaMuroToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub CancellaMuroToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CancellaMuroToolStripMenuItem.Click
         ' The backup is taken before the deletion so the previous state can be restored.
         BackUpCrea()
         CancellaMuro(gp_murind)
         CadDisegnaTutto()
     End Sub
 
-    Private Sub ProprietàCaricoToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ProprietàCaricoToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ProprietàCaricoToolStripMenuItem.Click
         Dim PuntoC As New G2dPunto(Control.MousePosition.X, Control.MousePosition.Y)
 
         Dim pprCar As New ProprCarico
@@ -61,7 +61,7 @@ Partial Public Class Principale
         End If
     End Sub
 
-    Private Sub CancellaCaricoToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub CancellaCaricoToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CancellaCaricoToolStripMenuItem.Click
         Dim ris As DialogResult
         BackUpCrea()
         ' The user is asked only when results exist; answering No returns before anything is
@@ -106,7 +106,7 @@ Partial Public Class Principale
         End If
     End Sub
 
-    Private Sub ProprietàGradonaturaToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ProprietàGradonaturaToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ProprietàGradonaturaToolStripMenuItem.Click
         Dim PuntoC As New G2dPunto(Control.MousePosition.X, Control.MousePosition.Y)
 
         Dim pprGra As New ProprGradon
@@ -132,13 +132,13 @@ Partial Public Class Principale
         End If
     End Sub
 
-    Private Sub CancellaGradonaturaToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub CancellaGradonaturaToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CancellaGradonaturaToolStripMenuItem.Click
         BackUpCrea()
         CancellaGradonatura(gp_graind)
         CadDisegnaTutto()
     End Sub
 
-    Private Sub ProprietàPalificataToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ProprietàPalificataToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ProprietàPalificataToolStripMenuItem.Click
         Dim PuntoC As New G2dPunto(Control.MousePosition.X, Control.MousePosition.Y)
 
         Dim pprPal As New ProprPalificata
@@ -153,13 +153,13 @@ Partial Public Class Principale
         End If
     End Sub
 
-    Private Sub CancellaPalificataToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub CancellaPalificataToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CancellaPalificataToolStripMenuItem.Click
         BackUpCrea()
         CancellaPalificata(gp_palind)
         CadDisegnaTutto()
     End Sub
 
-    Private Sub ProprietàRinterroToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ProprietàRinterroToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ProprietàRinterroToolStripMenuItem.Click
         Dim PuntoC As New G2dPunto(Control.MousePosition.X, Control.MousePosition.Y)
 
         Dim pprRin As New ProprRinterro
@@ -184,13 +184,13 @@ Partial Public Class Principale
         End If
     End Sub
 
-    Private Sub CancellaRinterroToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub CancellaRinterroToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CancellaRinterroToolStripMenuItem.Click
         BackUpCrea()
         CancellaRinterro(gp_rinind)
         CadDisegnaTutto()
     End Sub
 
-    Private Sub ProprietàFaldaToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ProprietàFaldaToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ProprietàFaldaToolStripMenuItem.Click
         Dim fal As New Falda
 
         fal.ShowDialog()
@@ -228,7 +228,7 @@ Partial Public Class Principale
         Me.Text = g_dp.IntestazioneProgramma()
     End Sub
 
-    Private Sub Nuovo_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Nuovo_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Nuovo.Click
         Dim messaggio As DialogResult
         messaggio = MessageBox.Show("Salvare le mofiche a " + g_dp.NomeFile + "?", g_dp.TitoloProg, MessageBoxButtons.YesNoCancel, MessageBoxIcon.Exclamation, MessageBoxDefaultButton.Button1)
         If messaggio = Windows.Forms.DialogResult.Cancel Then Exit Sub
@@ -286,7 +286,7 @@ Partial Public Class Principale
         End If
     End Sub
 
-    Private Sub Apri_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Apri_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Apri.Click
         Dim result As Boolean
 
         g_dp.DatiModificati = True
@@ -326,7 +326,7 @@ Partial Public Class Principale
         g_dp.ProgSalvaFile(SaveFileDialog1, AddressOf FileSalva, True)
     End Sub
 
-    Private Sub Salva_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Salva_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Salva.Click
         g_dp.ProgSalvaFile(SaveFileDialog1, AddressOf FileSalva, True)
     End Sub
 
@@ -347,7 +347,7 @@ Partial Public Class Principale
         datgen.ShowDialog(Me)
     End Sub
 
-    Private Sub DatiGenerali_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub DatiGenerali_Click(ByVal sender As Object, ByVal e As EventArgs) Handles DatiGenerali.Click
         ' Toolbar handlers delegate to the menu handlers, so both paths share the same guards and
         ' prompts.
         Call GeneraliToolStripMenuItem_Click(sender, e)
@@ -377,7 +377,7 @@ Partial Public Class Principale
 
     End Sub
 
-    Private Sub Normativa_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Normativa_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Normativa.Click
         Call NormativaToolStripMenuItem_Click(sender, e)
     End Sub
 
@@ -440,7 +440,7 @@ Partial Public Class Principale
         End If
     End Sub
 
-    Private Sub InserimentoStrati_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub InserimentoStrati_Click(ByVal sender As Object, ByVal e As EventArgs) Handles InserimentoStrati.Click
         Call InserimentoStratiToolStripMenuItem_Click(sender, e)
     End Sub
 
@@ -463,7 +463,7 @@ Partial Public Class Principale
         End If
     End Sub
 
-    Private Sub Falda_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Falda_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Falda.Click
         Call InserimentoFaldaToolStripMenuItem_Click(sender, e)
     End Sub
 
@@ -491,7 +491,7 @@ Partial Public Class Principale
         CadDisegnaTutto()
     End Sub
 
-    Private Sub CoordinateStrati_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub CoordinateStrati_Click(ByVal sender As Object, ByVal e As EventArgs) Handles CoordinateStrati.Click
         Call CoordinateStratiToolStripMenuItem_Click(sender, e)
     End Sub
 
@@ -533,7 +533,7 @@ Partial Public Class Principale
         End If
     End Sub
 
-    Private Sub ProprietàTerreni_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub ProprietàTerreni_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ProprietàTerreni.Click
         Call ProprietàTerreniToolStripMenuItem_Click(sender, e)
     End Sub
 
@@ -550,7 +550,7 @@ Partial Public Class Principale
         astp.Show()
     End Sub
 
-    Private Sub AssegnaProprietà_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub AssegnaProprietà_Click(ByVal sender As Object, ByVal e As EventArgs) Handles AssegnaProprietà.Click
         Call AssegnaProprietàToolStripMenuItem_Click(sender, e)
     End Sub
 
@@ -582,7 +582,7 @@ Partial Public Class Principale
         End If
     End Sub
 
-    Private Sub Carichi_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Carichi_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Carichi.Click
         Call CarichiToolStripMenuItem_Click(sender, e)
     End Sub
 
@@ -613,7 +613,7 @@ Partial Public Class Principale
         End If
     End Sub
 
-    Private Sub EliminaCarichi_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub EliminaCarichi_Click(ByVal sender As Object, ByVal e As EventArgs) Handles EliminaCarichi.Click
         Call EliminaCarichiToolStripMenuItem_Click(sender, e)
     End Sub
 
@@ -632,7 +632,7 @@ Partial Public Class Principale
         of_int.Show()
     End Sub
 
-    Private Sub Interventi_Click(ByVal sender As Object, ByVal e As EventArgs)
+    Private Sub Interventi_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Interventi.Click
         Call InterventiToolStripMenuItem_Click(sender, e)
     End Sub
 

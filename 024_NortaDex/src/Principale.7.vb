@@ -34,7 +34,7 @@ Partial Public Class Principale
     ''' <summary>
     ''' Shares the checks of the menu handler, so toolbar and menu behave the same.
     ''' </summary>
-    Private Sub EliminaInterventi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub EliminaInterventi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EliminaInterventi.Click
         EliminaInterventiToolStripMenuItem_Click(sender, e)
     End Sub
 
@@ -59,7 +59,7 @@ Partial Public Class Principale
         Me.AddOwnedForm(of_rin)
         of_rin.Show()
     End Sub
-    Private Sub ScaviRinterri_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ScaviRinterri_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ScaviRinterri.Click
         ScaviRinterriToolStripMenuItem_Click(sender, e)
     End Sub
     ''' <summary>
@@ -99,7 +99,7 @@ Partial Public Class Principale
         End If
 
     End Sub
-    Private Sub EliminaScaRin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub EliminaScaRin_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EliminaScaRin.Click
         EliminaScaviRinterriToolStripMenuItem_Click(sender, e)
     End Sub
 #End Region
@@ -280,7 +280,7 @@ Partial Public Class Principale
         ' shown result.
         cb_metodi.Visible = False
     End Sub
-    Private Sub GeneraliCalcolo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub GeneraliCalcolo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles GeneraliCalcolo.Click
         GeneraliCalcoloToolStripMenuItem_Click(sender, e)
     End Sub
 
@@ -374,7 +374,7 @@ Partial Public Class Principale
         m_minicad.CadSospendiDisegno = False
         gp_calcatt = False
     End Sub
-    Private Sub Elabora_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Elabora_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Elabora.Click
         ElaboraToolStripMenuItem_Click(sender, e)
     End Sub
 
@@ -594,7 +594,7 @@ Partial Public Class Principale
     '       EsportaHTML
     '*********************************************************************************
 #Region "EsportaHTML"
-    Private Sub CreaHtml_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CreaHtml_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CreaRelazione.Click
         Dim frm As Relazione
         Dim Risp As DialogResult
 
@@ -634,17 +634,17 @@ Partial Public Class Principale
     '       Manuale
     '*********************************************************************************
 #Region "Info Manuale"
-    Private Sub ContattiToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ContattiToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ContattiToolStripMenuItem.Click
         g_dp.ApriInformazioni("Calcolo della stabilità dei pendii in terreni sciolti secondo i metodi all'equilibrio limite.", Me)
     End Sub
-    Private Sub Contatti_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Contatti_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Contatti.Click
         g_dp.ApriInformazioni("Calcolo della stabilità dei pendii in terreni sciolti secondo i metodi all'equilibrio limite.", Me)
     End Sub
 
-    Private Sub ManualeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ManualeToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ManualeToolStripMenuItem.Click
         g_dp.ApriManualePDF()
     End Sub
-    Private Sub Manuale_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Manuale_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Manuale.Click
         g_dp.ApriManualePDF()
     End Sub
 #End Region
@@ -654,7 +654,7 @@ Partial Public Class Principale
     '       Manda email
     '*********************************************************************************
 #Region "Colore Sfondo Calcolatrice InviaMail"
-    Private Sub ColoreSfondo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ColoreSfondo_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ColoreSfondo.Click
         If dlg_colore.ShowDialog() = Windows.Forms.DialogResult.OK Then
             ToolStripContainer1.ContentPanel.BackColor = dlg_colore.Color
             m_minicad.BackColor = dlg_colore.Color
@@ -669,7 +669,7 @@ Partial Public Class Principale
             MessageBox.Show("Errore nell'apertura della calcolatrice di Windows", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End If
     End Sub
-    Private Sub Calcolatrice_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Calcolatrice_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Calcolatrice.Click
         Dim risp As Boolean
         risp = MideVan.App.AvviaCalcolatrice
         If risp = False Then
@@ -677,7 +677,7 @@ Partial Public Class Principale
         End If
     End Sub
 
-    Private Sub InvioFilePerAssistenzaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub InvioFilePerAssistenzaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles InvioFilePerAssistenzaToolStripMenuItem.Click
         g_dp.ApriInvioEMailPerAssistenza(Me, SaveFileDialog1, AddressOf FileSalva)
     End Sub
 #End Region
@@ -685,7 +685,7 @@ Partial Public Class Principale
     '       DEMO
     '*********************************************************************************
 
-    Private Sub ModalitàDEMOToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ModalitàDEMOToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ModalitàDEMOToolStripMenuItem.Click
         Dim frm As Demo
         Dim Risp As DialogResult
         frm = New Demo
@@ -704,7 +704,7 @@ Partial Public Class Principale
     Private Sub CopiaImmagineToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CopiaImmagineToolStripMenuItem.Click
         m_minicad.CadAppuntiCopiaTutto()
     End Sub
-    Private Sub SalvaImmagineToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SalvaImmagineToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SalvaImmagineToolStripMenuItem.Click
         Dim immagine As Bitmap
         ' The filter, extension and name are set on every call because SaveFileDialog1 is shared
         ' with the report, DXF and support-mail saves.
@@ -725,42 +725,42 @@ Partial Public Class Principale
     ''' A click on a checked button cancels the active drawing function; otherwise it starts that
     ''' function. The menu item below always starts it.
     ''' </summary>
-    Private Sub Polilinea_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Polilinea_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Polilinea.Click
         If Polilinea.Checked = True Then
             FunzAnnulla()
         Else
             FunzAvvia(NumeroFunzione.DisegnaStratoPolilinea)
         End If
     End Sub
-    Private Sub PolilineaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub PolilineaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PolilineaToolStripMenuItem.Click
         FunzAvvia(NumeroFunzione.DisegnaStratoPolilinea)
     End Sub
 
     ''' <summary>
     ''' Same toggle rule as Polilinea, for adding a point.
     ''' </summary>
-    Private Sub Taglia_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Taglia_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Taglia.Click
         If Taglia.Checked = True Then
             FunzAnnulla()
         Else
             FunzAvvia(NumeroFunzione.AggiungiPuntoForbice)
         End If
     End Sub
-    Private Sub AggiungiPuntoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub AggiungiPuntoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles AggiungiPuntoToolStripMenuItem.Click
         FunzAvvia(NumeroFunzione.AggiungiPuntoForbice)
     End Sub
 
     ''' <summary>
     ''' Same toggle rule, for moving a point.
     ''' </summary>
-    Private Sub SpostaPunto_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SpostaPunto_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SpostaPunto.Click
         If SpostaPunto.Checked = True Then
             FunzAnnulla()
         Else
             FunzAvvia(NumeroFunzione.SpostaPunto)
         End If
     End Sub
-    Private Sub SpostaPuntoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SpostaPuntoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SpostaPuntoToolStripMenuItem.Click
         FunzAvvia(NumeroFunzione.SpostaPunto)
     End Sub
 
@@ -768,14 +768,14 @@ Partial Public Class Principale
     ''' <summary>
     ''' Same toggle rule, for deleting a point.
     ''' </summary>
-    Private Sub EliminaPunto_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub EliminaPunto_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EliminaPunto.Click
         If EliminaPunto.Checked = True Then
             FunzAnnulla()
         Else
             FunzAvvia(NumeroFunzione.EliminaPunto)
         End If
     End Sub
-    Private Sub EliminaPuntoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub EliminaPuntoToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EliminaPuntoToolStripMenuItem.Click
         FunzAvvia(NumeroFunzione.EliminaPunto)
     End Sub
 
@@ -796,7 +796,7 @@ Partial Public Class Principale
     Private Sub Vertici_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Vertici.Click
         CadDisegnaTutto(False)
     End Sub
-    Private Sub VerticiToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub VerticiToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VerticiToolStripMenuItem.Click
         ' The menu item flips the toolbar check itself. The redraw then uses the new state of
         ' Vertici.
         Vertici.Checked = Not Vertici.Checked

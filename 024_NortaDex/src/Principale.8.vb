@@ -5,7 +5,7 @@ Partial Public Class Principale
     Private Sub NumeroVertici_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumeroVertici.Click
         CadDisegnaTutto(False)
     End Sub
-    Private Sub NumeroVerticiToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub NumeroVerticiToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles NumeroVerticiToolStripMenuItem.Click
         ' The menu item flips the toolbar button's Checked, so the button holds the option that
         ' the redraw reads. The other paired menu items work the same way.
         NumeroVertici.Checked = Not NumeroVertici.Checked
@@ -14,7 +14,7 @@ Partial Public Class Principale
     Private Sub CoordVertici_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CoordVertici.Click
         CadDisegnaTutto(False)
     End Sub
-    Private Sub CoordinateVerticiToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CoordinateVerticiToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CoordinateVerticiToolStripMenuItem1.Click
         CoordVertici.Checked = Not CoordVertici.Checked
         CadDisegnaTutto(False)
     End Sub
@@ -98,7 +98,7 @@ Partial Public Class Principale
         m_eventoff = False
     End Sub
 
-    Private Sub VisualizzaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub VisualizzaToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VisualizzaToolStripMenuItem.Click
         ' Circular surfaces are counted in gp_nsuptot and generic ones in gp_nsuper, so each kind
         ' is checked against its own counter.
         If gp_nsuptot = 0 And gp_suprot = SuperficiRottura.circolare Then
@@ -118,11 +118,11 @@ Partial Public Class Principale
         gp_selez = True 'Occorre perchè i campi selezione devono essere in comune tra gp filtro e principale
     End Sub
 
-    Private Sub VisualizzaStrisce_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub VisualizzaStrisce_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VisualizzaStrisce.Click
         VisualizzaToolStripMenuItem_Click(sender, e)
     End Sub
 
-    Private Sub CaratteristicheToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CaratteristicheToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CaratteristicheToolStripMenuItem.Click
         If Not gp_selez Then
             MessageBox.Show("Non è stata scelta la superficie di scorrimento.", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
@@ -133,10 +133,10 @@ Partial Public Class Principale
         f.Minicad = m_minicad
         f.ShowDialog(Me)
     End Sub
-    Private Sub CaratteristicheStrisce_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub CaratteristicheStrisce_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles CaratteristicheStrisce.Click
         CaratteristicheToolStripMenuItem_Click(sender, e)
     End Sub
-    Private Sub SuperficiGenerateToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SuperficiGenerateToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SuperficiGenerateToolStripMenuItem.Click
         If gp_nsuptot = 0 And gp_suprot = SuperficiRottura.circolare Then
             MessageBox.Show("Non sono state generate supefici di scivolamento", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
@@ -151,10 +151,10 @@ Partial Public Class Principale
         DisegnaSuperfici(m_minicad)
         m_minicad.CadSospendiDisegno = False
     End Sub
-    Private Sub SuperficiGenerate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SuperficiGenerate_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SuperficiGenerate.Click
         SuperficiGenerateToolStripMenuItem_Click(sender, e)
     End Sub
-    Private Sub RaggiToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RaggiToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RaggiToolStripMenuItem.Click
         ' Radii are not drawn for generic surfaces. The button is unchecked on every refusal so
         ' its state matches the drawing.
         If gp_suprot = SuperficiRottura.generica Then
@@ -175,10 +175,10 @@ Partial Public Class Principale
         gp_cosdisegn = CosaDisegno.raggi
         m_minicad.CadSospendiDisegno = False
     End Sub
-    Private Sub VisualizzaRaggi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub VisualizzaRaggi_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VisualizzaRaggi.Click
         RaggiToolStripMenuItem_Click(sender, e)
     End Sub
-    Private Sub MagliaCentriToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MagliaCentriToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MagliaCentriToolStripMenuItem.Click
         If gp_suprot = SuperficiRottura.generica Then
             MessageBox.Show("Funzione non disponibile per le" & vbCrLf & "superfici di forma generica", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
@@ -192,7 +192,7 @@ Partial Public Class Principale
         m_minicad.CadSospendiDisegno = False
 
     End Sub
-    Private Sub VMagliaCentri_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub VMagliaCentri_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles VMagliaCentri.Click
         If gp_suprot = SuperficiRottura.generica Then
             MessageBox.Show("Funzione non disponibile per le" & vbCrLf & "superfici di forma generica", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             VMagliaCentri.Checked = False
@@ -214,7 +214,7 @@ Partial Public Class Principale
             m_minicad.CadSospendiDisegno = False
         End If
     End Sub
-    Private Sub RiassuntoCalcoloToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub RiassuntoCalcoloToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles RiassuntoCalcoloToolStripMenuItem.Click
         If gp_calces Then
             Dim f As New Riassunto
             gp_cosdisegn = CosaDisegno.riassunto
@@ -223,7 +223,7 @@ Partial Public Class Principale
             MessageBox.Show("Non è stato eseguito il calcolo" & vbCrLf & "del fattore di sicurezza", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End If
     End Sub
-    Private Sub Riassunto_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Riassunto_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Riassunto.Click
         If gp_calces Then
             Dim f As New Riassunto
             gp_cosdisegn = CosaDisegno.riassunto
@@ -232,7 +232,7 @@ Partial Public Class Principale
             MessageBox.Show("Non è stato eseguito il calcolo" & vbCrLf & "del fattore di sicurezza", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End If
     End Sub
-    Private Sub SuperficiFsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SuperficiFsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SuperficiFsToolStripMenuItem.Click
         If gp_calces Then
             gp_cosdisegn = CosaDisegno.coloraefiltro
             SuperficiColorate(True)
@@ -240,7 +240,7 @@ Partial Public Class Principale
             MessageBox.Show("Non è stato eseguito il calcolo" & vbCrLf & "del fattore di sicurezza", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End If
     End Sub
-    Private Sub SuperficiFs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub SuperficiFs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SuperficiFs.Click
         SuperficiFsToolStripMenuItem_Click(sender, e)
     End Sub
     Public Sub SuperficiColorate(ByVal filtok As Boolean)
@@ -252,7 +252,7 @@ Partial Public Class Principale
         m_minicad.CadSospendiDisegno = False
     End Sub
 
-    Private Sub MappaFsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MappaFsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MappaFsToolStripMenuItem.Click
         ' The Fs map needs a mesh of centres, so it is refused for circles through two points and
         ' for generic surfaces.
         If gp_suprot = SuperficiRottura.circolare And gp_supcir = SuperficiCircolari.perduepunti Then
@@ -271,7 +271,7 @@ Partial Public Class Principale
         End If
     End Sub
 
-    Private Sub MappaFs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub MappaFs_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MappaFs.Click
         MappaFsToolStripMenuItem_Click(sender, e)
     End Sub
 
@@ -283,7 +283,7 @@ Partial Public Class Principale
         Cursor = Cursors.Default
         m_minicad.CadSospendiDisegno = False
     End Sub
-    Private Sub FiltroSuperficiToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub FiltroSuperficiToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FiltroSuperficiToolStripMenuItem.Click
         If gp_calces Then
             Dim f As New FiltroSup
             f.ShowDialog(Me)
@@ -295,11 +295,11 @@ Partial Public Class Principale
             MessageBox.Show("Non è stato eseguito il calcolo" & vbCrLf & "del fattore di sicurezza", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End If
     End Sub
-    Private Sub FiltroSuperfici_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub FiltroSuperfici_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles FiltroSuperfici.Click
         FiltroSuperficiToolStripMenuItem_Click(sender, e)
     End Sub
 
-    Private Sub ConfrontoFsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub ConfrontoFsToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ConfrontoFsToolStripMenuItem.Click
         If Not gp_calces Then
             MessageBox.Show("Non è stato eseguito il calcolo" & vbCrLf & "del fattore di sicurezza", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
@@ -313,11 +313,11 @@ Partial Public Class Principale
         Dim f As New ConfrontaFs
         f.ShowDialog(Me)
     End Sub
-    Private Sub Confronta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Confronta_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Confronta.Click
         ConfrontoFsToolStripMenuItem_Click(sender, e)
     End Sub
 
-    Private Sub DiagrammaTensioniToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DiagrammaTensioniToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DiagrammaTensioniToolStripMenuItem.Click
         If gp_calces Then
             If Not gp_selez Then
                 MessageBox.Show("Non è stata scelta la superficie di scorrimento.", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
@@ -329,11 +329,11 @@ Partial Public Class Principale
             MessageBox.Show("Non è stato eseguito il calcolo" & vbCrLf & "del fattore di sicurezza", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End If
     End Sub
-    Private Sub DiagrTensioni_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub DiagrTensioni_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DiagrTensioni.Click
         DiagrammaTensioniToolStripMenuItem_Click(sender, e)
     End Sub
 
-    Private Sub cb_metodi_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub cb_metodi_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cb_metodi.SelectedIndexChanged
         If m_eventoff Then Exit Sub
         ' The names must match the combo items exactly. An unmatched name leaves gp_metodo
         ' unchanged, but the selection is still reset and the view redrawn.
@@ -484,7 +484,7 @@ Partial Public Class Principale
         CadDisegnaTutto(False)
         Return True
     End Function
-    Private Sub Annulla_Click(ByVal sender As System.Object, ByVal e As System.EventArgs)
+    Private Sub Annulla_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Annulla.Click
         ' Results are dropped before the restore, and they stay dropped even if BackUpRipristina
         ' returns False. Answering No leaves both the results and the backups untouched.
         If gp_calces Then

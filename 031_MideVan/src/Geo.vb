@@ -239,6 +239,9 @@ Public Module Geo
     Marna
     CalcariMarnosi
     GessoAlteratoEFratturato
+    RocciaAlterataFratturata
+    ''' <summary>Terreno caratterizzato dalle sole prove pressiometriche (pressione limite pl).</summary>
+    PRESIOMETRICO
   End Enum
 
   ''' <summary>Tipo di ancoraggio delle tabelle di Bustamante e Doix.</summary>

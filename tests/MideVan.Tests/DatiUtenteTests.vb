@@ -9,7 +9,7 @@ Public Class DatiUtenteTests
         Public Sub Messaggio(ByVal testo As String, ByVal tipo As Msg.TipoMessaggio) Implements IMsgAscoltatore.Messaggio
             Testi.Add(testo)
         End Sub
-        Public Sub MessaggioTitolo(ByVal testo As String, ByVal titolo As String, ByVal tipo As Msg.TipoMessaggio) Implements IMsgAscoltatore.Messaggio
+        Public Sub MessaggioTitolo(ByVal testo As String, ByVal titolo As String, Optional ByVal tipo As Msg.TipoMessaggio = Msg.TipoMessaggio.Info) Implements IMsgAscoltatore.Messaggio
             Testi.Add(testo)
         End Sub
     End Class

@@ -19,7 +19,7 @@ Public Class AppMsgMessageBox
         Mostra(testo, String.Empty, Icona(tipo))
     End Sub
 
-    Private Sub MessaggioTitolo(ByVal testo As String, ByVal titolo As String, ByVal tipo As Msg.TipoMessaggio) Implements IMsgAscoltatore.Messaggio
+    Private Sub MessaggioTitolo(ByVal testo As String, ByVal titolo As String, Optional ByVal tipo As Msg.TipoMessaggio = Msg.TipoMessaggio.Info) Implements IMsgAscoltatore.Messaggio
         Mostra(testo, titolo, Icona(tipo))
     End Sub
 

@@ -169,6 +169,8 @@ Public Class GeoCadutaMassi2D
         Public Tipo As TipoEvento
         ''' <summary>Segmento del profilo o barriera dell'evento, -1 se nessuno.</summary>
         Public Indice As Integer = -1
+        ''' <summary>Segmento del profilo su cui scivola il masso dopo l'evento, -1 in volo.</summary>
+        Public Segmento As Integer = -1
         Public Punto As G2dPunto
         Public Tempo As Double
         Public Velocita0 As G2dVettore
@@ -830,7 +832,7 @@ Public Class GeoCadutaMassi2D
         Dim pi As G2dPunto = ev.Punto + ev.Velocita1 * tmin + g * (0.5 * tmin * tmin)
         Dim vi As G2dVettore = ev.Velocita1 + g * tmin
         If bar Then
-            Return UrtoBarriera(st, imin, pi, ev.Tempo + tmin, vi)
+            Return UrtoBarriera(st, imin, pi, ev.Tempo + tmin, vi, -1)
         End If
 
         ' Urto sul segmento imin
@@ -854,8 +856,12 @@ Public Class GeoCadutaMassi2D
         Return ne
     End Function
 
-    ''' <summary>Urto sulla barriera ib nel punto p al tempo t con velocità v.</summary>
-    Private Function UrtoBarriera(ByVal st As StatoMasso, ByVal ib As Integer, ByVal p As G2dPunto, ByVal t As Double, ByVal v As G2dVettore) As DatiEvento
+    ''' <summary>
+    ''' Urto sulla barriera ib nel punto p al tempo t con velocità v; un masso che scivola sul
+    ''' segmento iseg (-1 in volo) dopo l'urto continua a scivolarvi con la velocità lungo il
+    ''' segmento.
+    ''' </summary>
+    Private Function UrtoBarriera(ByVal st As StatoMasso, ByVal ib As Integer, ByVal p As G2dPunto, ByVal t As Double, ByVal v As G2dVettore, ByVal iseg As Integer) As DatiEvento
         Dim g As New G2dVettore(0, -m_opz.Gn)
         Dim br As DatiBarriera = m_bar(ib)
         Dim ne As DatiEvento = NuovoEvento(st, TipoEvento.CollisioneSuBarriera, ib, p, t, v)
@@ -868,7 +874,11 @@ Public Class GeoCadutaMassi2D
             Case TipoBarriera.SfondamentoConsentito
                 pt.Rn = 1 : pt.Rt = 1
                 ne.ParamRn = 1 : ne.ParamRt = 1
-                ImpostaMoto(st, ne, TipoMoto.Volo, v, g)
+                If iseg >= 0 Then
+                    ImpostaScivolamento(st, ne, iseg, v)
+                Else
+                    ImpostaMoto(st, ne, TipoMoto.Volo, v, g)
+                End If
                 Return ne
             Case TipoBarriera.Plastica
                 pt = Parametri(st, br.TipoTerreno)
@@ -877,7 +887,13 @@ Public Class GeoCadutaMassi2D
         End Select
         ne.ParamRn = pt.Rn : ne.ParamRt = pt.Rt : ne.ParamDelta1 = pt.Delta
         Dim v1 As G2dVettore = n * (-(v * n) * pt.Rn) + tg * ((v * tg) * pt.Rt)
-        ImpostaMoto(st, ne, TipoMoto.Volo, v1, g)
+        If iseg >= 0 Then
+            Dim d As G2dVettore = m_pro.Vertice(iseg + 1) - m_pro.Vertice(iseg)
+            d.Versore()
+            ImpostaScivolamento(st, ne, iseg, d * (v1 * d))
+        Else
+            ImpostaMoto(st, ne, TipoMoto.Volo, v1, g)
+        End If
         Return ne
     End Function
 
@@ -890,18 +906,18 @@ Public Class GeoCadutaMassi2D
         If s < 0 OrElse (Math.Abs(s) < TOLL AndAlso d.v > 0) Then d = -d
         Dim pt As ParamTerreno = Parametri(st, m_pro.Terreno(iseg))
         ev.ParamDelta1 = pt.Delta
-        If ev.Tipo <> TipoEvento.CollisioneSuSegmento Then
+        If ev.Tipo <> TipoEvento.CollisioneSuSegmento AndAlso ev.Tipo <> TipoEvento.CollisioneSuBarriera Then
             ev.ParamRn = pt.Rn : ev.ParamRt = pt.Rt
         End If
         ' Accelerazione: componente della gravità lungo il moto meno l'attrito
         Dim acc As Double = -m_opz.Gn * d.v - m_opz.Gn * Math.Abs(d.u) * Math.Tan(pt.Delta * Math.PI / 180.0)
-        ev.Indice = iseg
+        ev.Segmento = iseg
         ImpostaMoto(st, ev, TipoMoto.Attritivo, d * Math.Abs(s), d * acc)
     End Sub
 
     ''' <summary>Scivolamento dall'evento ev fino alla fine del segmento, a una barriera o all'arresto.</summary>
     Private Function Scivolamento(ByVal st As StatoMasso, ByVal ev As DatiEvento) As DatiEvento
-        Dim iseg As Integer = ev.Indice
+        Dim iseg As Integer = ev.Segmento
         Dim sa As G2dPunto = m_pro.Vertice(iseg), sb As G2dPunto = m_pro.Vertice(iseg + 1)
         Dim d As G2dVettore
         Dim v0 As Double = ev.Velocita1.Modulo
@@ -957,7 +973,7 @@ Public Class GeoCadutaMassi2D
         Next i
         If ib >= 0 Then
             Dim pb As G2dPunto = ev.Punto + d * (v0 * tb + 0.5 * acc * tb * tb)
-            Return UrtoBarriera(st, ib, pb, ev.Tempo + tb, d * (v0 + acc * tb))
+            Return UrtoBarriera(st, ib, pb, ev.Tempo + tb, d * (v0 + acc * tb), iseg)
         End If
 
         If tfine < 0 Then

@@ -23,6 +23,6 @@ namespace MideVan
         /// <summary>
         /// Segnala un errore con un titolo in alternativa a quello del programma.
         /// </summary>
-        void Errore(string testo, string titolo, Err.LivelloErrore liv);
+        void Errore(string testo, string titolo, Err.LivelloErrore liv = Err.LivelloErrore.Errore);
     }
 }

@@ -67,6 +67,39 @@ namespace MideVan
         }
 
         /// <summary>
+        /// Testo di un elenco di interi in ordine crescente: valori separati da sep (seguito da
+        /// uno spazio se spazi è True) e sequenze consecutive scritte come intervallo con sepint.
+        /// </summary>
+        public static string StringaDaElencoInteriOrdinato(int[] v, string sep, string sepint, bool spazi)
+        {
+            // Elenco in ordine crescente: le sequenze di interi consecutivi (almeno tre) si
+            // scrivono come intervallo "primo-ultimo", per esempio 1, 2, 3, 5 dà "1-3,5".
+            if (v == null || v.Length == 0)
+                return string.Empty;
+            string s = sep + (spazi ? " " : string.Empty);
+            System.Text.StringBuilder sb = new System.Text.StringBuilder();
+            int i = 0;
+            while (i < v.Length)
+            {
+                int j = i;
+                while (j + 1 < v.Length && v[j + 1] == v[j] + 1)
+                    j++;
+                if (sb.Length > 0)
+                    sb.Append(s);
+                if (j - i >= 2)
+                    sb.Append(v[i]).Append(sepint).Append(v[j]);
+                else
+                {
+                    sb.Append(v[i]);
+                    if (j > i)
+                        sb.Append(s).Append(v[j]);
+                }
+                i = j + 1;
+            }
+            return sb.ToString();
+        }
+
+        /// <summary>
         /// Unisce le righe in un solo testo, una per riga.
         /// </summary>
         public static string StringaDaRighe(string[] righe)

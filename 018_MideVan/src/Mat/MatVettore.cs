@@ -28,5 +28,13 @@ namespace MideVan
             get { return m_v[i]; }
             set { m_v[i] = value; }
         }
+
+        /// <summary>
+        /// Termine i del vettore.
+        /// </summary>
+        public double Ele(int i)
+        {
+            return m_v[i];
+        }
     }
 }

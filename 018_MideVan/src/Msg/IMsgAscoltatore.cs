@@ -13,6 +13,6 @@ namespace MideVan
         /// <summary>
         /// Segnala un messaggio con un titolo in alternativa a quello del programma.
         /// </summary>
-        void Messaggio(string testo, string titolo, Msg.TipoMessaggio tipo);
+        void Messaggio(string testo, string titolo, Msg.TipoMessaggio tipo = Msg.TipoMessaggio.Info);
     }
 }

@@ -313,6 +313,60 @@ namespace MideVan
         }
 
         // ********************************************************************
+        // Sezioni rettangolari non reagenti a trazione
+        // ********************************************************************
+
+        /// <summary>
+        /// Tensioni di una sezione rettangolare non reagente a trazione (per esempio il terreno
+        /// sotto un plinto) di larghezza b e lunghezza h, centrata nell'origine, sotto lo sforzo
+        /// normale nor (compressioni negative) e il momento mom (somma delle tensioni per la loro
+        /// ascissa x). La tensione varia linearmente da s0 all'ascissa x0 a s1 all'ascissa x1,
+        /// tratto compresso della sezione; fuori è nulla. Falso, con tutto nullo, se la sezione
+        /// non è compressa o la risultante cade fuori dalla sezione.
+        /// </summary>
+        public static bool CalcolaSigmaSezRettaParz(double b, double h, double nor, double mom,
+            ref double x0, ref double s0, ref double x1, ref double s1)
+        {
+            x0 = 0.0; s0 = 0.0; x1 = 0.0; s1 = 0.0;
+            if (nor >= 0.0 || b <= 0.0 || h <= 0.0)
+                return false;
+            // ascissa della risultante
+            double e = mom / nor;
+            if (Math.Abs(e) >= 0.5 * h)
+                return false;
+            if (Math.Abs(e) <= h / 6.0)
+            {
+                // sezione interamente compressa
+                double a = b * h;
+                double j = b * h * h * h / 12.0;
+                x0 = -0.5 * h;
+                x1 = 0.5 * h;
+                s0 = nor / a + mom * x0 / j;
+                s1 = nor / a + mom * x1 / j;
+                return true;
+            }
+            // sezione parzializzata: diagramma triangolare lungo tre volte la distanza della
+            // risultante dal bordo più vicino
+            double l = 3.0 * (0.5 * h - Math.Abs(e));
+            double smax = 2.0 * nor / (b * l);
+            if (e > 0.0)
+            {
+                x0 = 0.5 * h - l;
+                x1 = 0.5 * h;
+                s0 = 0.0;
+                s1 = smax;
+            }
+            else
+            {
+                x0 = -0.5 * h;
+                x1 = -0.5 * h + l;
+                s0 = smax;
+                s1 = 0.0;
+            }
+            return true;
+        }
+
+        // ********************************************************************
         // Sezioni rettangolari armate
         // ********************************************************************
 

@@ -1,0 +1,102 @@
+Imports MideVan
+Imports Xunit
+
+' Le classificazioni si fanno nelle loro finestre, come da Form2: si scelgono i punteggi e si preme
+' Calcola; il risultato resta nelle variabili che leggono il riepilogo e la relazione.
+Public Class ClassificazioniTests
+
+    <Fact>
+    Public Sub RMR_DaiPunteggiScelti_IndiceEClasse()
+        AvviaConChiave()
+        Using f As New Form3
+            f.Show()
+            f.rb_p1_Tra100E250.Checked = True     ' 12
+            f.rb_p2_Tra75E90.Checked = True       ' 17
+            f.rb_p3_Tra0p6E2.Checked = True       ' 15
+            f.rb_p4_PocoScabreD.Checked = True    ' 25
+            Assert.False(f.bt_calcola.Enabled)
+            f.rb_p5_Nessuna.Checked = True        ' 15
+            f.rb_p6i_Favorevole.Checked = True
+            f.rb_p6o_Pendii.Checked = True        ' -5
+            Assert.True(f.bt_calcola.Enabled)
+            f.bt_calcola.PerformClick()
+            Assert.Equal(DialogResult.OK, f.DialogResult)
+        End Using
+        Assert.True(rmr_compilato)
+        Assert.Equal(79, rmr_calcolato)
+        Assert.Equal("BUONA", TestoClasseRMR(RMRClasse(rmr_calcolato)))
+    End Sub
+
+    <Fact>
+    Public Sub GSI_InVersioneDimostrativa_IndiceEClasseNelRiepilogo()
+        AvviaDemo()
+        Using f As New Form5
+            f.Show()
+            f.rb_p1_Tra100E250.Checked = True     ' 12
+            f.rb_p2_Tra75E90.Checked = True       ' 17
+            f.rb_p3_Tra0p6E2.Checked = True       ' 15
+            f.rb_p4_PocoScabreD.Checked = True    ' 25
+            f.rb_p6i_MoltoFavorevole.Checked = True
+            f.rb_p6o_Gallerie.Checked = True      ' 0
+            f.bt_calcola.PerformClick()
+        End Using
+        ' Acqua fissa a 15, meno 5.
+        Assert.Equal(79, gsi_calcolato)
+        Using h As New Form2
+            h.Show()
+            Assert.Contains("GSI =  79", h.txt_noteClassEseguite.Text)
+            Assert.Contains("BUONA", h.txt_noteClassEseguite.Text)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub JeK_ServonoTreCoefficientiPerGruppo_PoiNERMRc()
+        AvviaConChiave()
+        Using f As New classif_JeK
+            f.Show()
+            f.cmb_par(0).SelectedIndex = 1    ' 5
+            f.cmb_par(1).SelectedIndex = 2    ' 4
+            f.cmb_par(5).SelectedIndex = 1    ' 5
+            f.cmb_par(6).SelectedIndex = 3    ' 3
+            f.cmb_par(9).SelectedIndex = 2    ' 4
+            f.bt_calcola.PerformClick()
+            Assert.False(jek_compilato)
+            Assert.Contains("almeno tre", f.lb_risultato.Text)
+            f.cmb_par(3).SelectedIndex = 3    ' 3
+            f.cb_rmrc.Checked = True
+            f.bt_calcola.PerformClick()
+        End Using
+        Assert.True(jek_compilato)
+        Assert.Equal(4.0, jek_calcolato)
+        Assert.Equal(70.0, jek_rmrc)
+        Assert.Equal(350.0, jek_coe)
+        Assert.Equal(40.0, jek_phi)
+        Assert.Equal(31622.8, jek_E, 1)
+        Assert.Equal("> 250 MPa (coefficiente 5)", jek_1_txt)
+        Assert.Equal("non attribuito", jek_3_txt)
+    End Sub
+
+    <Fact>
+    Public Sub Q_FinestraCompleta_CalcolaDaiGruppiDiScelte()
+        AvviaConChiave()
+        q_rqd = 80
+        q_jn_scelto = QSceltaJn.DueFam          ' 4
+        q_jr_scelto = QSceltaJr.ScabriOnd       ' 3
+        q_ja_scelto = QSceltaJa.ParetiNonAlt    ' 1
+        q_jw_scelto = QSceltaJw.SenzaA          ' 1
+        Using f As New Form4
+            f.Show()
+            Assert.True(f.RadioButton9.Checked)
+            Assert.False(f.Button1.Enabled)
+            ' Le scelte di gruppi diversi stanno in schede diverse e non si escludono.
+            f.RadioButton50.Checked = True          ' SRF 1
+            Assert.True(f.RadioButton9.Checked)
+            Assert.True(f.Button1.Enabled)
+            f.TextBox1.Text = "10"
+            f.Button3.PerformClick()
+            Assert.Equal(82, q_rqd)
+        End Using
+        Assert.Equal(61, QCalcola())
+    End Sub
+
+End Class

@@ -1,0 +1,38 @@
+Imports MideVan
+
+' Dati del programma come li crea Main, e i gesti dell'utente sui controlli.
+Friend Module Comuni
+
+    ' Versione dimostrativa, come la avvia Main senza chiave.
+    Friend Sub AvviaDemo()
+        g_dp = New EstDatiProgramma("", Est.LivelloProtezione.Demo, "IS GeoRocce", "gr", "grc", "16", _
+                                    {MideVan03.Chiave.IndiceModulo.CalroRia}, "0001", Nothing, Nothing, Nothing, Nothing)
+        ResetTutto()
+    End Sub
+
+    ' Le finestre aperte dietro la verifica della chiave, come con una chiave valida.
+    Friend Sub AvviaConChiave()
+        g_dp = New EstDatiProgramma("", Est.LivelloProtezione.Cliente, "IS GeoRocce", "gr", "grc", "16", _
+                                    {MideVan03.Chiave.IndiceModulo.CalroRia}, "0001", Nothing, Nothing, Nothing, Nothing)
+        ResetTutto()
+    End Sub
+
+    ' Scrive un testo nella casella di un CtrNumero e sposta il fuoco, come fa l'utente.
+    Friend Sub Scrivi(ByVal n As CtrNumero, ByVal altro As Control, ByVal testo As String)
+        Dim t As TextBox = n.Controls.OfType(Of TextBox)().Single()
+        t.Focus()
+        Application.DoEvents()
+        t.Text = testo
+        altro.Focus()
+        Application.DoEvents()
+    End Sub
+
+    ' Testo della relazione scritta come file di testo.
+    Friend Function Testo(ByVal rel As RelRelazione) As String
+        Dim nf As String = IO.Path.GetTempFileName()
+        rel.Esegui(New RelScrittoreTxt(nf))
+        Testo = IO.File.ReadAllText(nf)
+        IO.File.Delete(nf)
+    End Function
+
+End Module
