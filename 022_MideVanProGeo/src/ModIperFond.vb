@@ -86,7 +86,7 @@ Public NotInheritable Class ModIperFond
 #Region "Calcolo"
     Public Overrides Function Calcola(ByVal eer As IErrAscoltatoreEsteso) As Boolean
         m_r.Imposta(m_d)
-        If Not m_d.Controlla(eer) Then Return False
+        If Not m_d.ControllaDati(eer) Then Return False
         For i As Integer = 0 To m_d.CasNumero - 1
             For j As Integer = 0 To m_d.CasSolNumero(i) - 1
                 CalcolaRiga(i, j, m_r.Riga(i, j))

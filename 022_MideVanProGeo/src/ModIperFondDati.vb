@@ -474,7 +474,7 @@ Public NotInheritable Class ModIperFondDati
 #End Region
 
     ''' <summary>Controlla i dati; falso, con i messaggi a eer, se le verifiche non si possono eseguire.</summary>
-    Friend Function Controlla(ByVal eer As IErrAscoltatore) As Boolean
+    Friend Function ControllaDati(ByVal eer As IErrAscoltatore) As Boolean
         Dim lx, ly As Double
         FonLati(False, lx, ly)
         If lx <= 0.0 OrElse ly <= 0.0 Then

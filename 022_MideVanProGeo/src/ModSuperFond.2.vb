@@ -61,7 +61,7 @@ Partial Public NotInheritable Class ModSuperFond
   ''' </summary>
   Public Overrides Function Calcola(ByVal eer As IErrAscoltatoreEsteso) As Boolean
     m_r.Validi = False
-    If Not m_d.Controlla(eer) Then Return False
+    If Not m_d.ControllaDati(eer) Then Return False
     m_r.Imposta(m_d.CndNumero)
     For ite As Integer = 0 To m_d.CndNumero - 1
       CalcolaAzioni(ite)

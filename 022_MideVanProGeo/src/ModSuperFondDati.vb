@@ -299,7 +299,7 @@ Public NotInheritable Class ModSuperFondDati
 #End Region
 
     ''' <summary>Controlla i dati; falso, con i messaggi inviati a eer, se non si possono verificare.</summary>
-    Friend Function Controlla(ByVal eer As IErrAscoltatore) As Boolean
+    Friend Function ControllaDati(ByVal eer As IErrAscoltatore) As Boolean
         Dim ok As Boolean = True
         If m_fon.Base <= 0.0 OrElse m_fon.Lunghezza <= 0.0 Then
             eer.Errore("La base e la lunghezza della fondazione devono essere positive.")

@@ -105,10 +105,10 @@ Namespace Global.MideVan.Model
         End Function
 
         ''' <summary>Assegna alla relazione gli stili standard di paragrafi, tabelle e immagini.</summary>
-        Public Sub AssegnaStili(ByVal rel As RelRelazione)
-            Rel.AssegnaStileParagrafoStandard(rel, StiParAltezzaTesto, StiParNomeFont)
-            Rel.AssegnaStileTabellaStandard(rel, StiTabAltezzaTesto, StiTabNomeFont)
-            Rel.AssegnaStileImmagineStandard(rel, StiImgAltezzaTesto, StiImgNomeFont, StiImgAllineamento)
+        Public Sub AssegnaStili(ByVal r As RelRelazione)
+            Rel.AssegnaStileParagrafoStandard(r, StiParAltezzaTesto, StiParNomeFont)
+            Rel.AssegnaStileTabellaStandard(r, StiTabAltezzaTesto, StiTabNomeFont)
+            Rel.AssegnaStileImmagineStandard(r, StiImgAltezzaTesto, StiImgNomeFont, StiImgAllineamento)
         End Sub
 
     End Class

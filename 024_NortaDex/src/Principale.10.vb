@@ -175,7 +175,7 @@ Partial Public Class Principale
         Me.cb_metodi = New ToolStripComboBox()
         Me.cb_metodi.DropDownStyle = ComboBoxStyle.DropDownList
         Me.cb_metodi.Size = New Size(170, 23)
-        Me.ToolStrip1 = New ToolStrip()
+        Me.ToolStrip1 = New ToolStrip() With {.LayoutStyle = ToolStripLayoutStyle.Flow}
         Me.ToolStrip1.Items.AddRange(New ToolStripItem() {Me.Nuovo, Me.Apri, Me.Salva, Me.ToolStripSeparator15, Me.Annulla, Me.ToolStripSeparator1, _
             Me.DatiGenerali, Me.Normativa, Me.InserimentoStrati, Me.Falda, Me.CoordinateStrati, Me.CoordinateFalda, Me.ProprietàTerreni, _
             Me.AssegnaProprietà, Me.ToolStripSeparator2, Me.Carichi, Me.EliminaCarichi, Me.Interventi, Me.EliminaInterventi, Me.ScaviRinterri, _
@@ -211,7 +211,7 @@ Partial Public Class Principale
         Me.FiltroSuperfici = New ToolStripButton("Filtro")
         Me.DiagrTensioni = New ToolStripButton("Tensioni")
         Me.Confronta = New ToolStripButton("Confronto")
-        Me.ToolStrip2 = New ToolStrip()
+        Me.ToolStrip2 = New ToolStrip() With {.LayoutStyle = ToolStripLayoutStyle.Flow}
         Me.ToolStrip2.Items.AddRange(New ToolStripItem() {Me.Polilinea, Me.Taglia, Me.SpostaPunto, Me.EliminaPunto, Me.EliminaStrati, _
             Me.ToolStripSeparator7, Me.Vertici, Me.NumeroVertici, Me.CoordVertici, Me.NomeInfo, Me.OrigineAssi, Me.AssiLimiti, Me.OpzioniDisegno, _
             Me.ToolStripSeparator8, Me.VisualizzaStrisce, Me.CaratteristicheStrisce, Me.SuperficiGenerate, Me.VisualizzaRaggi, Me.VMagliaCentri, _
@@ -283,14 +283,16 @@ Partial Public Class Principale
         Me.ToolStripContainer1 = New ToolStripContainer()
         Me.ToolStripContainer1.Dock = DockStyle.Fill
         Me.ToolStripContainer1.ContentPanel.Controls.Add(Me.m_minicad)
-        Me.ToolStripContainer1.TopToolStripPanel.Controls.Add(Me.ToolStrip3)
-        Me.ToolStripContainer1.TopToolStripPanel.Controls.Add(Me.ToolStrip2)
-        Me.ToolStripContainer1.TopToolStripPanel.Controls.Add(Me.ToolStrip1)
+        Me.ToolStripContainer1.TopToolStripPanelVisible = False
 
         Me.AutoScaleMode = AutoScaleMode.None
         Me.ClientSize = New Size(1100, 700)
         Me.KeyPreview = True
+        ' le barre si dispongono dall'alto nell'ordine inverso in cui si aggiungono
         Me.Controls.Add(Me.ToolStripContainer1)
+        Me.Controls.Add(Me.ToolStrip3)
+        Me.Controls.Add(Me.ToolStrip2)
+        Me.Controls.Add(Me.ToolStrip1)
         Me.Controls.Add(Me.StatusStrip1)
         Me.Controls.Add(Me.MenuStrip1)
         Me.MainMenuStrip = Me.MenuStrip1

@@ -77,6 +77,16 @@ Public Class StabilitaTests
             Assert.True(stc_fs_compl_2 < stc_fs_compl_3)
             Assert.Equal("J1J2", stc_fs_compl_3_ok_tipo)
             Assert.Equal(2.6 * stc_volume, stc_peso, 3)
+            ' Resistenze e forze nella finestra che il cuneo apre: l'attrito su J1 ridotto a
+            ' 10° ricalcola il cuneo.
+            f.bt_resistenze.PerformClick()
+            Dim fin As Cuneo3D_fin = f.OwnedForms.OfType(Of Cuneo3D_fin)().Single()
+            Application.DoEvents()
+            Assert.Equal("1" & Globalization.CultureInfo.CurrentCulture.NumberFormat.NumberDecimalSeparator & "655", fin.tx_fs_3.Text)
+            Scrivi(fin.c_phi_j1, fin.c_coe_j1, "10")
+            Assert.Equal(10.0, stc_j1_phi)
+            Assert.True(stc_fs_compl_3 < 1.655)
+            fin.Close()
             ' Il giunto di trazione più vicino al ciglio riduce il cuneo.
             Dim v As Double = stc_volume
             Scrivi(f.c_D, f.c_H, "6")

@@ -48,4 +48,39 @@ Public Class PianoManutenzioneTests
         Directory.Delete(root, True)
     End Sub
 
+    <Fact>
+    Public Sub DatiGeneraliSpuntati_IlDocumentoNeRiportaICampi()
+        Dim root As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
+        Dim bas As String = Path.GetDirectoryName(GetType(Form1).Assembly.Location)
+        CopiaDati(bas, "Custom", root)
+        CopiaDati(bas, "Lavoro", root)
+        g_dp = New MideVan.EstDatiProgramma("|diroot=" & root & "|", MideVan.Est.LivelloProtezione.Nessuna, "IS Pdm", "pm", "pdm", "15",
+                                            {MideVan03.Chiave.IndiceModulo.base}, "0001", Nothing, {"Generali"}, Nothing, Nothing)
+        Assert.True(g_dp.AvvioProgramma())
+        Dim nf As String = Path.Combine(g_dp.DirLavoro, "pdm nuovo.rtf")
+        dg_commit = "Comune di Prova"
+        dg_impresa_ok = False
+
+        Using f As New Form1
+            f.Show()
+            f.cb_dg.Checked = True
+            f.Width = 1150
+            f.cb_03.Checked = True
+            f.bt_vis.PerformClick()
+            f.RTB_1.SaveFile(nf)
+        End Using
+
+        Using rtb As New RichTextBox
+            rtb.LoadFile(nf)
+            Dim idg As Integer = rtb.Text.IndexOf("- Dati generali:")
+            Dim i3 As Integer = rtb.Text.IndexOf("Struttura in c.a. faccia vista")
+            Assert.True(idg > 0 AndAlso i3 > idg)
+            Assert.Contains("[Elemento 1]", rtb.Text.Substring(0, idg))
+            Assert.Contains("- Committente:" & vbLf & vbTab & "Comune di Prova", rtb.Text.Substring(idg, i3 - idg))
+            Assert.DoesNotContain("- Impresa:", rtb.Text)
+            Assert.Contains("[Elemento 2]", rtb.Text.Substring(idg, i3 - idg))
+        End Using
+        Directory.Delete(root, True)
+    End Sub
+
 End Class

@@ -12,7 +12,7 @@ Partial Public Class EstDatiProgramma
     Private m_parloc() As PrmParametri
 
     ''' <summary>Parametri globali della categoria di indice i.</summary>
-    Public ReadOnly Property ParGlo(ByVal i As Integer) As PrmParametri
+    Default Public ReadOnly Property ParGlo(ByVal i As Integer) As PrmParametri
         Get
             Return m_parglo(i)
         End Get

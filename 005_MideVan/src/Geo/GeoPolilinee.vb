@@ -16,4 +16,16 @@ Public Module GeoPolilinee
         pol.Vertice(i) = p
     End Sub
 
+    ''' <summary>Imposta il vertice i del poligono.</summary>
+    <System.Runtime.CompilerServices.Extension()> _
+    Public Sub set_Vertice(ByVal pol As G2dPoligono, ByVal i As Integer, ByVal p As G2dPunto)
+        pol.Vertice(i) = p
+    End Sub
+
+    ''' <summary>Vertice i del poligono, nella forma get_Vertice(indice).</summary>
+    <System.Runtime.CompilerServices.Extension()> _
+    Public Function get_Vertice(ByVal pol As G2dPoligono, ByVal i As Integer) As G2dPunto
+        Return pol.Vertice(i)
+    End Function
+
 End Module
