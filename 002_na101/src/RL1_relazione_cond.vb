@@ -128,12 +128,12 @@ Public Class RL1_relazione_cond
     RL6_puntatore_font_(RL3_tesg_font)
     RL6_puntatore_font_(RL3_tabe_font)
 
-    ' With the defaults this gives "{\fonttbl {\f0 Verdana;\f1 Courier new}}".
-    rr1 = "{\fonttbl {"
+    ' With the defaults this gives "{\fonttbl \f0 Verdana;\f1 Courier new;}".
+    rr1 = "{\fonttbl "
     For i = 0 To RL3_nrofont - 1
       rr1 = rr1 & "\f" & i & " " & RL3_nomefont(i)
       If (i = RL3_nrofont - 1) Then
-        rr1 = rr1 & "}}"
+        rr1 = rr1 & ";}"
       Else
         rr1 = rr1 & ";"
       End If

@@ -279,6 +279,8 @@ Public Class Form1
         ' The file names from FileRTF are appended directly, so the separator is added once here.
         dir_cstm &= "\"
 
+        ' Widens the form so the text box becomes visible, before the text is laid out in it.
+        Me.Width = 1150
         ' After Clear the caret is at 0. Each Paste inserts at the caret and moves it past the
         ' insert, so pieces follow one another in call order.
         RTB_1.Clear()
@@ -577,8 +579,6 @@ Public Class Form1
 
         ' Frees the scratch content. Only RTB_1 holds the result.
         RTB_2.Clear()
-        ' Widens the form so the text box becomes visible.
-        Me.Width = 1150
         Nud.Visible = True
         Nud_lb.Visible = True
         ' Setting Value raises ValueChanged only when it differs, and that event sets RTB_1 back

@@ -137,7 +137,7 @@ Partial Public Class ModelloCPT1
         drawFormat = New StringFormat()
         drawFormat.Alignment = StringAlignment.Center
         drawFormat.LineAlignment = StringAlignment.Near
-        fnt = New Font("Times new roman", Convert.ToSingle(rd.Width * 1 / 9), FontStyle.Regular, GraphicsUnit.Millimeter)
+        fnt = New Font("Times new roman", Convert.ToSingle(rd.Width * 1 / 9), FontStyle.Regular, GraphicsUnit.World)
         For j = 1 To npl
             ' The tick starts below the label band that begins at rd.Top + Width/64.
             g.DrawLine(riga, rd.Left + j * tacca * tr_scar_qc, rd.Top + rd.Width / 8.0F, rd.Left + j * tacca * tr_scar_qc, rd.Bottom)
@@ -208,7 +208,7 @@ Partial Public Class ModelloCPT1
         drawFormat = New StringFormat()
         drawFormat.Alignment = StringAlignment.Center
         drawFormat.LineAlignment = StringAlignment.Near
-        fnt = New Font("Times new roman", Convert.ToSingle(rd.Width * 1 / 9), FontStyle.Regular, GraphicsUnit.Millimeter)
+        fnt = New Font("Times new roman", Convert.ToSingle(rd.Width * 1 / 9), FontStyle.Regular, GraphicsUnit.World)
         For j = 1 To npl
             g.DrawLine(riga, rd.Left + j * tacca * tr_scar_fs, rd.Top + rd.Width / 8.0F, rd.Left + j * tacca * tr_scar_fs, rd.Bottom)
             oriz = New PointF(rd.Left + j * tacca * tr_scar_fs, rd.Top + rd.Width * 1 / 64)

@@ -107,7 +107,7 @@ Public Class ModelloCPT2
         sf.Alignment = StringAlignment.Center
         sf.LineAlignment = StringAlignment.Near
         ' The font height is a ninth of the chart width, in millimetre units.
-        font = New Font("Times new roman", rd.Width * dimnum / 9, FontStyle.Regular, GraphicsUnit.Millimeter)
+        font = New Font("Times new roman", rd.Width * dimnum / 9, FontStyle.Regular, GraphicsUnit.World)
         For cont = 1 To ct
             g.DrawLine(p, rd.Left + cont * tacca * kp, rd.Top + rd.Width / 8.0F, rd.Left + cont * tacca * kp, rd.Bottom)
             pv = New PointF(rd.Left + cont * tacca * kp, rd.Top + rd.Width * dimnum / 64)
@@ -157,7 +157,7 @@ Public Class ModelloCPT2
         sf = New StringFormat
         sf.Alignment = StringAlignment.Center
         sf.LineAlignment = StringAlignment.Near
-        font = New Font("Times new roman", rd.Width * dimnum / 9, FontStyle.Regular, GraphicsUnit.Millimeter)
+        font = New Font("Times new roman", rd.Width * dimnum / 9, FontStyle.Regular, GraphicsUnit.World)
         For cont = 1 To ct
             g.DrawLine(p, rd.Left + cont * tacca * kp, rd.Top + rd.Width / 8.0F, rd.Left + cont * tacca * kp, rd.Bottom)
             pv = New PointF(rd.Left + cont * tacca * kp, rd.Top + rd.Width * dimnum / 64)

@@ -355,7 +355,7 @@ Partial Public Module ModuloDisegna
         Dim formato As New StringFormat
         formato.Alignment = StringAlignment.Center
         formato.LineAlignment = StringAlignment.Near
-        Dim f As New Font("Times new roman", CSng(rd.Width * 1 / 9), FontStyle.Regular, GraphicsUnit.Millimeter)
+        Dim f As New Font("Times new roman", CSng(rd.Width * 1 / 9), FontStyle.Regular, GraphicsUnit.World)
         Dim PuntoLabel As PointF
 
         For j = 1 To numdiv

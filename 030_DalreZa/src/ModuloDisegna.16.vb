@@ -127,9 +127,10 @@ Partial Public Module ModuloDisegna
         Dim line1 As String
 
         ' All sizes below are millimetres, including pag_lar. The default of 171 mm gives a text
-        ' box 137 mm wide, starting at 32 mm.
-        g.PageUnit = GraphicsUnit.Millimeter
-        g.PageScale = 1
+        ' box 137 mm wide, starting at 32 mm. The millimetres are a scale after the transform
+        ' already set, and the fonts are in World units, so text takes the scale as lines do.
+        g.PageUnit = GraphicsUnit.Pixel
+        g.ScaleTransform(g.DpiX / 25.4!, g.DpiY / 25.4!, MatrixOrder.Append)
 
 
         'disegno della prima striscia
@@ -170,7 +171,7 @@ Partial Public Module ModuloDisegna
         g.DrawRectangle(pen, rt.Left, rt.Top, rt.Width, rt.Height) 'rettangolo con bordo nero che delinea il rettangolo aree completo
         pen.Dispose()
         'Scrittura con i vari elementi
-        font = New Font("Times new roman", rt.Height / 8, FontStyle.Regular, GraphicsUnit.Millimeter)
+        font = New Font("Times new roman", rt.Height / 8, FontStyle.Regular, GraphicsUnit.World)
         pen = New System.Drawing.Pen(System.Drawing.Color.Black, 0.1!)
         pen.DashPattern = New Single() {0.1F, 0.2F}
         pen.DashStyle = DashStyle.Custom
@@ -287,7 +288,7 @@ Partial Public Module ModuloDisegna
         pen.Dispose()
 
         'Scrittura con i vari elementi
-        font = New Font("Times new roman", Rope.Height / 3, FontStyle.Regular, GraphicsUnit.Millimeter)
+        font = New Font("Times new roman", Rope.Height / 3, FontStyle.Regular, GraphicsUnit.World)
         sf = New StringFormat
         sf.Alignment = StringAlignment.Near
         sf.LineAlignment = StringAlignment.Center

@@ -12,9 +12,8 @@ Partial Public Module ModuloDisegna
     Public Function DisegnaModello(ByVal g As Graphics, ByVal orig As PointF, ByVal zmin As Double, ByVal ParamArray titoli() As String) As Rectangle()
         Dim i As Integer
         Dim sc As Single = CSng(gs_scala)
-        g.PageUnit = GraphicsUnit.Millimeter
-        g.PageScale = 1
         g.TranslateTransform(orig.X, orig.Y)
+        ' The header sets the millimetre scale, after the shift to orig.
         DisegnaIntestazione(g)
 
         ' Level 0 lies 60 mm down the sheet, under the header and the column titles.
@@ -22,7 +21,7 @@ Partial Public Module ModuloDisegna
         Dim zfondo As Double = Math.Floor(StratoQuotaInferiore(gs_nrostr - 1, zmin))
         Dim yfondo As Single = y0 - CSng(zfondo) * sc
         Dim pn As New Pen(Color.Black, 0.2F)
-        Dim fo As New Font("Times new roman", 3, FontStyle.Regular, GraphicsUnit.Millimeter)
+        Dim fo As New Font("Times new roman", 3, FontStyle.Regular, GraphicsUnit.World)
         Dim sf As New StringFormat
         sf.Alignment = StringAlignment.Center
         sf.LineAlignment = StringAlignment.Center
@@ -101,7 +100,7 @@ Partial Public Module ModuloDisegna
         Dim sx As Single = CSng(rd.Width / mx)
         Dim sc As Single = CSng(gs_scala)
         Dim br As New SolidBrush(col)
-        Dim fo As New Font("Times new roman", 3, FontStyle.Regular, GraphicsUnit.Millimeter)
+        Dim fo As New Font("Times new roman", 3, FontStyle.Regular, GraphicsUnit.World)
         For i = 0 To gs_numspt - 1
             Dim y As Single = rd.Top - CSng(gs_zspt(i)) * sc
             g.FillRectangle(br, rd.Left, y - 1, CSng(gs_nspt(i)) * sx, 2)

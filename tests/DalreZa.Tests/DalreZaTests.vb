@@ -223,15 +223,20 @@ Public Class DalreZaTests
             Application.DoEvents()
             Using b As New Bitmap(f.foglio.Width, f.foglio.Height)
                 f.foglio.DrawToBitmap(b, New Rectangle(0, 0, b.Width, b.Height))
-                ' The blow counts are drawn as bars in (148, 21, 232).
-                Dim trovati As Integer = 0
+                ' The blow counts are drawn as bars in (148, 21, 232), the column titles and levels
+                ' are written in DarkBlue, the software line of the page header in DarkGreen.
+                Dim trovati As Integer = 0, titoli As Integer = 0, intestazione As Integer = 0
                 For x As Integer = 0 To b.Width - 1
                     For y As Integer = 0 To b.Height - 1
                         Dim c As Color = b.GetPixel(x, y)
                         If Math.Abs(c.R - 148) < 20 And Math.Abs(c.G - 21) < 20 And Math.Abs(c.B - 232) < 20 Then trovati += 1
+                        If c.R < 40 And c.G < 40 And c.B > 100 Then titoli += 1
+                        If c.R < 40 And c.G > 60 And c.B < 40 Then intestazione += 1
                     Next
                 Next
                 Assert.True(trovati > 20, "colpi non disegnati: " & trovati)
+                Assert.True(titoli > 20, "titoli non scritti: " & titoli)
+                Assert.True(intestazione > 20, "intestazione non scritta: " & intestazione)
             End Using
         End Using
     End Sub

@@ -58,13 +58,13 @@ Public Class PianoManutenzioneTests
                                             {MideVan03.Chiave.IndiceModulo.base}, "0001", Nothing, {"Generali"}, Nothing, Nothing)
         Assert.True(g_dp.AvvioProgramma())
         Dim nf As String = Path.Combine(g_dp.DirLavoro, "pdm nuovo.rtf")
+        ' Un campo scritto nei dati generali e uno escluso dalla sua casella.
         dg_commit = "Comune di Prova"
         dg_impresa_ok = False
 
         Using f As New Form1
             f.Show()
             f.cb_dg.Checked = True
-            f.Width = 1150
             f.cb_03.Checked = True
             f.bt_vis.PerformClick()
             f.RTB_1.SaveFile(nf)
@@ -80,6 +80,8 @@ Public Class PianoManutenzioneTests
             Assert.DoesNotContain("- Impresa:", rtb.Text)
             Assert.Contains("[Elemento 2]", rtb.Text.Substring(idg, i3 - idg))
         End Using
+        dg_commit = "-"
+        dg_impresa_ok = True
         Directory.Delete(root, True)
     End Sub
 

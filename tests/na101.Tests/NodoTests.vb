@@ -104,6 +104,19 @@ Public Class NodoTests
     End Sub
 
     <Fact>
+    Public Sub NodoVerificato_EsitoNellaFinestraDelleVerifiche()
+        Dim r As Integer
+        ApriNodo()
+        NA1_50_sol_da_3d(0, r, 0)
+        ' Come il pulsante Verifiche: la relazione RTF e' scritta e caricata nella finestra.
+        NA1_50_ver_principale(0, r)
+        Assert.Equal(1, r)
+        Dim finestra As String = Global.na101.My.MyProject.Forms.NA1_00_verifiche.RT_verifiche.Text
+        Assert.Contains("BULLONI", finestra)
+        Assert.Contains("1250.0", finestra)
+    End Sub
+
+    <Fact>
     Public Sub Modello3D_SalvatoPerIlVisualizzatore()
         Dim r As Integer
         ApriNodo()
