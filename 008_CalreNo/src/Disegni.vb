@@ -457,7 +457,7 @@ Public Module Disegni
 
 #Region "Riepilogo delle verifiche"
     ''' <summary>
-    ''' Tabella di riepilogo delle verifiche con l'origine in p (nulla: 0, 0): una riga per punto
+    ''' Tabella di riepilogo delle verifiche con l'origine in p: una riga per punto
     ''' maglia e una colonna per verifica, celle quadrate di lato lato con il colore dell'esito
     ''' (col1 verificata, col2 non verificata, col3 non prevista, col4 senza dati), bordo col5 e
     ''' sfondo col6 se sfondo; con nomi le intestazioni. Il testo è alto ht volte il lato.
@@ -465,7 +465,7 @@ Public Module Disegni
     Public Sub AggiungiInfoVerTot(ByVal d As ICadDisegno, ByVal lato As Double, ByVal p As G2dPunto, ByVal ht As Double, _
                                   ByVal nomi As Boolean, ByVal sfondo As Boolean, ByVal col1 As Color, ByVal col2 As Color, _
                                   ByVal col3 As Color, ByVal col4 As Color, ByVal col5 As Color, ByVal col6 As Color)
-        Dim x0 As Double = If(p Is Nothing, 0.0, p.x), y0 As Double = If(p Is Nothing, 0.0, p.y)
+        Dim x0 As Double = p.x, y0 As Double = p.y
         Dim l As Double = lato * 10
         Dim titoli() As String = {"Cap.port.", "Cedimenti", "Scorrimento", "Flessione", "Taglio", "Punzonamento"}
         Livello(d, "Verifiche")

@@ -11,7 +11,8 @@ Partial Public Module Module1_plt
     Public Sub Main()
         Dim ind() As MideVan03.Chiave.IndiceModulo = {MideVan03.Chiave.IndiceModulo.CalreNo}
 
-        g_dp = New EstDatiProgramma("", Est.LivelloProtezione.Demo, "IS Plinti", "pl", "plt", varGlo.pino_cond.RELEASE_CORRENTE, ind, "0001")
+        g_dp = New EstDatiProgramma("", Est.LivelloProtezione.Demo, "IS Plinti", "pl", "plt", varGlo.pino_cond.RELEASE_CORRENTE, ind, "0001", _
+                                    AddressOf CreaParametriDefault, New String() {"Generali", "Relazione"}, Nothing, Nothing)
         If Not g_dp.AvvioProgramma Then Return
 
         NuovoLavoro()
@@ -19,6 +20,29 @@ Partial Public Module Module1_plt
         Application.EnableVisualStyles()
         Application.Run(Principale)
     End Sub
+
+    ''' <summary>
+    ''' Parametri globali predefiniti della categoria: "Generali" (nessuno) e "Relazione" (immagini
+    ''' e caratteri della relazione).
+    ''' </summary>
+    Public Function CreaParametriDefault(ByVal nomcat As String) As PrmParametri
+        Select Case nomcat
+            Case "Generali"
+                Return New PrmParametri("Opzioni Plinti - Generali")
+            Case "Relazione"
+                Dim par As New PrmParametri("Opzioni Plinti - Relazione")
+                Dim c As PrmParCartella = par.AggiungiRamo("Compilazione della Relazione").AggiungiCartella("Generale")
+                c.AggiungiParDoubleConvalidaMinMax(0, "Massima larghezza in cm di un'immagine.", UMis.Dimensione.Adimensionale, 16.5, 5.0, 16.5)
+                c.AggiungiParDoubleConvalidaMinMax(1, "Massima altezza in cm di un'immagine.", UMis.Dimensione.Adimensionale, 10.0, 5.0, 24.0)
+                c.AggiungiParIntegerConvalidaMinMax(0, "Altezza carattere per i paragrafi.", UMis.Dimensione.Adimensionale, 12, 4, 16)
+                c.AggiungiParIntegerConvalidaMinMax(1, "Altezza carattere per le tabelle numeriche.", UMis.Dimensione.Adimensionale, 8, 4, 16)
+                c.AggiungiParIntegerConvalidaMinMax(2, "Altezza carattere per le didascalie.", UMis.Dimensione.Adimensionale, 8, 4, 16)
+                c.AggiungiParIntegerConvalidaMinMax(3, "Massima dimensione in pixel di un'immagine.", UMis.Dimensione.Adimensionale, 800, 100, 1600)
+                c.AggiungiParString(0, "Nome del font da utilizzare per la relazione.", "Times New Roman")
+                Return par
+        End Select
+        Return Nothing
+    End Function
 
     ''' <summary>
     ''' Lavoro vuoto: nessun punto maglia, tipo, terreno o caso di carico; norma NTC 08 con i
@@ -111,7 +135,7 @@ Partial Public Module Module1_plt
         PL11_ConsideraPPreinterro_gd = 0.0018
         PL11_ConsideraPPbicchiere = True
         PL11_ConsideraPPbicchierePieno = False
-        PL11_ConsideraTerLatCport = False
+        PL11_ConsideraTerLatCport = True
         PL11_GerFon = False
         PL11_CapPort_verForzate = False
         PL11_CapPort_verDren = False

@@ -313,7 +313,7 @@ Partial Module Disegni
         dis.AggiungiPoligono(poligono_elv, , Color.FromArgb(255, 255, 180, 20), st_vrt.Indice, stile_riempimento.Indice)
 
         ' The caption box starts at the frame corner pb, matches the frame width and is 30 high.
-        dis.AggiungiCasellaTesto(pb, ph.x - pb.x, 30, String.Concat(lin_txt_("- Momento -", "- Bending M. -", lc), vbCrLf, "[daN*cm]"), , New MideVan.G2d.Allineamento(MideVan.G2d.AllinOriz.Centro, MideVan.G2d.AllinVert.Centro), MideVan.Cad.MCAdattamento.DentroSxAltoBasso, MideVan.G2d.MarginiRett.Uguali(2), , , stile.Indice)
+        dis.AggiungiCasellaTesto(pb, ph.x - pb.x, 30, String.Concat(lin_txt_("- Momento -", "- Bending M. -", lc), vbCrLf, "[daN*cm]"), 0, New MideVan.G2d.Allineamento(MideVan.G2d.AllinOriz.Centro, MideVan.G2d.AllinVert.Centro), MideVan.Cad.MCAdattamento.DentroSxAltoBasso, MideVan.G2d.MarginiRett.Uguali(2), , , stile.Indice)
 
     End Sub
 

@@ -221,19 +221,19 @@ Partial Module Disegni
             ' oversized line. If a height changes, move both offsets with it.
             If v_mod Then
                 If RIS_def_Ori(FEM_pTir(ti), ccas) > soglia_visualizzazione_colore_verde Then
-                    dis.AggiungiCasellaTesto(pm_0.Traslato(-110, 39), 100, 15, txt_str, , New G2d.Allineamento, Cad.MCAdattamento.Adatta, G2d.MarginiRett.Uguali(2),, col_vt, StilePiccolo.Indice)
-                    dis.AggiungiCasellaTesto(pm_0.Traslato(-110, -39), 100, 78, txt_pm, , New G2d.Allineamento(G2d.AllinOriz.Sinistra, G2d.AllinVert.Centrato), Cad.MCAdattamento.Adatta, G2d.MarginiRett.Uguali(2),, col_vt, sti_txt.Indice)
+                    dis.AggiungiCasellaTesto(pm_0.Traslato(-110, 39), 100, 15, txt_str, 0, New G2d.Allineamento, Cad.MCAdattamento.Adatta, G2d.MarginiRett.Uguali(2),, col_vt, StilePiccolo.Indice)
+                    dis.AggiungiCasellaTesto(pm_0.Traslato(-110, -39), 100, 78, txt_pm, 0, New G2d.Allineamento(G2d.AllinOriz.Sinistra, G2d.AllinVert.Centrato), Cad.MCAdattamento.Adatta, G2d.MarginiRett.Uguali(2),, col_vt, sti_txt.Indice)
                 Else
-                    dis.AggiungiCasellaTesto(pm_0.Traslato(-110, 34), 100, 15, txt_str, , New G2d.Allineamento, Cad.MCAdattamento.Adatta, G2d.MarginiRett.Uguali(2),, col_vt, StilePiccolo.Indice)
-                    dis.AggiungiCasellaTesto(pm_0.Traslato(-110, -34), 100, 68, txt_pm, , New G2d.Allineamento(G2d.AllinOriz.Sinistra, G2d.AllinVert.Centrato), Cad.MCAdattamento.Adatta, G2d.MarginiRett.Uguali(2),, col_vt, sti_txt.Indice)
+                    dis.AggiungiCasellaTesto(pm_0.Traslato(-110, 34), 100, 15, txt_str, 0, New G2d.Allineamento, Cad.MCAdattamento.Adatta, G2d.MarginiRett.Uguali(2),, col_vt, StilePiccolo.Indice)
+                    dis.AggiungiCasellaTesto(pm_0.Traslato(-110, -34), 100, 68, txt_pm, 0, New G2d.Allineamento(G2d.AllinOriz.Sinistra, G2d.AllinVert.Centrato), Cad.MCAdattamento.Adatta, G2d.MarginiRett.Uguali(2),, col_vt, sti_txt.Indice)
                 End If
             Else
                 If RIS_def_Ori(FEM_pTir(ti), ccas) > soglia_visualizzazione_colore_verde Then
-                    dis.AggiungiCasellaTesto(pm_0.Traslato(-110, 24), 100, 15, txt_str, , New G2d.Allineamento, Cad.MCAdattamento.Adatta, G2d.MarginiRett.Uguali(2),, col_vt, StilePiccolo.Indice)
-                    dis.AggiungiCasellaTesto(pm_0.Traslato(-110, -24), 100, 48, txt_pm, , New G2d.Allineamento(G2d.AllinOriz.Sinistra, G2d.AllinVert.Centrato), Cad.MCAdattamento.Adatta, G2d.MarginiRett.Uguali(2),, col_vt, sti_txt.Indice)
+                    dis.AggiungiCasellaTesto(pm_0.Traslato(-110, 24), 100, 15, txt_str, 0, New G2d.Allineamento, Cad.MCAdattamento.Adatta, G2d.MarginiRett.Uguali(2),, col_vt, StilePiccolo.Indice)
+                    dis.AggiungiCasellaTesto(pm_0.Traslato(-110, -24), 100, 48, txt_pm, 0, New G2d.Allineamento(G2d.AllinOriz.Sinistra, G2d.AllinVert.Centrato), Cad.MCAdattamento.Adatta, G2d.MarginiRett.Uguali(2),, col_vt, sti_txt.Indice)
                 Else
-                    dis.AggiungiCasellaTesto(pm_0.Traslato(-110, 19), 100, 15, txt_str, , New G2d.Allineamento, Cad.MCAdattamento.Adatta, G2d.MarginiRett.Uguali(2),, col_vt, StilePiccolo.Indice)
-                    dis.AggiungiCasellaTesto(pm_0.Traslato(-110, -19), 100, 38, txt_pm, , New G2d.Allineamento(G2d.AllinOriz.Sinistra, G2d.AllinVert.Centrato), Cad.MCAdattamento.Adatta, G2d.MarginiRett.Uguali(2),, col_vt, sti_txt.Indice)
+                    dis.AggiungiCasellaTesto(pm_0.Traslato(-110, 19), 100, 15, txt_str, 0, New G2d.Allineamento, Cad.MCAdattamento.Adatta, G2d.MarginiRett.Uguali(2),, col_vt, StilePiccolo.Indice)
+                    dis.AggiungiCasellaTesto(pm_0.Traslato(-110, -19), 100, 38, txt_pm, 0, New G2d.Allineamento(G2d.AllinOriz.Sinistra, G2d.AllinVert.Centrato), Cad.MCAdattamento.Adatta, G2d.MarginiRett.Uguali(2),, col_vt, sti_txt.Indice)
                 End If
             End If
         Next
@@ -412,8 +412,8 @@ Partial Module Disegni
 
             ' The title box starts where the text box ends: offset 4 plus height 31 gives 35.
             ' Width 60 at -30 centres both boxes on the node.
-            dis.AggiungiCasellaTesto(pMezzoriaPal.Traslato(-30, 35), 60, 15, txt_str, , New G2d.Allineamento, Cad.MCAdattamento.Adatta, G2d.MarginiRett.Uguali(2),, col_vt, StilePiccolo.Indice)
-            dis.AggiungiCasellaTesto(pMezzoriaPal.Traslato(-30, 4), 60, 31, txt_pm, , New G2d.Allineamento(G2d.AllinOriz.Sinistra, G2d.AllinVert.Centrato), Cad.MCAdattamento.Adatta, G2d.MarginiRett.Uguali(2),, col_vt, sti_txt.Indice)
+            dis.AggiungiCasellaTesto(pMezzoriaPal.Traslato(-30, 35), 60, 15, txt_str, 0, New G2d.Allineamento, Cad.MCAdattamento.Adatta, G2d.MarginiRett.Uguali(2),, col_vt, StilePiccolo.Indice)
+            dis.AggiungiCasellaTesto(pMezzoriaPal.Traslato(-30, 4), 60, 31, txt_pm, 0, New G2d.Allineamento(G2d.AllinOriz.Sinistra, G2d.AllinVert.Centrato), Cad.MCAdattamento.Adatta, G2d.MarginiRett.Uguali(2),, col_vt, sti_txt.Indice)
 
         Next
     End Sub

@@ -67,7 +67,7 @@ Namespace TorreVik
             End If
 
             Dim sl As MideVan.CadStileTratto
-            sl = dis.Stili.AggiungiStileTratto(0.01)
+            sl = dis.Stili.AggiungiStileTratto(0.01, True)
             sl.Riempimento.Tipo = MideVan.CadDatiTinta.TipoRetino.Solido
             sl.Riempimento.Colore = Drawing.Color.Fuchsia
             sl.UsaRiempimento = True
@@ -267,7 +267,7 @@ Namespace TorreVik
 
             '-----------------------------------------
             Dim sl As MideVan.CadStileTratto
-            sl = dis.Stili.AggiungiStileTratto(0.01)
+            sl = dis.Stili.AggiungiStileTratto(0.01, True)
             sl.Riempimento.Tipo = MideVan.CadDatiTinta.TipoRetino.Solido
             sl.Riempimento.Colore = Drawing.Color.DarkGray
             sl.UsaRiempimento = True

@@ -730,7 +730,7 @@ riprova_fondazione:
         For i1 As Integer = 0 To RIS_num_elv - 2 'solo fusto
             ' Global option index 28 selects the component form of shear and normal force (LocOGlo
             ' = 1) instead of element-axis values.
-            fe3_SollecitazioniFustoDaQuota(RIS_quo_elv(i1), RIS_sol_elv_PDo(i1), Gen.IIf(g_dp.ParGlo(0).ParBoolean(28) = True, 1, 0), _
+            fe3_SollecitazioniFustoDaQuota(RIS_quo_elv(i1), RIS_sol_elv_PDo(i1), IIf(g_dp.ParGlo(0).ParBoolean(28) = True, 1, 0), _
                                           Mom, Tag, Nor, _
                                           ritorno) : If ritorno = 0 Then Exit Sub
 

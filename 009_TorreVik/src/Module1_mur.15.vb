@@ -459,7 +459,7 @@ Partial Module Module1_mur
         If poldb_prfV Is Nothing OrElse poldb_prfV.NumVertici = 0 Then Return cp2_cz(4, 0)
         Dim ip As New G2dInsPunti
         poldb_prfV.Interseca(New G2dPunto(x, 0), G2dVettore.VersoreJy, ip, False)
-        If CType(ip, SDaInsVettore(Of G2dPunto)).Numero > 0 Then
+        If ip.Numero > 0 Then
             ip.OrdinaYCresXCres()
             Return ip.Punto(ip.Numero - 1).y
         End If

@@ -1632,12 +1632,12 @@ Partial Module Relazione
         Else
             ' Sorting before VetEliminaDoppi puts repeated numbers next to each other so each case
             ' is listed once. For example, 3, 1, 3, 2 becomes 1, 2, 3.
-            vetVerif.OrdCrescente()
+            vetVerif.Ordina()
             VetEliminaDoppi(vetVerif)
             For t = 0 To CAS1_num - 1
                 ' vetVerif holds 1-based case numbers, so index t is looked up as t + 1. A case
                 ' passes only if none of its checks added it.
-                CAS1_casVer(t) = Not vetVerif.Contiene(t + 1)
+                CAS1_casVer(t) = Not vetVerif.Contains(t + 1)
             Next
             ' The message ends with the list of failed case numbers, taken from position 0 to
             ' Numero of the cleaned list.

@@ -155,7 +155,7 @@ Module SpinTer
     Private Function QuotaTerrenoMonte(ByVal x As Double) As Double
         Dim ip As New G2dInsPunti
         poldb_prfM.Interseca(New G2dPunto(x, 0), G2dVettore.VersoreJy, ip, False)
-        If CType(ip, SDaInsVettore(Of G2dPunto)).Numero > 0 Then
+        If ip.Numero > 0 Then
             ip.OrdinaYCresXCres()
             Return ip.Punto(0).y
         End If

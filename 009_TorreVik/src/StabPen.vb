@@ -255,7 +255,7 @@ Module StabPen
                         ' Otherwise the first point after the sort is used.
                         poldb_prfM.Interseca(New G2dPunto(CAR1_Tnas_xi(k), 0), G2dVettore.VersoreJy, ip, False)
                         Dim p1 As New G2dPunto(CAR1_Tnas_xi(k), poldb_prfM.Vertice(0).y)
-                        If (CType(ip, SDaInsVettore(Of G2dPunto)).Numero > 0) Then
+                        If (ip.Numero > 0) Then
                             ip.OrdinaYCresXCres()
                             p1 = ip.Punto(0)
                         End If
@@ -293,7 +293,7 @@ Module StabPen
                     Dim ip As New G2dInsPunti
                     poldb_prfM.Interseca(New G2dPunto(CAR1_Tpun_X(i), 0), G2dVettore.VersoreJy, ip, False)
                     Dim p1 As New G2dPunto(CAR1_Tpun_X(i), poldb_prfM.Vertice(0).y)
-                    If (CType(ip, SDaInsVettore(Of G2dPunto)).Numero > 0) Then
+                    If (ip.Numero > 0) Then
                         ip.OrdinaYCresXCres()
                         p1 = ip.Punto(0)
                     End If

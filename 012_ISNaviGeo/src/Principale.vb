@@ -67,15 +67,15 @@ Public Class Principale
         Me.c_nav.NavOpzioni.IperFondMetodoAnalisiGeo = NaviGeo.g_dp.ParGlo(2).ParIndiceStringa(0)
         Me.c_nav.NavOpzioni.IperFondImportaSollEqu = NaviGeo.g_dp.ParGlo(2).ParBoolean(0)
 
-        ' Only 1 and 2 select a specific method. Any other index, including 0, falls back to
-        ' admissible settlements.
+        ' Only 1 and 2 select a single test. Any other index, including 0, falls back to both
+        ' SPT and CPT tests.
         Select Case NaviGeo.g_dp.ParGlo(2).ParIndiceStringa(1)
             Case 1
-                Me.c_nav.NavOpzioni.CedoGranMetodoCalcolo = MideVan.ProGeo.DBCedoGran.OpzioniPrinera.MetodoCalcoloCedimenti.Design
+                Me.c_nav.NavOpzioni.CedoGranMetodoCalcolo = MideVan.ProGeo.DBCedoGran.OpzioniPrinera.MetodoCalcoloCedimenti.ProvaSPT
             Case 2
-                Me.c_nav.NavOpzioni.CedoGranMetodoCalcolo = MideVan.ProGeo.DBCedoGran.OpzioniPrinera.MetodoCalcoloCedimenti.Verifica
+                Me.c_nav.NavOpzioni.CedoGranMetodoCalcolo = MideVan.ProGeo.DBCedoGran.OpzioniPrinera.MetodoCalcoloCedimenti.ProvaCPT
             Case Else
-                Me.c_nav.NavOpzioni.CedoGranMetodoCalcolo = MideVan.ProGeo.DBCedoGran.OpzioniPrinera.MetodoCalcoloCedimenti.CedimentiAmmissibili
+                Me.c_nav.NavOpzioni.CedoGranMetodoCalcolo = MideVan.ProGeo.DBCedoGran.OpzioniPrinera.MetodoCalcoloCedimenti.ProveSPTeCPT
         End Select
 
         Me.c_nav.NavOpzioni.CedoGranImportaSollRara = NaviGeo.g_dp.ParGlo(2).ParBoolean(1)

@@ -16,6 +16,8 @@ Public NotInheritable Class ModCedoGran
         Burland = 0
         Schmertmann = 1
         ProvaDiretta = 2
+        metBurland = Burland
+        metSchmert = Schmertmann
     End Enum
 
     ''' <summary>Durata del carico (combinazione da cui viene).</summary>

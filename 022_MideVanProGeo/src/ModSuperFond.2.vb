@@ -252,15 +252,18 @@ Partial Public NotInheritable Class ModSuperFond
     If Not dis.Stili.ContieneStileTratto("Predefinito") Then dis.Stili.AggiungiStileTratto("Predefinito", 0.25F, False)
     If Not dis.Stili.ContieneStileTratto("Nascosto") Then dis.Stili.AggiungiStileTratto("Nascosto", 0.0F, False)
     If Not dis.Stili.ContieneStileRetino("Nascosto") Then dis.Stili.AggiungiStileRetino("Nascosto", False)
-    dis.Stili.AggiungiStileRetino("Pressioni", False)
+    If Not dis.Stili.ContieneStileRetino("Pressioni") Then dis.Stili.AggiungiStileRetino("Pressioni", False)
     m_sre_pre = dis.Stili.IndiceDi(CadStile.TipologiaStile.Retino, "Pressioni")
-    dis.Stili.AggiungiStileQuota("Pressioni", 2.5F, "Arial", False)
     m_squ_pre = dis.Stili.IndiceDi(CadStile.TipologiaStile.Quota, "Pressioni")
-    dis.Stili.AggiungiStileTesto("Risultati0", 3.0F, "Arial", False)
+    If m_squ_pre < 0 Then
+      dis.Stili.AggiungiStileQuota("Pressioni", 2.5F, "Arial", False)
+      m_squ_pre = dis.Stili.IndiceDi(CadStile.TipologiaStile.Quota, "Pressioni")
+    End If
+    If Not dis.Stili.ContieneStileTesto("Risultati0") Then dis.Stili.AggiungiStileTesto("Risultati0", 3.0F, "Arial", False)
     m_ste_ri0 = dis.Stili.IndiceDi(CadStile.TipologiaStile.Testo, "Risultati0")
-    dis.Stili.AggiungiStileTesto("Risultati1", 2.5F, "Arial", False)
+    If Not dis.Stili.ContieneStileTesto("Risultati1") Then dis.Stili.AggiungiStileTesto("Risultati1", 2.5F, "Arial", False)
     m_ste_ri1 = dis.Stili.IndiceDi(CadStile.TipologiaStile.Testo, "Risultati1")
-    dis.Stili.AggiungiStileTesto("Risultati2", 2.0F, "Arial", False)
+    If Not dis.Stili.ContieneStileTesto("Risultati2") Then dis.Stili.AggiungiStileTesto("Risultati2", 2.0F, "Arial", False)
     m_ste_ri2 = dis.Stili.IndiceDi(CadStile.TipologiaStile.Testo, "Risultati2")
 
     'fondazione, sottofondo e piano campagna

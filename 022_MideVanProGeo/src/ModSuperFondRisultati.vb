@@ -359,8 +359,7 @@ Public NotInheritable Class ModSuperFondRisultati
         Dim Testi() As String, ts As System.Text.StringBuilder
         '
         If Me.Verifiche(ite).RdEse = False Then
-            TestiRisultatiDrenato = New String() {Nothing}
-            TestiRisultatiDrenato(0) = "Verifiche non eseguite."
+            TestiRisultatiDrenato = New String() {"Verifiche non eseguite."}
             Exit Function
         End If
         '
@@ -462,8 +461,7 @@ Public NotInheritable Class ModSuperFondRisultati
         Dim Testi() As String, ts As System.Text.StringBuilder
         '
         If Me.Verifiche(ite).RndEse = False Then
-            TestiRisultatiNonDrenato = New String() {Nothing}
-            TestiRisultatiNonDrenato(0) = "Verifiche non eseguite."
+            TestiRisultatiNonDrenato = New String() {"Verifiche non eseguite."}
             Exit Function
         End If
         '

@@ -28,8 +28,9 @@ Partial Public Module ModuloCalcolo
         For i As Integer = 0 To s.n - 1
             Dim sa As Double = Math.Sin(s.alfa(i)), ca As Double = Math.Cos(s.alfa(i))
             Dim dx As Double = s.xm(i) - s.Ox, dy As Double = s.ybm(i) - s.Oy
-            num += Resistenza(s, i, n(i)) * (dx * sa + dy * ca)
-            den -= n(i) * (dx * ca - dy * sa) - dx * s.Wy(i) - (s.yg(i) - s.Oy) * s.Hs(i) + s.MD(i)
+            ' momento (antiorario positivo) della resistenza e di tutte le altre forze
+            num -= Resistenza(s, i, n(i)) * (dx * sa + dy * ca)
+            den += n(i) * (dx * ca - dy * sa) - (s.xw(i) - s.Ox) * s.Wy(i) - (s.yg(i) - s.Oy) * s.Hs(i) + s.MD(i)
         Next
         If den <= 0.000000001 OrElse num <= 0 Then Return FS_NONCALCOLATO
         Return num / den
@@ -119,16 +120,16 @@ Partial Public Module ModuloCalcolo
 
     ''' <summary>
     ''' Janbu completo: le forze verticali tra le strisce dall'equilibrio alla rotazione di ogni
-    ''' striscia, con la linea di spinta a un terzo dell'altezza; equilibrio delle forze.
+    ''' striscia, con la linea di spinta a un terzo dell'altezza; equilibrio delle forze. Si itera
+    ''' fino a che il fattore non cambia più.
     ''' </summary>
     Public Function FsJanbuCompleto(ByVal s As StrisceSuperficie) As Double
         Dim x(s.n) As Double
         Dim f As Double = Risolvi(s, x, False, 1.0)
         If f >= FS_NONCALCOLATO Then Return f
-        Dim toll As Double = 0.00001 * PesoTotale(s)
-        For it As Integer = 1 To 100
+        For it As Integer = 1 To 50
             Dim e() As Double = Spinte(s, x, f)
-            Dim xn(s.n) As Double, d As Double = 0
+            Dim xn(s.n) As Double
             For k As Integer = 1 To s.n - 1
                 Dim ht0 As Double = (s.yti(k - 1) - s.ybi(k - 1)) / 3, ht As Double = (s.yti(k) - s.ybi(k)) / 3, ht1 As Double = (s.yti(k + 1) - s.ybi(k + 1)) / 3
                 Dim dxk As Double = s.xi(k + 1) - s.xi(k - 1)
@@ -139,16 +140,17 @@ Partial Public Module ModuloCalcolo
                     ext += 0.5 * (s.Hs(i) * (s.yg(i) - s.ybm(i)) + ht * s.Dx(i)) / s.b(i)
                 Next
                 xn(k) = 0.5 * x(k) + 0.5 * (e(k) * tanat + ht * dedx - ext)
-                d = Math.Max(d, Math.Abs(xn(k) - x(k)))
             Next
             x = xn
             Dim fn As Double = Risolvi(s, x, False, f)
             If fn >= FS_NONCALCOLATO OrElse Double.IsNaN(fn) Then Return FS_NONCALCOLATO
+            If Math.Abs(fn - f) < 0.0005 * fn Then
+                Spinte(s, x, fn)
+                Return fn
+            End If
             f = fn
-            If d < toll Then Exit For
         Next
-        Spinte(s, x, f)
-        Return f
+        Return FS_NONCALCOLATO
     End Function
 
     ''' <summary>
@@ -168,30 +170,53 @@ Partial Public Module ModuloCalcolo
             For k As Integer = 1 To s.n - 1
                 Dim xn As Double = lam * fx(k) * e(k)
                 d = Math.Max(d, Math.Abs(xn - x(k)))
-                x(k) = xn
+                x(k) = 0.5 * (x(k) + xn)
             Next
             If d < toll Then Exit For
         Next
     End Sub
 
-    ''' <summary>Il λ per cui i fattori dei momenti e delle forze coincidono; il fattore comune.</summary>
+    ''' <summary>
+    ''' Il λ per cui i fattori dei momenti e delle forze coincidono, cercato a passi da 0 verso
+    ''' valori crescenti in modulo fino al cambio di segno della differenza, poi per bisezione;
+    ''' restituisce il fattore comune.
+    ''' </summary>
     Private Function FsRigoroso(ByVal s As StrisceSuperficie, ByVal fx() As Double) As Double
-        Dim l0 As Double = 0, l1 As Double = 0.2
         Dim fm, ff As Double
-        Gle(s, fx, l0, fm, ff)
-        If fm >= FS_NONCALCOLATO OrElse ff >= FS_NONCALCOLATO Then Return FS_NONCALCOLATO
-        Dim g0 As Double = fm - ff
-        For it As Integer = 1 To 50
-            Gle(s, fx, l1, fm, ff)
-            If fm >= FS_NONCALCOLATO OrElse ff >= FS_NONCALCOLATO Then Return FS_NONCALCOLATO
-            Dim g1 As Double = fm - ff
-            If Math.Abs(g1) < 0.00001 Then Return 0.5 * (fm + ff)
-            If g1 = g0 Then Exit For
-            Dim l2 As Double = l1 - g1 * (l1 - l0) / (g1 - g0)
-            l0 = l1 : g0 = g1
-            l1 = Math.Max(-5, Math.Min(5, l2))
+        Dim g = Function(lam As Double) As Double
+                    Gle(s, fx, lam, fm, ff)
+                    If fm >= FS_NONCALCOLATO OrElse ff >= FS_NONCALCOLATO Then Return Double.NaN
+                    Return fm - ff
+                End Function
+        Dim g0 As Double = g(0)
+        If Double.IsNaN(g0) Then Return FS_NONCALCOLATO
+        If Math.Abs(g0) < 0.00001 Then Return 0.5 * (fm + ff)
+        Dim la As Double = 0, lb As Double = Double.NaN, ga As Double = g0, gb As Double
+        For k As Integer = 1 To 30
+            For Each l As Double In New Double() {-0.1 * k, 0.1 * k}
+                gb = g(l)
+                If Not Double.IsNaN(gb) AndAlso Math.Sign(gb) <> Math.Sign(g0) Then
+                    lb = l
+                    la = l - Math.Sign(l) * 0.1
+                    ga = g(la)
+                    Exit For
+                End If
+            Next
+            If Not Double.IsNaN(lb) Then Exit For
         Next
-        Return FS_NONCALCOLATO
+        If Double.IsNaN(lb) OrElse Double.IsNaN(ga) Then Return FS_NONCALCOLATO
+        For it As Integer = 1 To 40
+            Dim lm As Double = 0.5 * (la + lb)
+            Dim gm As Double = g(lm)
+            If Double.IsNaN(gm) Then Return FS_NONCALCOLATO
+            If Math.Abs(gm) < 0.00001 OrElse Math.Abs(lb - la) < 0.000001 Then Return 0.5 * (fm + ff)
+            If Math.Sign(gm) = Math.Sign(ga) Then
+                la = lm : ga = gm
+            Else
+                lb = lm : gb = gm
+            End If
+        Next
+        Return 0.5 * (fm + ff)
     End Function
 
     ''' <summary>Spencer: forze tra le strisce parallele (f(x) = 1).</summary>

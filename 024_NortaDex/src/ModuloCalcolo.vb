@@ -340,7 +340,8 @@ Public Module ModuloCalcolo
         ' bordi delle strisce (n + 1), in coordinate globali, da sinistra a destra
         Public xg(), ybg(), ytg() As Double
         ' per striscia, nell'ordine del moto
-        Public b(), alfa(), l(), W(), Wy(), Hs(), xm(), ybm(), yg(), U(), c(), tf(), Dx(), Dy(), MD() As Double
+        ' xm, ybm: punto medio della base; xw: verticale del baricentro
+        Public b(), alfa(), l(), W(), Wy(), Hs(), xm(), xw(), ybm(), yg(), U(), c(), tf(), Dx(), Dy(), MD() As Double
         ' bordi nell'ordine del moto: x', quota della base e della sommità, altezza d'acqua
         Public xi(), ybi(), yti(), hwi() As Double
         ' centro dei momenti (riferimento di calcolo)
@@ -353,7 +354,7 @@ Public Module ModuloCalcolo
         Public Sub New(ByVal ns As Integer)
             n = ns
             ReDim xg(ns), ybg(ns), ytg(ns), xi(ns), ybi(ns), yti(ns), hwi(ns)
-            ReDim b(ns - 1), alfa(ns - 1), l(ns - 1), W(ns - 1), Wy(ns - 1), Hs(ns - 1), xm(ns - 1), ybm(ns - 1), yg(ns - 1)
+            ReDim b(ns - 1), alfa(ns - 1), l(ns - 1), W(ns - 1), Wy(ns - 1), Hs(ns - 1), xm(ns - 1), xw(ns - 1), ybm(ns - 1), yg(ns - 1)
             ReDim U(ns - 1), c(ns - 1), tf(ns - 1), Dx(ns - 1), Dy(ns - 1), MD(ns - 1), Nor(ns - 1), Tag(ns - 1)
         End Sub
     End Class
@@ -438,17 +439,24 @@ Public Module ModuloCalcolo
             Dim xl As Double = s.xg(kk), xr As Double = s.xg(kk + 1)
             Dim xm As Double = 0.5 * (xl + xr)
             s.b(i) = xr - xl
-            Dim ybm As Double, pend As Double
+            Dim ybm As Double, xbm As Double = xm
             If cerchio Then
-                ybm = QuotaBase(base, True, c, r, xm)
-                pend = (xm - c.x) / Math.Max(0.000001, c.y - ybm)
+                ' base sull'arco: punto e tangente all'angolo medio, lunghezza dell'arco
+                Dim tl As Double = Math.Atan2(s.ybg(kk) - c.y, xl - c.x), tr As Double = Math.Atan2(s.ybg(kk + 1) - c.y, xr - c.x)
+                If tl > 0 Then tl -= 2 * Math.PI
+                If tr > 0 Then tr -= 2 * Math.PI
+                Dim tm As Double = 0.5 * (tl + tr)
+                xbm = c.x + r * Math.Cos(tm)
+                ybm = c.y + r * Math.Sin(tm)
+                s.alfa(i) = -Math.Atan(v * (xbm - c.x) / Math.Max(0.000001, c.y - ybm))
+                s.l(i) = r * Math.Abs(tr - tl)
             Else
                 ybm = 0.5 * (s.ybg(kk) + s.ybg(kk + 1))
-                pend = (s.ybg(kk + 1) - s.ybg(kk)) / s.b(i)
+                s.alfa(i) = -Math.Atan(v * (s.ybg(kk + 1) - s.ybg(kk)) / s.b(i))
+                s.l(i) = s.b(i) / Math.Cos(s.alfa(i))
             End If
-            s.alfa(i) = -Math.Atan(v * pend)
-            s.l(i) = s.b(i) / Math.Cos(s.alfa(i))
-            s.xm(i) = v * xm
+            s.xm(i) = v * xbm
+            s.xw(i) = v * xm
             s.ybm(i) = ybm
             Dim wc, yg As Double
             PesoColonna(xm, ybm, QuotaSommita(xm), wc, yg)
@@ -460,11 +468,11 @@ Public Module ModuloCalcolo
                 s.Wy(i) = s.W(i) * (1 - gp_kv)
             End If
             Dim gam, gsat, coe, tf As Double
-            If Materiale(xm, ybm + 0.0001, gam, gsat, coe, tf) Then
+            If Materiale(xbm, ybm + 0.0001, gam, gsat, coe, tf) Then
                 s.c(i) = coe
                 s.tf(i) = tf
             End If
-            If gp_attfal Then s.U(i) = PressioneNeutra(xm, ybm) * s.l(i)
+            If gp_attfal Then s.U(i) = PressioneNeutra(xbm, ybm) * s.l(i)
         Next
         ' bordi nell'ordine del moto
         For kk As Integer = 0 To ns

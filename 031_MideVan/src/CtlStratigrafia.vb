@@ -105,6 +105,25 @@ Public Class CtlStratigrafia
     Next
   End Sub
 
+  ''' <summary>
+  ''' Sbanca il terreno sopra la quota z: gli strati che restano sopra spariscono e quello tagliato
+  ''' si accorcia; la sommità passa a z. Una quota non inferiore alla sommità non cambia nulla.
+  ''' </summary>
+  Public Sub Sbanca(ByVal z As Double)
+    If z >= Me.z0 Then Return
+    Dim d As Double = Me.z0 - z
+    Do While m_str.Count > 0 AndAlso d > 0
+      If m_str(0).Altezza <= d Then
+        d -= m_str(0).Altezza
+        m_str.RemoveAt(0)
+      Else
+        m_str(0).Altezza -= d
+        d = 0
+      End If
+    Loop
+    Me.z0 = z
+  End Sub
+
 #End Region
 
 #Region "Falde"

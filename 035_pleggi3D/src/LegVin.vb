@@ -1,10 +1,10 @@
 ''' <summary>
 ''' Reads the node constraints (file vincoli.str), indexed by m3d_vinnod: a record holds the type
-''' ("L" free, "A" a pile with its diameter and length, any other letter a fixed constraint) and
-''' up to NRODATVIN data.
+''' ("L" free, "A" a pile with its diameter and length, "P" a footing with its sides, height and
+''' eccentricities in places 2 to 6, any other letter a fixed constraint) and up to NRODATVIN data.
 ''' </summary>
 Public Class LegVin
-    Public Const NRODATVIN As Integer = 6
+    Public Const NRODATVIN As Integer = 7
 
     Public nrovin As Integer
     Public tipvin() As Char

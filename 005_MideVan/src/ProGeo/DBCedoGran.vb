@@ -319,12 +319,11 @@ Public NotInheritable Class DBCedoGran
             m_mod.Dati.StrOCR(0) = 1.0
             m_mod.Dati.StrGd(0) = 1.85 / 1000
             m_mod.Dati.StrGt(0) = 2.15 / 1000
-            ' One water table entry, inactive. FalZ0 receives both index 0 and index 1, the top
-            ' and the bottom of the single layer.
+            ' One water table entry, inactive, from the top to the bottom of the single layer.
             m_mod.Dati.FalNumero = 1
             m_mod.Dati.FalAttiva(0) = False
             m_mod.Dati.FalZ0(0) = m_mod.Dati.StrZ0(0)
-            m_mod.Dati.FalZ0(1) = m_mod.Dati.StrZ1(0)
+            m_mod.Dati.FalZ1(0) = m_mod.Dati.StrZ1(0)
             ' The limits 4 and 7 are set only together with the default stratigraphy. When a
             ' stratigraphy control is copied, the limits already in the model stay as they were.
             m_mod.Dati.CedimentoImmMax = 4.0
@@ -391,7 +390,7 @@ Public NotInheritable Class DBCedoGran
             m_mod.Dati.FalNumero = 1
             m_mod.Dati.FalAttiva(0) = False
             m_mod.Dati.FalZ0(0) = m_mod.Dati.StrZ0(0)
-            m_mod.Dati.FalZ0(1) = m_mod.Dati.StrZ1(0)
+            m_mod.Dati.FalZ1(0) = m_mod.Dati.StrZ1(0)
             m_mod.Dati.CedimentoImmMax = 4.0
             m_mod.Dati.CedimentoLunTerMax = 7.0
             m_mod.Dati.CedimentoLunTerMax = 7.0
@@ -453,7 +452,7 @@ Public NotInheritable Class DBCedoGran
             m_mod.Dati.FalNumero = 1
             m_mod.Dati.FalAttiva(0) = False
             m_mod.Dati.FalZ0(0) = m_mod.Dati.StrZ0(0)
-            m_mod.Dati.FalZ0(1) = m_mod.Dati.StrZ1(0)
+            m_mod.Dati.FalZ1(0) = m_mod.Dati.StrZ1(0)
             m_mod.Dati.CedimentoImmMax = 4.0
             m_mod.Dati.CedimentoLunTerMax = 7.0
         End If
@@ -544,7 +543,7 @@ Public NotInheritable Class DBCedoGran
             m_mod.Dati.FalNumero = 1
             m_mod.Dati.FalAttiva(0) = False
             m_mod.Dati.FalZ0(0) = m_mod.Dati.StrZ0(0)
-            m_mod.Dati.FalZ0(1) = m_mod.Dati.StrZ1(0)
+            m_mod.Dati.FalZ1(0) = m_mod.Dati.StrZ1(0)
             m_mod.Dati.CedimentoImmMax = 4.0
             m_mod.Dati.CedimentoLunTerMax = 7.0
         End If

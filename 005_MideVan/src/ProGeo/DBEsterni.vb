@@ -411,7 +411,7 @@ Namespace Global.MideVan.ProGeo
             ElseIf d_diap < 60 Then
                 m_mod.Dati.PalTipologia = Geo.ModEsecPalo.TRIVELLATO
             Else
-                m_mod.Dati.PalTipologia = Geo.ModEsecPalo.INF_PERF
+                m_mod.Dati.PalTipologia = Geo.ModEsecPalo.Trivellato
             End If
             'Palo Verticale
             m_mod.Dati.PalInclinazione = 0

@@ -195,7 +195,7 @@ Namespace Global.MideVan.ProGeo
         m_mod.Dati.StrAggiungi()
         m_mod.Dati.StrZ0(0) = m_mod.Dati.FonCentro.z
         m_mod.Dati.StrZ1(0) = m_mod.Dati.FonCentro.z - 2 * Math.Min(m_mod.Dati.FonRetLatoX, m_mod.Dati.FonRetLatoY) - 300
-        m_mod.Dati.StrTipo(0) = Geo.TipoTerreno.TipoIncoerente
+        m_mod.Dati.StrTipo(0) = Geo.TipoTerreno.Terreno
         m_mod.Dati.StrClasseTerreno(0) = GeoClasseTerreno.ClasseSabbiaMedia
         m_mod.Dati.StrCoe(0) = 0
         m_mod.Dati.StrFi(0) = 30
@@ -297,7 +297,7 @@ errore:
         m_mod.Dati.StrAggiungi()
         m_mod.Dati.StrZ0(0) = m_mod.Dati.FonCentro.z
         m_mod.Dati.StrZ1(0) = m_mod.Dati.FonCentro.z - 2 * Math.Min(m_mod.Dati.FonRetLatoX, m_mod.Dati.FonRetLatoY) - 300
-        m_mod.Dati.StrTipo(0) = Geo.TipoTerreno.TipoIncoerente
+        m_mod.Dati.StrTipo(0) = Geo.TipoTerreno.Terreno
         m_mod.Dati.StrClasseTerreno(0) = GeoClasseTerreno.ClasseSabbiaMedia
         m_mod.Dati.StrCoe(0) = 0
         m_mod.Dati.StrFi(0) = 30
@@ -385,7 +385,7 @@ errore:
         m_mod.Dati.StrAggiungi()
         m_mod.Dati.StrZ0(0) = m_mod.Dati.FonCentro.z
         m_mod.Dati.StrZ1(0) = m_mod.Dati.FonCentro.z - 2 * Math.Min(m_mod.Dati.FonRetLatoX, m_mod.Dati.FonRetLatoY) - 300
-        m_mod.Dati.StrTipo(0) = Geo.TipoTerreno.TipoIncoerente
+        m_mod.Dati.StrTipo(0) = Geo.TipoTerreno.Terreno
         m_mod.Dati.StrClasseTerreno(0) = GeoClasseTerreno.ClasseSabbiaMedia
         m_mod.Dati.StrCoe(0) = 0
         m_mod.Dati.StrFi(0) = 30
@@ -505,7 +505,7 @@ errore:
         m_mod.Dati.StrAggiungi()
         m_mod.Dati.StrZ0(0) = m_mod.Dati.FonCentro.z
         m_mod.Dati.StrZ1(0) = m_mod.Dati.FonCentro.z - 2 * Math.Min(m_mod.Dati.FonRetLatoX, m_mod.Dati.FonRetLatoY) - 300
-        m_mod.Dati.StrTipo(0) = Geo.TipoTerreno.TipoIncoerente
+        m_mod.Dati.StrTipo(0) = Geo.TipoTerreno.Terreno
         m_mod.Dati.StrClasseTerreno(0) = GeoClasseTerreno.ClasseSabbiaMedia
         m_mod.Dati.StrCoe(0) = 0
         m_mod.Dati.StrFi(0) = 30

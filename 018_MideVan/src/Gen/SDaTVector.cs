@@ -55,6 +55,14 @@ namespace MideVan
         }
 
         /// <summary>
+        /// Dispone gli elementi nell'ordine dato dal confronto c.
+        /// </summary>
+        public void Ordina(IComparer<T> c)
+        {
+            m_v.Sort(c);
+        }
+
+        /// <summary>
         /// Elimina l'elemento in posizione i.
         /// </summary>
         public void Elimina(int i)

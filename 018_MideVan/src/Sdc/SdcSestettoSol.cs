@@ -62,5 +62,26 @@ namespace MideVan
             get { return m_Mz; }
             set { m_Mz = value; }
         }
+
+        /// <summary>
+        /// Esprime forze e momenti negli assi ruotati dell'angolo ang [rad] attorno a Z.
+        /// </summary>
+        public void RuotaK(double ang)
+        {
+            double c = Math.Cos(ang), s = Math.Sin(ang);
+            double fx = m_Nx, fy = m_Ny, mx = m_Mx, my = m_My;
+            m_Nx = fx * c + fy * s;
+            m_Ny = -fx * s + fy * c;
+            m_Mx = mx * c + my * s;
+            m_My = -mx * s + my * c;
+        }
+
+        /// <summary>
+        /// Componente della forza secondo la direzione v (il prodotto scalare con v).
+        /// </summary>
+        public double ComponenteForze(G3dVettore v)
+        {
+            return m_Nx * v.u + m_Ny * v.v + m_Nz * v.w;
+        }
     }
 }
