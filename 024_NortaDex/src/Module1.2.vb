@@ -302,8 +302,12 @@ Partial Public Module Module1
             Dim yd As Double = If(k < xs.Count - 1, TrovaySuperiore(x + EPS), Double.PositiveInfinity)
             If Double.IsInfinity(ys) Then ys = TrovaySuperiore(x)
             If Double.IsInfinity(yd) Then yd = TrovaySuperiore(x)
-            pro.Aggiungi(New G2dPunto(x, ys))
-            If Math.Abs(yd - ys) > 0.000001 Then pro.Aggiungi(New G2dPunto(x, yd))
+            If Math.Abs(yd - ys) > 0.0001 Then
+                pro.Aggiungi(New G2dPunto(x, ys))
+                pro.Aggiungi(New G2dPunto(x, yd))
+            Else
+                pro.Aggiungi(New G2dPunto(x, TrovaySuperiore(x)))
+            End If
         Next
         Return pro
     End Function

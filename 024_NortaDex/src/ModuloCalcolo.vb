@@ -326,7 +326,7 @@ Public Module ModuloCalcolo
         If Math.Abs(den) < 0.000000000001 Then Return False
         t = ((b0.x - a0.x) * sy - (b0.y - a0.y) * sx) / den
         u = ((b0.x - a0.x) * ry - (b0.y - a0.y) * rx) / den
-        Return t >= -0.000000001 AndAlso t <= 1.000000001 AndAlso u >= -0.000000001 AndAlso u <= 1.000000001
+        Return t >= -0.0000001 AndAlso t <= 1.0000001 AndAlso u >= -0.0000001 AndAlso u <= 1.0000001
     End Function
 #End Region
 

@@ -58,7 +58,7 @@ Public Class StabilitaPendiiTests
         gp_norma = Norma.dm88
     End Sub
 
-    ' Falda orizzontale a quota 15 nel pendio del cuneo.
+    ' Falda nel pendio del cuneo: sotto quota 15, fino alla scarpata.
     Private Shared Sub FaldaA15()
         Dim xs() As Double = {0, 60, 60, 35, 27.5, 0}
         Dim ys() As Double = {0, 0, 10, 10, 15, 15}
@@ -87,8 +87,9 @@ Public Class StabilitaPendiiTests
 
     ' Peso del cuneo con la falda a quota 15: 37,5 m2 asciutti e 12,5 m2 saturi.
     Private Const W_FALDA As Double = 19 * 37.5 + 20 * 12.5
-    ' Spinta dell'acqua sul piano: triangolo di pressioni fino a 5·γw lungo 5/senα.
-    Private Shared ReadOnly U_FALDA As Double = 0.5 * 5 * GAMMA_ACQUA * 5 / Math.Sin(Math.Atan(0.4))
+    ' Spinta dell'acqua sul piano: la pressione cresce da 0 (x = 22,5) a 2·γw sotto il punto in cui
+    ' la falda esce sulla scarpata (x = 27,5) e torna a 0 al piede (x = 35): 12,5·γw/cosα.
+    Private Shared ReadOnly U_FALDA As Double = 12.5 * GAMMA_ACQUA / Math.Cos(Math.Atan(0.4))
 
     <Fact>
     Public Sub PendioOmogeneo_CerchiAlPiede_FelleniusEBishopDannoIlFsDiTaylor()
