@@ -9,7 +9,7 @@ runner="$(ls "${NUGET_PACKAGES:-$HOME/.nuget/packages}"/xunit.runner.console/2.9
 mapfile -t dlls < <(ls tests/*/bin/Debug/*.Tests.dll)
 xml="$(mktemp)"
 xvfb=(); [ -z "${DISPLAY:-}" ] && xvfb=(xvfb-run -a)
-"${xvfb[@]}" mono "$runner" "${dlls[@]}" -parallel none -noappdomain -xml "$xml"
+timeout 1800 "${xvfb[@]}" mono "$runner" "${dlls[@]}" -parallel none -noappdomain -xml "$xml"
 rc=$?
 python3 - "$xml" "$rc" <<'PY'
 import sys, xml.etree.ElementTree as ET
