@@ -15,6 +15,7 @@ Partial Public Module Module1
         CancellaRisultati(True)
         gp_calces = False
         gp_selez = False
+        gp_titolo = String.Empty : gp_commit = String.Empty : gp_locali = String.Empty : gp_proget = String.Empty
         gp_norma = Norma.nessuna
         gp_attsis = False : gp_kh = 0 : gp_kv = 0
         gp_fellen = True : gp_bishop = True

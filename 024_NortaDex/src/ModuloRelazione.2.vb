@@ -51,6 +51,10 @@ Partial Module ModuloRelazione
         If rel_immagini Then InserisciImmagine(rl, Sub(nf) SalvaDisegnoIntestazione(nf, 800), 16, String.Empty)
         Dim tit As New RelETitolo("Relazione di calcolo della stabilità del pendio", 1, rl)
         Paragrafo(rl, "Progetto: " & Path.GetFileName(g_dp.NomeFile) & ".")
+        For Each d As String() In New String()() {New String() {"Titolo", gp_titolo}, New String() {"Committente", gp_commit}, _
+                                                  New String() {"Località", gp_locali}, New String() {"Progettista", gp_proget}}
+            If Not String.IsNullOrEmpty(d(1)) Then Paragrafo(rl, d(0) & ": " & d(1) & ".")
+        Next
         Paragrafo(rl, "La stabilità del pendio è verificata con i metodi dell'equilibrio limite globale: la massa di terreno ", _
                   "sopra una superficie di scivolamento è divisa in strisce verticali e il fattore di sicurezza è il rapporto ", _
                   "tra la resistenza al taglio disponibile e quella mobilitata lungo la superficie.")

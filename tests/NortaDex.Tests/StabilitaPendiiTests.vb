@@ -170,13 +170,14 @@ Public Class StabilitaPendiiTests
             Dim nf As String = Path.Combine(s_root, "relazione.htm")
             ModuloRelazione.CreaRelazione().Esegui(New RelScrittoreHtml(nf))
 
-            Dim testo As String = File.ReadAllText(nf)
+            Dim testo As String = Net.WebUtility.HtmlDecode(File.ReadAllText(nf))
             Assert.Contains("JANBU SEMPLIFICATO", testo)
             Assert.Contains(String.Format("{0:N3}", gp_fsjanb_s_min), testo)
             Assert.Contains(String.Format("{0:N3}", gp_fsspen_min), testo)
             ' 150 kN su 8,4 cm2 sono 179 MPa, sotto i 900; il bulbo regge π·0,15·10·150 = 707 kN
             Assert.Contains("La verifica tensionale è soddisfatta", testo)
             Assert.Contains("La verifica allo sfilamento nel bulbo è soddisfatta", testo)
+            Assert.Contains("70700 daN", testo)
         End Using
     End Sub
 
