@@ -143,8 +143,9 @@ Partial Public Module Module1_plt
         PL11_Scorr_coeFi = 1
         PL11_Scorr_coeCoe = 0
         PL11_ozpC_maxCed = 2.5
-        PL11_ozpC_maxSig_mgr = 10
-        PL11_ozpC_maxSig_ter = 3
+        ' tensioni massime sul magrone e sul terreno: compressioni negative, come le tensioni calcolate
+        PL11_ozpC_maxSig_mgr = -10
+        PL11_ozpC_maxSig_ter = -3
         PL11_ozpC_rappPliToz = 2
         PL11_ozpC_ridTagApp = 1
         PL11_BicchResAgg = False

@@ -127,9 +127,9 @@ Partial Module ModuloRelazione
                     'magrone
                     rpar = New RelEParagrafo(rl)
                     rpar.Inserisci("Magrone : ")
-                    ' Zero selects the normal lean-concrete layer. Any other value prints the
-                    ' "Super" layer, taken from the separate magrS arrays.
-                    If PL1_pl_quad_magr(i) = 0 Then
+                    ' The flag set selects the normal lean-concrete layer. Otherwise the "Super"
+                    ' layer is printed, taken from the separate magrS arrays.
+                    If PL1_pl_quad_magr(i) Then
                         rpar = New RelEParagrafo(rl)
                         rpar.Inserisci("- tipo : Normale")
 
@@ -299,9 +299,9 @@ Partial Module ModuloRelazione
                     'magrone
                     rpar = New RelEParagrafo(rl)
                     rpar.Inserisci("Magrone : ")
-                    ' Zero means normal lean concrete. Any other value reads the magrS arrays for
-                    ' the rettangolare type.
-                    If PL1_pl_rett_magr(i) = 0 Then
+                    ' The flag set means normal lean concrete. Otherwise the magrS arrays are read
+                    ' for the rettangolare type.
+                    If PL1_pl_rett_magr(i) Then
                         rpar = New RelEParagrafo(rl)
                         rpar.Inserisci("- tipo : Normale")
 

@@ -68,6 +68,7 @@ Public Class Form1
 
     Private Sub m_apri_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles m_apri.Click
         g_dp.ProgApriFile(dlg_apri, dlg_salva, AddressOf ApriDiagramma, AddressOf SalvaFile, False, True)
+        AggiornaTitolo()
     End Sub
 
     Private Sub m_salva_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles m_salva.Click
@@ -82,6 +83,7 @@ Public Class Form1
 
     Private Sub m_aprixml_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles m_aprixml.Click
         g_dp.ProgApriFile(dlg_apri, dlg_salva, AddressOf ApriDiagrammaXml, AddressOf FileSalva, False, True)
+        AggiornaTitolo()
     End Sub
 
     Private Sub m_salvaxml_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles m_salvaxml.Click

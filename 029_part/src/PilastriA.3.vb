@@ -787,6 +787,7 @@ Partial Public Class PilastriA
     Public Sub CaricaClsAcciaio()
 
         cb_classecls.BeginUpdate()
+        cb_classecls.Items.Clear()
         cb_classecls.Items.Add("C8/10")
         cb_classecls.Items.Add("C12/15")
         cb_classecls.Items.Add("C16/20")
@@ -813,6 +814,7 @@ Partial Public Class PilastriA
 
 
         cb_tipoacc.BeginUpdate()
+        cb_tipoacc.Items.Clear()
         cb_tipoacc.Items.Add("B450A")
         cb_tipoacc.Items.Add("B450C")
         ' pilA_acc_ec is 1-based too: 1 is B450A and 2 is B450C.

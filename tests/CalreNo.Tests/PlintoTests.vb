@@ -87,6 +87,8 @@ Public Class PlintoTests
             Dim t As String = Testo(ModuloRelazione.CreaRelazione())
             Assert.Contains("Capacità portante e scorrimento", t)
             Assert.Contains("4.84", t)
+            Assert.Contains("- tipo : Normale", t)
+            Assert.Contains("spessore = 10 cm, fuoriuscita = 10 cm", t)
             Assert.Contains("Cedimenti su ogni punto maglia", t)
             Assert.Contains("800000", t)
             Assert.Contains("Verifica a Punzonamento Plinto", t)
@@ -104,6 +106,9 @@ Public Class PlintoTests
                 ' riga della capacità portante: colonna dei punti maglia verificati
                 Assert.Equal("- Capacità Portante", iv.CtrGri_infoVer.GriValoreStringa(0, 0))
                 Assert.Equal("1", iv.CtrGri_infoVer.GriValoreStringa(0, 1))
+                ' tensioni sul magrone e sul terreno entro i limiti (le compressioni sono negative)
+                Assert.Equal("1", iv.CtrGri_infoVer.GriValoreStringa(3, 1))
+                Assert.Equal("1", iv.CtrGri_infoVer.GriValoreStringa(4, 1))
             End Using
         End Using
     End Sub

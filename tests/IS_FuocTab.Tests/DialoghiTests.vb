@@ -158,6 +158,18 @@ Public Class DialoghiTests
     End Sub
 
     <Fact>
+    Public Sub PilastriA_FormulaRiaperta_ClassiUnaVolta()
+        Using f As New PilastriA
+            f.Show()
+            f.Formula.PerformClick()
+            f.Tabella.PerformClick()
+            f.Formula.PerformClick()
+            f.cb_classecls.SelectedIndex = f.cb_classecls.Items.Count - 1
+        End Using
+        Assert.Equal(16, pilA_cls_ec)
+    End Sub
+
+    <Fact>
     Public Sub PilastriB_LivelloDiCaricoEArmaturaDannoREI()
         Using f As New PilastriB
             f.Show()

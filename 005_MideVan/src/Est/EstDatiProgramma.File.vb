@@ -128,10 +128,15 @@ Partial Public Class EstDatiProgramma
             Dim rl As RelRelazione = genera()
             If rl Is Nothing Then Return False
             rl.Esegui(New RelScrittoreHtml(dlg.FileName))
-            If apri Then Process.Start(dlg.FileName)
         Catch ex As Exception
             MessageBox.Show("Impossibile salvare la relazione: " & ex.Message, m_titolo, MessageBoxButtons.OK, MessageBoxIcon.Error)
             Return False
+        End Try
+        ' la relazione è salvata anche quando nessun programma la apre
+        Try
+            If apri Then Process.Start(dlg.FileName)
+        Catch ex As Exception
+            MessageBox.Show("Impossibile aprire la relazione: " & ex.Message, m_titolo, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
         Return True
     End Function
