@@ -1,4 +1,4 @@
-Imports MideVan
+﻿Imports MideVan
 
 Namespace TorreVik
 Partial Module Disegni
@@ -39,8 +39,12 @@ Partial Module Disegni
 
     ''' <summary>Disegna l'immagine al centro del rettangolo ret [mm] conservandone le proporzioni.</summary>
     Public Sub DisegnaImmagineCentrata(ByVal g As Graphics, ByVal img As Image, ByVal ret As RectangleF)
-        Dim wi As Single = CSng(25.4 * img.Width / img.HorizontalResolution)
-        Dim hi As Single = CSng(25.4 * img.Height / img.VerticalResolution)
+        ' A bitmap made in memory can report 0 dpi (Mono): 96 dpi stands in for it.
+        Dim rx As Single = If(img.HorizontalResolution > 0, img.HorizontalResolution, 96.0F)
+        Dim ry As Single = If(img.VerticalResolution > 0, img.VerticalResolution, 96.0F)
+        Dim wi As Single = CSng(25.4 * img.Width / rx)
+        Dim hi As Single = CSng(25.4 * img.Height / ry)
+        If wi <= 0 OrElse hi <= 0 Then Return
         Dim sc As Single = Math.Max(wi / ret.Width, hi / ret.Height)
         Dim r As New RectangleF(ret.X, ret.Y, wi / sc, hi / sc)
         r.X += 0.5F * (ret.Width - r.Width)

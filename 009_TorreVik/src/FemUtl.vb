@@ -1,5 +1,3 @@
-Imports MideVan
-
 ' Telaio piano a elementi finiti del muro: nodi, aste, incognite, molle e carichi, con la
 ' soluzione del sistema. Numerazione da 1 per nodi, aste e incognite, come in FemLocale.
 ' Convenzioni: x orizzontale, y verticale verso l'alto; le incognite di rotazione sono positive

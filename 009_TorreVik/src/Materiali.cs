@@ -3,7 +3,6 @@ using System.Linq;
 using Microsoft.VisualBasic;
 using Microsoft.VisualBasic.CompilerServices;
 using System.Windows.Forms;
-using TorreVik.My;
 using System.Xml.Serialization;
 using MideVan;
 

@@ -1,5 +1,3 @@
-Imports MideVan
-
 Namespace TorreVik
 ''' <summary>
 ''' Geometria del muro (contorni, profili del terreno, poligoni degli strati), sezioni del fusto e

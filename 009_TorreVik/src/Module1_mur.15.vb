@@ -1,5 +1,3 @@
-Imports MideVan
-
 Namespace TorreVik
 Partial Module Module1_mur
 
@@ -161,6 +159,41 @@ Partial Module Module1_mur
     Public Sub ImpostaCasoSleQuPerm(ByVal ic As Integer, ByVal nome As String, ByVal desc As String, ByVal nor As NormativaUsata)
         ImpostaCaso(ic, nome, desc, tipo_cas.Quasi_Perm, CoefUnitari(), 2, False, 2, False, nor)
     End Sub
+
+#End Region
+
+#Region " Materiali "
+
+    ''' <summary>Condizioni ambientali dei due paramenti e della fondazione, scelte insieme.</summary>
+    Public Property MAT1_NTC_gen_CondAmb As Cond_Amb
+        Get
+            Return MAT1_NTC_gen_CondAmb_fm
+        End Get
+        Set(ByVal value As Cond_Amb)
+            MAT1_NTC_gen_CondAmb_fm = value : MAT1_NTC_gen_CondAmb_fv = value : MAT1_NTC_gen_CondAmb_fo = value
+            MAT1_EC_gen_CondAmb_fm = value : MAT1_EC_gen_CondAmb_fv = value : MAT1_EC_gen_CondAmb_fo = value
+        End Set
+    End Property
+
+    ''' <summary>Resistenza a taglio iniziale della muratura, uguale nei giunti interni e di estremità.</summary>
+    Public Property MAT1_NTC_pie_fvk0 As Double
+        Get
+            Return MAT1_NTC_pie_fvk0i
+        End Get
+        Set(ByVal value As Double)
+            MAT1_NTC_pie_fvk0i = value : MAT1_NTC_pie_fvk0e = value
+        End Set
+    End Property
+
+    ''' <summary>Coefficiente d'attrito della muratura, uguale nei giunti interni e di estremità.</summary>
+    Public Property MAT1_NTC_pie_mu As Double
+        Get
+            Return MAT1_NTC_pie_mui
+        End Get
+        Set(ByVal value As Double)
+            MAT1_NTC_pie_mui = value : MAT1_NTC_pie_mue = value
+        End Set
+    End Property
 
 #End Region
 

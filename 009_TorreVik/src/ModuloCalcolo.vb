@@ -1,7 +1,3 @@
-Imports MideVan
-Imports p_calsez.materialiCA08_funzioniedati
-Imports p_calsez.pfd_classePrincipale
-
 Namespace TorreVik
 ''' <summary>
 ''' Preparazione delle sezioni di verifica per il calcolatore di sezioni (PfdEc2): sezione del

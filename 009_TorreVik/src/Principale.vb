@@ -1,5 +1,3 @@
-Imports MideVan
-
 Namespace TorreVik
 ''' <summary>
 ''' Finestra principale di IS Muri: dati del muro, dei terreni e dei carichi, casi di carico,

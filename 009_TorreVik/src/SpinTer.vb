@@ -1,5 +1,3 @@
-Imports MideVan
-
 Namespace TorreVik
 ''' <summary>
 ''' Spinte del terreno sul muro con il metodo del cuneo di tentativo (GeoMuroSpintaCuneo): il

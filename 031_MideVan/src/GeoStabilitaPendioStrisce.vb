@@ -483,7 +483,6 @@ Public NotInheritable Class GeoStabilitaPendioStrisce
         For i As Integer = 0 To ns - 1
             Dim xa As Double = s.X0 + (s.X1 - s.X0) * i / ns, xb As Double = s.X0 + (s.X1 - s.X0) * (i + 1) / ns
             Dim x As Double = 0.5 * (xa + xb), b As Double = xb - xa
-            Dim ya As Double = s.Quota(xa), yb2 As Double = s.Quota(xb)
             Dim yb As Double = s.Quota(x)
             Dim w, yg As Double
             PesoColonna(x, yb, w, yg)
@@ -491,9 +490,10 @@ Public NotInheritable Class GeoStabilitaPendioStrisce
             Dim sti As DatiStrato = StratoIn(x, yb + 0.001)
             Dim q As Striscia
             q.x = x : q.b = b : q.yb = yb
-            q.l = Math.Sqrt(b * b + (yb2 - ya) ^ 2)
             q.alfaSin = (x - c.x) / s.Raggio
             q.alfaCos = Math.Sqrt(Math.Max(1 - q.alfaSin * q.alfaSin, 0))
+            ' base della striscia lungo la tangente a metà striscia: b / cosα
+            q.l = b / Math.Max(q.alfaCos, 0.000001)
             q.W = w * (1 + If(sism, Azioni.SismaKv, 0))
             q.H = 0
             Dim yw As Double = QuotaFalda(x)
