@@ -144,8 +144,8 @@ Partial Module VerificheStrGeo
     End Function
 
     ''' <summary>
-    ''' Every footing that exists needs at least two active beams at either end. The first footing
-    ''' with fewer returns False, and with no footings the result is True.
+    ''' Every footing that exists needs at least one active beam at either end. The first footing
+    ''' with none returns False, and with no footings the result is True.
     ''' </summary>
     Public Function ControllaTraviSisma() As Boolean
         Dim ip, it, nt As Integer
@@ -158,7 +158,7 @@ Partial Module VerificheStrGeo
                         nt += 1
                     End If
                 Next
-                If nt < 2 Then Return False
+                If nt = 0 Then Return False
             End If
         Next
         Return True
@@ -198,8 +198,10 @@ Partial Module VerificheStrGeo
         Dim Nmax, N0, N1, Ss, St As Double
         For ic = 0 To PL2_cascar_num - 1
             If PL2_cascar_tipo(ic) = tipo_cas.SLU AndAlso PL2_sism(ic) Then
-                N0 = Math.Max(N0, PL2_cascar_N(ic, iq, ipm0))
-                N1 = Math.Max(N1, PL2_cascar_N(ic, iq, ipm1))
+                For iq = 0 To PL2_cascar_numQuint(ic) - 1
+                    N0 = Math.Max(N0, PL2_cascar_N(ic, iq, ipm0))
+                    N1 = Math.Max(N1, PL2_cascar_N(ic, iq, ipm1))
+                Next
             End If
         Next
         Nmax = Math.Max(N0, N1)

@@ -53,7 +53,7 @@ Public Class CasiCaricoMan
         PL2_cascar_desc(nc) = String.Join(" + ", desc)
         For ip As Integer = 0 To PL1_n_plinti - 1
             For j As Integer = 0 To nq - 1
-                Dim n, mx, my, tx, ty As Double
+                Dim n As Double = 0, mx As Double = 0, my As Double = 0, tx As Double = 0, ty As Double = 0
                 For i As Integer = 0 To PL2_cascar_num - 1
                     If coeff(i) = 0 OrElse j >= PL2_cascar_numQuint(i) Then Continue For
                     n += coeff(i) * PL2_cascar_N(i, j, ip)

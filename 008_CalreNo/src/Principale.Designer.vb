@@ -42,6 +42,7 @@ Partial Class Principale
     Friend WithEvents tp_pali As System.Windows.Forms.TabPage
     Friend WithEvents tp_terreno As System.Windows.Forms.TabPage
     Friend WithEvents tp_norma As System.Windows.Forms.TabPage
+    Friend WithEvents tp_travi As System.Windows.Forms.TabPage
     Friend WithEvents dgv_punti As System.Windows.Forms.DataGridView
     Friend WithEvents dgv_plinti As System.Windows.Forms.DataGridView
     Friend WithEvents dgv_pilastri As System.Windows.Forms.DataGridView
@@ -50,6 +51,14 @@ Partial Class Principale
     Friend WithEvents dgv_strati As System.Windows.Forms.DataGridView
     Friend WithEvents dgv_stratigrafie As System.Windows.Forms.DataGridView
     Friend WithEvents dgv_prove As System.Windows.Forms.DataGridView
+    Friend WithEvents dgv_tipitrave As System.Windows.Forms.DataGridView
+    Friend WithEvents dgv_travi As System.Windows.Forms.DataGridView
+    Friend WithEvents sc_travi As System.Windows.Forms.SplitContainer
+    Friend WithEvents p_travi As System.Windows.Forms.Panel
+    Friend WithEvents lb_tra_phi As System.Windows.Forms.Label
+    Friend WithEvents txt_tra_phi As System.Windows.Forms.TextBox
+    Friend WithEvents lb_tra_staf_phi As System.Windows.Forms.Label
+    Friend WithEvents txt_tra_staf_phi As System.Windows.Forms.TextBox
     Friend WithEvents sc_terreno As System.Windows.Forms.SplitContainer
     Friend WithEvents sc_terreno2 As System.Windows.Forms.SplitContainer
     Friend WithEvents sc_terreno3 As System.Windows.Forms.SplitContainer
@@ -57,6 +66,19 @@ Partial Class Principale
     Friend WithEvents cb_norma As System.Windows.Forms.ComboBox
     Friend WithEvents lb_approccio As System.Windows.Forms.Label
     Friend WithEvents cb_approccio As System.Windows.Forms.ComboBox
+    Friend WithEvents ck_sisma As System.Windows.Forms.CheckBox
+    Friend WithEvents lb_zona As System.Windows.Forms.Label
+    Friend WithEvents cb_zona As System.Windows.Forms.ComboBox
+    Friend WithEvents lb_grado As System.Windows.Forms.Label
+    Friend WithEvents cb_grado As System.Windows.Forms.ComboBox
+    Friend WithEvents lb_sottosuolo As System.Windows.Forms.Label
+    Friend WithEvents cb_sottosuolo As System.Windows.Forms.ComboBox
+    Friend WithEvents lb_ctop As System.Windows.Forms.Label
+    Friend WithEvents cb_ctop As System.Windows.Forms.ComboBox
+    Friend WithEvents lb_ag As System.Windows.Forms.Label
+    Friend WithEvents txt_ag As System.Windows.Forms.TextBox
+    Friend WithEvents lb_fo As System.Windows.Forms.Label
+    Friend WithEvents txt_fo As System.Windows.Forms.TextBox
     Friend WithEvents p_info As System.Windows.Forms.Panel
     Friend WithEvents txt_info As System.Windows.Forms.TextBox
     Friend WithEvents lb_sem_dati As System.Windows.Forms.Label
@@ -92,6 +114,7 @@ Partial Class Principale
         Me.tp_pali = New System.Windows.Forms.TabPage()
         Me.tp_terreno = New System.Windows.Forms.TabPage()
         Me.tp_norma = New System.Windows.Forms.TabPage()
+        Me.tp_travi = New System.Windows.Forms.TabPage()
         Me.dgv_punti = New System.Windows.Forms.DataGridView()
         Me.dgv_plinti = New System.Windows.Forms.DataGridView()
         Me.dgv_pilastri = New System.Windows.Forms.DataGridView()
@@ -100,6 +123,14 @@ Partial Class Principale
         Me.dgv_strati = New System.Windows.Forms.DataGridView()
         Me.dgv_stratigrafie = New System.Windows.Forms.DataGridView()
         Me.dgv_prove = New System.Windows.Forms.DataGridView()
+        Me.dgv_tipitrave = New System.Windows.Forms.DataGridView()
+        Me.dgv_travi = New System.Windows.Forms.DataGridView()
+        Me.sc_travi = New System.Windows.Forms.SplitContainer()
+        Me.p_travi = New System.Windows.Forms.Panel()
+        Me.lb_tra_phi = New System.Windows.Forms.Label()
+        Me.txt_tra_phi = New System.Windows.Forms.TextBox()
+        Me.lb_tra_staf_phi = New System.Windows.Forms.Label()
+        Me.txt_tra_staf_phi = New System.Windows.Forms.TextBox()
         Me.sc_terreno = New System.Windows.Forms.SplitContainer()
         Me.sc_terreno2 = New System.Windows.Forms.SplitContainer()
         Me.sc_terreno3 = New System.Windows.Forms.SplitContainer()
@@ -107,6 +138,19 @@ Partial Class Principale
         Me.cb_norma = New System.Windows.Forms.ComboBox()
         Me.lb_approccio = New System.Windows.Forms.Label()
         Me.cb_approccio = New System.Windows.Forms.ComboBox()
+        Me.ck_sisma = New System.Windows.Forms.CheckBox()
+        Me.lb_zona = New System.Windows.Forms.Label()
+        Me.cb_zona = New System.Windows.Forms.ComboBox()
+        Me.lb_grado = New System.Windows.Forms.Label()
+        Me.cb_grado = New System.Windows.Forms.ComboBox()
+        Me.lb_sottosuolo = New System.Windows.Forms.Label()
+        Me.cb_sottosuolo = New System.Windows.Forms.ComboBox()
+        Me.lb_ctop = New System.Windows.Forms.Label()
+        Me.cb_ctop = New System.Windows.Forms.ComboBox()
+        Me.lb_ag = New System.Windows.Forms.Label()
+        Me.txt_ag = New System.Windows.Forms.TextBox()
+        Me.lb_fo = New System.Windows.Forms.Label()
+        Me.txt_fo = New System.Windows.Forms.TextBox()
         Me.p_info = New System.Windows.Forms.Panel()
         Me.txt_info = New System.Windows.Forms.TextBox()
         Me.lb_sem_dati = New System.Windows.Forms.Label()
@@ -184,6 +228,7 @@ Partial Class Principale
         Me.tc_dati.Controls.Add(Me.tp_plinti)
         Me.tc_dati.Controls.Add(Me.tp_pilastri)
         Me.tc_dati.Controls.Add(Me.tp_pali)
+        Me.tc_dati.Controls.Add(Me.tp_travi)
         Me.tc_dati.Controls.Add(Me.tp_terreno)
         Me.tc_dati.Controls.Add(Me.tp_norma)
         Me.tc_dati.Dock = System.Windows.Forms.DockStyle.Fill
@@ -207,6 +252,10 @@ Partial Class Principale
         Me.tp_pali.Controls.Add(Me.dgv_pali)
         Me.tp_pali.Name = "tp_pali"
         Me.tp_pali.Text = "Pali"
+        Me.tp_travi.Controls.Add(Me.sc_travi)
+        Me.tp_travi.Controls.Add(Me.p_travi)
+        Me.tp_travi.Name = "tp_travi"
+        Me.tp_travi.Text = "Travi"
         Me.tp_terreno.Controls.Add(Me.sc_terreno)
         Me.tp_terreno.Name = "tp_terreno"
         Me.tp_terreno.Text = "Terreno"
@@ -214,6 +263,19 @@ Partial Class Principale
         Me.tp_norma.Controls.Add(Me.cb_norma)
         Me.tp_norma.Controls.Add(Me.lb_approccio)
         Me.tp_norma.Controls.Add(Me.cb_approccio)
+        Me.tp_norma.Controls.Add(Me.ck_sisma)
+        Me.tp_norma.Controls.Add(Me.lb_zona)
+        Me.tp_norma.Controls.Add(Me.cb_zona)
+        Me.tp_norma.Controls.Add(Me.lb_grado)
+        Me.tp_norma.Controls.Add(Me.cb_grado)
+        Me.tp_norma.Controls.Add(Me.lb_sottosuolo)
+        Me.tp_norma.Controls.Add(Me.cb_sottosuolo)
+        Me.tp_norma.Controls.Add(Me.lb_ctop)
+        Me.tp_norma.Controls.Add(Me.cb_ctop)
+        Me.tp_norma.Controls.Add(Me.lb_ag)
+        Me.tp_norma.Controls.Add(Me.txt_ag)
+        Me.tp_norma.Controls.Add(Me.lb_fo)
+        Me.tp_norma.Controls.Add(Me.txt_fo)
         Me.tp_norma.Name = "tp_norma"
         Me.tp_norma.Text = "Norma"
         '
@@ -235,6 +297,39 @@ Partial Class Principale
         Me.dgv_stratigrafie.Name = "dgv_stratigrafie"
         Me.dgv_prove.Dock = System.Windows.Forms.DockStyle.Fill
         Me.dgv_prove.Name = "dgv_prove"
+        Me.dgv_tipitrave.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.dgv_tipitrave.Name = "dgv_tipitrave"
+        Me.dgv_travi.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.dgv_travi.Name = "dgv_travi"
+        '
+        'sc_travi: tipi di trave sopra, travi tra i punti maglia sotto; diametri delle barre in alto
+        '
+        Me.sc_travi.Dock = System.Windows.Forms.DockStyle.Fill
+        Me.sc_travi.Name = "sc_travi"
+        Me.sc_travi.Orientation = System.Windows.Forms.Orientation.Horizontal
+        Me.sc_travi.Panel1.Controls.Add(Me.dgv_tipitrave)
+        Me.sc_travi.Panel2.Controls.Add(Me.dgv_travi)
+        Me.p_travi.Controls.Add(Me.lb_tra_phi)
+        Me.p_travi.Controls.Add(Me.txt_tra_phi)
+        Me.p_travi.Controls.Add(Me.lb_tra_staf_phi)
+        Me.p_travi.Controls.Add(Me.txt_tra_staf_phi)
+        Me.p_travi.Dock = System.Windows.Forms.DockStyle.Top
+        Me.p_travi.Name = "p_travi"
+        Me.p_travi.Size = New System.Drawing.Size(696, 32)
+        Me.lb_tra_phi.AutoSize = True
+        Me.lb_tra_phi.Location = New System.Drawing.Point(8, 9)
+        Me.lb_tra_phi.Name = "lb_tra_phi"
+        Me.lb_tra_phi.Text = "ø barre long. [mm]"
+        Me.txt_tra_phi.Location = New System.Drawing.Point(120, 6)
+        Me.txt_tra_phi.Name = "txt_tra_phi"
+        Me.txt_tra_phi.Size = New System.Drawing.Size(60, 20)
+        Me.lb_tra_staf_phi.AutoSize = True
+        Me.lb_tra_staf_phi.Location = New System.Drawing.Point(200, 9)
+        Me.lb_tra_staf_phi.Name = "lb_tra_staf_phi"
+        Me.lb_tra_staf_phi.Text = "ø staffe [mm]"
+        Me.txt_tra_staf_phi.Location = New System.Drawing.Point(290, 6)
+        Me.txt_tra_staf_phi.Name = "txt_tra_staf_phi"
+        Me.txt_tra_staf_phi.Size = New System.Drawing.Size(60, 20)
         '
         'sc_terreno: terreni sopra, strati, stratigrafie e prove sotto
         '
@@ -273,6 +368,63 @@ Partial Class Principale
         Me.cb_approccio.Location = New System.Drawing.Point(180, 48)
         Me.cb_approccio.Name = "cb_approccio"
         Me.cb_approccio.Size = New System.Drawing.Size(220, 21)
+        '
+        'sisma (travi di collegamento)
+        '
+        Me.ck_sisma.AutoSize = True
+        Me.ck_sisma.Location = New System.Drawing.Point(16, 92)
+        Me.ck_sisma.Name = "ck_sisma"
+        Me.ck_sisma.Text = "Verifica sismica delle travi di collegamento"
+        Me.lb_zona.AutoSize = True
+        Me.lb_zona.Location = New System.Drawing.Point(16, 124)
+        Me.lb_zona.Name = "lb_zona"
+        Me.lb_zona.Text = "Zona sismica (NTC, EC)"
+        Me.cb_zona.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cb_zona.Items.AddRange(New Object() {"1", "2", "3", "4"})
+        Me.cb_zona.Location = New System.Drawing.Point(180, 120)
+        Me.cb_zona.Name = "cb_zona"
+        Me.cb_zona.Size = New System.Drawing.Size(220, 21)
+        Me.lb_grado.AutoSize = True
+        Me.lb_grado.Location = New System.Drawing.Point(16, 156)
+        Me.lb_grado.Name = "lb_grado"
+        Me.lb_grado.Text = "Grado di sismicità S (D.M.)"
+        Me.cb_grado.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cb_grado.Items.AddRange(New Object() {"6", "9", "12"})
+        Me.cb_grado.Location = New System.Drawing.Point(180, 152)
+        Me.cb_grado.Name = "cb_grado"
+        Me.cb_grado.Size = New System.Drawing.Size(220, 21)
+        Me.lb_sottosuolo.AutoSize = True
+        Me.lb_sottosuolo.Location = New System.Drawing.Point(16, 188)
+        Me.lb_sottosuolo.Name = "lb_sottosuolo"
+        Me.lb_sottosuolo.Text = "Categoria terreno (NTC)"
+        Me.cb_sottosuolo.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cb_sottosuolo.Items.AddRange(New Object() {"non definita", "A", "B", "C", "D"})
+        Me.cb_sottosuolo.Location = New System.Drawing.Point(180, 184)
+        Me.cb_sottosuolo.Name = "cb_sottosuolo"
+        Me.cb_sottosuolo.Size = New System.Drawing.Size(220, 21)
+        Me.lb_ctop.AutoSize = True
+        Me.lb_ctop.Location = New System.Drawing.Point(16, 220)
+        Me.lb_ctop.Name = "lb_ctop"
+        Me.lb_ctop.Text = "Categoria topografica (NTC)"
+        Me.cb_ctop.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
+        Me.cb_ctop.Items.AddRange(New Object() {"non definita", "T1", "T2", "T3", "T4"})
+        Me.cb_ctop.Location = New System.Drawing.Point(180, 216)
+        Me.cb_ctop.Name = "cb_ctop"
+        Me.cb_ctop.Size = New System.Drawing.Size(220, 21)
+        Me.lb_ag.AutoSize = True
+        Me.lb_ag.Location = New System.Drawing.Point(16, 252)
+        Me.lb_ag.Name = "lb_ag"
+        Me.lb_ag.Text = "ag [cm/s²] (NTC)"
+        Me.txt_ag.Location = New System.Drawing.Point(180, 248)
+        Me.txt_ag.Name = "txt_ag"
+        Me.txt_ag.Size = New System.Drawing.Size(80, 20)
+        Me.lb_fo.AutoSize = True
+        Me.lb_fo.Location = New System.Drawing.Point(16, 284)
+        Me.lb_fo.Name = "lb_fo"
+        Me.lb_fo.Text = "Fo (NTC)"
+        Me.txt_fo.Location = New System.Drawing.Point(180, 280)
+        Me.txt_fo.Name = "txt_fo"
+        Me.txt_fo.Size = New System.Drawing.Size(80, 20)
         '
         'p_info
         '

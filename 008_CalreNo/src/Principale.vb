@@ -2,9 +2,9 @@ Imports MideVan
 
 ''' <summary>
 ''' Finestra principale di IS Plinti: i dati del lavoro nelle schede (punti maglia, tipi di
-''' plinto, pilastri, pali, terreno, norma), il riepilogo a destra e i comandi nei menu (casi di
-''' carico, analisi, riassunto delle verifiche, relazioni, computo, esportazione ai programmi dei
-''' pali). Lunghezze e quote in cm, forze in daN, tensioni in daN/cm².
+''' plinto, pilastri, pali, travi di collegamento, terreno, norma e sisma), il riepilogo a destra
+''' e i comandi nei menu (casi di carico, analisi, riassunto delle verifiche, relazioni, computo,
+''' esportazione ai programmi dei pali). Lunghezze e quote in cm, forze in daN, tensioni in daN/cm².
 ''' </summary>
 Public Class Principale
 
@@ -16,6 +16,8 @@ Public Class Principale
     Private ReadOnly m_tipiPalo() As String = {"trivellato", "infisso", "elica continua", "micropalo"}
     Private ReadOnly m_tipiTerreno() As String = {"coesivo", "non coesivo", "roccia"}
     Private ReadOnly m_prove() As String = {"nessuna", "SPT", "CPT"}
+    Private ReadOnly m_sezioniTrave() As String = {"rettangolare", "a T"}
+    Private ReadOnly m_gradiDM() As Sisma_DM_grado = {Sisma_DM_grado.grado_6, Sisma_DM_grado.grado_9, Sisma_DM_grado.grado_12}
 
     Public Sub New()
         InitializeComponent()
@@ -34,6 +36,8 @@ Public Class Principale
         Colonne(dgv_strati, "Stratigrafia n°", "Quota tetto [cm]", "Terreno n°", "Nome strato")
         Colonne(dgv_stratigrafie, "Falda|no|sì", "Quota falda [cm]", "Prova|nessuna|SPT|CPT", "Prova n°")
         Colonne(dgv_prove, "Prova|SPT|CPT", "Prova n°", "Quota [cm]", "N o qc", "fs")
+        Colonne(dgv_tipitrave, "Sezione|rettangolare|a T", "A (base o ala) [cm]", "B o d (altezza) [cm]")
+        Colonne(dgv_travi, "Punto maglia iniziale n°", "Punto maglia finale n°", "Trave|nessuna|rettangolare|a T", "Tipo trave n°")
 
         AggiornaControlli()
     End Sub
@@ -74,6 +78,12 @@ Public Class Principale
         Dim v As Double
         Dim s As String = Convert.ToString(r.Cells(c).Value)
         If Double.TryParse(s, v) Then Return v
+        Return 0
+    End Function
+
+    Private Shared Function Num(ByVal t As TextBox) As Double
+        Dim v As Double
+        If Double.TryParse(t.Text, v) Then Return v
         Return 0
     End Function
 
@@ -163,6 +173,35 @@ Public Class Principale
             PL1_n_plinti += 1
         Next
 
+        ' tipi di trave: i rettangolari e quelli a T sono numerati ciascuno per conto suo
+        PL1_tr_rett_numero = 0 : PL1_tr_aT_numero = 0
+        For Each r As DataGridViewRow In Righe(dgv_tipitrave)
+            If Scelta(r, 0, m_sezioniTrave) = 1 Then
+                PL1_tr_aT_A(PL1_tr_aT_numero) = Num(r, 1) : PL1_tr_aT_d(PL1_tr_aT_numero) = Num(r, 2)
+                PL1_tr_aT_numero += 1
+            Else
+                PL1_tr_rett_A(PL1_tr_rett_numero) = Num(r, 1) : PL1_tr_rett_B(PL1_tr_rett_numero) = Num(r, 2)
+                PL1_tr_rett_numero += 1
+            End If
+        Next
+
+        ' travi di collegamento tra due punti maglia, con le barre comuni a tutte [mm -> cm]
+        PL1_n_travi = 0
+        For Each r As DataGridViewRow In Righe(dgv_travi)
+            i = PL1_n_travi
+            PL1_p0_trave(i) = Math.Max(CInt(Num(r, 0)) - 1, 0)
+            PL1_p1_trave(i) = Math.Max(CInt(Num(r, 1)) - 1, 0)
+            Select Case Testo(r, 2)
+                Case "rettangolare" : PL1_tipo_trave(i) = tipo_trave.rettangolare
+                Case "a T" : PL1_tipo_trave(i) = tipo_trave.aT
+                Case Else : PL1_tipo_trave(i) = tipo_trave.nessuno
+            End Select
+            PL1_puntat_trave(i) = Math.Max(CInt(Num(r, 3)) - 1, 0)
+            PL1_n_travi += 1
+        Next
+        PL6_tra_phi = Num(txt_tra_phi) / 10
+        PL6_tra_staf_phi = Num(txt_tra_staf_phi) / 10
+
         ' terreni
         PL3_tr_num = 0
         For Each r As DataGridViewRow In Righe(dgv_terreni)
@@ -231,6 +270,16 @@ Public Class Principale
         PL4_DM_TA_ok = (cb_norma.SelectedIndex = 3)
         PL5_NTC_appro = If(cb_approccio.SelectedIndex = 0, ApprocciNTC.approccio1, ApprocciNTC.approccio2)
 
+        ' sisma: la verifica delle travi di collegamento secondo la norma scelta
+        PL11_Sisma_NTC_OK = ck_sisma.Checked : PL11_Sisma_EC_OK = ck_sisma.Checked : PL11_Sisma_DM_OK = ck_sisma.Checked
+        PL11_Sisma_NTC_Zona = CType(cb_zona.SelectedIndex + 1, Sisma_NTC_zona)
+        PL11_Sisma_EC_Zona = CType(cb_zona.SelectedIndex + 1, Sisma_EC_zona)
+        PL11_Sisma_DM_Grado = m_gradiDM(Math.Max(cb_grado.SelectedIndex, 0))
+        PL11_Sisma_NTC_Ttipo = CType(Math.Max(cb_sottosuolo.SelectedIndex, 0), Sisma_NTC_tipo)
+        PL11_Sisma_NTC_Ctop = CType(Math.Max(cb_ctop.SelectedIndex, 0), Sisma_NTC_Ctop)
+        PL11_Sisma_NTC_Ag = Num(txt_ag)
+        PL11_Sisma_NTC_Fo = Num(txt_fo)
+
         CancellaRisultati()
         TestoInfoGenerali(False)
         AggiornaSemaforini()
@@ -295,9 +344,12 @@ Public Class Principale
         End If
     End Sub
 
-    ''' <summary>Riporta nelle schede i dati generali del lavoro (la norma) e svuota le griglie.</summary>
+    ''' <summary>
+    ''' Riporta nelle schede i dati generali del lavoro (la norma, il sisma, le barre delle travi) e
+    ''' svuota le griglie.
+    ''' </summary>
     Public Sub AggiornaControlli()
-        For Each g As DataGridView In New DataGridView() {dgv_punti, dgv_plinti, dgv_pilastri, dgv_pali, dgv_terreni, dgv_strati, dgv_stratigrafie, dgv_prove}
+        For Each g As DataGridView In New DataGridView() {dgv_punti, dgv_plinti, dgv_pilastri, dgv_pali, dgv_tipitrave, dgv_travi, dgv_terreni, dgv_strati, dgv_stratigrafie, dgv_prove}
             g.Rows.Clear()
         Next
         If PL5_DM_ok Then
@@ -308,6 +360,15 @@ Public Class Principale
             cb_norma.SelectedIndex = 0
         End If
         cb_approccio.SelectedIndex = If(PL5_NTC_appro = ApprocciNTC.approccio1, 0, 1)
+        txt_tra_phi.Text = (PL6_tra_phi * 10).ToString
+        txt_tra_staf_phi.Text = (PL6_tra_staf_phi * 10).ToString
+        ck_sisma.Checked = If(PL5_DM_ok, PL11_Sisma_DM_OK, If(PL5_EC_ok, PL11_Sisma_EC_OK, PL11_Sisma_NTC_OK))
+        cb_zona.SelectedIndex = If(PL5_EC_ok, CInt(PL11_Sisma_EC_Zona), CInt(PL11_Sisma_NTC_Zona)) - 1
+        cb_grado.SelectedIndex = Array.IndexOf(m_gradiDM, PL11_Sisma_DM_Grado)
+        cb_sottosuolo.SelectedIndex = CInt(PL11_Sisma_NTC_Ttipo)
+        cb_ctop.SelectedIndex = CInt(PL11_Sisma_NTC_Ctop)
+        txt_ag.Text = PL11_Sisma_NTC_Ag.ToString
+        txt_fo.Text = PL11_Sisma_NTC_Fo.ToString
         Me.Text = g_dp.IntestazioneProgramma(False)
         TestoInfoGenerali(False)
         AggiornaSemaforini()
@@ -327,6 +388,7 @@ Public Class Principale
         s.AppendLine("Tipi di plinto: " & (PL1_pl_quad_numero + PL1_pl_rett_numero).ToString)
         s.AppendLine("Tipi di pilastro: " & (PL1_pil_quad_numero + PL1_pil_rett_numero + PL1_pil_circ_numero).ToString)
         s.AppendLine("Tipi di palo: " & PL10_pal_num.ToString)
+        s.AppendLine("Travi di collegamento: " & TraviUtilizzate().ToString)
         s.AppendLine("Terreni: " & PL3_tr_num.ToString & ", stratigrafie: " & PL3_str_numStg.ToString)
         s.AppendLine("Casi di carico: " & PL2_cascar_num.ToString & If(PL2_cascar_tamp_usa, " (con tamponature)", ""))
         If PL5_NTC_ok Then

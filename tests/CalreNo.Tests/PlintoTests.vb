@@ -189,6 +189,52 @@ Public Class PlintoTests
     End Sub
 
     <Fact>
+    Public Sub TraveDiCollegamento_SismaNTC_ArmaturaERelazione()
+        Using f As New Principale
+            f.Show()
+            ' secondo plinto a 5 m dal primo, collegato da una trave 30 x 40; sisma NTC in zona 2,
+            ' terreno B, topografia T1, ag = 2,5 m/s², Fo = 2,5
+            Riga(f.dgv_punti, "500", "0", "-100", "quadrato", "1", "quadrato", "1", "1")
+            Riga(f.dgv_tipitrave, "rettangolare", "30", "40")
+            Riga(f.dgv_travi, "1", "2", "rettangolare", "1")
+            f.ck_sisma.Checked = True
+            f.cb_zona.SelectedIndex = 1
+            f.cb_sottosuolo.SelectedIndex = 2
+            f.cb_ctop.SelectedIndex = 1
+            f.txt_ag.Text = "250"
+            f.txt_fo.Text = "2.5"
+            DatiPlintoQuadrato(f, "200")
+            Assert.Equal(2, PL1_n_plinti)
+            Assert.Equal(1, TraviUtilizzate())
+            ' il caso SLU ripetuto come combinazione sismica
+            Using m As New CasiCaricoMan
+                m.Show()
+                m.dgv_casi.Rows(0).Cells(1).Value = "1"
+                m.ck_sisma.Checked = True
+                m.bt_ok.PerformClick()
+            End Using
+
+            VerificheStrGeo.EseguiAnalisi(New MsgEsecuzionePattumiera)
+            Assert.True(RelazioneOk)
+
+            ' NTC 7.2.5, terreno B: N = 0,3 · Nmax · amax / g, amax = Ss · ag con
+            ' Ss = 1,4 - 0,4 · Fo · ag / g; barre per N / fyd, staffe al passo min(0,8 · 40, 33)
+            Dim ss As Double = 1.4 - 0.4 * 2.5 * 2.5 / 9.81
+            Dim n As Double = 0.3 * 50000 * ss * 2.5 / 9.81
+            Assert.Equal(n, PL9_tra(0).travi_NmaxNTC, 6)
+            Assert.Equal(n / (4500 / 1.15), PL9_tra(0).travi_Afr, 6)
+            Assert.Equal(32.0, PL9_tra(0).travi_passoS, 6)
+            Assert.Equal(1.5 * 400 / 100 * 32 / 100, PL9_tra(0).travi_Afstaf, 6)
+
+            Dim t As String = Testo(ModuloRelazione.CreaRelazione())
+            Assert.Contains("Tipologie Travi", t)
+            Assert.Contains("Verifica Travi di collegamento", t)
+            Assert.Contains("1(1-2)", t)
+            Assert.Contains(String.Format("{0:0}", n), t)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub SenzaNorma_AnalisiInterrotta()
         Using f As New Principale
             f.Show()
