@@ -785,10 +785,10 @@ finedirichtaottoatutto:
 
         Dim cl1$
 
-        cl1 = Gestionale.ge2_dir.dirpro & "\" & "Visualizzatore3D" & ".exe"
+        cl1 = Gestionale.ge2_dir.dirpro & System.IO.Path.DirectorySeparatorChar & "Visualizzatore3D" & ".exe"
         ' Process.Start does not wait for the viewer. An exception from it, for example a missing
         ' executable, is not caught here and leaves ritorno at 1.
-        Call Process.Start(cl1, "|fileinp=" & vis3d_na_nomefileINP & "|")
+        Call Process.Start(cl1, "|fileinp=" & vis3d_na_nomefileINP.Replace("\"c, System.IO.Path.DirectorySeparatorChar) & "|")
 
         Exit Sub
 

@@ -162,7 +162,7 @@ Module Vis3d_nodacc_cond
         ' never stops.
         ritorno = 1
         na101.profili.legProf_cond.CreaProfilo(datPro, num_p, Affilatura, pt_z, pt_y, corda)
-        vis3d_db_50_sezione_importa(punsez, num_p, Affilatura, pt_z, pt_y, corda, descrizione, datPro.Nome)
+        vis3d_db_50_sezione_importa(punsez, num_p, Affilatura, pt_z, pt_y, corda, descrizione, datPro.Nome, 1)
         vis3d_db_50_sezione_origine_imposta(punsez, origine)
     End Sub
 

@@ -312,14 +312,14 @@ Partial Public Class Principale
     ''' </summary>
     Private Sub Timer1_Tick(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Timer1.Tick
         Select Case ct
-            Case CheTasto.Su : c_dirx.Focus() : SendKeys.Send("{E}")
-            Case CheTasto.Giu : c_dirx.Focus() : SendKeys.Send("{Q}")
+            Case CheTasto.Su : c_dirx.Focus() : SendKeys.Send("E")
+            Case CheTasto.Giu : c_dirx.Focus() : SendKeys.Send("Q")
             Case CheTasto.Dx : c_dirx.Focus() : SendKeys.Send("{RIGHT}")
             Case CheTasto.Sx : c_dirx.Focus() : SendKeys.Send("{LEFT}")
-            Case CheTasto.OrizGiu : c_dirx.Focus() : SendKeys.Send("{I}")
-            Case CheTasto.OrizSu : c_dirx.Focus() : SendKeys.Send("{K}")
-            Case CheTasto.VertDx : c_dirx.Focus() : SendKeys.Send("{U}")
-            Case CheTasto.VertSx : c_dirx.Focus() : SendKeys.Send("{J}")
+            Case CheTasto.OrizGiu : c_dirx.Focus() : SendKeys.Send("I")
+            Case CheTasto.OrizSu : c_dirx.Focus() : SendKeys.Send("K")
+            Case CheTasto.VertDx : c_dirx.Focus() : SendKeys.Send("U")
+            Case CheTasto.VertSx : c_dirx.Focus() : SendKeys.Send("J")
             Case CheTasto.ZoomPiu : c_dirx.Focus() : SendKeys.Send("{UP}")
             Case CheTasto.ZoomMeno : c_dirx.Focus() : SendKeys.Send("{DOWN}")
         End Select

@@ -282,7 +282,7 @@ Public Class MNA_00_principale
             System.Diagnostics.Process.Start(ge2_dir.dirpro & "\nd18.exe", stringa)
         ElseIf num_nodo = 101 Then
             ' Joint 101 starts na101.exe, not nd101.exe, to match its ".na101" file extension.
-            System.Diagnostics.Process.Start(ge2_dir.dirpro & "\na101.exe", stringa)
+            System.Diagnostics.Process.Start(ge2_dir.dirpro & System.IO.Path.DirectorySeparatorChar & "na101.exe", stringa)
         Else
             ' This is reached only for a number not in the list above. No button passes such a
             ' number.

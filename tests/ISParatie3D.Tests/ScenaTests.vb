@@ -76,4 +76,23 @@ Public Class ScenaTests
         End Try
     End Sub
 
+    ''' <summary>
+    ''' Un pulsante della vista manuale tenuto premuto manda il tasto della sua direzione a ogni
+    ''' scatto del timer: le lettere (E, Q, I, K, U, J) come le frecce.
+    ''' </summary>
+    <Fact>
+    Public Sub VistaManuale_PulsanteTenuto_IlTimerMandaIlTasto()
+        Using f As New Principale
+            For Each n As String In {"bt_1", "bt_2", "bt_3", "bt_4", "bt_5", "bt_6", "bt_7", "bt_8", "bt_10", "bt_11"}
+                Gestore(f, n & "_MouseDown", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+                Gestore(f, "Timer1_Tick", EventArgs.Empty)
+                Gestore(f, n & "_MouseUp", New MouseEventArgs(MouseButtons.Left, 1, 0, 0, 0))
+            Next
+        End Using
+    End Sub
+
+    Private Shared Sub Gestore(ByVal f As Principale, ByVal nome As String, ByVal e As EventArgs)
+        GetType(Principale).GetMethod(nome, BindingFlags.Instance Or BindingFlags.NonPublic).Invoke(f, New Object() {f, e})
+    End Sub
+
 End Class

@@ -138,6 +138,8 @@ Public Class NodoTests
         Assert.Contains("fazzoletto sx", descrizioni)
         Assert.Contains("nervatura_Xpos", descrizioni)
         Assert.Equal(12, descrizioni.FindAll(Function(d) d.Contains("bullone")).Count)
+        ' trave e arcareccio dal profilario, con il tipo che il meshatore del visualizzatore riconosce
+        Assert.Contains("P_IPE300", vis3d_db_31_sezioni_tipo)
     End Sub
 
     <Fact>
