@@ -293,9 +293,6 @@ Public NotInheritable Class ModSuperFondDati
         c.M = m
         m_cnd.Add(c)
     End Sub
-    Public Sub CndSvuota()
-        m_cnd.Clear()
-    End Sub
 #End Region
 
     ''' <summary>Controlla i dati; falso, con i messaggi inviati a eer, se non si possono verificare.</summary>

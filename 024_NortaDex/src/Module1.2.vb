@@ -184,21 +184,12 @@ Partial Public Module Module1
         Return pol
     End Function
 
-    ''' <summary>Distanza del punto p dal segmento a-b.</summary>
-    Public Function DistanzaPuntoSegmento(ByVal p As G2dPunto, ByVal a As G2dPunto, ByVal b As G2dPunto) As Double
-        Dim dx As Double = b.x - a.x, dy As Double = b.y - a.y
-        Dim l2 As Double = dx * dx + dy * dy
-        Dim t As Double = 0
-        If l2 > 0 Then t = Math.Max(0, Math.Min(1, ((p.x - a.x) * dx + (p.y - a.y) * dy) / l2))
-        Return Math.Sqrt((a.x + t * dx - p.x) ^ 2 + (a.y + t * dy - p.y) ^ 2)
-    End Function
-
     ''' <summary>Vero quando p è dentro il poligono o più vicino di toll al suo contorno.</summary>
     Private Function PuntoEntroPoligono(ByVal pol As G2dPoligono, ByVal p As G2dPunto, ByVal toll As Double) As Boolean
         If pol.NumVertici < 3 Then Return False
         If pol.Contiene(p) Then Return True
         For j As Integer = 0 To pol.NumVertici - 1
-            If DistanzaPuntoSegmento(p, pol(j), pol((j + 1) Mod pol.NumVertici)) <= toll Then Return True
+            If G2d.DistanzaPuntoSegmento(p, pol(j), pol((j + 1) Mod pol.NumVertici)) <= toll Then Return True
         Next
         Return False
     End Function
@@ -368,7 +359,7 @@ Partial Public Module Module1
             For j As Integer = 0 To gp_punstr(i) - 1
                 Dim k As Integer = (j + 1) Mod gp_punstr(i)
                 Dim a As New G2dPunto(gp_xistra(j, i), gp_yistra(j, i)), b As New G2dPunto(gp_xistra(k, i), gp_yistra(k, i))
-                If DistanzaPuntoSegmento(p, a, b) > 0.05 OrElse p = a OrElse p = b Then Continue For
+                If G2d.DistanzaPuntoSegmento(p, a, b) > 0.05 OrElse p = a OrElse p = b Then Continue For
                 For m As Integer = gp_punstr(i) To j + 2 Step -1
                     gp_xistra(m, i) = gp_xistra(m - 1, i)
                     gp_yistra(m, i) = gp_yistra(m - 1, i)

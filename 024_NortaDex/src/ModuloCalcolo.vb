@@ -222,7 +222,7 @@ Public Module ModuloCalcolo
     Private Function DistanzaSegmentoTangente(ByVal p As G2dPunto) As Double
         Dim d As Double = Double.MaxValue
         For k As Integer = 0 To gp_segnum - 2
-            d = Math.Min(d, DistanzaPuntoSegmento(p, New G2dPunto(gp_segmex(k), gp_segmey(k)), New G2dPunto(gp_segmex(k + 1), gp_segmey(k + 1))))
+            d = Math.Min(d, G2d.DistanzaPuntoSegmento(p, New G2dPunto(gp_segmex(k), gp_segmey(k)), New G2dPunto(gp_segmex(k + 1), gp_segmey(k + 1))))
         Next
         Return d
     End Function

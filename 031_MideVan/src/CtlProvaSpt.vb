@@ -33,12 +33,4 @@ Public Class CtlProvaSpt
     m_dat.Add(New DatoSpt With {.z = z, .Nspt = nspt})
   End Sub
 
-  Public Sub SptElimina(ByVal i As Integer)
-    m_dat.RemoveAt(i)
-  End Sub
-
-  Public Sub SptSvuota()
-    m_dat.Clear()
-  End Sub
-
 End Class

@@ -98,18 +98,6 @@ Partial Public NotInheritable Class GeoMuroSpintaCuneo
     End Set
   End Property
 
-  Public ReadOnly Property CarichiConcentrati As List(Of DatiCaricoConcentrato)
-    Get
-      Return m_car_co
-    End Get
-  End Property
-
-  Public ReadOnly Property CarichiDistribuiti As List(Of DatiCaricoDistribuito)
-    Get
-      Return m_car_di
-    End Get
-  End Property
-
   Public Property Azioni As DatiAzioni
     Get
       Return m_daz
@@ -179,24 +167,6 @@ Partial Public NotInheritable Class GeoMuroSpintaCuneo
     If ipc < 0 Then Return Nothing
     If passo <= 0.0 Then passo = m_passo
     Return CalcolaSpintaPeggiore(m_prf_mur, m_prf_ter, m_str_ds, m_str_dr, m_fal_df, m_car_co, m_car_di, m_daz, m_prof, pc, ipc, ts, m_prec, passo)
-  End Function
-
-  ''' <summary>
-  ''' Spinta del solo cuneo con superficie deviata di angolo gradi dall'inclinazione di Rankine
-  ''' di ogni strato (45° + φ/2 attiva, 45° − φ/2 passiva). Nothing con dati non validi.
-  ''' </summary>
-  Public Function CalcolaSpintaCuneo(ByVal y As Double, ByVal ts As TipoSpinta, ByVal angolo As Double) As DatiSpinta
-    If Controlla() > 0 Then Return Nothing
-    Dim pc As G2dPunto
-    Dim ipc As Integer
-    IntersecaProfiloMuroConRettaOrizzontale(m_prf_mur, y, pc, ipc, m_prec)
-    If ipc < 0 Then Return Nothing
-    Dim sds As List(Of DatiStrato) = m_str_ds
-    Dim sdr As DatiRiempimento = m_str_dr
-    Dim tsc As TipoSpinta = DatiPerTipo(ts, sds, sdr)
-    Dim sp As New DatiSpinta()
-    sp.CalcolaSpinta(m_prf_mur, m_prf_ter, sds, sdr, m_fal_df, m_car_co, m_car_di, m_daz, m_prof, pc, ipc, New OpzioniSpinta(tsc, angolo), m_prec)
-    Return sp
   End Function
 
   ''' <summary>
@@ -1182,12 +1152,6 @@ Partial Public NotInheritable Class GeoMuroSpintaCuneo
     Public ReadOnly Property MaterialeProfiloMuroCalcolo(ByVal i As Integer) As MaterialeContatto
       Get
         Return m_prmco_mat(i)
-      End Get
-    End Property
-
-    Public ReadOnly Property StratoProfiloMuro(ByVal i As Integer) As Integer
-      Get
-        Return m_prmor_ist(i)
       End Get
     End Property
 

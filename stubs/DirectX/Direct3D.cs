@@ -5,16 +5,16 @@ using System.Windows.Forms;
 
 namespace Microsoft.DirectX.Direct3D
 {
-    public enum DeviceType { Hardware = 1, Reference = 2, Software = 3 }
-    [Flags] public enum CreateFlags { SoftwareVertexProcessing = 32, HardwareVertexProcessing = 64 }
-    [Flags] public enum ClearFlags { Target = 1, ZBuffer = 2, Stencil = 4 }
-    public enum SwapEffect { Discard = 1, Flip = 2, Copy = 3 }
-    public enum DepthFormat { Unknown = 0, D16 = 80 }
+    public enum DeviceType { Hardware = 1 }
+    [Flags] public enum CreateFlags { HardwareVertexProcessing = 64 }
+    [Flags] public enum ClearFlags { Target = 1, ZBuffer = 2 }
+    public enum SwapEffect { Copy = 3 }
+    public enum DepthFormat { D16 = 80 }
     [Flags] public enum Usage { None = 0 }
-    public enum Pool { Default = 0, Managed = 1 }
+    public enum Pool { Default = 0 }
     [Flags] public enum LockFlags { None = 0 }
-    public enum PrimitiveType { PointList = 1, LineList = 2, LineStrip = 3, TriangleList = 4 }
-    public enum LightType { Point = 1, Spot = 2, Directional = 3 }
+    public enum PrimitiveType { LineList = 2, TriangleList = 4 }
+    public enum LightType { Point = 1 }
     [Flags] public enum VertexFormats { None = 0, Position = 2, Normal = 16, Diffuse = 64 }
 
     public class PresentParameters

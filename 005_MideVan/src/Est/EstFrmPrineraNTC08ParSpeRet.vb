@@ -110,16 +110,6 @@ Public Class EstFrmPrineraNTC08ParSpeRet
             Return m_errore
         End Get
     End Property
-
-    ''' <summary>File della tabella del reticolo.</summary>
-    Public Property SpeFileReticolo() As String
-        Get
-            Return txt_file.Text
-        End Get
-        Set(ByVal value As String)
-            txt_file.Text = value
-        End Set
-    End Property
 #End Region
 
 #Region "Calcolo"

@@ -71,13 +71,6 @@ namespace MideVan {
         }
 
         /// <summary>
-        /// True se il disegnatore scrive un file DXF.
-        /// </summary>
-        public Boolean Dxf {
-            get { return m_dxf != null; }
-        }
-
-        /// <summary>
         /// Livello DXF delle primitive che seguono.
         /// </summary>
         public String Livello {

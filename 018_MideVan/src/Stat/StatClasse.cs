@@ -22,7 +22,6 @@ namespace MideVan
         }
 
         public double LimiteInferiore { get { return m_li; } }
-        public double LimiteSuperiore { get { return m_ls; } }
 
         /// <summary>
         /// Valore centrale della classe.

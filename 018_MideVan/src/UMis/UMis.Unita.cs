@@ -284,12 +284,6 @@ namespace MideVan
                 get { return m_ord; }
                 set { m_ord = value; }
             }
-
-            public Bandiere Indicatori
-            {
-                get { return m_ban; }
-                set { m_ban = value; }
-            }
         }
     }
 

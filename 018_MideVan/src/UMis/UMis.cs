@@ -143,12 +143,6 @@ namespace MideVan
                 m_par = par;
             }
 
-            public TipoParentesi Parentesi
-            {
-                get { return m_par; }
-                set { m_par = value; }
-            }
-
             /// <summary>
             /// Scrive il simbolo secondo le opzioni.
             /// </summary>

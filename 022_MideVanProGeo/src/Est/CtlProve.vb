@@ -27,15 +27,6 @@ Namespace Global.MideVan
         Public Property Nome As String = String.Empty
         Public Property Note As String = String.Empty
 
-        Public Property Strumento As GeoDatiStrumentoCpt
-            Get
-                Return m_str
-            End Get
-            Set(ByVal value As GeoDatiStrumentoCpt)
-                m_str = value
-            End Set
-        End Property
-
         Public ReadOnly Property CptNumero As Integer
             Get
                 Return m_dat.Count
@@ -56,10 +47,6 @@ Namespace Global.MideVan
             d.Fs = fs
             Dim i As Integer = m_dat.FindIndex(Function(x As CtlDatoCpt) x.z < z)
             If i < 0 Then m_dat.Add(d) Else m_dat.Insert(i, d)
-        End Sub
-
-        Public Sub CptElimina(ByVal i As Integer)
-            m_dat.RemoveAt(i)
         End Sub
 
         Public Sub CptSvuota()
@@ -134,45 +121,6 @@ Namespace Global.MideVan
             Return i0 >= 0 AndAlso i1 >= 0
         End Function
 #End Region
-
-    End Class
-
-    ''' <summary>Lettura di una prova SPT: quota e numero di colpi.</summary>
-    <Serializable()> _
-    Public Class CtlDatoSpt
-        Public Property z As Double
-        Public Property Nspt As Double
-    End Class
-
-    ''' <summary>Prova penetrometrica dinamica standard (SPT) scambiata tra i programmi.</summary>
-    <Serializable()> _
-    Public Class CtlProvaSpt
-
-        Private m_dat As New List(Of CtlDatoSpt)
-
-        Public Property Nome As String = String.Empty
-        Public Property Note As String = String.Empty
-
-        Public ReadOnly Property SptNumero As Integer
-            Get
-                Return m_dat.Count
-            End Get
-        End Property
-
-        Public ReadOnly Property Dato(ByVal i As Integer) As CtlDatoSpt
-            Get
-                Return m_dat(i)
-            End Get
-        End Property
-
-        ''' <summary>Aggiunge una lettura al suo posto secondo la quota.</summary>
-        Public Sub SptAggiungi(ByVal z As Double, ByVal nspt As Double)
-            Dim d As New CtlDatoSpt
-            d.z = z
-            d.Nspt = nspt
-            Dim i As Integer = m_dat.FindIndex(Function(x As CtlDatoSpt) x.z < z)
-            If i < 0 Then m_dat.Add(d) Else m_dat.Insert(i, d)
-        End Sub
 
     End Class
 

@@ -145,13 +145,6 @@ Namespace Global.MideVan
                 c_imp.Enabled = value
             End Set
         End Property
-
-        ''' <summary>Archivio delle prove come è nel dialogo.</summary>
-        Friend ReadOnly Property CtlArchivioProve As CtlArchivio(Of CtlProvaCpt)
-            Get
-                Return m_arc
-            End Get
-        End Property
 #End Region
 
         Friend Shared Function NomeArchivio(ByVal cartella As String) As String
