@@ -12,11 +12,12 @@ Module varieGest_cond
             Optional ByVal dachi As String = "menu", _
             Optional ByVal versioneDemo As Integer = 0) As String
         '==============
-        ' "IDC=_|DIROOT=xxxx|IDM=ABCDE|dachi=menu|"
+        ' "IDC=_|DIROOT=xxxx|lavoro=yyyy|IDM=ABCDE|dachi=menu|"
         '       oppure   "IDM=_" in caso di modulo demo
         Dim risu As String
         ' Unquoted, so the string starts and ends with "|".
         risu = vg4_str_root_(0)
+        VarBan.VarieBanali.aggiungi_info(risu, "lavoro=" & gest.Gestionale.ge2_dir.lavoro, 1, 0, 1)
         If gest.Gestionale.ge5_idce <> "" Then
             VarBan.VarieBanali.aggiungi_info(risu, "IDC=" & gest.Gestionale.ge5_idce, 1, 0, 1)
             VarBan.VarieBanali.aggiungi_info(risu, "RCO=" & gest.Gestionale.ge2_RELEASE, 1, 0, 1)

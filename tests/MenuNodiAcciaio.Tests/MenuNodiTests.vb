@@ -16,6 +16,7 @@ Public Class MenuNodiTests
         gest.Gestionale.ge3_DefinisciGenerali("NODI ACCIAIO", "MNA", "15")
         gest.Gestionale.ge4_DatiDaRigaComando("|IDC=000000000001|IDM=_16_101_|")
         gest.Gestionale.ge2_dir.diroot = m_root
+        gest.Gestionale.ge2_dir.lavoro = "capannone"
         gest.Gestionale.ge2_dir.dirlav = IO.Path.Combine(m_root, "Lavori", "capannone")
         gest.Gestionale.ge2_dir.dirpro = IO.Path.Combine(m_root, "programmi")
     End Sub
@@ -31,7 +32,7 @@ Public Class MenuNodiTests
     End Sub
 
     <Fact>
-    Public Sub PulsanteNodo101_LanciaNa101ConIlCodice()
+    Public Sub PulsanteNodo101_LanciaNa101ConIlCodiceNelLavoro()
         ' na101.exe stands in as a script that writes the command line it receives
         IO.Directory.CreateDirectory(gest.Gestionale.ge2_dir.dirpro)
         Dim exe As String = IO.Path.Combine(gest.Gestionale.ge2_dir.dirpro, "na101.exe")
@@ -50,9 +51,16 @@ Public Class MenuNodiTests
         Next
 
         Dim riga As String = IO.File.ReadAllText(uscita)
-        Assert.StartsWith("|diroot=" & m_root & "|IDC=000000000001|RCO=15|IDM=_16_101_|IDT=", riga)
+        Assert.StartsWith("|diroot=" & m_root & "|lavoro=capannone|IDC=000000000001|RCO=15|IDM=_16_101_|IDT=", riga)
         Assert.EndsWith("|dachi=menunodi|", riga)
         Assert.Contains(VarBan.VarieBanali.estraistringadiretto_(riga, "IDT"), {prima, dopo})
+
+        ' na101 prepares its folders from that line and finds the job's model, as its Load does.
+        Dim r As Integer
+        IO.File.WriteAllText(IO.Path.Combine(m_root, "Lavori", "capannone", "struttur.str"), "")
+        gest.Gestionale.ge3_DefinisciCartelleDefault(riga, r)
+        Assert.Equal(1, r)
+        Assert.True(IO.File.Exists(gest.Gestionale.ge2_dir.dirlav & "\struttur.str"))
     End Sub
 
     <Fact>
