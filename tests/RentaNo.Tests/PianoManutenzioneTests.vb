@@ -3,24 +3,9 @@ Imports Xunit
 
 Public Class PianoManutenzioneTests
 
-    ''' <summary>
-    ''' Copia nella cartella dati root i file che accompagnano il programma (cartella cart
-    ''' accanto all'eseguibile, bas).
-    ''' </summary>
-    Private Shared Sub CopiaDati(ByVal bas As String, ByVal cart As String, ByVal root As String)
-        For Each f As String In Directory.GetFiles(Path.Combine(bas, cart), "*", SearchOption.AllDirectories)
-            Dim dst As String = Path.Combine(root, f.Substring(bas.Length).TrimStart(Path.DirectorySeparatorChar))
-            Directory.CreateDirectory(Path.GetDirectoryName(dst))
-            File.Copy(f, dst)
-        Next
-    End Sub
-
     <Fact>
     Public Sub DueSezioniSpuntate_IlDocumentoLeHaInOrdine_SalvatoERiletto()
         Dim root As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
-        Dim bas As String = Path.GetDirectoryName(GetType(Form1).Assembly.Location)
-        CopiaDati(bas, "Custom", root)
-        CopiaDati(bas, "Lavoro", root)
         ' Dati del programma senza protezione: il modulo si apre direttamente, dietro la verifica.
         g_dp = New MideVan.EstDatiProgramma("|diroot=" & root & "|", MideVan.Est.LivelloProtezione.Nessuna, "IS Pdm", "pm", "pdm", "15",
                                             {MideVan03.Chiave.IndiceModulo.base}, "0001", Nothing, {"Generali"}, Nothing, Nothing)
@@ -51,9 +36,6 @@ Public Class PianoManutenzioneTests
     <Fact>
     Public Sub DatiGeneraliSpuntati_IlDocumentoNeRiportaICampi()
         Dim root As String = Path.Combine(Path.GetTempPath(), Path.GetRandomFileName())
-        Dim bas As String = Path.GetDirectoryName(GetType(Form1).Assembly.Location)
-        CopiaDati(bas, "Custom", root)
-        CopiaDati(bas, "Lavoro", root)
         g_dp = New MideVan.EstDatiProgramma("|diroot=" & root & "|", MideVan.Est.LivelloProtezione.Nessuna, "IS Pdm", "pm", "pdm", "15",
                                             {MideVan03.Chiave.IndiceModulo.base}, "0001", Nothing, {"Generali"}, Nothing, Nothing)
         Assert.True(g_dp.AvvioProgramma())

@@ -23,6 +23,7 @@ Public Class EstDatiProgramma
     Private m_estensione As String
     Private m_descrizionefile As String
     Private m_release As String
+    Private m_dirprogramma As String
     Private m_moduli() As MideVan03.Chiave.IndiceModulo
     Private m_privilegi As String
     ' stato
@@ -46,6 +47,7 @@ Public Class EstDatiProgramma
                    Optional ByVal parglo As App.GeneraParametriDefault = Nothing, Optional ByVal nomiglo() As String = Nothing, _
                    Optional ByVal parloc As App.GeneraParametriDefault = Nothing, Optional ByVal nomiloc() As String = Nothing)
         Me.New(rigacomando, livello, titolo, prefisso, estensione, String.Empty, release, moduli, privilegi, parglo, nomiglo, parloc, nomiloc)
+        m_dirprogramma = Path.GetDirectoryName(Reflection.Assembly.GetCallingAssembly().Location)
     End Sub
 
     ''' <summary>
@@ -65,6 +67,7 @@ Public Class EstDatiProgramma
         m_estensione = estensione
         m_descrizionefile = descrizionefile
         m_release = release
+        m_dirprogramma = Path.GetDirectoryName(Reflection.Assembly.GetCallingAssembly().Location)
         m_moduli = moduli
         m_privilegi = If(privilegi, String.Empty)
         m_cbglo = parglo
@@ -133,8 +136,9 @@ Public Class EstDatiProgramma
     ''' <summary>
     ''' Cartelle dei dati sotto la radice che la riga di comando dà con "diroot" (così i moduli
     ''' avviati da un altro programma ne condividono le cartelle) o, in sua mancanza, sotto la
-    ''' cartella MideVan dei documenti dell'utente; quelle che mancano vengono create. Programma e
-    ''' manuali stanno nella cartella dell'eseguibile.
+    ''' cartella MideVan dei documenti dell'utente; quelle che mancano vengono create e ricevono i
+    ''' file che il programma porta con sé nelle sue cartelle Lavoro e Custom, senza sostituire quelli
+    ''' già presenti. Programma e manuali stanno nella cartella del programma che crea questi dati.
     ''' </summary>
     Private Sub ImpostaCartelle()
         Dim radice As String = String.Empty
@@ -146,10 +150,20 @@ Public Class EstDatiProgramma
         m_ddol.dircus = Path.Combine(m_ddol.diroot, "Custom")
         m_ddol.dirimp = Path.Combine(m_ddol.diroot, "Impostazioni")
         m_ddol.dirtmp = Path.Combine(m_ddol.diroot, "Temp")
-        m_ddol.dirpro = Application.StartupPath
+        m_ddol.dirpro = m_dirprogramma
         m_ddol.dirman = Path.Combine(m_ddol.dirpro, "Manuali")
         For Each c As String In New String() {m_ddol.diroot, m_ddol.dirlav, m_ddol.dircus, m_ddol.dirimp, m_ddol.dirtmp}
             If Not Directory.Exists(c) Then Directory.CreateDirectory(c)
+        Next
+        For Each c As String In New String() {m_ddol.dirlav, m_ddol.dircus}
+            Dim origine As String = Path.Combine(m_ddol.dirpro, Path.GetFileName(c))
+            If Not Directory.Exists(origine) Then Continue For
+            For Each f As String In Directory.GetFiles(origine, "*", SearchOption.AllDirectories)
+                Dim dest As String = c & f.Substring(origine.Length)
+                If File.Exists(dest) Then Continue For
+                Directory.CreateDirectory(Path.GetDirectoryName(dest))
+                File.Copy(f, dest)
+            Next
         Next
     End Sub
 
