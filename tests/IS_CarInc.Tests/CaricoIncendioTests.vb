@@ -104,6 +104,40 @@ Public Class CaricoIncendioTests
         Assert.Equal(1.0, com_climit(0))
     End Sub
 
+    ' Nel catalogo aperto dal clic sul combustibile si apre il Mobilio e si sceglie la seconda
+    ' voce; la finestra è modale, e la scelta si fa mentre è aperta.
+    Private Shared Sub ScegliArmadio()
+        Dim p As PotereCalorifico = Application.OpenForms.OfType(Of PotereCalorifico)().FirstOrDefault()
+        If p Is Nothing OrElse Not p.Visible Then
+            Application.OpenForms(0).BeginInvoke(New Action(AddressOf ScegliArmadio))
+            Exit Sub
+        End If
+        GetType(Control).GetMethod("OnMouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic) _
+            .Invoke(p.c_ten1, New Object() {New MouseEventArgs(MouseButtons.Left, 1, 40, 10, 0)})
+        Dim dgv As DataGridView = p.gri_mobilio.Controls.OfType(Of DataGridView)().First()
+        dgv.CurrentCell = dgv.Rows(1).Cells(0)
+        p.b_ok.PerformClick()
+    End Sub
+
+    <Fact>
+    Public Sub CatalogoCombustibili_LaSceltaRiempieLaRigaECambiaIlCarico()
+        Using f As New Principale
+            f.Show()
+            f.b_calcola.PerformClick()
+            Dim prima As Double = ci_carnom
+            f.BeginInvoke(New Action(AddressOf ScegliArmadio))
+            Dim dgv As DataGridView = f.gri_combustibili.Controls.OfType(Of DataGridView)().First()
+            GetType(DataGridView).GetMethod("OnCellMouseClick", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic) _
+                .Invoke(dgv, New Object() {New DataGridViewCellMouseEventArgs(0, 0, 5, 5, New MouseEventArgs(MouseButtons.Left, 1, 5, 5, 0))})
+            Assert.Equal("Armadio 2 ante vuoto", com_cnome(0))
+            Assert.Equal("Armadio 2 ante vuoto", f.gri_combustibili.GriValoreStringa(0, 0))
+            Assert.Equal(1340.0, f.gri_combustibili.GriValoreNumero(0, 1))
+            f.b_calcola.PerformClick()
+            ' Il primo combustibile (5 t, psi 1, m 1) passa da Hi 168 a 1340: +5·1172/10 m² = +586.
+            Assert.Equal(prima + 586.0, ci_carnom, 6)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub CatalogoCombustibili_SalvatoERiletto()
         MaterialiDiDefault()

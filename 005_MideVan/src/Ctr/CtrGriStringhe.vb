@@ -726,6 +726,9 @@ Partial Public Class CtrGriStringhe
         If e.RowIndex < 0 OrElse e.ColumnIndex < 0 OrElse e.Button <> MouseButtons.Left Then Exit Sub
         CambiaConClick(e.RowIndex, e.ColumnIndex, False)
         If m_col(e.ColumnIndex).SingoloClickAttivo Then
+            ' Mono entra in modifica già alla pressione sulla cella corrente: la modifica si chiude
+            ' prima che il gestore apra la sua finestra, o la cella terrebbe il testo di prima.
+            c_gri.EndEdit()
             RaiseEvent ISGriMouseClick(Me, New ISGriMouseClickEventArgs(e.RowIndex, e.ColumnIndex))
         End If
     End Sub

@@ -126,6 +126,11 @@ Public Class CtrPanTendina
         If m_chiuso Then Exit Sub
         m_alt = Me.Height
         m_chiuso = True
+        ' Il contenuto si nasconde invece di ridursi a 0 px: Mono non mostra più un controllo
+        ' che è stato alto 0 px.
+        For Each c As Control In Me.Controls
+            c.Visible = False
+        Next
         Me.Height = ALTEZZA_TITOLO + (Me.Height - Me.ClientSize.Height)
         Invalidate()
     End Sub
@@ -135,6 +140,9 @@ Public Class CtrPanTendina
         If Not m_chiuso Then Exit Sub
         m_chiuso = False
         Me.Height = m_alt
+        For Each c As Control In Me.Controls
+            c.Visible = True
+        Next
         Invalidate()
     End Sub
 
