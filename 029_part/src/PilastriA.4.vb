@@ -287,9 +287,9 @@ Partial Public Class PilastriA
 
 
     Private Sub Conferma_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Conferma.Click
-        Dim s_light As New Size(525, 610)
-        ' The tabular flag depends on an exact form size of 525 by 610. Any other size clears the
-        ' flag.
+        Dim s_light As New Size(Scala(525, 610))
+        ' The tabular flag depends on the exact size of the compact view, 525 by 610 at the
+        ' designer's font. Any other size clears the flag.
         If Me.Size = s_light Then pilA_tabell = True Else pilA_tabell = False
         ' The form counts as done if any of the three results is present.
         If txt_rminuti_1.Text <> "" Or cb_bmin_a_ricav.Text <> "" Or txt_rminuti.Text <> "" Then pilA_fatto = True Else pilA_fatto = False
