@@ -161,6 +161,32 @@ Public Class MuroTests
         End Using
     End Sub
 
+    ' Le opzioni scelte nella finestra (relazione in inglese, paragrafi a 14 punti) arrivano alla
+    ' relazione; poi la finestra le reimposta, come erano.
+    <Fact>
+    Public Sub OpzioniRelazione_LinguaEAltezzaNellaRelazione()
+        MuroSemplice(400, 40, 250, 0)
+        Using f As Principale = Calcola()
+            Using o As New OpzioniRelazione
+                o.Show()
+                o.c_is0.SelectedIndex = 2
+                o.c_i0.Value = 14
+                o.c_bt_ok.PerformClick()
+            End Using
+            Dim nf As String = Path.Combine(Path.GetTempPath(), "muro_" & Guid.NewGuid.ToString("N") & ".htm")
+            CreaRelazione().Esegui(New RelScrittoreHtml(nf))
+            Dim testo As String = File.ReadAllText(nf)
+            File.Delete(nf)
+            Using o As New OpzioniRelazione
+                o.Show()
+                o.c_bt_re.PerformClick()
+                o.c_bt_ok.PerformClick()
+            End Using
+            Assert.Contains("RETAINING WALL", testo)
+            Assert.Contains("font-size: 14pt", testo)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub CasiPredefinitiNTC_CoefficientiDelleTabelle()
         Principale.NuovoMuro()
