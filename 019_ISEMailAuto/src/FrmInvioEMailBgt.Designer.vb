@@ -136,6 +136,7 @@ Partial Class FrmInvioEMailBgt
         Me.tb_messaggio.Size = New System.Drawing.Size(410, 100)
         Me.tb_messaggio.TabIndex = 11
         Me.tb_messaggio.Multiline = True
+        Me.tb_messaggio.AcceptsReturn = True
         Me.tb_messaggio.ScrollBars = System.Windows.Forms.ScrollBars.Vertical
         '
         'tb_protetto

@@ -170,6 +170,7 @@ Public Class FrmInvioEMailBgt
 
 #Region "Invio"
     Private Sub bt_invia_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_invia.Click
+        If bgw_invio.IsBusy Then Return
         If tb_indmit.Text.Trim.Length = 0 OrElse tb_inddes.Text.Trim.Length = 0 Then
             MessageBox.Show("Indicare gli indirizzi del mittente e del destinatario.", Me.Text, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Return

@@ -34,7 +34,12 @@ Public Class InvioEMailTests
                 f.EMailSmtpServer = dut.SmtpServer
                 f.EMailChiudiSuInvio = True
                 f.Show()
+                ' Invio nel testo del messaggio va a capo: il tasto resta alla casella.
+                Dim invio As Message = Message.Create(f.tb_messaggio.Handle, &H100, New IntPtr(Keys.Enter), IntPtr.Zero)
+                Assert.False(f.tb_messaggio.PreProcessMessage(invio))
                 f.bt_invia.PerformClick()
+                ' Un secondo clic mentre l'invio è in corso non manda nulla.
+                GetType(FrmInvioEMailBgt).GetMethod("bt_invia_Click", Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f, New Object() {f.bt_invia, EventArgs.Empty})
                 ' L'invio è in background: si attende che la finestra si chiuda da sé.
                 Dim limite As DateTime = DateTime.Now.AddSeconds(30)
                 While Not f.IsDisposed AndAlso DateTime.Now < limite
