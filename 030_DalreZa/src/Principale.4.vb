@@ -289,6 +289,7 @@ Partial Public Class Principale
     ''' Closing asks to save the changed data; cancelling that question keeps the window open.
     ''' </summary>
     Private Sub Principale_FormClosing(ByVal sender As Object, ByVal e As FormClosingEventArgs) Handles Me.FormClosing
+        g_dp.DatiModificati = True
         e.Cancel = g_dp.ProgEsciFile(SaveFileDialog1, AddressOf FileSalva, True, True)
     End Sub
 
@@ -440,6 +441,7 @@ Partial Public Class Principale
     ''' Offers to save the changed data, then starts again from the example data.
     ''' </summary>
     Private Sub NuovoToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles NuovoToolStripMenuItem.Click, tsb_nuovo.Click
+        g_dp.DatiModificati = True
         If g_dp.ProgEsciFile(SaveFileDialog1, AddressOf FileSalva, True, True) Then Exit Sub
         GeneraDatiEsempio()
         g_dp.NomeFile = g_dp.NomeNuovoFile
@@ -449,6 +451,7 @@ Partial Public Class Principale
     End Sub
 
     Private Sub ApriToolStripMenuItem_Click(ByVal sender As Object, ByVal e As EventArgs) Handles ApriToolStripMenuItem.Click, tsb_apri.Click
+        g_dp.DatiModificati = True
         If g_dp.ProgApriFile(OpenFileDialog1, SaveFileDialog1, AddressOf FileApri, AddressOf FileSalva, True, True) Then
             Me.Text = g_dp.IntestazioneProgramma()
             NascondiDatiProvaToolStripMenuItem.Checked = Not gs_dati_vis
@@ -481,9 +484,14 @@ Partial Public Class Principale
         Dim nf As String = SaveFileDialog1.FileName
         Try
             CreaRelazione(nf)
-            Process.Start(nf)
         Catch ex As Exception
             MessageBox.Show("Impossibile scrivere la relazione: " & ex.Message, g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Error)
+            Exit Sub
+        End Try
+        Try
+            Process.Start(nf)
+        Catch ex As Exception
+            MessageBox.Show("Impossibile aprire la relazione: " & ex.Message, g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
         End Try
     End Sub
 

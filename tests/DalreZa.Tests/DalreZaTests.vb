@@ -84,8 +84,54 @@ Public Class DalreZaTests
             Assert.Equal(New String() {"&File", "&Dati", "&Interpretazioni", "&Visualizza grafica", "&Classificazione C.P.T.", "&?"}, menu.ToArray())
             Assert.True(f.tsb_elabora.Visible)
             Assert.False(f.m_minicad.CadVuoto)
-            f.Close()
         End Using
+    End Sub
+
+    ''' <summary>
+    ''' A colour button shows the new background of the drawing at once.
+    ''' </summary>
+    <Fact>
+    Public Sub PulsanteColore_SfondoSubito()
+        Using f As New Principale
+            f.Show()
+            Dim m As MideVan.CtrMiniCad = f.m_minicad
+            Using b As New Bitmap(m.Width, m.Height)
+                m.DrawToBitmap(b, m.ClientRectangle)
+                f.tsb_verde.PerformClick()
+                m.DrawToBitmap(b, m.ClientRectangle)
+                Assert.Equal(f.tsb_verde.BackColor.ToArgb(), b.GetPixel(m.Width - 2, m.Height - 2).ToArgb())
+            End Using
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' New, Open and Close ask first whether to save the project; Cancel keeps it open.
+    ''' </summary>
+    <Fact>
+    Public Sub NuovoApriChiudi_ChiedonoDiSalvare()
+        Using f As New Principale
+            f.Show()
+            For Each comando As Action In {Sub() f.tsb_nuovo.PerformClick(), Sub() f.tsb_apri.PerformClick(), Sub() f.Close()}
+                Assert.StartsWith("Salvare le modifiche", Assert.Single(Rispondi(comando)))
+            Next
+            Assert.True(f.Visible)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' Help, Invio file per assistenza: a copy of the project in the temporary folder and 019,
+    ''' beside the program, started to send it.
+    ''' </summary>
+    <Fact>
+    Public Sub InvioFilePerAssistenza_Avvia019ConIlProgetto()
+        MideVan03.Direttori.ddol.dirpro = IO.Path.GetFullPath(IO.Path.Combine(IO.Path.GetDirectoryName(GetType(Principale).Assembly.Location), "..", "..", "..", "..", "030_DalreZa", "src", "bin", "Debug"))
+        Dim copia As String = IO.Path.Combine(s_root, "Temp", IO.Path.GetFileName(g_dp.NomeFile))
+        Using f As New Principale
+            Assert.Empty(Rispondi(Sub() f.InvioFilePerAssistenzaToolStripMenuItem.PerformClick()))
+        End Using
+        Dim p As Process = Avviato("nomfil=" & copia)
+        Assert.NotNull(p)
+        p.Kill()
     End Sub
 
     <Fact>
@@ -166,11 +212,13 @@ Public Class DalreZaTests
 
     <Fact>
     Public Sub Relazione_ProvaSpt()
-        ProfiloSpt()
-        Elabora()
         Dim nf As String = IO.Path.Combine(m_dir, "relazione.htm")
         Using p As New Principale
-            p.CreaRelazione(nf)
+            p.Show()
+            ProfiloSpt()
+            Elabora()
+            ' No viewer opens the page here: that is no reason to call it unwritten.
+            Assert.DoesNotContain(Rispondi(Sub() p.CreaRelazioneToolStripMenuItem.PerformClick(), nf), Function(m) m.StartsWith("Impossibile scrivere"))
         End Using
         Dim testo As String = IO.File.ReadAllText(nf)
         Assert.Contains("Relazione Prova S.P.T.", testo)

@@ -124,4 +124,25 @@ Public Class CaricoIncendioTests
         Assert.Equal(2, mt1_PunCat(n))
     End Sub
 
+    ''' <summary>
+    ''' Help, Invio file per assistenza: a copy of the project in the temporary folder and 019,
+    ''' beside the program, started to send it.
+    ''' </summary>
+    <Fact>
+    Public Sub InvioFilePerAssistenza_Avvia019ConIlProgetto()
+        Dim root As String = Path.Combine(Path.GetTempPath(), "carinc_" & Guid.NewGuid.ToString("N"))
+        g_dp = New EstDatiProgramma("|diroot=" & root & "|", Est.LivelloProtezione.Demo, "IS CarInc", "ci", "inc", "15", _
+                                    New MideVan03.Chiave.IndiceModulo() {MideVan03.Chiave.IndiceModulo.ISFuoco}, "0001", Nothing, Nothing, Nothing, Nothing)
+        ' Without a key the program says so and starts in demo mode, with its data folders.
+        Rispondi(Sub() g_dp.AvvioProgramma())
+        MideVan03.Direttori.ddol.dirpro = Path.GetFullPath(Path.Combine(Path.GetDirectoryName(GetType(Principale).Assembly.Location), "..", "..", "..", "..", "027_part", "src", "bin", "Debug"))
+        Using f As New Principale
+            Assert.Empty(Rispondi(Sub() f.InvioFilePerAssistenzaToolStripMenuItem.PerformClick()))
+        End Using
+        Dim p As Process = Avviato("nomfil=" & Path.Combine(root, "Temp", Path.GetFileName(g_dp.NomeFile)))
+        Assert.NotNull(p)
+        p.Kill()
+        Directory.Delete(root, True)
+    End Sub
+
 End Class

@@ -268,4 +268,20 @@ Public Class StabilitaPendiiTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Help, Invio file per assistenza: a copy of the project in the temporary folder and 019,
+    ''' beside the program, started to send it.
+    ''' </summary>
+    <Fact>
+    Public Sub InvioFilePerAssistenza_Avvia019ConIlProgetto()
+        MideVan03.Direttori.ddol.dirpro = Path.GetFullPath(Path.Combine(Path.GetDirectoryName(GetType(Principale).Assembly.Location), "..", "..", "..", "..", "024_NortaDex", "src", "bin", "Debug"))
+        Dim copia As String = Path.Combine(s_root, "Temp", Path.GetFileName(g_dp.NomeFile))
+        Using f As New Principale
+            Assert.Empty(Rispondi(Sub() f.InvioFilePerAssistenzaToolStripMenuItem.PerformClick()))
+        End Using
+        Dim p As Process = Avviato("nomfil=" & copia)
+        Assert.NotNull(p)
+        p.Kill()
+    End Sub
+
 End Class

@@ -544,6 +544,11 @@ Partial Public Class CtrMiniCad
     m_bufok = False
   End Sub
 
+  Protected Overrides Sub OnBackColorChanged(ByVal e As EventArgs)
+    MyBase.OnBackColorChanged(e)
+    Ridisegna()
+  End Sub
+
   Protected Overrides Sub OnPaintBackground(ByVal e As PaintEventArgs)
   End Sub
 
