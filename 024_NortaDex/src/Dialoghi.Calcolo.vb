@@ -59,6 +59,9 @@ Public Class AnalisiGenerali
         Pulsante("Annulla", DialogResult.Cancel, False)
         Pulsante("Disegna segmento o superficie", DialogResult.Yes, True, Sub() gp_insnpu = InserimStrati.disegno)
         AcceptButton = Pulsante("Conferma", DialogResult.OK, True, Sub() gp_insnpu = InserimStrati.inscoord)
+        ' più alta dello schermo: i campi scorrono, i pulsanti restano in basso
+        m_tab.MaximumSize = New Size(0, Screen.PrimaryScreen.WorkingArea.Height * 3 \ 4)
+        m_tab.AutoScroll = True
     End Sub
 End Class
 

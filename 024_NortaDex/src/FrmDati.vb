@@ -23,9 +23,25 @@ Public Class FrmDati
         Me.Padding = New Padding(8)
         m_pul = New FlowLayoutPanel With {.Dock = DockStyle.Bottom, .AutoSize = True, .FlowDirection = FlowDirection.RightToLeft}
         m_tab = New TableLayoutPanel With {.Dock = DockStyle.Fill, .AutoSize = True, .ColumnCount = 2}
+        m_tab.SuspendLayout()
         Me.Controls.Add(m_tab)
         Me.Controls.Add(m_pul)
         Me.Text = g_dp.TitoloProg
+    End Sub
+
+    ''' <summary>
+    ''' Su Mono le righe su tutte e due le colonne non contano nella larghezza della tabella, e i
+    ''' pulsanti larghi quanto la finestra vanno a capo: la tabella si dispone solo ora, larga
+    ''' almeno quanto la più larga di quelle righe e più della fila dei pulsanti.
+    ''' </summary>
+    Protected Overrides Sub OnLoad(ByVal e As EventArgs)
+        Dim l As Integer = m_pul.PreferredSize.Width + 1
+        For Each c As Control In m_tab.Controls
+            If m_tab.GetColumnSpan(c) > 1 Then l = Math.Max(l, Math.Max(c.Width, c.PreferredSize.Width) + c.Margin.Horizontal)
+        Next
+        m_tab.MinimumSize = New Size(l, 0)
+        m_tab.ResumeLayout()
+        MyBase.OnLoad(e)
     End Sub
 
     Public Shared Function TestoNumero(ByVal v As Double) As String

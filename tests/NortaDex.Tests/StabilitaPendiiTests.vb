@@ -233,6 +233,35 @@ Public Class StabilitaPendiiTests
     End Sub
 
     <Fact>
+    Public Sub Terreni_DueTerreniScrittiEAssegnatiAlloStrato()
+        Using f As New Principale
+            f.Show()
+            CuneoPiano()
+            gp_attfal = False : gp_ntir = 0 : gp_numcar = 0 : gp_attsis = False
+            Using d As New ProprietàTerr
+                d.Show()
+                Dim dgv = d.Controls.OfType(Of TableLayoutPanel).First.Controls.OfType(Of DataGridView).First
+                dgv.Rows.Clear()
+                dgv.Rows.Add("Sabbia", "18", "20", "0", "35", "0", False)
+                dgv.Rows.Add("Argilla", "19", "20", "5", "30", "0", False)
+                CType(d.AcceptButton, Button).PerformClick()
+            End Using
+            Assert.Equal(2, gp_numter)
+            gp_strclik = 0
+            Using d As New ProprStrato
+                d.Show()
+                d.Controls.OfType(Of TableLayoutPanel).First.Controls.OfType(Of ComboBox).First.SelectedIndex = 1
+                Assert.True(d.Conferma())
+            End Using
+            f.ElaboraToolStripMenuItem.PerformClick()
+
+            ' lo strato è di argilla: il cuneo del pendio 3:2 asciutto
+            Dim atteso As Double = FsCuneo(19 * 50, 0, 0, 0, 1)
+            Assert.InRange(gp_fsspen_min, atteso * 0.995, atteso * 1.005)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Regole_CoefficientiParzialiSismaECarichi()
         Using f As New Principale
             f.Show()
