@@ -1,5 +1,5 @@
 ''' <summary>
-''' Read-only, always-on-top tool window with no logic of its own.
+''' Read-only, always-on-top tool window that shows the classifications carried out (note_class_eseg).
 ''' </summary>
 Public Class Form12
 
@@ -8,6 +8,7 @@ Public Class Form12
     End Sub
 
     Private Sub Form12_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-
+        TextBox1.Text = note_class_eseg
+        TextBox1.Select(0, 0)
     End Sub
 End Class

@@ -484,6 +484,8 @@ Public Class Form2
         ' Replacing Text drops any earlier selection, so the marked block is found again from the
         ' new text.
         txt_noteClassEseguite.Text = Sb.ToString
+        ' Unmarked, the summary is also the list of classifications carried out (Form12, .grc file).
+        If ind = 0 Then note_class_eseg = Sb.ToString
 
         ' seleziona la parte evidenziata nel txt da evidenziare
         inizioRhe = txt_noteClassEseguite.Text.LastIndexOf(">>")

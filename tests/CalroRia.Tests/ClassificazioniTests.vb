@@ -47,6 +47,11 @@ Public Class ClassificazioniTests
             Assert.Contains("GSI =  79", h.txt_noteClassEseguite.Text)
             Assert.Contains("BUONA", h.txt_noteClassEseguite.Text)
         End Using
+        ' Ammasso > Classificazioni seguite.
+        Using s As New Form12
+            s.Show()
+            Assert.Contains("GSI =  79", s.TextBox1.Text)
+        End Using
     End Sub
 
     <Fact>
