@@ -94,6 +94,17 @@ Public Class Form1
 
     Private Sub mnu_giac_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnu_giac.Click
         Mostra(New Form6)
+        ' "Apri Stabilità cuneo 3D" (Form6.Button5): il cuneo parte dal fronte, da J1, J2 e
+        ' dall'attrito del test di Markland scelto, e chiuso li rende a Form6 (stc_LancStab = 2).
+        If stc_LancStab <> 1 Then Exit Sub
+        Dim i As Integer = stc_LancStab_i
+        stc_jfr_dip = g_dip_fronte : stc_jfr_dipdir = g_dipdir_fronte
+        stc_j1_dip = g_dip_markI_1(i) : stc_j1_dipdir = g_dipdir_markI_1(i)
+        stc_j2_dip = g_dip_markI_2(i) : stc_j2_dipdir = g_dipdir_markI_2(i)
+        stc_phi = g_attrito_markI(i)
+        Mostra(New Cuneo3D)
+        stc_LancStab = 2
+        mnu_giac_Click(sender, e)
     End Sub
 
     Private Sub mnu_stab2d_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnu_stab2d.Click

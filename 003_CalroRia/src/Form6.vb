@@ -42,11 +42,11 @@ Public Class Form6
             g_dipdir_fronte = stc_jfr_dipdir
             g_dip_fronte = stc_jfr_dip
             g_dipdir_fronte = stc_jfr_dipdir
-            g_dip_markI_1(g_dip_markI_num - 1) = stc_j1_dip
-            g_dipdir_markI_1(g_dip_markI_num - 1) = stc_j1_dipdir
-            g_dip_markI_2(g_dip_markI_num - 1) = stc_j2_dip
-            g_dipdir_markI_2(g_dip_markI_num - 1) = stc_j2_dipdir
-            g_attrito_markI(g_dip_markI_num - 1) = stc_phi
+            g_dip_markI_1(stc_LancStab_i) = stc_j1_dip
+            g_dipdir_markI_1(stc_LancStab_i) = stc_j1_dipdir
+            g_dip_markI_2(stc_LancStab_i) = stc_j2_dip
+            g_dipdir_markI_2(stc_LancStab_i) = stc_j2_dipdir
+            g_attrito_markI(stc_LancStab_i) = stc_phi
 
             TabControl1.SelectedIndex = 3
         End If

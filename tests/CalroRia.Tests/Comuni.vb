@@ -27,6 +27,16 @@ Friend Module Comuni
         Application.DoEvents()
     End Sub
 
+    ' Avvia un comando del menu e, finché non torna, passa a risposta la finestra aperta per ultima
+    ' (le finestre modali che il comando apre).
+    Friend Sub Rispondi(ByVal comando As ToolStripMenuItem, ByVal risposta As Action(Of Form))
+        Using t As New Timer With {.Interval = 300}
+            AddHandler t.Tick, Sub() risposta(Application.OpenForms.Cast(Of Form)().Last(Function(m) m.Visible))
+            t.Start()
+            comando.PerformClick()
+        End Using
+    End Sub
+
     ' Testo della relazione scritta come file di testo.
     Friend Function Testo(ByVal rel As RelRelazione) As String
         Dim nf As String = IO.Path.GetTempFileName()

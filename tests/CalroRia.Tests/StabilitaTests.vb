@@ -46,6 +46,47 @@ Public Class StabilitaTests
     End Sub
 
     <Fact>
+    Public Sub Markland_ApreIlCuneo3DConIlTestEneRiprendeIValori()
+        AvviaConChiave()
+        fronte_ok = True : g_dip_fronte = 60 : g_dipdir_fronte = 180
+        g_dip_markI_num = 2
+        g_dip_markI_1(0) = 45 : g_dipdir_markI_1(0) = 105
+        g_dip_markI_2(0) = 70 : g_dipdir_markI_2(0) = 235
+        g_attrito_markI(0) = 30
+        Dim giaciture As String = "", prima As Form = Nothing, seconda As Form = Nothing
+        Using f As New Form1
+            f.Show()
+            Rispondi(f.mnu_giac, Sub(m As Form)
+                                     If TypeOf m Is Form6 AndAlso prima Is Nothing Then
+                                         prima = m
+                                         Dim g As Form6 = CType(m, Form6)
+                                         g.TabControl1.SelectedIndex = 3
+                                         Application.DoEvents()
+                                         g.cm_test.SelectedIndex = 0
+                                         g.Button5.PerformClick()
+                                     ElseIf TypeOf m Is Cuneo3D Then
+                                         Dim c As Cuneo3D = CType(m, Cuneo3D)
+                                         giaciture = String.Join(" ", c.c_jfr_dip.NumValore, c.c_jfr_dipdir.NumValore, c.c_j1_dip.NumValore, _
+                                                                 c.c_j1_dipdir.NumValore, c.c_j2_dip.NumValore, c.c_j2_dipdir.NumValore, c.c_phi.NumValore)
+                                         c.rb_semplificato.Checked = True
+                                         Scrivi(c.c_phi, c.c_H, "35")
+                                         c.bt_chiudi.PerformClick()
+                                     ElseIf TypeOf m Is Form6 AndAlso m IsNot prima AndAlso seconda Is Nothing Then
+                                         ' Form6 riaperta sul test di Markland.
+                                         seconda = m
+                                         Assert.Equal(3, CType(m, Form6).TabControl1.SelectedIndex)
+                                         m.Close()
+                                     End If
+                                 End Sub)
+        End Using
+        Assert.NotNull(seconda)
+        Assert.Equal("60 180 45 105 70 235 30", giaciture)
+        ' L'attrito cambiato nel cuneo torna al primo test, non all'ultimo.
+        Assert.Equal(35.0, g_attrito_markI(0))
+        Assert.Equal(0.0, g_attrito_markI(1))
+    End Sub
+
+    <Fact>
     Public Sub FranaPlanare_FattoreDiSicurezza_LacquaLoRiduce()
         AvviaConChiave()
         Using f As New Stab_2D
