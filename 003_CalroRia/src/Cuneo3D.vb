@@ -226,7 +226,7 @@ Public Class Cuneo3D
         Dim nomi() As String = {"IS_Gr_3D", "IS_Gr_Fronte", "IS_Gr_Lato", "IS_Gr_Sopra"}
         For i As Integer = 0 To viste.Length - 1
             xna_cuneo.XnaVistaOttimizza(viste(i))
-            xna_cuneo.XnaSalvaScreenshotJpg(g_dp.DirLavoro & "\" & nomi(i) & ".jpg.tmp")
+            xna_cuneo.XnaSalvaScreenshotJpg(IO.Path.Combine(g_dp.DirLavoro, nomi(i) & ".jpg.tmp"))
         Next i
         xna_cuneo.XnaVistaOttimizza(XnaBase.VistaStandard.Isometrica)
     End Sub

@@ -10,10 +10,12 @@ Friend Module Comuni
         ResetTutto()
     End Sub
 
-    ' Le finestre aperte dietro la verifica della chiave, come con una chiave valida.
+    ' Le finestre aperte dietro la verifica della chiave, come con una chiave valida, con le cartelle
+    ' dei dati in una cartella temporanea.
     Friend Sub AvviaConChiave()
-        g_dp = New EstDatiProgramma("", Est.LivelloProtezione.Cliente, "IS GeoRocce", "gr", "grc", "16", _
-                                    {MideVan03.Chiave.IndiceModulo.CalroRia}, "0001", Nothing, Nothing, Nothing, Nothing)
+        g_dp = New EstDatiProgramma("|diroot=" & IO.Path.Combine(IO.Path.GetTempPath(), "calroria_test") & "|", Est.LivelloProtezione.Nessuna, _
+                                    "IS GeoRocce", "gr", "grc", "16", {MideVan03.Chiave.IndiceModulo.CalroRia}, "0001", Nothing, Nothing, Nothing, Nothing)
+        g_dp.AvvioProgramma()
         ResetTutto()
     End Sub
 

@@ -136,6 +136,24 @@ Public Class StabilitaTests
     End Sub
 
     <Fact>
+    Public Sub RelazioneCompleta_ConLeVisteDelCuneo()
+        AvviaConChiave()
+        For Each n As String In {"IS_Gr_3D", "IS_Gr_Fronte", "IS_Gr_Lato", "IS_Gr_Sopra"}
+            IO.File.Delete(IO.Path.Combine(g_dp.DirLavoro, n & ".jpg.tmp"))
+        Next n
+        ' Chiusa, la finestra del cuneo lascia le viste per la relazione.
+        Using f As New Cuneo3D
+            f.Show()
+            f.bt_esempio.PerformClick()
+            f.Close()
+        End Using
+        rel_5 = True
+        Dim nf As String = IO.Path.Combine(IO.Path.GetTempPath(), "rel_cuneo_003.htm")
+        CreaRelazioneTotale().Esegui(New RelScrittoreHtml(nf))
+        Assert.Contains("Cuneo di Roccia", IO.File.ReadAllText(nf))
+    End Sub
+
+    <Fact>
     Public Sub Sisma_KhKvDaAgEFo_BetaConAgInG()
         AvviaConChiave()
         Using f As New Sisma
