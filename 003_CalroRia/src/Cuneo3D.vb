@@ -194,6 +194,7 @@ Public Class Cuneo3D
             If stc_fs_compl_5_ok Then sb.AppendLine(String.Format("FS 5 (personalizzato) = {0:N3} [{1}]", stc_fs_compl_5, stc_fs_compl_5_ok_tipo))
         End If
         lb_risultati.Text = sb.ToString
+        If m_fin IsNot Nothing AndAlso Not m_fin.IsDisposed Then m_fin.AssegnaValori(False)
     End Sub
 
     ' Facce del cuneo nella vista 3D: ogni faccia è una superficie fra due lati opposti.

@@ -127,6 +127,10 @@ Public Class StabilitaTests
             Scrivi(fin.c_phi_j1, fin.c_coe_j1, "10")
             Assert.Equal(10.0, stc_j1_phi)
             Assert.True(stc_fs_compl_3 < 1.655)
+            ' La finestra aperta segue il cuneo ricalcolato nella principale.
+            Scrivi(f.c_H, f.c_D, "20")
+            Assert.Equal(Math.Round(stc_volume, 2).ToString, fin.tx_vol.Text)
+            Assert.Equal(stc_fs_compl_3.ToString, fin.tx_fs_3.Text)
             fin.Close()
             ' Il giunto di trazione più vicino al ciglio riduce il cuneo.
             Dim v As Double = stc_volume
