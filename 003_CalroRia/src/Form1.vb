@@ -122,7 +122,10 @@ Public Class Form1
 
 #Region "Relazione"
     Private Sub mnu_relopz_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnu_relopz.Click
-        Mostra(New OpzRelazione)
+        Dim frm As New OpzRelazione
+        ' "Crea Relazione" conferma i capitoli scelti e scrive la relazione completa.
+        If frm.ShowDialog(Me) = DialogResult.OK Then mnu_reltot_Click(sender, e)
+        frm.Dispose()
     End Sub
 
     Private Sub mnu_reltot_Click(ByVal sender As Object, ByVal e As EventArgs) Handles mnu_reltot.Click

@@ -77,4 +77,37 @@ Public Class ProgettoTests
         Assert.Contains("indice GSI pari a:  " & gsi_calcolato.ToString, t)
     End Sub
 
+    <Fact>
+    Public Sub OpzioniRelazione_CreaLaRelazioneConICapitoliScelti()
+        AvviaConChiave()
+        gsi_calcolato = GSICalcola()
+        gsi_compilato = True
+        Dim nf As String = IO.Path.Combine(IO.Path.GetTempPath(), "rel_opz_003.htm")
+        IO.File.Delete(nf)
+        Using f As New Form1
+            f.Show()
+            Rispondi(f.mnu_relopz, Sub(m As Form)
+                                       If TypeOf m Is OpzRelazione Then
+                                           Dim o As OpzRelazione = CType(m, OpzRelazione)
+                                           o.cb_6.Checked = False       ' senza la caduta massi
+                                           o.btn_datiGen_confEsci.PerformClick()
+                                       ElseIf m.GetType().Name = "DialogForm" Then
+                                           ' Finestra "Salva con nome" di Mono: nome del file e Save.
+                                           Controlli(m).OfType(Of ComboBox)().First(Function(c) c.Text.EndsWith(".htm")).Text = nf
+                                           Controlli(m).OfType(Of Button)().First(Function(b) b.Text.Replace("&", "") = "Save").PerformClick()
+                                       ElseIf m IsNot f Then
+                                           m.Close()                    ' nessun programma apre la pagina
+                                       End If
+                                   End Sub)
+        End Using
+        Dim t As String = IO.File.ReadAllText(nf)
+        Assert.Contains("- Relazione -", t)
+        Assert.Contains("indice GSI pari a:  " & gsi_calcolato.ToString, t)
+        Assert.DoesNotContain("Relazione sulla caduta massi", t)
+    End Sub
+
+    Private Shared Function Controlli(ByVal c As Control) As IEnumerable(Of Control)
+        Return c.Controls.Cast(Of Control)().SelectMany(Function(x) {x}.Concat(Controlli(x)))
+    End Function
+
 End Class
