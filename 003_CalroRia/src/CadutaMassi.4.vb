@@ -296,7 +296,7 @@ Partial Public Class CadutaMassi
 
     ''' <summary>Linee della griglia sull'area del profilo, sul livello "griglia".</summary>
     Private Sub DisegnaGriglia()
-        Dim dx As Double = c_gri_dx.NumValore, dz As Double = c_gri_dy.NumValore
+        Dim dx As Double = cad_cm.CadTrappolaGrigliaPassoX, dz As Double = cad_cm.CadTrappolaGrigliaPassoY
         If dx <= 0 OrElse dz <= 0 OrElse cm_vrs_VertNum < 1 Then Exit Sub
         Dim minx, minz, maxx, maxz As Double
         MassimiVers(maxx, maxz, minx, minz)

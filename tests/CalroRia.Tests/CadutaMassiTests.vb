@@ -46,6 +46,27 @@ Public Class CadutaMassiTests
         End Using
     End Sub
 
+    <Fact>
+    Public Sub Griglia_IlPassoScrittoSiVedeSubito()
+        AvviaConChiave()
+        Dim nf As String = IO.Path.GetTempFileName()
+        Using f As New CadutaMassi
+            f.Show()
+            f.TabControl1.SelectedTab = f.TabPage2
+            Application.DoEvents()
+            f.cb_griglia.Checked = True
+            Scrivi(f.c_gri_dx, f.c_gri_dy, "300")
+            f.cad_cm.CadEsportaDxf(nf, New Cad.OpzEsportaDxf)
+            Dim scritto As String = IO.File.ReadAllText(nf)
+            ' La griglia ridisegnata da capo con il passo della casella è la stessa.
+            f.cb_griglia.Checked = False
+            f.cb_griglia.Checked = True
+            f.cad_cm.CadEsportaDxf(nf, New Cad.OpzEsportaDxf)
+            Assert.Equal(IO.File.ReadAllText(nf), scritto)
+        End Using
+        IO.File.Delete(nf)
+    End Sub
+
     ' Pendio: tratto a 45° alto 10 m, poi piano lungo 20 m con una barriera alta 3 m a 2 m dal
     ' piede; un masso di 20 cm lasciato 1.1 m sopra il pendio, senza scarti.
     Private Shared Function Pendio(ByVal tipo As GeoCadutaMassi2D.TipoBarriera) As GeoCadutaMassi2D
