@@ -194,6 +194,7 @@ Public Class Cuneo3D
             If stc_fs_compl_5_ok Then sb.AppendLine(String.Format("FS 5 (personalizzato) = {0:N3} [{1}]", stc_fs_compl_5, stc_fs_compl_5_ok_tipo))
         End If
         lb_risultati.Text = sb.ToString
+        If m_fin IsNot Nothing AndAlso Not m_fin.IsDisposed Then m_fin.AssegnaValori(False)
     End Sub
 
     ' Facce del cuneo nella vista 3D: ogni faccia è una superficie fra due lati opposti.
@@ -226,7 +227,7 @@ Public Class Cuneo3D
         Dim nomi() As String = {"IS_Gr_3D", "IS_Gr_Fronte", "IS_Gr_Lato", "IS_Gr_Sopra"}
         For i As Integer = 0 To viste.Length - 1
             xna_cuneo.XnaVistaOttimizza(viste(i))
-            xna_cuneo.XnaSalvaScreenshotJpg(g_dp.DirLavoro & "\" & nomi(i) & ".jpg.tmp")
+            xna_cuneo.XnaSalvaScreenshotJpg(IO.Path.Combine(g_dp.DirLavoro, nomi(i) & ".jpg.tmp"))
         Next i
         xna_cuneo.XnaVistaOttimizza(XnaBase.VistaStandard.Isometrica)
     End Sub

@@ -10,10 +10,12 @@ Friend Module Comuni
         ResetTutto()
     End Sub
 
-    ' Le finestre aperte dietro la verifica della chiave, come con una chiave valida.
+    ' Le finestre aperte dietro la verifica della chiave, come con una chiave valida, con le cartelle
+    ' dei dati in una cartella temporanea.
     Friend Sub AvviaConChiave()
-        g_dp = New EstDatiProgramma("", Est.LivelloProtezione.Cliente, "IS GeoRocce", "gr", "grc", "16", _
-                                    {MideVan03.Chiave.IndiceModulo.CalroRia}, "0001", Nothing, Nothing, Nothing, Nothing)
+        g_dp = New EstDatiProgramma("|diroot=" & IO.Path.Combine(IO.Path.GetTempPath(), "calroria_test") & "|", Est.LivelloProtezione.Nessuna, _
+                                    "IS GeoRocce", "gr", "grc", "16", {MideVan03.Chiave.IndiceModulo.CalroRia}, "0001", Nothing, Nothing, Nothing, Nothing)
+        g_dp.AvvioProgramma()
         ResetTutto()
     End Sub
 
@@ -25,6 +27,16 @@ Friend Module Comuni
         t.Text = testo
         altro.Focus()
         Application.DoEvents()
+    End Sub
+
+    ' Avvia un comando del menu e, finché non torna, passa a risposta la finestra aperta per ultima
+    ' (le finestre modali che il comando apre).
+    Friend Sub Rispondi(ByVal comando As ToolStripMenuItem, ByVal risposta As Action(Of Form))
+        Using t As New Timer With {.Interval = 300}
+            AddHandler t.Tick, Sub() risposta(Application.OpenForms.Cast(Of Form)().Last(Function(m) m.Visible))
+            t.Start()
+            comando.PerformClick()
+        End Using
     End Sub
 
     ' Testo della relazione scritta come file di testo.
