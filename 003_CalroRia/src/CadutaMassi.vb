@@ -131,6 +131,7 @@ Partial Public Class CadutaMassi
         c_M_yi.NumGrandezza = UMisGrandezza.Lunghezza : c_M_yi.NumOpzioni.Arrotondamento = 0 : c_M_yi.NumIndiceUnita = 1
         c_M_Vh.NumGrandezza = UMisGrandezza.Velocita : c_M_Vh.NumOpzioni.Arrotondamento = 0 : c_M_Vh.NumIndiceUnita = 2
         c_M_Vv.NumGrandezza = UMisGrandezza.Velocita : c_M_Vv.NumOpzioni.Arrotondamento = 0 : c_M_Vv.NumIndiceUnita = 2
+        c_M_P.NumGrandezza = UMisGrandezza.PesoDiVolume : c_M_P.NumIndiceUnita = 1
 
         'STD
         c_M_Vh_sdv.NumGrandezza = UMisGrandezza.Velocita : c_M_Vh_sdv.NumOpzioni.Arrotondamento = 0 : c_M_Vh_sdv.NumIndiceUnita = 2

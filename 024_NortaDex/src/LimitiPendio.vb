@@ -76,21 +76,21 @@ Public Class LimitiPendio
     ''' </summary>
     Sub AggiornaControlli()
         b_eventoff = True
-        num_minx.NumValore = UMis.ConvertiLunghezza(gp_minx, UMis.UnitaLunghezza.CentimetroDecimale, UMis.UnitaLunghezza.MetroDecimale)
+        num_minx.NumValore = UMis.ConvertiLunghezza(gp_minx, UMis.UnitaLunghezza.MetroDecimale, UMis.UnitaLunghezza.CentimetroDecimale)
         err_prov.SetError(num_minx, "")
-        num_maxx.NumValore = UMis.ConvertiLunghezza(gp_maxx, UMis.UnitaLunghezza.CentimetroDecimale, UMis.UnitaLunghezza.MetroDecimale)
+        num_maxx.NumValore = UMis.ConvertiLunghezza(gp_maxx, UMis.UnitaLunghezza.MetroDecimale, UMis.UnitaLunghezza.CentimetroDecimale)
         err_prov.SetError(num_maxx, "")
-        num_miny.NumValore = UMis.ConvertiLunghezza(gp_miny, UMis.UnitaLunghezza.CentimetroDecimale, UMis.UnitaLunghezza.MetroDecimale)
+        num_miny.NumValore = UMis.ConvertiLunghezza(gp_miny, UMis.UnitaLunghezza.MetroDecimale, UMis.UnitaLunghezza.CentimetroDecimale)
         err_prov.SetError(num_miny, "")
-        num_maxy.NumValore = UMis.ConvertiLunghezza(gp_maxy, UMis.UnitaLunghezza.CentimetroDecimale, UMis.UnitaLunghezza.MetroDecimale)
+        num_maxy.NumValore = UMis.ConvertiLunghezza(gp_maxy, UMis.UnitaLunghezza.MetroDecimale, UMis.UnitaLunghezza.CentimetroDecimale)
         err_prov.SetError(num_maxy, "")
-        num_xorigine.NumValore = UMis.ConvertiLunghezza(gp_originx, UMis.UnitaLunghezza.CentimetroDecimale, UMis.UnitaLunghezza.MetroDecimale)
+        num_xorigine.NumValore = UMis.ConvertiLunghezza(gp_originx, UMis.UnitaLunghezza.MetroDecimale, UMis.UnitaLunghezza.CentimetroDecimale)
         err_prov.SetError(num_xorigine, "")
-        num_yorigine.NumValore = UMis.ConvertiLunghezza(gp_originy, UMis.UnitaLunghezza.CentimetroDecimale, UMis.UnitaLunghezza.MetroDecimale)
+        num_yorigine.NumValore = UMis.ConvertiLunghezza(gp_originy, UMis.UnitaLunghezza.MetroDecimale, UMis.UnitaLunghezza.CentimetroDecimale)
         err_prov.SetError(num_yorigine, "")
-        num_direzx.NumValore = UMis.ConvertiLunghezza(gp_pasgrx, UMis.UnitaLunghezza.CentimetroDecimale, UMis.UnitaLunghezza.MetroDecimale)
+        num_direzx.NumValore = UMis.ConvertiLunghezza(gp_pasgrx, UMis.UnitaLunghezza.MetroDecimale, UMis.UnitaLunghezza.CentimetroDecimale)
         err_prov.SetError(num_direzx, "")
-        num_direzy.NumValore = UMis.ConvertiLunghezza(gp_pasgry, UMis.UnitaLunghezza.CentimetroDecimale, UMis.UnitaLunghezza.MetroDecimale)
+        num_direzy.NumValore = UMis.ConvertiLunghezza(gp_pasgry, UMis.UnitaLunghezza.MetroDecimale, UMis.UnitaLunghezza.CentimetroDecimale)
         err_prov.SetError(num_direzy, "")
 
         b_eventoff = False
@@ -143,7 +143,7 @@ Public Class LimitiPendio
         If e.ValoreNuovo < gp_maxx * 100 And e.ValoreNuovo <= gp_originx * 100 Then
             ' On rejection ConsentiModifica is left unset and the stored value does not change.
             e.ConsentiModifica = True
-            gp_minx = UMis.ConvertiLunghezza(e.ValoreNuovo, UMis.UnitaLunghezza.MetroDecimale, UMis.UnitaLunghezza.CentimetroDecimale)
+            gp_minx = UMis.ConvertiLunghezza(e.ValoreNuovo, UMis.UnitaLunghezza.CentimetroDecimale, UMis.UnitaLunghezza.MetroDecimale)
 
             AggiornaControlli()
         Else
@@ -157,7 +157,7 @@ Public Class LimitiPendio
         ' Max must be strictly above the origin. Min may equal the origin.
         If e.ValoreNuovo > gp_minx * 100 And e.ValoreNuovo > gp_originx * 100 Then
             e.ConsentiModifica = True
-            gp_maxx = UMis.ConvertiLunghezza(e.ValoreNuovo, UMis.UnitaLunghezza.MetroDecimale, UMis.UnitaLunghezza.CentimetroDecimale)
+            gp_maxx = UMis.ConvertiLunghezza(e.ValoreNuovo, UMis.UnitaLunghezza.CentimetroDecimale, UMis.UnitaLunghezza.MetroDecimale)
             AggiornaControlli()
         Else
             err_prov.SetError(num_maxx, "Valore non corretto")
@@ -168,7 +168,7 @@ Public Class LimitiPendio
         err_prov.SetError(num_miny, "")
         If e.ValoreNuovo < gp_maxy * 100 And e.ValoreNuovo <= gp_originy * 100 Then
             e.ConsentiModifica = True
-            gp_miny = UMis.ConvertiLunghezza(e.ValoreNuovo, UMis.UnitaLunghezza.MetroDecimale, UMis.UnitaLunghezza.CentimetroDecimale)
+            gp_miny = UMis.ConvertiLunghezza(e.ValoreNuovo, UMis.UnitaLunghezza.CentimetroDecimale, UMis.UnitaLunghezza.MetroDecimale)
             AggiornaControlli()
         Else
             err_prov.SetError(num_miny, "Valore non corretto")
@@ -179,7 +179,7 @@ Public Class LimitiPendio
         err_prov.SetError(num_maxy, "")
         If e.ValoreNuovo > gp_miny * 100 And e.ValoreNuovo > gp_originy * 100 Then
             e.ConsentiModifica = True
-            gp_maxy = UMis.ConvertiLunghezza(e.ValoreNuovo, UMis.UnitaLunghezza.MetroDecimale, UMis.UnitaLunghezza.CentimetroDecimale)
+            gp_maxy = UMis.ConvertiLunghezza(e.ValoreNuovo, UMis.UnitaLunghezza.CentimetroDecimale, UMis.UnitaLunghezza.MetroDecimale)
             AggiornaControlli()
         Else
             err_prov.SetError(num_maxy, "Valore non corretto")
@@ -193,7 +193,7 @@ Public Class LimitiPendio
         ' 5000 passes the upper test.
         If e.ValoreNuovo >= gp_minx * 100 And e.ValoreNuovo < gp_maxx * 100 Then
             e.ConsentiModifica = True
-            gp_originx = UMis.ConvertiLunghezza(e.ValoreNuovo, UMis.UnitaLunghezza.MetroDecimale, UMis.UnitaLunghezza.CentimetroDecimale)
+            gp_originx = UMis.ConvertiLunghezza(e.ValoreNuovo, UMis.UnitaLunghezza.CentimetroDecimale, UMis.UnitaLunghezza.MetroDecimale)
             AggiornaControlli()
         Else
             err_prov.SetError(num_xorigine, "Valore non corretto")
@@ -204,7 +204,7 @@ Public Class LimitiPendio
         err_prov.SetError(num_yorigine, "")
         If e.ValoreNuovo >= gp_miny * 100 And e.ValoreNuovo < gp_maxy * 100 Then
             e.ConsentiModifica = True
-            gp_originy = UMis.ConvertiLunghezza(e.ValoreNuovo, UMis.UnitaLunghezza.MetroDecimale, UMis.UnitaLunghezza.CentimetroDecimale)
+            gp_originy = UMis.ConvertiLunghezza(e.ValoreNuovo, UMis.UnitaLunghezza.CentimetroDecimale, UMis.UnitaLunghezza.MetroDecimale)
             AggiornaControlli()
         Else
             err_prov.SetError(num_yorigine, "Valore non corretto")
@@ -216,7 +216,7 @@ Public Class LimitiPendio
         ' Zero and negative steps are rejected, and the previous step is kept.
         If e.ValoreNuovo > 0 Then
             e.ConsentiModifica = True
-            gp_pasgrx = UMis.ConvertiLunghezza(e.ValoreNuovo, UMis.UnitaLunghezza.MetroDecimale, UMis.UnitaLunghezza.CentimetroDecimale)
+            gp_pasgrx = UMis.ConvertiLunghezza(e.ValoreNuovo, UMis.UnitaLunghezza.CentimetroDecimale, UMis.UnitaLunghezza.MetroDecimale)
             AggiornaControlli()
         Else
             err_prov.SetError(num_direzx, "Il valore deve essere maggiore di 0!")
@@ -227,7 +227,7 @@ Public Class LimitiPendio
         err_prov.SetError(num_direzy, "")
         If e.ValoreNuovo > 0 Then
             e.ConsentiModifica = True
-            gp_pasgry = UMis.ConvertiLunghezza(e.ValoreNuovo, UMis.UnitaLunghezza.MetroDecimale, UMis.UnitaLunghezza.CentimetroDecimale)
+            gp_pasgry = UMis.ConvertiLunghezza(e.ValoreNuovo, UMis.UnitaLunghezza.CentimetroDecimale, UMis.UnitaLunghezza.MetroDecimale)
             AggiornaControlli()
         Else
             err_prov.SetError(num_direzy, "Il valore deve essere maggiore di 0!")

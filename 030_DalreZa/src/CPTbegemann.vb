@@ -126,9 +126,9 @@ Public Class CPTbegemann
             ' Row titles are 1-based while grid rows are 0-based, so row 0 shows as 1.
             gri_cpt.GriTitoloRighe(ir).Titolo = ir + 1
             gri_cpt.GriTitoloRighe(ir).Descrizione = "Punto " & ir + 1
-            ' Stored depths are shown multiplied by 100, so 1.5 appears as 150.
+            ' Stored depths are given multiplied by 100, so 1.5 goes in as 150.
             gri_cpt.GriValoreNumero(ir, 0) = gs_zcpt(ir) * 100
-            ' Stored resistances are shown multiplied by 10, so 2.5 appears as 25.
+            ' Stored resistances are given multiplied by 10, so 2.5 goes in as 25.
             gri_cpt.GriValoreNumero(ir, 1) = gs_qc(ir) * 10
             gri_cpt.GriValoreNumero(ir, 2) = gs_fs(ir) * 10
         Next ir

@@ -31,7 +31,7 @@ Public Class CPTdati2
 
     Public Sub AggiornaControlli()
         num_zultima.NumIndiceUnita = g_dp.UnitaMisura.IndiceTipologia(MideVan.UMisConvenzioni.Tipologia.Lunghezza)
-        ' gs_zultim is kept in metres but shown in centimetres, e.g. -3.5 m is shown as -350.
+        ' gs_zultim is kept in metres and given to the box in centimetres, e.g. -3.5 m as -350.
         num_zultima.NumValore = MideVan.UMis.ConvertiLunghezza(gs_zultim, MideVan.UMis.UnitaLunghezza.Metro, MideVan.UMis.UnitaLunghezza.Centimetro)
 
         err_prov.SetError(num_zultima, "")
@@ -129,8 +129,8 @@ Public Class CPTdati2
                 .Titolo = count + 1
                 .Descrizione = "Punto " & count + 1
             End With
-            ' The grid shows depth ×100 and qc, fs ×10, e.g. a stored depth of -1.25 shows as -125
-            ' and a qc of 2.5 shows as 25.
+            ' The grid takes depth ×100 and qc, fs ×10, e.g. a stored depth of -1.25 goes in as -125
+            ' and a qc of 2.5 as 25.
             gri_cpt.GriValoreNumero(count, _COLL_NOME) = gs_zcpt(count) * 100
             gri_cpt.GriValoreNumero(count, _COLL_FIL) = gs_qc(count) * 10
             gri_cpt.GriValoreNumero(count, _COLL_TIMB) = gs_fs(count) * 10

@@ -102,9 +102,9 @@ Public Class CPTdatiRicava
     Public Sub AggiornaControlli()
 
         num_zultima.NumIndiceUnita = g_dp.UnitaMisura.IndiceTipologia(UMisConvenzioni.Tipologia.Lunghezza)
-        ' The control works in Millimetri units and gs_zultim in MetriDecimali, so every exchange
+        ' The control's value is in Centimetri and gs_zultim in MetriDecimali, so every exchange
         ' goes through ConvertiLunghezza.
-        num_zultima.NumValore = UMis.ConvertiLunghezza(gs_zultim, UMis.UnitaLunghezza.MetriDecimali, UMis.UnitaLunghezza.Millimetri)
+        num_zultima.NumValore = UMis.ConvertiLunghezza(gs_zultim, UMis.UnitaLunghezza.MetriDecimali, UMis.UnitaLunghezza.Centimetri)
         err_prov.SetError(num_zultima, "")
 
     End Sub
@@ -159,7 +159,7 @@ Public Class CPTdatiRicava
             gri_cpt.GriTitoloRighe(NumRig).Titolo = NumRig + 1
             gri_cpt.GriTitoloRighe(NumRig).Descrizione = "Punto " + CStr(NumRig + 1)
 
-            ' The grid shows depths at 100 times the stored value, so a stored -1.5 appears as
+            ' The grid takes depths at 100 times the stored value, so a stored -1.5 goes in as
             ' -150. The edit handler and the paste both divide by 100 to undo this.
             gri_cpt.GriValoreNumero(NumRig, 0) = gs_zforz_cpt(NumRig) * 100#
             gri_cpt.GriValoreNumero(NumRig, 1) = gs_forza_ass(NumRig)
@@ -502,7 +502,7 @@ Public Class CPTdatiRicava
         ' Only negative values are stored. Otherwise gs_zultim keeps its last accepted value.
         If e.ValoreNuovo < 0 Then
             e.ConsentiModifica = True
-            gs_zultim = UMis.ConvertiLunghezza(e.ValoreNuovo, UMis.UnitaLunghezza.Millimetri, UMis.UnitaLunghezza.MetriDecimali)
+            gs_zultim = UMis.ConvertiLunghezza(e.ValoreNuovo, UMis.UnitaLunghezza.Centimetri, UMis.UnitaLunghezza.MetriDecimali)
             AggiornaControlli()
         Else
             err_prov.SetError(num_zultima, "Valore non corretto")

@@ -30,7 +30,7 @@ Public Class CPTdati_u
     End Sub
     Sub AggiornaControlli()
         num_zultima.NumIndiceUnita = g_dp.UnitaMisura.IndiceTipologia(UMisConvenzioni.Tipologia.Lunghezza)
-        num_zultima.NumValore = UMis.ConvertiLunghezza(gs_zultim, UMis.UnitaLunghezza.Metro, UMis.UnitaLunghezza.Millimetro)
+        num_zultima.NumValore = UMis.ConvertiLunghezza(gs_zultim, UMis.UnitaLunghezza.Metro, UMis.UnitaLunghezza.Centimetro)
         err_prov.SetError(num_zultima, "")
     End Sub
 #End Region
@@ -380,9 +380,9 @@ Public Class CPTdati_u
         ' Strictly negative only, so zero is refused here although the grid accepts a zero depth.
         If e.ValoreNuovo < 0.0 Then
             e.ConsentiModifica = True
-            ' The control works in millimetres and gs_zultim is stored in metres; -12000 in the
-            ' control stores -12.
-            gs_zultim = UMis.ConvertiLunghezza(e.ValoreNuovo, UMis.UnitaLunghezza.Millimetro, UMis.UnitaLunghezza.Metro)
+            ' The control's value is in centimetres and gs_zultim is stored in metres; -1200 in
+            ' the control stores -12.
+            gs_zultim = UMis.ConvertiLunghezza(e.ValoreNuovo, UMis.UnitaLunghezza.Centimetro, UMis.UnitaLunghezza.Metro)
             AggiornaControlli()
         Else
             err_prov.SetError(num_zultima, "Valore non corretto")

@@ -70,7 +70,7 @@ Public Class DPdati2_bis
             gri_dp.GriTitoloRighe(i).ColSfondo = Color.FromArgb(255, 232, 255, 232)
             gri_dp.GriTitoloRighe(i).Titolo = i + 1
             gri_dp.GriTitoloRighe(i).Descrizione = "Punto " & (i + 1)
-            ' Stored metres are shown as centimetres: -1.5 becomes -150.
+            ' Stored metres are given to the grid as centimetres: -1.5 becomes -150.
             gri_dp.GriValoreNumero(i, 0) = gs_zdp(i) * 100.0#
             gri_dp.GriValoreNumero(i, 1) = gs_ndp(i)
         Next i
@@ -175,7 +175,7 @@ Public Class DPdati2_bis
                 ' already overwritten, and only Annulla restores them.
                 gs_numdp = nrt
                 For i = 0 To nrt - 1
-                    ' Pasted depths are in centimetres: -250 becomes -2.5 m.
+                    ' Pasted depths arrive in centimetres: -250 becomes -2.5 m.
                     gs_zdp(i) = Double.Parse(v(i, 0)) / 100.0R
                     gs_ndp(i) = Integer.Parse(v(i, 1))
                 Next
@@ -209,7 +209,7 @@ Public Class DPdati2_bis
         err_prov.SetError(num_zultima, "")
         If e.ValoreNuovo < 0 Then
             e.ConsentiModifica = True
-            ' The typed value is taken as centimetres: -500 becomes -5 m. Zero or positive values
+            ' The typed value arrives in centimetres: -500 becomes -5 m. Zero or positive values
             ' only raise the error icon and leave gs_zultim unchanged.
             gs_zultim = UMis.ConvertiLunghezza(e.ValoreNuovo, UMis.UnitaLunghezza.Centimetri, UMis.UnitaLunghezza.Metri)
             Call AggiornaControlli()

@@ -177,7 +177,7 @@ Partial Class DPdati3
         Me.num_zultima.Font = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.num_zultima.Location = New System.Drawing.Point(163, 11)
         Me.num_zultima.Name = "num_zultima"
-        Me.num_zultima.NumGrandezza = New MideVan.UMisGrandezza("", MideVan.UMis.Dimensione.Area, MideVan.UMis.TipoDimensione.Reale, 1.0R)
+        Me.num_zultima.NumGrandezza = New MideVan.UMisGrandezza("", MideVan.UMis.Dimensione.Lunghezza, MideVan.UMis.TipoDimensione.Reale, 1.0R)
         Me.num_zultima.NumOpzioni = New MideVan.UMis.OpzTestoNumero(MideVan.UMis.OpzTestoNumero.MetodoArrotondamento.Intero, 2, 6, (-1), 0)
         Me.num_zultima.NumSegnala = MideVan.CtrNumero.NumTipoSegnalazione.Neutro
         Me.num_zultima.Size = New System.Drawing.Size(82, 21)

@@ -94,7 +94,7 @@ Public Class DPdati3
             gri_dp.GriTitoloRighe(Idp).ColSfondo = Color.FromArgb(255, 232, 255, 232)
             gri_dp.GriTitoloRighe(Idp).Titolo = Idp + 1
             gri_dp.GriTitoloRighe(Idp).Descrizione = "Punto " & Idp + 1
-            ' Depths are kept in metres but edited in centimetres in the grid, so -1.25 m shows as
+            ' Depths are kept in metres but given to the grid in centimetres, so -1.25 m goes in as
             ' -125.
             gri_dp.GriValoreNumero(Idp, 0) = gs_zdp(Idp) * 100
             gri_dp.GriValoreNumero(Idp, 1) = gs_ndp(Idp)

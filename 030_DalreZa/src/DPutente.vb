@@ -142,7 +142,7 @@ Public Class DPutente
         num_massa.NumValore = gs_dp_massa
         Err_prov.SetError(num_massa, "")
         '
-        num_area.NumIndiceUnita = g_dp.UnitaMisura.IndiceTipologia(UMisConvenzioni.Tipologia.Area)
+        num_area.NumIndiceUnita = UMis.UnitaSuperficie.CentimetroQuadro
         num_area.NumValore = gs_dp_areaba
         Err_prov.SetError(num_area, "")
         '
@@ -158,10 +158,10 @@ Public Class DPutente
         num_altezza.NumValore = gs_dp_altcon
         Err_prov.SetError(num_altezza, "")
         '
-        num_massaaste.NumIndiceUnita = g_dp.UnitaMisura.IndiceTipologia(UMisConvenzioni.Tipologia.CaricoLineare)
-        ' The global holds kg/m while the control is given g/m, so 6.3 kg/m is passed as 6300. The
-        ' handler converts back the other way.
-        num_massaaste.NumValore = UMis.ConvertiCaricoLineare(gs_dp_masast, UMis.UnitaCaricoLineare.Chilogrammi_metro, UMis.UnitaCaricoLineare.grammi_metro)
+        num_massaaste.NumIndiceUnita = UMis.UnitaCaricoLineare.Chilogrammi_metro
+        ' The global holds kg/m while the control is given the program's unit (index 0) and shows
+        ' kg/m. The handler converts back the other way.
+        num_massaaste.NumValore = UMis.ConvertiCaricoLineare(gs_dp_masast, UMis.UnitaCaricoLineare.Chilogrammi_metro, 0)
         Err_prov.SetError(num_massaaste, "")
         '
         num_diametro.NumIndiceUnita = g_dp.UnitaMisura.IndiceTipologia(UMisConvenzioni.Tipologia.LungFondo)
@@ -306,9 +306,9 @@ Public Class DPutente
         '
         If e.ValoreNuovo > 0 Then
             e.ConsentiModifica = True
-            ' This is the inverse of the conversion in AggiornaControlli: 6300 g/m is stored as
-            ' 6.3 kg/m. Both directions must change together.
-            gs_dp_masast = UMis.ConvertiCaricoLineare(e.ValoreNuovo, UMis.UnitaCaricoLineare.grammi_metro, UMis.UnitaCaricoLineare.Chilogrammi_metro)
+            ' This is the inverse of the conversion in AggiornaControlli: 6.3 kg/m typed is stored
+            ' as 6.3 kg/m. Both directions must change together.
+            gs_dp_masast = UMis.ConvertiCaricoLineare(e.ValoreNuovo, 0, UMis.UnitaCaricoLineare.Chilogrammi_metro)
             Call AggiornaControlli()
         Else
             Err_prov.SetError(num_massaaste, "Valore non corretto")

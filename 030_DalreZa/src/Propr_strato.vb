@@ -47,14 +47,14 @@ Public Class Propr_strato
 
         pb_retino.BackgroundImage = RetinoImmagine(gs_punret(istr))
         num_zsuperiore.NumIndiceUnita = g_dp.UnitaMisura.IndiceTipologia(UMisConvenzioni.Tipologia.Lunghezza)
-        ' The stored depth is in cm and is given in m, e.g. 250 cm gives 2.5. The unit index is
+        ' The stored depth is in m and is given in cm, e.g. -2.5 m gives -250. The unit index is
         ' set before the value and reset to 1 afterwards.
-        num_zsuperiore.NumValore = UMis.ConvertiLunghezza(gs_quosup(istr), UMis.UnitaLunghezza.cm, UMis.UnitaLunghezza.m)
+        num_zsuperiore.NumValore = UMis.ConvertiLunghezza(gs_quosup(istr), UMis.UnitaLunghezza.m, UMis.UnitaLunghezza.cm)
         num_zsuperiore.NumIndiceUnita = 1
 
         num_pesovolume.NumIndiceUnita = g_dp.UnitaMisura.IndiceTipologia(UMisConvenzioni.Tipologia.PesoDiVol)
-        ' The stored value is converted from gcmq to kNmq.
-        num_pesovolume.NumValore = UMis.ConvertiPesoDiVolume(gs_gamma(istr), UMis.UnitaPesoDiVolume.gcmq, UMis.UnitaPesoDiVolume.kNmq)
+        ' The stored value is converted from kNmq to daN_cmc.
+        num_pesovolume.NumValore = UMis.ConvertiPesoDiVolume(gs_gamma(istr), UMis.UnitaPesoDiVolume.kNmq, UMis.UnitaPesoDiVolume.daN_cmc)
         num_pesovolume.NumIndiceUnita = 1
 
         txt_descr.Select(0, 0)

@@ -46,7 +46,7 @@ Public Class SPTdati2
     Public Sub AggiornaControlli()
         With num_zultima
             .NumIndiceUnita = g_dp.UnitaMisura.IndiceTipologia(UMisConvenzioni.Tipologia.Lunghezza)
-            ' gs_zultim is kept in metres and the box shows centimetres, e.g. -12.5 m shows as
+            ' gs_zultim is kept in metres and given to the box in centimetres, e.g. -12.5 m as
             ' -1250.
             .NumValore = UMis.ConvertiLunghezza(gs_zultim, UMis.UnitaLunghezza.Metro, UMis.UnitaLunghezza.Centimetro)
         End With
@@ -199,10 +199,10 @@ Public Class SPTdati2
                 .GriTitoloRighe(ncikl).Titolo = ncikl + 1
                 .GriTitoloRighe(ncikl).Descrizione = "Punto " & ncikl + 1
 
-                ' Depth is stored in metres and shown ×100, e.g. -1.5 becomes -150.
+                ' Depth is stored in metres and given to the grid ×100, e.g. -1.5 becomes -150.
                 .GriValoreNumero(ncikl, 0) = gs_zspt(ncikl) * 100
                 .GriValoreNumero(ncikl, 1) = gs_nspt(ncikl)
-                ' d50 is shown at a tenth of its stored value, e.g. 2.0 shows as 0.2; the edit
+                ' d50 is given at a tenth of its stored value, e.g. 2.0 goes in as 0.2; the edit
                 ' handler multiplies by 10 to reverse this.
                 .GriValoreNumero(ncikl, 2) = gs_d50(ncikl) / 10
                 .GriValoreNumero(ncikl, 3) = gs_fc(ncikl)

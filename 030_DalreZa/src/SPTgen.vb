@@ -107,12 +107,12 @@ Partial Public Class SPTgen
         Me.err_prov.SetError(num_penetraz, "")
         Me.txt_rapenergia.Text = gs_rappen.ToString()
         Me.err_prov.SetError(txt_rapenergia, "")
-        ' gs_diamet is held in mm, so 101 is shown as 10.1.
+        ' gs_diamet is held in mm, so 101 is given as 10.1 cm.
         Dim diametro As Double = MideVan.UMis.ConvertiLunghezza(gs_diamet, UMis.UnitaLunghezza.mm, UMis.UnitaLunghezza.cm)
         Me.num_diamperf.NumValore = diametro
         Me.err_prov.SetError(num_diamperf, "")
         num_lungaste.NumIndiceUnita = g_dp.UnitaMisura.IndiceTipologia(UMisConvenzioni.Tipologia.LunghezzaMedia)
-        ' gs_lunast is held in m, so 4.5 is shown as 450.
+        ' gs_lunast is held in m, so 4.5 is given as 450 cm.
         Me.num_lungaste.NumValore = MideVan.UMis.ConvertiLunghezza(gs_lunast, UMis.UnitaLunghezza.m, UMis.UnitaLunghezza.cm)
         Me.err_prov.SetError(num_lungaste, "")
         'stato lista degli eventi
@@ -222,7 +222,7 @@ Partial Public Class SPTgen
         Me.err_prov.SetError(num_diamperf, "")
         If e.ValoreNuovo > 0 Then
             e.ConsentiModifica = True
-            ' The box shows cm but the global holds mm, so typing 10 stores 100 in gs_diamet.
+            ' The box's value is in cm but the global holds mm, so 10 cm stores 100 in gs_diamet.
             gs_diamet = UMis.ConvertiLunghezza(e.ValoreNuovo, UMis.UnitaLunghezza.cm, UMis.UnitaLunghezza.mm)
             Me.AggiornaControlli()
         Else
@@ -237,8 +237,8 @@ Partial Public Class SPTgen
         Me.err_prov.SetError(num_lungaste, "")
         If e.ValoreNuovo >= 300 Then
             e.ConsentiModifica = True
-            ' The box shows cm but the global holds m, and only values from 300 cm (3 m) up are
-            ' accepted; typing 450 stores 4.5 in gs_lunast.
+            ' The box's value is in cm but the global holds m, and only values from 300 cm (3 m) up
+            ' are accepted; 450 cm stores 4.5 in gs_lunast.
             gs_lunast = UMis.ConvertiLunghezza(e.ValoreNuovo, UMis.UnitaLunghezza.cm, UMis.UnitaLunghezza.m)
             Me.AggiornaControlli()
         Else

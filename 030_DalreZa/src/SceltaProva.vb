@@ -52,7 +52,7 @@ Public Class SceltaProva
         '/////////////////////////
         '****** num_pascalcolo ******
         num_pascalcolo.NumIndiceUnita = g_dp.UnitaMisura.IndiceTipologia(UMisConvenzioni.Tipologia.Millimetro)
-        ' Globals hold metres and the boxes show centimetres, so 0.2 m appears as 20.
+        ' Globals hold metres and the boxes take centimetres, so 0.2 m is given as 20.
         num_pascalcolo.NumValore = UMis.ConvertiLunghezza(gs_pascal, UMis.UnitaLunghezza.metro, UMis.UnitaLunghezza.centimetro)
         Err.SetError(num_pascalcolo, "")
 
@@ -103,7 +103,7 @@ Public Class SceltaProva
         If CheckCentroStrato.Checked Then
             num_pascalcolo.Enabled = False
             gs_pundov = 0
-            ' Centre-of-layer mode forces the step to 1 m, which the box shows as 100 cm.
+            ' Centre-of-layer mode forces the step to 1 m, which the box takes as 100 cm.
             gs_pascal = 1
 
             AggiornaControlli()

@@ -123,9 +123,9 @@ Public Class opz_disegno
     End Sub
 
     ''' <summary>
-    ''' Copies the gs_ settings back onto the controls. Lengths are stored in metres and shown in
-    ''' millimetres, so 0.0025 appears as 2.5. Every error mark is cleared, including one left on a
-    ''' field other than the one just edited.
+    ''' Copies the gs_ settings back onto the controls. Lengths are stored in millimetres of the
+    ''' sheet and shown in centimetres, so 2.5 appears as 0.25. Every error mark is cleared,
+    ''' including one left on a field other than the one just edited.
     ''' </summary>
     Public Sub AggiornaControlli()
         b_eventoff = True
@@ -138,19 +138,19 @@ Public Class opz_disegno
         pan_colpn.BackColor = gs_col_u
         pan_cols1v.BackColor = gs_col_s1v
         pan_coldati.BackColor = gs_col_dat
-        num_hscritte.NumValore = UMis.ConvertiLunghezza(gs_htesti, UMis.UnitaLunghezza.metro, UMis.UnitaLunghezza.millimetro)
+        num_hscritte.NumValore = UMis.ConvertiLunghezza(gs_htesti, UMis.UnitaLunghezza.millimetro, UMis.UnitaLunghezza.centimetro)
         Err_prov.SetError(num_hscritte, "")
-        num_hquote.NumValore = UMis.ConvertiLunghezza(gs_hquote, UMis.UnitaLunghezza.metro, UMis.UnitaLunghezza.millimetro)
+        num_hquote.NumValore = UMis.ConvertiLunghezza(gs_hquote, UMis.UnitaLunghezza.millimetro, UMis.UnitaLunghezza.centimetro)
         Err_prov.SetError(num_hquote, "")
-        num_spebordi.NumValore = UMis.ConvertiLunghezza(gs_spebord, UMis.UnitaLunghezza.metro, UMis.UnitaLunghezza.millimetro)
+        num_spebordi.NumValore = UMis.ConvertiLunghezza(gs_spebord, UMis.UnitaLunghezza.millimetro, UMis.UnitaLunghezza.centimetro)
         Err_prov.SetError(num_spebordi, "")
-        num_spediagramma.NumValore = UMis.ConvertiLunghezza(gs_spediag, UMis.UnitaLunghezza.metro, UMis.UnitaLunghezza.millimetro)
+        num_spediagramma.NumValore = UMis.ConvertiLunghezza(gs_spediag, UMis.UnitaLunghezza.millimetro, UMis.UnitaLunghezza.centimetro)
         Err_prov.SetError(num_spediagramma, "")
-        num_hpressioni.NumValore = UMis.ConvertiLunghezza(gs_hpress, UMis.UnitaLunghezza.metro, UMis.UnitaLunghezza.millimetro)
+        num_hpressioni.NumValore = UMis.ConvertiLunghezza(gs_hpress, UMis.UnitaLunghezza.millimetro, UMis.UnitaLunghezza.centimetro)
         Err_prov.SetError(num_hpressioni, "")
-        num_spedati.NumValore = UMis.ConvertiLunghezza(gs_spedati, UMis.UnitaLunghezza.metro, UMis.UnitaLunghezza.millimetro)
+        num_spedati.NumValore = UMis.ConvertiLunghezza(gs_spedati, UMis.UnitaLunghezza.millimetro, UMis.UnitaLunghezza.centimetro)
         Err_prov.SetError(num_spedati, "")
-        num_hdati.NumValore = UMis.ConvertiLunghezza(gs_hdati, UMis.UnitaLunghezza.metro, UMis.UnitaLunghezza.millimetro)
+        num_hdati.NumValore = UMis.ConvertiLunghezza(gs_hdati, UMis.UnitaLunghezza.millimetro, UMis.UnitaLunghezza.centimetro)
         Err_prov.SetError(num_hdati, "")
         b_eventoff = False
     End Sub
@@ -175,15 +175,15 @@ Public Class opz_disegno
     ''' <summary>
     ''' Only values above zero are taken. Zero or a negative value leaves the setting as it was,
     ''' does not set ConsentiModifica, and marks the field with an error. An accepted value in
-    ''' millimetres is stored in metres, e.g. 3 becomes 0.003.
+    ''' centimetres is stored in millimetres, e.g. 0.3 becomes 3.
     ''' </summary>
     Private Sub num_hscritte_ISNumTextChanging(ByVal sender As Object, ByVal e As MideVan.CtrNumero.ISNumTextChangingEventArgs) Handles num_hscritte.ISNumTextChanging
         Err_prov.SetError(num_hscritte, "")
         If e.ValoreNuovo > 0 Then
             e.ConsentiModifica = True
-            gs_htesti = UMis.ConvertiLunghezza(e.ValoreNuovo, UMis.UnitaLunghezza.millimetro, UMis.UnitaLunghezza.metro)
+            gs_htesti = UMis.ConvertiLunghezza(e.ValoreNuovo, UMis.UnitaLunghezza.centimetro, UMis.UnitaLunghezza.millimetro)
             ' The fields are then refilled from the settings, so each one shows its stored value
-            ' converted back to millimetres.
+            ' converted back to centimetres.
             AggiornaControlli()
         Else
             Err_prov.SetError(num_hscritte, "Valore non corretto")
@@ -194,7 +194,7 @@ Public Class opz_disegno
         Err_prov.SetError(num_hquote, "")
         If e.ValoreNuovo > 0 Then
             e.ConsentiModifica = True
-            gs_hquote = UMis.ConvertiLunghezza(e.ValoreNuovo, UMis.UnitaLunghezza.millimetro, UMis.UnitaLunghezza.metro)
+            gs_hquote = UMis.ConvertiLunghezza(e.ValoreNuovo, UMis.UnitaLunghezza.centimetro, UMis.UnitaLunghezza.millimetro)
             AggiornaControlli()
         Else
             Err_prov.SetError(num_hquote, "Valore non corretto")
@@ -205,7 +205,7 @@ Public Class opz_disegno
         Err_prov.SetError(num_spebordi, "")
         If e.ValoreNuovo > 0 Then
             e.ConsentiModifica = True
-            gs_spebord = UMis.ConvertiLunghezza(e.ValoreNuovo, UMis.UnitaLunghezza.millimetro, UMis.UnitaLunghezza.metro)
+            gs_spebord = UMis.ConvertiLunghezza(e.ValoreNuovo, UMis.UnitaLunghezza.centimetro, UMis.UnitaLunghezza.millimetro)
             AggiornaControlli()
         Else
             Err_prov.SetError(num_spebordi, "Valore non corretto")
@@ -216,7 +216,7 @@ Public Class opz_disegno
         Err_prov.SetError(num_spediagramma, "")
         If e.ValoreNuovo > 0 Then
             e.ConsentiModifica = True
-            gs_spediag = UMis.ConvertiLunghezza(e.ValoreNuovo, UMis.UnitaLunghezza.millimetro, UMis.UnitaLunghezza.metro)
+            gs_spediag = UMis.ConvertiLunghezza(e.ValoreNuovo, UMis.UnitaLunghezza.centimetro, UMis.UnitaLunghezza.millimetro)
             AggiornaControlli()
         Else
             Err_prov.SetError(num_spediagramma, "Valore non corretto")
@@ -227,7 +227,7 @@ Public Class opz_disegno
         Err_prov.SetError(num_hpressioni, "")
         If e.ValoreNuovo > 0 Then
             e.ConsentiModifica = True
-            gs_hpress = UMis.ConvertiLunghezza(e.ValoreNuovo, UMis.UnitaLunghezza.millimetro, UMis.UnitaLunghezza.metro)
+            gs_hpress = UMis.ConvertiLunghezza(e.ValoreNuovo, UMis.UnitaLunghezza.centimetro, UMis.UnitaLunghezza.millimetro)
             AggiornaControlli()
         Else
             Err_prov.SetError(num_hpressioni, "Valore non corretto")
@@ -238,7 +238,7 @@ Public Class opz_disegno
         Err_prov.SetError(num_hdati, "")
         If e.ValoreNuovo > 0 Then
             e.ConsentiModifica = True
-            gs_hdati = UMis.ConvertiLunghezza(e.ValoreNuovo, UMis.UnitaLunghezza.millimetro, UMis.UnitaLunghezza.metro)
+            gs_hdati = UMis.ConvertiLunghezza(e.ValoreNuovo, UMis.UnitaLunghezza.centimetro, UMis.UnitaLunghezza.millimetro)
             AggiornaControlli()
         Else
             Err_prov.SetError(num_hdati, "Valore non corretto")
@@ -249,7 +249,7 @@ Public Class opz_disegno
         Err_prov.SetError(num_spedati, "")
         If e.ValoreNuovo > 0 Then
             e.ConsentiModifica = True
-            gs_spedati = UMis.ConvertiLunghezza(e.ValoreNuovo, UMis.UnitaLunghezza.millimetro, UMis.UnitaLunghezza.metro)
+            gs_spedati = UMis.ConvertiLunghezza(e.ValoreNuovo, UMis.UnitaLunghezza.centimetro, UMis.UnitaLunghezza.millimetro)
             AggiornaControlli()
         Else
             Err_prov.SetError(num_spedati, "Valore non corretto")

@@ -108,6 +108,7 @@ Partial Class stratigrafia_new
         Me.num_spesultimo.Font = New System.Drawing.Font("Arial", 9.0!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.num_spesultimo.Location = New System.Drawing.Point(165, 266)
         Me.num_spesultimo.Name = "num_spesultimo"
+        Me.num_spesultimo.NumGrandezza = New MideVan.UMisGrandezza("", MideVan.UMis.Dimensione.Lunghezza, MideVan.UMis.TipoDimensione.Nessuno, 1.0R)
         Me.num_spesultimo.NumSegnala = MideVan.CtrNumero.NumTipoSegnalazione.ContornoRosso
         Me.num_spesultimo.Size = New System.Drawing.Size(68, 21)
         Me.num_spesultimo.TabIndex = 127

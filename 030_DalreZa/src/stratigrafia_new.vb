@@ -206,7 +206,7 @@ Public Class stratigrafia_new
 
         ' ****** Descrizione righe ******
         For i = 0 To gs_nrostr - 1
-            ' Tops are kept in metres and shown in centimetres, and weights are shown as the
+            ' Tops are kept in metres and given in centimetres, and weights are given as the
             ' stored value divided by 10000. For example -2.5 becomes -250 and 18000 becomes 1.8.
             ' The edit handler converts back with the same factors.
             gri_stratigrafia.GriTitoloRighe(i).Altezza = 50

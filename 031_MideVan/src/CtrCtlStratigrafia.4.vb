@@ -220,9 +220,8 @@ Partial Public Class CtrCtlStratigrafia
 
             c_stra_vester_def.Checked = m_str(i).VsDef 'Vs
             c_stra_vester.Enabled = c_stra_vester_def.Checked
-            ' Vs is stored in m/s and shown in the velocity unit from the settings, so the stored
-            ' value and the shown value can differ.
-            c_stra_vester.NumValore = UMis.ConvertiVelocita(m_str(i).Vs, UMis.UnitaVelocita.mPerSec, DefinizioneImpostazioni.UnitaVelocita)
+            ' Vs is stored in mm/s; the field holds it in the program's unit (index 0) and shows it in m/s.
+            c_stra_vester.NumValore = UMis.ConvertiVelocita(m_str(i).Vs, UMis.UnitaVelocita.mm_s, 0)
 
             c_stra_drter_def.Checked = m_str(i).DrDef 'D_r
             c_stra_drter.Enabled = c_stra_drter_def.Checked

@@ -877,11 +877,11 @@ Partial Public Class CtrCtlStratigrafia
         Dim id As Integer = c_str.GriSelRig
         If id < 0 Then Exit Sub
 
-        ' The comparison is made after converting to mm/s, the unit that is stored. For example,
-        ' typing 250 m/s is compared with and stored as 250000 mm/s. Comparing the raw field value
-        ' with Vs would almost always report a change.
-        If m_str(id).Vs <> UMis.ConvertiVelocita(c_stra_vester.NumValore, UMis.UnitaVelocita.m_s, UMis.UnitaVelocita.mm_s) Then
-            m_str(id).Vs = UMis.ConvertiVelocita(c_stra_vester.NumValore, UMis.UnitaVelocita.m_s, UMis.UnitaVelocita.mm_s)
+        ' The comparison is made after converting the field's value (program unit, index 0) to
+        ' mm/s, the unit that is stored. For example, typing 250 m/s is compared with and stored as
+        ' 250000 mm/s. Comparing the raw field value with Vs would almost always report a change.
+        If m_str(id).Vs <> UMis.ConvertiVelocita(c_stra_vester.NumValore, 0, UMis.UnitaVelocita.mm_s) Then
+            m_str(id).Vs = UMis.ConvertiVelocita(c_stra_vester.NumValore, 0, UMis.UnitaVelocita.mm_s)
             CtrDisegna(False)
             CtrCreaRelazioneWebCtr()
             SegnalaDatoCambiato()

@@ -46,6 +46,27 @@ Public Class CadutaMassiTests
         End Using
     End Sub
 
+    ' Le caselle del masso tengono i valori del programma (cm, daN/cm³) e li mostrano nell'unità
+    ' della loro etichetta, come la relazione: il punto di distacco si legge e si scrive in m.
+    <Fact>
+    Public Sub Masso_CaselleNellUnitaDellEtichetta()
+        AvviaConChiave()
+        Using f As New CadutaMassi
+            f.Show()
+            Application.DoEvents()
+            Dim t As TextBox = f.c_M_x.Controls.OfType(Of TextBox)().Single()
+            Assert.Equal("m", f.c_M_x.Controls.OfType(Of Label)().Single().Text)
+            Assert.Equal((0.5).ToString, t.Text)
+            Scrivi(f.c_M_x, f.c_M_y.Controls.OfType(Of TextBox)().Single(), "0.8")
+            Assert.Equal(80.0, cm_mas_X0, 9)
+            Assert.Contains("coord. X1 = " & (0.8).ToString & " m", Testo(CreaRelazioneCadutaMassi()))
+            ' 0,0025 daN/cm³ sono 25 kN/m³, come scrive la relazione.
+            Assert.Equal("kN/m³", f.c_M_P.Controls.OfType(Of Label)().Single().Text)
+            Assert.Equal((25.0).ToString("F2"), f.c_M_P.Controls.OfType(Of TextBox)().Single().Text)
+            Assert.Contains("peso di volume = 25 kN/m3", Testo(CreaRelazioneCadutaMassi()))
+        End Using
+    End Sub
+
     ' Pendio: tratto a 45° alto 10 m, poi piano lungo 20 m con una barriera alta 3 m a 2 m dal
     ' piede; un masso di 20 cm lasciato 1.1 m sopra il pendio, senza scarti.
     Private Shared Function Pendio(ByVal tipo As GeoCadutaMassi2D.TipoBarriera) As GeoCadutaMassi2D

@@ -90,7 +90,7 @@ Public Class ControlliTests
             AddHandler g.ISGriTextChanged, Sub(s, e) cambiati.Add(e.IRig & "," & e.ICol)
             f.Show()
             Dim d As DataGridView = g.Controls.OfType(Of DataGridView)().Single()
-            Assert.Equal("Pot. Cal. [kPa]", d.Columns(1).HeaderText)
+            Assert.Equal("Pot. Cal. [daN/cm²]", d.Columns(1).HeaderText)
             Assert.Equal((17.5).ToString("F1"), g.GriValoreStringa(0, 1))
 
             ScriviCella(g, 1, 0, "Carta")
@@ -169,8 +169,8 @@ Public Class ControlliTests
         End Using
     End Sub
 
-    ' Le conversioni e le scritture dei numeri come le usano 024 e 030 (altezze dei testi in mm
-    ' tenute in m, qc da kgf/cm² a kPa, velocità in m/s tenute in mm/s).
+    ' Le conversioni e le scritture dei numeri come le usano 024 e 030 (lunghezze tra mm, cm e m,
+    ' qc da kgf/cm² a kPa, velocità da m/s a mm/s).
     <Fact>
     Public Sub UMis_ConversioniEScrittureDeiNumeri()
         Assert.Equal(0.003, UMis.ConvertiLunghezza(3, UMis.UnitaLunghezza.millimetro, UMis.UnitaLunghezza.metro), 12)

@@ -293,7 +293,7 @@ Partial Public Class CtrGriStringhe
             End Set
         End Property
 
-        ''' <summary>Indice dell'unità della grandezza in cui sono espressi i numeri.</summary>
+        ''' <summary>Indice dell'unità della grandezza in cui i numeri sono mostrati e scritti.</summary>
         Public Property TipoDatoIndiceUnita() As Integer
             Get
                 Return m_iun

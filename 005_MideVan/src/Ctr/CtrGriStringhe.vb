@@ -425,14 +425,14 @@ Partial Public Class CtrGriStringhe
         Get
             Dim v As Object = c_gri.Rows(r).Cells(c).Value
             If v Is Nothing Then Return ""
-            If m_col(c).TipoDato = TabTipoDato.Numero Then Return m_col(c).TipoDatoOpzioniNumero.Testo(CDbl(v))
+            If m_col(c).TipoDato = TabTipoDato.Numero Then Return m_col(c).TipoDatoOpzioniNumero.Testo(Mostrato(c, CDbl(v)))
             Return v.ToString
         End Get
         Set(ByVal value As String)
             Dim v As Double
             Select Case m_col(c).TipoDato
                 Case TabTipoDato.Numero
-                    If CtrTesto.LeggiNumero(value, v) Then c_gri.Rows(r).Cells(c).Value = v
+                    If CtrTesto.LeggiNumero(value, v) Then c_gri.Rows(r).Cells(c).Value = Programma(c, v)
                 Case TabTipoDato.Booleano
                     c_gri.Rows(r).Cells(c).Value = CBool(value)
                 Case Else
@@ -441,14 +441,24 @@ Partial Public Class CtrGriStringhe
         End Set
     End Property
 
-    ''' <summary>Numero della cella (0 se la cella non ha un numero).</summary>
+    ' I numeri delle celle sono nell'unità del programma (indice 0 delle unità della grandezza
+    ' della colonna); si mostrano e si scrivono nell'unità di indice TipoDatoIndiceUnita.
+    Private Function Mostrato(ByVal c As Integer, ByVal v As Double) As Double
+        Return UMis.Converti(v, m_col(c).TipoDatoGrandezza.Dimensione, 0, m_col(c).TipoDatoIndiceUnita)
+    End Function
+
+    Private Function Programma(ByVal c As Integer, ByVal v As Double) As Double
+        Return UMis.Converti(v, m_col(c).TipoDatoGrandezza.Dimensione, m_col(c).TipoDatoIndiceUnita, 0)
+    End Function
+
+    ''' <summary>Numero della cella, nell'unità del programma (0 se la cella non ha un numero).</summary>
     <Browsable(False)> _
     Public Property GriValoreNumero(ByVal r As Integer, ByVal c As Integer) As Double
         Get
             Dim v As Object = c_gri.Rows(r).Cells(c).Value
             Dim d As Double
             If TypeOf v Is Double Then Return CDbl(v)
-            If v IsNot Nothing AndAlso CtrTesto.LeggiNumero(v.ToString, d) Then Return d
+            If v IsNot Nothing AndAlso CtrTesto.LeggiNumero(v.ToString, d) Then Return Programma(c, d)
             Return 0
         End Get
         Set(ByVal value As Double)
@@ -456,7 +466,7 @@ Partial Public Class CtrGriStringhe
                 Case TabTipoDato.Numero
                     c_gri.Rows(r).Cells(c).Value = value
                 Case TabTipoDato.TestoNumero
-                    c_gri.Rows(r).Cells(c).Value = m_col(c).TipoDatoOpzioniNumero.Testo(value)
+                    c_gri.Rows(r).Cells(c).Value = m_col(c).TipoDatoOpzioniNumero.Testo(Mostrato(c, value))
                 Case Else
                     c_gri.Rows(r).Cells(c).Value = value.ToString
             End Select
@@ -499,8 +509,9 @@ Partial Public Class CtrGriStringhe
 
     ''' <summary>
     ''' Rende leggibili come le celle della griglia i testi di una tabella (es. incollata dagli
-    ''' appunti): nelle colonne di numeri ogni testo diventa il numero scritto nella cultura
-    ''' corrente. Restituisce Nothing se un testo di una colonna di numeri non è un numero.
+    ''' appunti): nelle colonne di numeri ogni testo, nell'unità mostrata, diventa il numero
+    ''' nell'unità del programma scritto nella cultura corrente. Restituisce Nothing se un testo di
+    ''' una colonna di numeri non è un numero.
     ''' </summary>
     Public Function GriTraduciValoriStringhe(ByVal m As String(,)) As String(,)
         If m Is Nothing Then Return Nothing
@@ -511,7 +522,7 @@ Partial Public Class CtrGriStringhe
                 If j < m_col.Count AndAlso (m_col(j).TipoDato = TabTipoDato.Numero OrElse m_col(j).TipoDato = TabTipoDato.TestoNumero) Then
                     Dim v As Double
                     If Not CtrTesto.LeggiNumero(m(i, j), v) Then Return Nothing
-                    t(i, j) = v.ToString
+                    t(i, j) = Programma(j, v).ToString
                 End If
             Next
         Next
@@ -601,6 +612,7 @@ Partial Public Class CtrGriStringhe
                     Segnala(r, c, "Il testo non è un numero valido")
                     Return Nothing
                 End If
+                num = Programma(c, num)
                 If tc.TipoDato = TabTipoDato.Numero Then nuovo = num
             Case TabTipoDato.ElencoStringhe
                 ind = Array.IndexOf(tc.TipoDatoElenco, testo)
@@ -792,7 +804,7 @@ Partial Public Class CtrGriStringhe
         If e.RowIndex < 0 OrElse e.ColumnIndex < 0 OrElse e.ColumnIndex >= m_col.Count Then Exit Sub
         Dim tc As TabColonna = m_col(e.ColumnIndex)
         If tc.TipoDato = TabTipoDato.Numero AndAlso TypeOf e.Value Is Double Then
-            e.Value = tc.TipoDatoOpzioniNumero.Testo(CDbl(e.Value))
+            e.Value = tc.TipoDatoOpzioniNumero.Testo(Mostrato(e.ColumnIndex, CDbl(e.Value)))
             e.FormattingApplied = True
         ElseIf tc.TipoDato = TabTipoDato.Colore Then
             If TypeOf e.Value Is Color Then

@@ -2,6 +2,8 @@ Imports System.ComponentModel
 
 ''' <summary>
 ''' Casella di testo numerica con l'unità di misura della grandezza.
+''' Il valore (NumValore) è nell'unità del programma (indice 0 delle unità della grandezza) ed è
+''' mostrato e scritto nell'unità di indice NumIndiceUnita, il cui simbolo sta accanto al numero.
 ''' Il valore scritto dall'utente è letto quando preme Invio o lascia la casella: se è un numero
 ''' l'evento ISNumTextChanging lo propone al gestore, che può rifiutarlo (ConsentiModifica =
 ''' False); accettato, diventa NumValore, è riscritto con le opzioni di NumOpzioni e segue
@@ -121,7 +123,7 @@ Public Class CtrNumero
 #Region " Proprietà "
 
     ''' <summary>
-    ''' Valore numerico. Impostarlo riscrive il testo e non genera eventi.
+    ''' Valore numerico, nell'unità del programma. Impostarlo riscrive il testo e non genera eventi.
     ''' </summary>
     <Browsable(False), DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)> _
     Public Property NumValore() As Double
@@ -156,7 +158,7 @@ Public Class CtrNumero
         End Set
     End Property
 
-    ''' <summary>Indice dell'unità di misura della grandezza in cui è espresso il valore.</summary>
+    ''' <summary>Indice dell'unità di misura della grandezza in cui il valore è mostrato e scritto.</summary>
     Public Property NumIndiceUnita() As Integer
         Get
             Return m_iun
@@ -194,11 +196,16 @@ Public Class CtrNumero
     ' Riscrive il testo del valore corrente e il simbolo dell'unità.
     Private Sub Aggiorna()
         m_scr = True
-        c_txt.Text = m_opz.Testo(m_val)
+        c_txt.Text = TestoValore()
         m_scr = False
         c_uni.Text = UMis.SimboloUnita(m_gra, m_iun)
         Segnala(True)
     End Sub
+
+    ' Testo del valore corrente nell'unità mostrata.
+    Private Function TestoValore() As String
+        Return m_opz.Testo(UMis.Converti(m_val, m_gra.Dimensione, 0, m_iun))
+    End Function
 
     ' Legge il testo scritto e, se è un numero accettato dal gestore, ne fa il valore.
     Private Sub Conferma()
@@ -209,7 +216,8 @@ Public Class CtrNumero
             If m_seg = NumTipoSegnalazione.Nessuna Then Aggiorna()
             Exit Sub
         End If
-        If v = m_val Then
+        ' Un testo non cambiato non cambia il valore, anche se il numero mostrato è arrotondato.
+        If v = m_val OrElse c_txt.Text = TestoValore() Then
             Aggiorna()
             Exit Sub
         End If
@@ -229,7 +237,9 @@ Public Class CtrNumero
             v = 0
             Return True
         End If
-        Return CtrTesto.LeggiNumero(c_txt.Text, v)
+        If Not CtrTesto.LeggiNumero(c_txt.Text, v) Then Return False
+        v = UMis.Converti(v, m_gra.Dimensione, m_iun, 0)
+        Return True
     End Function
 
     ' Mostra (valido False) o toglie la segnalazione di testo non valido.

@@ -61,9 +61,12 @@ namespace TorreVik
             return c;
         }
 
-        private static CtrNumero Numero(TableLayoutPanel t, string etichetta, CtrNumero.ISNumTextChangingEventHandler gestore)
+        // La grandezza dà l'unità: il valore, nell'unità del programma, si mostra in quella che il
+        // caricamento del dialogo sceglie dalle convenzioni del progetto.
+        private static CtrNumero Numero(TableLayoutPanel t, string etichetta, CtrNumero.ISNumTextChangingEventHandler gestore, UMisGrandezza grandezza = null)
         {
             var c = Riga(t, etichetta, new CtrNumero());
+            if (grandezza != null) c.NumGrandezza = grandezza;
             if (gestore != null) c.ISNumTextChanging += gestore;
             return c;
         }
@@ -130,10 +133,10 @@ namespace TorreVik
             var t = Tabella(Panel1, DockStyle.Top);
             cb_cls_NTC_tipo = Lista(t, "Classe", cb_cls_EC_tipo_SelectedIndexChanged);
             c_cls_NTC_descr = Testo(t, "Descrizione", c_cls_NTC_descr_TextChanged);
-            c_cls_NTC_gamma = Numero(t, "Peso specifico", c_cls_NTC_gamma_ISNumTextChanging);
-            c_cls_NTC_SLU_fck = Numero(t, "fck", c_cls_NTC_SLU_fck_ISNumTextChanging);
+            c_cls_NTC_gamma = Numero(t, "Peso specifico", c_cls_NTC_gamma_ISNumTextChanging, UMisGrandezza.PesoDiVolume);
+            c_cls_NTC_SLU_fck = Numero(t, "fck", c_cls_NTC_SLU_fck_ISNumTextChanging, UMisGrandezza.Pressione);
             c_cls_NTC_SLU_gammac = Numero(t, "gamma c", c_cls_NTC_SLU_gammac_ISNumTextChanging);
-            c_cls_NTC_SLU_fcd = Numero(t, "fcd", null);
+            c_cls_NTC_SLU_fcd = Numero(t, "fcd", null, UMisGrandezza.Pressione);
             c_cls_NTC_SLU_fcd.NumReadOnly = true;
             c_cls_NTC_SLU_E = Numero(t, "E", c_cls_NTC_SLU_E_ISNumTextChanging);
             c_cls_NTC_SLU_Rf = Numero(t, "alfa cc", c_cls_NTC_SLU_Rf_ISNumTextChanging);
@@ -142,10 +145,10 @@ namespace TorreVik
             t = Tabella(Panel3, DockStyle.Top);
             cb_cls_NTC_tipo_fnd = Lista(t, "Classe (fondazione)", cb_cls_NTC_tipo_fnd_SelectedIndexChanged);
             c_cls_NTC_descr_fnd = Testo(t, "Descrizione", c_cls_NTC_descr_fnd_TextChanged);
-            c_cls_NTC_gamma_fnd = Numero(t, "Peso specifico", c_cls_NTC_gamma_fnd_ISNumTextChanging);
-            c_cls_NTC_SLU_fck_fnd = Numero(t, "fck", c_cls_NTC_SLU_fck_fnd_ISNumTextChanging);
+            c_cls_NTC_gamma_fnd = Numero(t, "Peso specifico", c_cls_NTC_gamma_fnd_ISNumTextChanging, UMisGrandezza.PesoDiVolume);
+            c_cls_NTC_SLU_fck_fnd = Numero(t, "fck", c_cls_NTC_SLU_fck_fnd_ISNumTextChanging, UMisGrandezza.Pressione);
             c_cls_NTC_SLU_gammac_fnd = Numero(t, "gamma c", c_cls_NTC_SLU_gammac_fnd_ISNumTextChanging);
-            c_cls_NTC_SLU_fcd_fnd = Numero(t, "fcd", null);
+            c_cls_NTC_SLU_fcd_fnd = Numero(t, "fcd", null, UMisGrandezza.Pressione);
             c_cls_NTC_SLU_fcd_fnd.NumReadOnly = true;
             c_cls_NTC_SLU_E_fnd = Numero(t, "E", c_cls_NTC_SLU_E_fnd_ISNumTextChanging);
             c_cls_NTC_SLU_Rf_fnd = Numero(t, "alfa cc", c_cls_NTC_SLU_Rf_fnd_ISNumTextChanging);
@@ -159,14 +162,14 @@ namespace TorreVik
             t = Tabella(Panel5, DockStyle.Top);
             cb_acc_NTC_tipo = Lista(t, "Classe", cb_acc_EC_tipo_SelectedIndexChanged);
             c_acc_NTC_descr = Testo(t, "Descrizione", c_acc_NTC_descr_TextChanged);
-            c_acc_NTC_SLU_E = Numero(t, "Es", c_acc_NTC_SLU_E_ISNumTextChanging);
-            c_acc_NTC_SLU_fyk = Numero(t, "fyk", c_acc_NTC_SLU_fyk_ISNumTextChanging);
-            c_acc_NTC_SLU_f1k = Numero(t, "ftk", c_acc_NTC_SLU_f1k_ISNumTextChanging);
+            c_acc_NTC_SLU_E = Numero(t, "Es", c_acc_NTC_SLU_E_ISNumTextChanging, UMisGrandezza.Pressione);
+            c_acc_NTC_SLU_fyk = Numero(t, "fyk", c_acc_NTC_SLU_fyk_ISNumTextChanging, UMisGrandezza.Pressione);
+            c_acc_NTC_SLU_f1k = Numero(t, "ftk", c_acc_NTC_SLU_f1k_ISNumTextChanging, UMisGrandezza.Pressione);
             c_acc_NTC_SLU_gammaS = Numero(t, "gamma s", c_acc_NTC_SLU_gammaS_ISNumTextChanging);
             c_acc_NTC_SLU_epsilonYd = Numero(t, "eps yd", c_acc_NTC_SLU_epsilonYd_ISNumTextChanging);
             c_acc_NTC_SLU_epsilonUd = Numero(t, "eps ud", c_acc_NTC_SLU_epsilonUd_ISNumTextChanging);
-            c_acc_NTC_SLU_fyd = Numero(t, "fyd", null);
-            c_acc_NTC_SLU_fud = Numero(t, "fud", null);
+            c_acc_NTC_SLU_fyd = Numero(t, "fyd", null, UMisGrandezza.Pressione);
+            c_acc_NTC_SLU_fud = Numero(t, "fud", null, UMisGrandezza.Pressione);
             c_acc_NTC_SLU_fyd.NumReadOnly = true;
             c_acc_NTC_SLU_fud.NumReadOnly = true;
             t = Tabella(Panel4, DockStyle.Top);
@@ -196,11 +199,11 @@ namespace TorreVik
             TabPage3.Controls.Add(Label26);
             t = Tabella(pm, DockStyle.Top);
             c_pie_NTC_descr = Testo(t, "Descrizione", c_pie_NTC_descr_TextChanged);
-            c_pie_NTC_SLU_fk = Numero(t, "fk", c_pie_NTC_SLU_fk_ISNumTextChanging);
-            c_pie_NTC_SLU_fvk0 = Numero(t, "fvk0", c_pie_NTC_SLU_fvk0_ISNumTextChanging);
+            c_pie_NTC_SLU_fk = Numero(t, "fk", c_pie_NTC_SLU_fk_ISNumTextChanging, UMisGrandezza.Pressione);
+            c_pie_NTC_SLU_fvk0 = Numero(t, "fvk0", c_pie_NTC_SLU_fvk0_ISNumTextChanging, UMisGrandezza.Pressione);
             c_pie_NTC_SLU_mu = Numero(t, "mu", c_pie_NTC_SLU_mu_ISNumTextChanging);
-            c_pie_NTC_SLU_E = Numero(t, "E", c_pie_NTC_SLU_E_ISNumTextChanging);
-            c_pie_NTC_gamma = Numero(t, "Peso specifico", c_pie_NTC_gamma_ISNumTextChanging);
+            c_pie_NTC_SLU_E = Numero(t, "E", c_pie_NTC_SLU_E_ISNumTextChanging, UMisGrandezza.Pressione);
+            c_pie_NTC_gamma = Numero(t, "Peso specifico", c_pie_NTC_gamma_ISNumTextChanging, UMisGrandezza.PesoDiVolume);
             c_pie_NTC_gammaM = Numero(t, "gamma M", c_pie_NTC_gammaM_ISNumTextChanging);
             c_pie_NTC_gammaMs = Numero(t, "gamma M (sisma)", c_pie_NTC_gammaMs_ISNumTextChanging);
             Panel8 = new Panel { Dock = DockStyle.Top, AutoSize = true };
@@ -210,11 +213,11 @@ namespace TorreVik
             TabPage4.Controls.Add(cb_pie_usa_fnd);
             t = Tabella(Panel8, DockStyle.Top);
             c_pie_NTC_descr_fnd = Testo(t, "Descrizione", c_pie_NTC_descr_fnd_TextChanged);
-            c_pie_NTC_SLU_fk_fnd = Numero(t, "fk", c_pie_NTC_SLU_fk_fnd_ISNumTextChanging);
-            c_pie_NTC_SLU_fvk0_fnd = Numero(t, "fvk0", c_pie_NTC_SLU_fvk0_fnd_ISNumTextChanging);
+            c_pie_NTC_SLU_fk_fnd = Numero(t, "fk", c_pie_NTC_SLU_fk_fnd_ISNumTextChanging, UMisGrandezza.Pressione);
+            c_pie_NTC_SLU_fvk0_fnd = Numero(t, "fvk0", c_pie_NTC_SLU_fvk0_fnd_ISNumTextChanging, UMisGrandezza.Pressione);
             c_pie_NTC_SLU_mu_fnd = Numero(t, "mu", c_pie_NTC_SLU_mu_fnd_ISNumTextChanging);
-            c_pie_NTC_SLU_E_fnd = Numero(t, "E", c_pie_NTC_SLU_E_fnd_ISNumTextChanging);
-            c_pie_NTC_gamma_fnd = Numero(t, "Peso specifico", c_pie_NTC_gamma_fnd_ISNumTextChanging);
+            c_pie_NTC_SLU_E_fnd = Numero(t, "E", c_pie_NTC_SLU_E_fnd_ISNumTextChanging, UMisGrandezza.Pressione);
+            c_pie_NTC_gamma_fnd = Numero(t, "Peso specifico", c_pie_NTC_gamma_fnd_ISNumTextChanging, UMisGrandezza.PesoDiVolume);
             c_pie_NTC_gammaM_fnd = Numero(t, "gamma M", c_pie_NTC_gammaM_fnd_ISNumTextChanging);
             c_pie_NTC_gammaMs_fnd = Numero(t, "gamma M (sisma)", c_pie_NTC_gammaMs_fnd_ISNumTextChanging);
 

@@ -6,9 +6,10 @@ namespace MideVan
     /// <summary>
     /// Dimensioni fisiche, unità di misura di ciascuna e conversioni tra unità.
     /// Le unità di una dimensione sono indicizzate: l'indice 0 è l'unità in cui il programma
-    /// tiene i valori (m, kN, kPa, gradi, s, ...), gli indici da 1 in poi sono le unità che si
-    /// possono scegliere (le enumerazioni Unita* ne danno i nomi). Lo stesso indice è quello che
-    /// le convenzioni (UMisConvenzioni.IndiceTipologia) e i controlli di immissione usano.
+    /// tiene i valori (cm, daN, daN/cm², daN/cm³, cm/s, gradi, s, ...), gli indici da 1 in poi
+    /// sono le unità che si possono scegliere (le enumerazioni Unita* ne danno i nomi). Lo stesso
+    /// indice è quello che le convenzioni (UMisConvenzioni.IndiceTipologia) e i controlli di
+    /// immissione usano: questi mostrano il valore nell'unità del loro indice.
     /// </summary>
     public static partial class UMis
     {
@@ -24,12 +25,12 @@ namespace MideVan
             Uno = 0,
             AngoloPiano = 1,
             Angolo = 1,
+            LengthL = 1,
             Lunghezza = 2,
-            LengthL = 2,
+            c_Cinematica = 2,
             Area = 3,
             Volume = 4,
             Massa = 5,
-            p_PesoVolMassa = 5,
             Forza = 6,
             Coppia = 7,
             CoppiaXForza = 7,
@@ -39,9 +40,9 @@ namespace MideVan
             Pressione = 9,
             PesoDiVolume = 10,
             PesoDiVol = 10,
+            p_PesoVolMassa = 10,
             Velocita = 11,
             m_Velocita = 11,
-            c_Cinematica = 11,
             Accelerazione = 12,
             Tempo = 13,
             l_Tempo = 13,
@@ -132,21 +133,22 @@ namespace MideVan
 
         private const double G = 9.80665;
 
-        // Per ogni dimensione: simbolo e valore dell'unità nelle unità del programma.
+        // Per ogni dimensione: simbolo e valore dell'unità in m, kN, kPa, s; l'unità 0 è quella del
+        // programma.
         private static readonly Dictionary<Dimensione, Unita[]> s_uni = new Dictionary<Dimensione, Unita[]>
         {
             { Dimensione.Nessuna, new[] { new Unita("", 1.0) } },
             { Dimensione.AngoloPiano, new[] { new Unita("°", 1.0), new Unita("°", 1.0), new Unita("rad", 180.0 / Math.PI) } },
-            { Dimensione.Lunghezza, new[] { new Unita("m", 1.0), new Unita("m", 1.0), new Unita("cm", 0.01), new Unita("mm", 0.001) } },
-            { Dimensione.Area, new[] { new Unita("m²", 1.0), new Unita("m²", 1.0), new Unita("cm²", 1e-4), new Unita("mm²", 1e-6) } },
-            { Dimensione.Volume, new[] { new Unita("m³", 1.0), new Unita("m³", 1.0), new Unita("cm³", 1e-6) } },
-            { Dimensione.Massa, new[] { new Unita("t", 1.0), new Unita("t", 1.0), new Unita("kg", 1e-3) } },
-            { Dimensione.Forza, new[] { new Unita("kN", 1.0), new Unita("kN", 1.0), new Unita("daN", 0.01), new Unita("N", 0.001), new Unita("kgf", G / 1000.0), new Unita("tf", G) } },
-            { Dimensione.Coppia, new[] { new Unita("kNm", 1.0), new Unita("kNm", 1.0), new Unita("daNm", 0.01), new Unita("Nm", 0.001), new Unita("kgfm", G / 1000.0), new Unita("tfm", G) } },
-            { Dimensione.Forza_Lunghezza, new[] { new Unita("kN/m", 1.0), new Unita("kN/m", 1.0), new Unita("daN/m", 0.01), new Unita("N/m", 0.001), new Unita("kgf/m", G / 1000.0), new Unita("gf/m", G / 1e6) } },
-            { Dimensione.Pressione, new[] { new Unita("kPa", 1.0), new Unita("kPa", 1.0), new Unita("MPa", 1000.0), new Unita("daN/cm²", 100.0), new Unita("kgf/cm²", G * 10.0), new Unita("N/mm²", 1000.0), new Unita("daN/mm²", 10000.0) } },
-            { Dimensione.PesoDiVolume, new[] { new Unita("kN/m³", 1.0), new Unita("kN/m³", 1.0), new Unita("daN/m³", 0.01), new Unita("N/m³", 0.001), new Unita("kgf/m³", G / 1000.0), new Unita("tf/m³", G), new Unita("gf/cm³", G), new Unita("daN/cm³", 1e4) } },
-            { Dimensione.Velocita, new[] { new Unita("m/s", 1.0), new Unita("mm/s", 0.001), new Unita("m/s", 1.0), new Unita("km/s", 1000.0) } },
+            { Dimensione.Lunghezza, new[] { new Unita("cm", 0.01), new Unita("m", 1.0), new Unita("cm", 0.01), new Unita("mm", 0.001) } },
+            { Dimensione.Area, new[] { new Unita("cm²", 1e-4), new Unita("m²", 1.0), new Unita("cm²", 1e-4), new Unita("mm²", 1e-6) } },
+            { Dimensione.Volume, new[] { new Unita("cm³", 1e-6), new Unita("m³", 1.0), new Unita("cm³", 1e-6) } },
+            { Dimensione.Massa, new[] { new Unita("kg", 1e-3), new Unita("t", 1.0), new Unita("kg", 1e-3) } },
+            { Dimensione.Forza, new[] { new Unita("daN", 0.01), new Unita("kN", 1.0), new Unita("daN", 0.01), new Unita("N", 0.001), new Unita("kgf", G / 1000.0), new Unita("tf", G) } },
+            { Dimensione.Coppia, new[] { new Unita("daNcm", 1e-4), new Unita("kNm", 1.0), new Unita("daNm", 0.01), new Unita("Nm", 0.001), new Unita("kgfm", G / 1000.0), new Unita("tfm", G) } },
+            { Dimensione.Forza_Lunghezza, new[] { new Unita("daN/cm", 1.0), new Unita("kN/m", 1.0), new Unita("daN/m", 0.01), new Unita("N/m", 0.001), new Unita("kgf/m", G / 1000.0), new Unita("gf/m", G / 1e6) } },
+            { Dimensione.Pressione, new[] { new Unita("daN/cm²", 100.0), new Unita("kPa", 1.0), new Unita("MPa", 1000.0), new Unita("daN/cm²", 100.0), new Unita("kgf/cm²", G * 10.0), new Unita("N/mm²", 1000.0), new Unita("daN/mm²", 10000.0) } },
+            { Dimensione.PesoDiVolume, new[] { new Unita("daN/cm³", 1e4), new Unita("kN/m³", 1.0), new Unita("daN/m³", 0.01), new Unita("N/m³", 0.001), new Unita("kgf/m³", G / 1000.0), new Unita("tf/m³", G), new Unita("gf/cm³", G), new Unita("daN/cm³", 1e4) } },
+            { Dimensione.Velocita, new[] { new Unita("cm/s", 0.01), new Unita("mm/s", 0.001), new Unita("m/s", 1.0), new Unita("km/s", 1000.0) } },
             { Dimensione.Accelerazione, new[] { new Unita("m/s²", 1.0), new Unita("m/s²", 1.0), new Unita("g", G) } },
             { Dimensione.Tempo, new[] { new Unita("s", 1.0), new Unita("s", 1.0), new Unita("min", 60.0), new Unita("h", 3600.0) } },
             { Dimensione.InversoPressione, new[] { new Unita("1/kPa", 1.0), new Unita("1/kPa", 1.0), new Unita("1/MPa", 0.001) } }
@@ -184,11 +186,27 @@ namespace MideVan
         }
 
         /// <summary>
-        /// Converte v dall'unità di indice da all'unità di indice a della dimensione.
+        /// Indice dell'unità scelta (da 1 in poi) più piccola della dimensione; 0 se non ce n'è.
+        /// </summary>
+        public static int IndiceUnitaMinima(Dimensione dim)
+        {
+            Unita[] u;
+            int im = 0;
+            if (s_uni.TryGetValue(dim, out u))
+                for (int i = 1; i < u.Length; i++)
+                    if (im == 0 || u[i].Fattore < u[im].Fattore)
+                        im = i;
+            return im;
+        }
+
+        /// <summary>
+        /// Converte v dall'unità di indice da all'unità di indice a della dimensione (tra unità
+        /// uguali il valore resta com'è).
         /// </summary>
         public static double Converti(double v, Dimensione dim, int da, int a)
         {
-            return v * UnitaDi(dim, da).Fattore / UnitaDi(dim, a).Fattore;
+            double fda = UnitaDi(dim, da).Fattore, fa = UnitaDi(dim, a).Fattore;
+            return fda == fa ? v : v * fda / fa;
         }
 
         public static double ConvertiLunghezza(double v, UnitaLunghezza da, UnitaLunghezza a)
@@ -306,11 +324,14 @@ namespace MideVan
         }
 
         /// <summary>
-        /// Indice dell'unità in cui le convenzioni scrivono la dimensione data (il tipo
-        /// accompagna la dimensione e non cambia l'unità).
+        /// Indice dell'unità in cui le convenzioni scrivono la dimensione data: le grandezze di
+        /// tipo Piccolo (per esempio il d50 di un terreno) nell'unità più piccola della
+        /// dimensione, le altre nell'unità del sistema.
         /// </summary>
         public int IndiceTipologia(UMis.Dimensione dim, UMis.TipoDimensione tipo)
         {
+            if (tipo == UMis.TipoDimensione.Piccolo)
+                return UMis.IndiceUnitaMinima(dim);
             return UMis.IndiceUnita(dim, m_sis.Simbolo(new UMisGrandezza(string.Empty, dim, tipo, 1.0)));
         }
 
