@@ -2071,7 +2071,7 @@ Partial Class CadutaMassi
         Me.c_gri_dy.Name = "c_gri_dy"
         Me.c_gri_dy.NumGrandezza = New MideVan.UMisGrandezza("", MideVan.UMis.Dimensione.c_Cinematica, MideVan.UMis.TipoDimensione.mm_Lunghezza, 1.0R)
         Me.c_gri_dy.NumValore = 50.0R
-        Me.c_gri_dy.Size = New System.Drawing.Size(40, 18)
+        Me.c_gri_dy.Size = New System.Drawing.Size(58, 18)
         Me.c_gri_dy.TabIndex = 69
         '
         'cb_spostVert
@@ -2105,7 +2105,7 @@ Partial Class CadutaMassi
         Me.c_gri_dx.Name = "c_gri_dx"
         Me.c_gri_dx.NumGrandezza = New MideVan.UMisGrandezza("", MideVan.UMis.Dimensione.c_Cinematica, MideVan.UMis.TipoDimensione.mm_Lunghezza, 1.0R)
         Me.c_gri_dx.NumValore = 50.0R
-        Me.c_gri_dx.Size = New System.Drawing.Size(40, 18)
+        Me.c_gri_dx.Size = New System.Drawing.Size(58, 18)
         Me.c_gri_dx.TabIndex = 67
         '
         'Label11
