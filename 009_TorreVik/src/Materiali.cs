@@ -24,9 +24,11 @@ namespace TorreVik
             // unità di misura da dati progetto
             c_cls_NTC_SLU_fck.NumIndiceUnita = Module1_mur.g_dp.UnitaMisura.get_IndiceTipologia(UMisConvenzioni.Tipologia.Pressione);
             c_cls_NTC_SLU_fcd.NumIndiceUnita = Module1_mur.g_dp.UnitaMisura.get_IndiceTipologia(UMisConvenzioni.Tipologia.Pressione);
+            c_cls_NTC_SLU_E.NumIndiceUnita = Module1_mur.g_dp.UnitaMisura.get_IndiceTipologia(UMisConvenzioni.Tipologia.Pressione);
             c_cls_NTC_gamma.NumIndiceUnita = Module1_mur.g_dp.UnitaMisura.get_IndiceTipologia(UMisConvenzioni.Tipologia.PesoSpecifico);
             c_cls_NTC_SLU_fck_fnd.NumIndiceUnita = Module1_mur.g_dp.UnitaMisura.get_IndiceTipologia(UMisConvenzioni.Tipologia.Pressione);
             c_cls_NTC_SLU_fcd_fnd.NumIndiceUnita = Module1_mur.g_dp.UnitaMisura.get_IndiceTipologia(UMisConvenzioni.Tipologia.Pressione);
+            c_cls_NTC_SLU_E_fnd.NumIndiceUnita = Module1_mur.g_dp.UnitaMisura.get_IndiceTipologia(UMisConvenzioni.Tipologia.Pressione);
             c_cls_NTC_gamma_fnd.NumIndiceUnita = Module1_mur.g_dp.UnitaMisura.get_IndiceTipologia(UMisConvenzioni.Tipologia.PesoSpecifico);
 
             c_acc_NTC_SLU_E.NumIndiceUnita = Module1_mur.g_dp.UnitaMisura.get_IndiceTipologia(UMisConvenzioni.Tipologia.Pressione);

@@ -138,10 +138,12 @@ namespace TorreVik
             c_cls_NTC_SLU_gammac = Numero(t, "gamma c", c_cls_NTC_SLU_gammac_ISNumTextChanging);
             c_cls_NTC_SLU_fcd = Numero(t, "fcd", null, UMisGrandezza.Pressione);
             c_cls_NTC_SLU_fcd.NumReadOnly = true;
-            c_cls_NTC_SLU_E = Numero(t, "E", c_cls_NTC_SLU_E_ISNumTextChanging);
+            c_cls_NTC_SLU_E = Numero(t, "E", c_cls_NTC_SLU_E_ISNumTextChanging, UMisGrandezza.Pressione);
             c_cls_NTC_SLU_Rf = Numero(t, "alfa cc", c_cls_NTC_SLU_Rf_ISNumTextChanging);
             c_cls_NTC_SLU_epsilonC2 = Numero(t, "eps c2", c_cls_NTC_SLU_epsilonC2_ISNumTextChanging);
+            c_cls_NTC_SLU_epsilonC2.NumOpzioni.Decimali = 4;
             c_cls_NTC_SLU_epsilonCu2 = Numero(t, "eps cu2", c_cls_NTC_SLU_epsilonCu2_ISNumTextChanging);
+            c_cls_NTC_SLU_epsilonCu2.NumOpzioni.Decimali = 4;
             t = Tabella(Panel3, DockStyle.Top);
             cb_cls_NTC_tipo_fnd = Lista(t, "Classe (fondazione)", cb_cls_NTC_tipo_fnd_SelectedIndexChanged);
             c_cls_NTC_descr_fnd = Testo(t, "Descrizione", c_cls_NTC_descr_fnd_TextChanged);
@@ -150,10 +152,12 @@ namespace TorreVik
             c_cls_NTC_SLU_gammac_fnd = Numero(t, "gamma c", c_cls_NTC_SLU_gammac_fnd_ISNumTextChanging);
             c_cls_NTC_SLU_fcd_fnd = Numero(t, "fcd", null, UMisGrandezza.Pressione);
             c_cls_NTC_SLU_fcd_fnd.NumReadOnly = true;
-            c_cls_NTC_SLU_E_fnd = Numero(t, "E", c_cls_NTC_SLU_E_fnd_ISNumTextChanging);
+            c_cls_NTC_SLU_E_fnd = Numero(t, "E", c_cls_NTC_SLU_E_fnd_ISNumTextChanging, UMisGrandezza.Pressione);
             c_cls_NTC_SLU_Rf_fnd = Numero(t, "alfa cc", c_cls_NTC_SLU_Rf_fnd_ISNumTextChanging);
             c_cls_NTC_SLU_epsilonC2_fnd = Numero(t, "eps c2", c_cls_NTC_SLU_epsilonC2_fnd_ISNumTextChanging);
+            c_cls_NTC_SLU_epsilonC2_fnd.NumOpzioni.Decimali = 4;
             c_cls_NTC_SLU_epsilonCu2_fnd = Numero(t, "eps cu2", c_cls_NTC_SLU_epsilonCu2_fnd_ISNumTextChanging);
+            c_cls_NTC_SLU_epsilonCu2_fnd.NumOpzioni.Decimali = 4;
 
             Panel4 = new Panel { Dock = DockStyle.Top, AutoSize = true };
             Panel5 = new Panel { Dock = DockStyle.Top, AutoSize = true };
