@@ -115,10 +115,10 @@ namespace TorreVik
 
             var corpo = new SplitContainer { Dock = DockStyle.Fill, SplitterDistance = 380 };
 
-            // calcestruzzo (fusto e fondazione) e acciaio
+            // calcestruzzo del fusto, acciaio e tiranti; calcestruzzo della fondazione
             TabControl1 = new TabControl { Dock = DockStyle.Fill };
             TabPage1 = new TabPage("Calcestruzzo") { AutoScroll = true };
-            TabPage2 = new TabPage("Acciaio") { AutoScroll = true };
+            TabPage2 = new TabPage("Calcestruzzo FONDAZIONE") { AutoScroll = true };
             TabControl1.TabPages.AddRange(new[] { TabPage1, TabPage2 });
             Label94 = new Label { Text = "- CALCESTRUZZO -", Dock = DockStyle.Top, TextAlign = ContentAlignment.MiddleCenter };
             Panel3 = new Panel { Dock = DockStyle.Top, AutoSize = true };
@@ -126,8 +126,12 @@ namespace TorreVik
             var usaf = new CheckBox { Text = "Calcestruzzo proprio della fondazione", AutoSize = true, Dock = DockStyle.Top };
             cb_cls_usa_fnd = usaf;
             cb_cls_usa_fnd.CheckedChanged += cb_cls_usa_fnd_CheckedChanged;
-            TabPage1.Controls.Add(Panel3);
-            TabPage1.Controls.Add(cb_cls_usa_fnd);
+            TabPage2.Controls.Add(Panel3);
+            TabPage2.Controls.Add(cb_cls_usa_fnd);
+            Panel4 = new Panel { Dock = DockStyle.Top, AutoSize = true };
+            Panel5 = new Panel { Dock = DockStyle.Top, AutoSize = true };
+            TabPage1.Controls.Add(Panel4);
+            TabPage1.Controls.Add(Panel5);
             TabPage1.Controls.Add(Panel1);
             TabPage1.Controls.Add(Label94);
             var t = Tabella(Panel1, DockStyle.Top);
@@ -159,10 +163,6 @@ namespace TorreVik
             c_cls_NTC_SLU_epsilonCu2_fnd = Numero(t, "eps cu2", c_cls_NTC_SLU_epsilonCu2_fnd_ISNumTextChanging);
             c_cls_NTC_SLU_epsilonCu2_fnd.NumOpzioni.Decimali = 4;
 
-            Panel4 = new Panel { Dock = DockStyle.Top, AutoSize = true };
-            Panel5 = new Panel { Dock = DockStyle.Top, AutoSize = true };
-            TabPage2.Controls.Add(Panel4);
-            TabPage2.Controls.Add(Panel5);
             t = Tabella(Panel5, DockStyle.Top);
             cb_acc_NTC_tipo = Lista(t, "Classe", cb_acc_EC_tipo_SelectedIndexChanged);
             c_acc_NTC_descr = Testo(t, "Descrizione", c_acc_NTC_descr_TextChanged);
@@ -171,7 +171,9 @@ namespace TorreVik
             c_acc_NTC_SLU_f1k = Numero(t, "ftk", c_acc_NTC_SLU_f1k_ISNumTextChanging, UMisGrandezza.Pressione);
             c_acc_NTC_SLU_gammaS = Numero(t, "gamma s", c_acc_NTC_SLU_gammaS_ISNumTextChanging);
             c_acc_NTC_SLU_epsilonYd = Numero(t, "eps yd", c_acc_NTC_SLU_epsilonYd_ISNumTextChanging);
+            c_acc_NTC_SLU_epsilonYd.NumOpzioni.Decimali = 4;
             c_acc_NTC_SLU_epsilonUd = Numero(t, "eps ud", c_acc_NTC_SLU_epsilonUd_ISNumTextChanging);
+            c_acc_NTC_SLU_epsilonUd.NumOpzioni.Decimali = 4;
             c_acc_NTC_SLU_fyd = Numero(t, "fyd", null, UMisGrandezza.Pressione);
             c_acc_NTC_SLU_fud = Numero(t, "fud", null, UMisGrandezza.Pressione);
             c_acc_NTC_SLU_fyd.NumReadOnly = true;
