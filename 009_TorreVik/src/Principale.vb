@@ -96,7 +96,11 @@ Partial Class Principale
         ImpostaCasiDefault()
     End Sub
 
-    ''' <summary>Ferri verticali sui due paramenti (Ø14/20) e ferri della fondazione sopra e sotto (Ø14/20).</summary>
+    ''' <summary>
+    ''' Ferri verticali sui due paramenti (Ø14/20) e ferri della fondazione sopra e sotto (Ø14/20), dalla
+    ''' geometria; come nel dialogo dei materiali, il muro in muratura non ne ha e il fusto in muratura
+    ''' tiene solo quelli della fondazione.
+    ''' </summary>
     Friend Shared Sub ArmaturaDefault()
         Module1.AggiornaGeometria()
         Dim H As Double = co3_h_tot_()
@@ -117,6 +121,8 @@ Partial Class Principale
             fe1_tipfer(f) = If(f < 2, "ferrifusto", "ferrifond")
             fe1_etiche(f) = "Ø14/20"
         Next
+        If ESG1_tipo = Tipo_Muro.a_muratura Then fe1_nrofor = 0
+        If ESG1_tipo = Tipo_Muro.a_fusmur_fonca Then Module1.Elimina_Ferro(0) : Module1.Elimina_Ferro(0)
     End Sub
 
     Private Shared Function AscissaMonte(ByVal z As Double) As Double
@@ -283,6 +289,8 @@ Partial Class Principale
         Dim c As Campo = m_campi(e.RowIndex)
         If c.Scrivi Is Nothing Then Return
         c.Scrivi(Numero(gri_dati.Rows(e.RowIndex).Cells(2).Value))
+        ' i ferri seguono la geometria scritta
+        If c.Gruppo = "Geometria" Then ArmaturaDefault()
         gri_dati.Rows(e.RowIndex).Cells(2).Value = c.Leggi().ToString
     End Sub
 

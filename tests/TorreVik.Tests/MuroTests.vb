@@ -187,6 +187,25 @@ Public Class MuroTests
         End Using
     End Sub
 
+    ' L'altezza del fusto scritta nella tabella dei dati (400 -> 600 cm): i ferri del fusto arrivano
+    ' alla nuova base e la verifica a flessione al piede li conta (Mrd >= As fyd 0,9 d).
+    <Fact>
+    Public Sub Dati_IFerriDelFustoSeguonoLAltezzaScritta()
+        Principale.NuovoMuro()
+        Using f As New Principale
+            f.Show()
+            f.gri_dati.CurrentCell = f.gri_dati.Rows(2).Cells(2)
+            f.gri_dati.BeginEdit(True)
+            f.gri_dati.EditingControl.Text = "600"
+            Assert.True(f.Calcola())
+            Assert.Equal(600, ESG1_elev_conc_h(0))
+            Assert.True(fe1_Zfor(0, 1) < -600 AndAlso fe1_Zfor(1, 1) < -600)
+            Dim i As Integer = Array.FindIndex(RIS_quo_elv, Function(z) Math.Abs(z + 600) < 0.001)
+            Dim d As Double = 50 - cp1_Cprf - 0.7
+            Assert.True(RIS_sol_elv_SMomResPos(i, Caso(tipo_cas.SLU)) >= 5 * Math.PI * 1.4 ^ 2 / 4 * MAT1_NTC_acc_fyd * 0.9 * d)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub CasiPredefinitiNTC_CoefficientiDelleTabelle()
         Principale.NuovoMuro()
