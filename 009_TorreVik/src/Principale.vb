@@ -74,6 +74,9 @@ Partial Class Principale
         MAT1_NTC_cls_gammac = 1.5 : MAT1_NTC_cls_alfacc = 0.85 : MAT1_NTC_cls_gamma = 0.0025
         MAT1_EC_cls_gammac = 1.5 : MAT1_EC_cls_alfacc = 0.85
         Module1.CalcolaValoriCls(4)
+        MAT1_NTC_cls_gammac_fnd = 1.5 : MAT1_NTC_cls_alfacc_fnd = 0.85 : MAT1_NTC_cls_gamma_fnd = 0.0025
+        MAT1_EC_cls_gammac_fnd = 1.5 : MAT1_EC_cls_alfacc_fnd = 0.85
+        Module1.CalcolaValoriCls_fnd(4)
         MAT1_NTC_acc_gammaS = 1.15 : MAT1_EC_acc_gammaS = 1.15
         Module1.CalcolaValoriAcc(1)
         MAT1_NTC_tirt_Tmax_usato = 0 : MAT1_EC_tirt_Tmax_usato = 0
@@ -291,7 +294,10 @@ Partial Class Principale
         c.Scrivi(Numero(gri_dati.Rows(e.RowIndex).Cells(2).Value))
         ' i ferri seguono la geometria scritta
         If c.Gruppo = "Geometria" Then ArmaturaDefault()
-        gri_dati.Rows(e.RowIndex).Cells(2).Value = c.Leggi().ToString
+        ' i dati che ne seguono (quota di valle dall'altezza, ...) si mostrano di nuovo
+        For i As Integer = 0 To m_campi.Count - 1
+            gri_dati.Rows(i).Cells(2).Value = m_campi(i).Leggi().ToString
+        Next
     End Sub
 
     ''' <summary>Terreni e strati dalla tabella: un terreno per strato, nell'ordine delle righe.</summary>
