@@ -103,9 +103,10 @@ Partial Public Class Principale
 
 	Private Sub m_minicad_DragEnter(ByVal sender As Object, ByVal e As DragEventArgs) Handles m_minicad.DragEnter
 		If (e.Data.GetDataPresent(GetType(ScaRinLista))) OrElse (e.Data.GetDataPresent(GetType(InterventoLista))) OrElse (e.Data.GetDataPresent(GetType(TerreniLista))) Then
-			' KeyState bit 1 is the left mouse button, so only a left-button drag is accepted, and
-			' only as a copy. The effect is None if the source does not allow copying.
-			If (e.KeyState And 1) = 1 Then
+			' Only a left-button drag is accepted, and only as a copy: KeyState bit 1 is the left
+			' button, or Control.MouseButtons where the drag hands KeyState 0 (Mono's X11 drag and drop).
+			' The effect is None if the source does not allow copying.
+			If (e.KeyState And 1) = 1 OrElse (Control.MouseButtons And MouseButtons.Left) = MouseButtons.Left Then
 				e.Effect = e.AllowedEffect And DragDropEffects.Copy
 			Else
 				e.Effect = DragDropEffects.None

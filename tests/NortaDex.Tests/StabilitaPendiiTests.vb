@@ -159,6 +159,29 @@ Public Class StabilitaPendiiTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Interventi: un tirante trascinato col tasto sinistro sulla scarpata è accettato come copia
+    ''' e posto sul piano campagna all'ascissa del rilascio.
+    ''' </summary>
+    <Fact>
+    Public Sub Trascinamento_TiranteSullaScarpata()
+        Using f As New Principale
+            f.Show()
+            CuneoPiano()
+            gp_ntir = 0
+            Dim p As Point = f.m_minicad.PointToScreen(f.m_minicad.CadPuntoFormDaReale(27.5, 12))
+            Dim e As New DragEventArgs(New DataObject(New InterventoLista(InsIntervento.tirante, 0)), 1, p.X, p.Y, DragDropEffects.All, DragDropEffects.None)
+            Dim solleva = Sub(evento As String) GetType(Control).GetMethod(evento, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.m_minicad, New Object() {e})
+            solleva("OnDragEnter")
+            Assert.Equal(DragDropEffects.Copy, e.Effect)
+            Assert.Equal({"Aggiunto un tirante"}, Rispondi(Sub() solleva("OnDragDrop")))
+
+            Assert.Equal(1, gp_ntir)
+            Assert.InRange(gp_xtir(0), 27.0, 28.0)
+            Assert.Equal(20 - (gp_xtir(0) - 20) / 1.5, gp_ytir(0), 6)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Relazione_RiportaIFattoriMinimiEIlTirante()
         Using f As New Principale
