@@ -130,12 +130,12 @@ Partial Public Class Principale
 					' At most 20 backfills; Return skips the redraw because nothing was added.
 					If gp_nrin < 20 Then
 						AggiungiRinterro(punrif.x, punrif.y, srt.Indice)
-						If ControllaRinterro(srt.Indice) = False Then
-							' The backfill name is read through gp_punrin, unlike the other items,
-							' which index their name arrays directly with srt.Indice.
-							MessageBox.Show("Posizione del rinterro " & gp_rinnom(gp_punrin(srt.Indice)) & " non valida." & vbCrLf & "Non verrà considerato in fase di calcolo", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Warning)
+						If ControllaRinterro(gp_nrin - 1) = False Then
+							' The check is of the backfill just added; its name is read through gp_punrin,
+							' unlike the other items, which index their name arrays directly with srt.Indice.
+							MessageBox.Show("Posizione del rinterro " & gp_rinnom(gp_punrin(gp_nrin - 1)) & " non valida." & vbCrLf & "Non verrà considerato in fase di calcolo", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Warning)
 						Else
-							MessageBox.Show("Posizione del rinterro " & gp_rinnom(gp_punrin(srt.Indice)) & " valida." & vbCrLf & "Verrà considerato in fase di calcolo.", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Information)
+							MessageBox.Show("Posizione del rinterro " & gp_rinnom(gp_punrin(gp_nrin - 1)) & " valida." & vbCrLf & "Verrà considerato in fase di calcolo.", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Information)
 						End If
 					Else
 						MessageBox.Show("E' stato inserito il numero massimo previsto di rinterri.", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Warning)
@@ -155,7 +155,7 @@ Partial Public Class Principale
 					' keep the dropped y.
 					punrif.y = TrovaySuperiore(punrif.x)
 					AggiungiMuro(punrif.x, punrif.y, srt.Indice)
-					If ControllaMuro(srt.Indice) = False Then
+					If ControllaMuro(gp_nmur - 1) = False Then
 						MessageBox.Show("Posizione del muro " & gp_murnom(srt.Indice) & " non valida." & vbCrLf & "Non verrà considerato in fase di calcolo", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Warning)
 					Else
 						MessageBox.Show("Posizione del muro " & gp_murnom(srt.Indice) & " valida." & vbCrLf & "Verrà considerato in fase di calcolo.", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -166,7 +166,7 @@ Partial Public Class Principale
 
 				Case InsIntervento.terrarinf
 					AggiungiTerraRinforzata(punrif.x, punrif.y, srt.Indice)
-					If ControllaTerraRinforzata(srt.Indice) = False Then
+					If ControllaTerraRinforzata(gp_nter - 1) = False Then
 						MessageBox.Show("Posizione della terra rinforzata " & gp_ternom(srt.Indice) & " non valida" & vbCrLf & " perchè si deve trovare tutta all'interno del pendio." & vbCrLf & "Non verrà considerata in fase di calcolo.", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Warning)
 					Else
 						MessageBox.Show("Posizione della terra rinforzata " & gp_ternom(srt.Indice) & " valida." & vbCrLf & "Verrà considerata in fase di calcolo.", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Information)
@@ -175,7 +175,7 @@ Partial Public Class Principale
 					' At most 30 benchings; Return skips the redraw because nothing was added.
 					If gp_ngra < 30 Then
 						AggiungiGradone(punrif.x, punrif.y, srt.Indice)
-						If ControllaGradonatura(srt.Indice) = False Then
+						If ControllaGradonatura(gp_ngra - 1) = False Then
 
 							MessageBox.Show("Posizione della gradonatura " & gp_granom(srt.Indice) & " non valida." & vbCrLf & "Non verrà considerata in fase di calcolo", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Warning)
 						Else

@@ -159,26 +159,35 @@ Public Class StabilitaPendiiTests
         End Using
     End Sub
 
+    ' Trascina dato col tasto sinistro sul disegno di f e lo rilascia in (x;y): i messaggi del rilascio.
+    Private Shared Function Trascina(ByVal f As Principale, ByVal dato As Object, ByVal x As Double, ByVal y As Double) As List(Of String)
+        Dim p As Point = f.m_minicad.PointToScreen(f.m_minicad.CadPuntoFormDaReale(x, y))
+        Dim e As New DragEventArgs(New DataObject(dato), 1, p.X, p.Y, DragDropEffects.All, DragDropEffects.None)
+        Dim solleva = Sub(evento As String) GetType(Control).GetMethod(evento, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.m_minicad, New Object() {e})
+        solleva("OnDragEnter")
+        Assert.Equal(DragDropEffects.Copy, e.Effect)
+        Return Rispondi(Sub() solleva("OnDragDrop"))
+    End Function
+
     ''' <summary>
-    ''' Interventi: un tirante trascinato col tasto sinistro sulla scarpata è accettato come copia
-    ''' e posto sul piano campagna all'ascissa del rilascio.
+    ''' Interventi e rinterri trascinati col tasto sinistro sul disegno, accettati come copia: il
+    ''' tirante sta sul piano campagna all'ascissa del rilascio; la posizione giudicata è quella del
+    ''' rinterro appena posato (il secondo, sotto il piano di valle, non è valido).
     ''' </summary>
     <Fact>
-    Public Sub Trascinamento_TiranteSullaScarpata()
+    Public Sub Trascinamento_TiranteERinterri()
         Using f As New Principale
             f.Show()
             CuneoPiano()
-            gp_ntir = 0
-            Dim p As Point = f.m_minicad.PointToScreen(f.m_minicad.CadPuntoFormDaReale(27.5, 12))
-            Dim e As New DragEventArgs(New DataObject(New InterventoLista(InsIntervento.tirante, 0)), 1, p.X, p.Y, DragDropEffects.All, DragDropEffects.None)
-            Dim solleva = Sub(evento As String) GetType(Control).GetMethod(evento, Reflection.BindingFlags.Instance Or Reflection.BindingFlags.NonPublic).Invoke(f.m_minicad, New Object() {e})
-            solleva("OnDragEnter")
-            Assert.Equal(DragDropEffects.Copy, e.Effect)
-            Assert.Equal({"Aggiunto un tirante"}, Rispondi(Sub() solleva("OnDragDrop")))
-
+            gp_ntir = 0 : gp_nrin = 0
+            Assert.Equal({"Aggiunto un tirante"}, Trascina(f, New InterventoLista(InsIntervento.tirante, 0), 27.5, 12))
             Assert.Equal(1, gp_ntir)
             Assert.InRange(gp_xtir(0), 27.0, 28.0)
             Assert.Equal(20 - (gp_xtir(0) - 20) / 1.5, gp_ytir(0), 6)
+
+            Assert.StartsWith("Posizione del rinterro Rinterro 1 valida", Trascina(f, New ScaRinLista(0, 0), 50, 10).Last)
+            Assert.StartsWith("Posizione del rinterro Rinterro 1 non valida", Trascina(f, New ScaRinLista(0, 0), 50, 5).Last)
+            Assert.Equal(2, gp_nrin)
         End Using
     End Sub
 
