@@ -14,7 +14,7 @@ Module ModuloCalcolo
         Return CAS1_tipo(ic) = tipo_cas.Caratteristica OrElse CAS1_tipo(ic) = tipo_cas.Frequente OrElse CAS1_tipo(ic) = tipo_cas.Quasi_Perm
     End Function
 
-    ''' <summary>Materiali calcestruzzo e acciaio (del fusto o della fondazione) nel formato del calcolatore.</summary>
+    ''' <summary>Materiali calcestruzzo e acciaio (del fusto o della fondazione) nel formato del calcolatore: classe 16 e acciaio 2, i valori scelti.</summary>
     Private Sub ImpostaMateriale(ByVal mat As materiali08_dati, ByVal fondazione As Boolean)
         Dim fck, gc, ac, e2, eu, fyk, gs, es, ft, eud As Double
         Dim dcls, dacc As String
@@ -45,7 +45,7 @@ Module ModuloCalcolo
         If es <= 0 Then es = 2000000
         Dim k As Double = If(fyk > 0 AndAlso ft > fyk, ft / fyk, 1.0)
         Dim euk As Double = If(eud > 0, eud / 0.9, 0.075)
-        mat.m83_impostaMateriale(0, 0.000012, 0, gc, dcls, fck, e2, eu, ac, 1, 1, gs, dacc, fyk, es, k, euk, 15, 0.8 * fyk)
+        mat.m83_impostaMateriale(0, 0.000012, 16, gc, dcls, fck, e2, eu, ac, 1, 2, gs, dacc, fyk, es, k, euk, 15, 0.8 * fyk)
     End Sub
 
     ''' <summary>Inserisce n ferri di area a ciascuno distribuiti nella larghezza b (da z0) alla quota y.</summary>

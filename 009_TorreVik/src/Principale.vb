@@ -90,8 +90,8 @@ Partial Class Principale
         SSM1_Si = False
 
         ArmaturaDefault()
-        CentriDefault(-100, 300, 100, 3)
-        STB1_Ctr_rg_ini = 500 : STB1_Ctr_rg_pas = 100 : STB1_Ctr_rg_num = 4 : STB1_Ctr_sd_lm = 50
+        CerchiDefault()
+        STB1_Ctr_sd_lm = 50
         STB1_Ctr_met_fel = 1 : STB1_Ctr_met_bis = 1
 
         Module1.AggiornaGeometria()
@@ -135,6 +135,17 @@ Partial Class Principale
         Next
         Return poldb_prfM_muro.Vertice(0).x
     End Function
+
+    ''' <summary>
+    ''' Centri (maglia 3 x 3) e raggi della stabilità globale in proporzione all'altezza del muro
+    ''' con la fondazione, come quelli del muro di esempio alto 450 cm, così che i cerchi passino
+    ''' sotto la fondazione.
+    ''' </summary>
+    Friend Shared Sub CerchiDefault()
+        Dim k As Double = -cp2_cz(3, 0) / 450
+        CentriDefault(Math.Round(-100 * k), Math.Round(300 * k), Math.Round(100 * k), 3)
+        STB1_Ctr_rg_ini = Math.Round(500 * k) : STB1_Ctr_rg_pas = Math.Round(100 * k) : STB1_Ctr_rg_num = 4
+    End Sub
 
     ''' <summary>Maglia n x n di centri a partire da (x0, z0) con passo p.</summary>
     Friend Shared Sub CentriDefault(ByVal x0 As Double, ByVal z0 As Double, ByVal p As Double, ByVal n As Integer)
@@ -292,8 +303,8 @@ Partial Class Principale
         Dim c As Campo = m_campi(e.RowIndex)
         If c.Scrivi Is Nothing Then Return
         c.Scrivi(Numero(gri_dati.Rows(e.RowIndex).Cells(2).Value))
-        ' i ferri seguono la geometria scritta
-        If c.Gruppo = "Geometria" Then ArmaturaDefault()
+        ' i ferri e i cerchi della stabilità globale seguono la geometria scritta
+        If c.Gruppo = "Geometria" Then ArmaturaDefault() : CerchiDefault()
         ' i dati che ne seguono (quota di valle dall'altezza, ...) si mostrano di nuovo
         For i As Integer = 0 To m_campi.Count - 1
             gri_dati.Rows(i).Cells(2).Value = m_campi(i).Leggi().ToString

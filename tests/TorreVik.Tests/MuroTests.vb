@@ -272,4 +272,53 @@ Public Class MuroTests
         End Using
     End Sub
 
+    ' La classe del calcestruzzo (fusto e fondazione) e l'acciaio scelti arrivano alle verifiche a
+    ' flessione e delle tensioni. Fondazione a x = -100 (N = 0), C25/30: a mano, con parabola-rettangolo
+    ' e acciaio incrudente fino a eud (asse neutro a 3,85 cm), MRd = 1 449 299 daN cm.
+    <Fact>
+    Public Sub Materiali_ClasseEAcciaioScelti_ArrivanoAlleVerifiche()
+        Principale.NuovoMuro()
+        Dim ic As Integer = Caso(tipo_cas.SLU), iq As Integer = Caso(tipo_cas.Quasi_Perm)
+        Dim leggi = Function() As Double()
+                        Using f As Principale = Calcola()
+                            Dim i As Integer = Array.FindIndex(RIS_quo_elv, Function(z) Math.Abs(z + 400) < 0.001)
+                            Dim j As Integer = Array.FindIndex(RIS_quo_fnd, Function(x) Math.Abs(x + 100) < 0.001)
+                            Return {RIS_sol_elv_SMomResPos(i, ic), RIS_sol_fnd_SMomResPos(j, ic), RIS_sol_elv_S_Mom_fs(i, iq)}
+                        End Using
+                    End Function
+        Dim c25() As Double = leggi()
+        Assert.Equal(1, c25(1) / 1449299, 4)
+        Module1.CalcolaValoriCls(NorNTC14gen08.ClasseCLS.C32_40 - 1)
+        Module1.CalcolaValoriCls_fnd(NorNTC14gen08.ClasseCLS.C32_40 - 1)
+        Dim c32() As Double = leggi()
+        For k As Integer = 0 To 2
+            Assert.True(c32(k) > c25(k))
+        Next
+        ' acciaio dell'utente con fyk 3800 daN/cm2
+        MAT1_NTC_acc_fyk = 3800 : Module1.CalcolaValoriAcc(0)
+        Dim acc() As Double = leggi()
+        Assert.True(acc(0) < c32(0) AndAlso acc(1) < c32(1))
+    End Sub
+
+    ' L'altezza del fusto scritta nella tabella dei dati (400 -> 600 cm): i centri e i raggi della
+    ' stabilità globale seguono il muro, un cerchio passa sotto la fondazione e la verifica si esegue;
+    ' quelli del muro di esempio restano (fs 1,03).
+    <Fact>
+    Public Sub Dati_ICerchiDellaStabilitaGlobaleSeguonoLAltezzaScritta()
+        Principale.NuovoMuro()
+        Using f As New Principale
+            f.Show()
+            Assert.True(f.Calcola())
+            Dim icg As Integer = Caso(tipo_cas.SLU_GEO)
+            Assert.Equal(1.03, Math.Round(RIS_Sp_FsCen(icg, RIS_Sp_Ic(icg)), 2))
+            f.gri_dati.CurrentCell = f.gri_dati.Rows(2).Cells(2)
+            f.gri_dati.BeginEdit(True)
+            f.gri_dati.EditingControl.Text = "600"
+            Assert.True(f.Calcola())
+            Dim rmax As Double = STB1_Ctr_rg_ini + (STB1_Ctr_rg_num - 1) * STB1_Ctr_rg_pas
+            Assert.True(STB1_Ctr_z(0) - rmax < cp2_cz(3, 0))
+            Assert.True(RIS_Sp_FsCen(icg, RIS_Sp_Ic(icg)) > 0)
+        End Using
+    End Sub
+
 End Class
