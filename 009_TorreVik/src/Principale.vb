@@ -186,7 +186,8 @@ Partial Class Principale
         g = "Terreno"
         Aggiungi(g, "Quota del piano di valle [cm]", Function() If(TRF1_prf_V_num > 0, TRF1_prf_V_z(0), -co3_h_tot_()),
                  Sub(v)
-                     TRF1_prf_V_num = 1 : TRF1_prf_V_z(0) = v : TRF1_prf_V_x(0) = -100000
+                     ' il piano di valle scritto si estende quanto quello non scritto: 3 (H + fondazione) + 1000 cm
+                     TRF1_prf_V_num = 1 : TRF1_prf_V_z(0) = v : TRF1_prf_V_x(0) = Module1.CalcolaXprfV(v) + 3 * cp2_cz(3, 0) - 1000
                  End Sub)
         Aggiungi(g, "Falda (0 assente, 1 presente)", Function() If(TRF1_fld_si, 1, 0), Sub(v) TRF1_fld_si = (v <> 0))
         Aggiungi(g, "Quota della falda [cm]", Function() TRF1_fld_h_M, Sub(v)

@@ -321,4 +321,24 @@ Public Class MuroTests
         End Using
     End Sub
 
+    ' Issue 34: la quota di valle scritta nella tabella (-350, piede interrato di 50 cm) stende il
+    ' piano di valle quanto quello non scritto, 3 (H + fondazione) + 1000 cm oltre il paramento;
+    ' la stabilità globale resta 1,15.
+    <Fact>
+    Public Sub Dati_LaQuotaDiValleScrittaTieneLEstensioneDelPianoDiValle()
+        Principale.NuovoMuro()
+        Using f As New Principale
+            f.Show()
+            f.gri_dati.CurrentCell = f.gri_dati.Rows(10).Cells(2)
+            f.gri_dati.BeginEdit(True)
+            f.gri_dati.EditingControl.Text = "-350"
+            Assert.True(f.Calcola())
+            Dim xv As Double = poldb_prfV.Vertice(0).x - (3 * 450 + 1000)
+            Assert.Equal(xv, TRF1_prf_V_x(0), 6)
+            Assert.Equal(xv, poldb_prfV.Vertice(poldb_prfV.NumVertici - 1).x, 6)
+            Dim icg As Integer = Caso(tipo_cas.SLU_GEO)
+            Assert.Equal(1.15, Math.Round(RIS_Sp_FsCen(icg, RIS_Sp_Ic(icg)), 2))
+        End Using
+    End Sub
+
 End Class
