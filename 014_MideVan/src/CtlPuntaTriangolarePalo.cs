@@ -290,12 +290,12 @@ namespace MideVan
             return true;
         }
         /// <summary>
-        /// A null left operand always yields false, even when b is also null. So a == null is false
-        /// for a null a, and != is then true.
+        /// A null left operand yields true only when b is also null. So a == null is true
+        /// for a null a, and != is then false.
         /// </summary>
         public static bool operator ==(CtlPuntaTriangolarePalo a, CtlPuntaTriangolarePalo b)
         {
-            if ((object)a == null) return false;
+            if ((object)a == null) return ((object)b == null);
             return a.Equals(b);
         }
         public static bool operator !=(CtlPuntaTriangolarePalo a, CtlPuntaTriangolarePalo b)
