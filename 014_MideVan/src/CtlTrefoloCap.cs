@@ -159,9 +159,9 @@ namespace MideVan {
 		}
 
 		public static bool operator ==(CtlTrefoloCap a, CtlTrefoloCap b) {
-			// With a null on the left the result is false, even when both operands are null; a
+			// With a null on the left the result is true only when both operands are null; a
 			// null on the right goes to Equals.
-			if ((object) a == null) return false;
+			if ((object) a == null) return (object) b == null;
 			return a.Equals(b);
 		}
 
