@@ -347,12 +347,12 @@ namespace MideVan
             return true;
         }
         /// <summary>
-        /// A null left side always gives false, including null == null, and so != gives true in
-        /// that case.
+        /// A null left side gives true only when the right side is also null, and so != gives
+        /// false in that case.
         /// </summary>
         public static bool operator ==(CtlTuboConElicaPalo a, CtlTuboConElicaPalo b)
         {
-            if ((object)a == null) return false;
+            if ((object)a == null) return ((object)b == null);
             return a.Equals(b);
         }
         public static bool operator !=(CtlTuboConElicaPalo a, CtlTuboConElicaPalo b)
