@@ -547,16 +547,28 @@ namespace MideVan
             mv  = ( p0 - p0s ) * vs;
             // The net tangential acceleration is the driving part plus the signed friction.
             at = mat + maf;
+            if ( mvt == 0.0 && System.Math.Abs( maf ) >= System.Math.Abs( mat ) )
+                at = 0.0;
             double  vu, au;
             vu = 0.0;
             au = 0.0;
             // The ref outputs are position then speed, so vu receives the 1d position and au the
             // speed.
-            MotoUniAccelerato( mv, mvt, at, t, ref vu, ref au );
+            if ( mvt * at < 0.0 && t > - mvt / at )
+            {
+                double  ts = - mvt / at;
+                MotoUniAccelerato( mv, mvt, at, ts, ref vu, ref au );
+                at = 0.0;
+                if ( System.Math.Abs( mat ) > System.Math.Abs( maf ) )
+                    at = mat - System.Math.Sign( mat ) * System.Math.Abs( maf );
+                MotoUniAccelerato( vu, 0.0, at, t - ts, ref vu, ref au );
+            }
+            else
+                MotoUniAccelerato( mv, mvt, at, t, ref vu, ref au );
             // The position is rebuilt from p0s, so pt always lies on the segment's line.
             pt = p0s + vs * vu;
-            // The friction acceleration stays fixed for all of t. Past the instant the speed
-            // reaches zero, the formula carries on, and the body moves backward.
+            // Past the instant the speed reaches zero, the body restarts from rest and moves
+            // only if the push exceeds friction.
             vt = au * vs;
         }
 
@@ -584,13 +596,15 @@ namespace MideVan
             MotoScorrimento( v0, a, vnp, fi, ref frictMvt, ref frictMat, ref frictMaf, prec );
             // valori del moto.
             frictM  = frictMat + frictMaf;
+            if ( frictMvt.Modulo2 < prec && frictMaf.Modulo2 >= frictMat.Modulo2 )
+                frictM = G3dVettore.Zero;
             direction   = G3dVettore.Zero;
-            // A moving body follows its tangential velocity. A body at rest follows the net
-            // tangential acceleration, driving part plus friction.
+            // A moving body follows its tangential velocity. A body at rest follows the
+            // tangential push.
             if ( frictMvt.Modulo2 >= prec )  // se la velocità è diversa oppure non è diversa e c'è forza di attrito si segue la velocità.
                 direction = frictMvt;
             else
-                direction = frictM;
+                direction = frictMat;
             direction.Versore();
             // posizione del moto
             double  vu, au;
@@ -600,6 +614,15 @@ namespace MideVan
             acc = frictM * direction;
             vu = 0.0;
             au = 0.0;
+            if ( changeForce * acc < 0.0 && t > - changeForce / acc )
+            {
+                // Past the instant the speed reaches zero, the body restarts from rest where it
+                // stopped.
+                double  ts = - changeForce / acc;
+                MideVan.Fis.MotoUniAccelerato( 0.0, changeForce, acc, ts, ref vu, ref au );
+                MotoScorrimento( p0 + direction * vu, G3dVettore.Zero, a, vnp, fi, t - ts, ref pt, ref vt, prec );
+                return;
+            }
             MideVan.Fis.MotoUniAccelerato( 0.0, changeForce, acc, t, ref vu, ref au );
             // The path is a straight line from p0 along direction, and curvature from a sideways
             // acceleration is not modelled.
