@@ -315,7 +315,7 @@ namespace MideVan
 		public static bool operator ==(Fs2EleAstaNonLin a, Fs2EleAstaNonLin b)
 		{
 			if (a is null)
-				return false;
+				return b is null;
 			return a.Equals(b);
 			}
 		public static bool operator !=(Fs2EleAstaNonLin a, Fs2EleAstaNonLin b)
