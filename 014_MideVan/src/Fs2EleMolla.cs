@@ -80,7 +80,7 @@ namespace MideVan
 		public static bool operator ==(Fs2EleMolla a, Fs2EleMolla b)
 		{
 			if (a is null)
-				return false;
+				return b is null;
 			return a.Equals(b);
 			}
 		public static bool operator !=(Fs2EleMolla a, Fs2EleMolla b)
