@@ -711,9 +711,9 @@ namespace MideVan
         // special
         public static bool operator ==(Fs2EleTraveWinkler a, Fs2EleTraveWinkler b)
         {
-            // A null left side always compares unequal, even to another null.
+            // A null left side compares equal only to another null.
             if (((object)a == null))
-                return false;
+                return (object)b == null;
             return a.Equals(b);
         }
         public static bool operator !=(Fs2EleTraveWinkler a, Fs2EleTraveWinkler b)
