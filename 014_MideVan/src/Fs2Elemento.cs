@@ -142,7 +142,7 @@ namespace MideVan
 		public static bool operator ==(Fs2Elemento a, Fs2Elemento b)
 		{
 			if (a is null)
-				return false;
+				return b is null;
 			return a.Equals(b);
 			}
 		public static bool operator !=(Fs2Elemento a, Fs2Elemento b)
