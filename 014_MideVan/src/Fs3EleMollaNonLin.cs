@@ -124,6 +124,24 @@ namespace MideVan
                 m_lty.CalcolaDySuDxMinMax(ref dmin, ref dmax);
                 m_kty = dmax;
             }
+            if (m_ktz <= 0 && m_ltz != null)
+            {
+                double dmin = 0, dmax = 0;
+                m_ltz.CalcolaDySuDxMinMax(ref dmin, ref dmax);
+                m_ktz = dmax;
+            }
+            if (m_krx <= 0 && m_lrx != null)
+            {
+                double dmin = 0, dmax = 0;
+                m_lrx.CalcolaDySuDxMinMax(ref dmin, ref dmax);
+                m_krx = dmax;
+            }
+            if (m_kry <= 0 && m_lry != null)
+            {
+                double dmin = 0, dmax = 0;
+                m_lry.CalcolaDySuDxMinMax(ref dmin, ref dmax);
+                m_kry = dmax;
+            }
             if (m_krz <= 0 && m_lrz != null)
             {
                 double dmin = 0, dmax = 0;
@@ -228,7 +246,7 @@ namespace MideVan
         public static bool operator ==(Fs3EleMollaNonLin a, Fs3EleMollaNonLin b)
         {
             if (object.ReferenceEquals(a, null))
-                return false;
+                return object.ReferenceEquals(b, null);
             return a.Equals(b);
         }
         public static bool operator !=(Fs3EleMollaNonLin a, Fs3EleMollaNonLin b)
