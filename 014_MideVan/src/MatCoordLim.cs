@@ -41,11 +41,9 @@ namespace MideVan
       int sp;
       int pap = (int)pa;
       int pbp = (int)pb;
-      int sga = Math.Sign(ca);
-      int sgb = Math.Sign(cb);
-      // Each position counts in the direction of its coordinate's sign; e.g. 2 below-limit plus 3
-      // exact gives -1, so LimiteInf. A zero coordinate contributes nothing.
-      sp = sga * pap + sgb * pbp;
+      // Each position counts as its own offset, whatever its coordinate's sign; e.g. 2 below-limit
+      // plus 3 exact gives -1, so LimiteInf.
+      sp = pap + pbp;
       // Opposite offsets cancel to an exact value; sums of two like offsets stay a single step.
       if (sp <= -1)
         return TipoPosizione.LimiteInf;
@@ -60,11 +58,9 @@ namespace MideVan
       int sp;
       int pap = (int)pa;
       int pbp = (int)pb;
-      int sga = Math.Sign(ca);
-      int sgb = Math.Sign(cb);
       // As in addition, but the second operand's offset is reversed; e.g. 5 LimiteSup minus 2
       // LimiteSup gives 1 - 1 = 0, ValoreEsatto.
-      sp = sga * pap - sgb * pbp;
+      sp = pap - pbp;
       if (sp <= -1)
         return TipoPosizione.LimiteInf;
       else if (sp >= 1)
