@@ -83,9 +83,9 @@ namespace MideVan
 
       public static bool operator ==(Posizione a, Posizione b)
       {
-        // As with the outer class, a null left operand gives false even when both operands are
-        // null.
-        if ((object)a == null) return false;
+        // As with the outer class, a null left operand gives true only when the right operand is
+        // also null.
+        if ((object)a == null) return (object)b == null;
         return a.Equals((object)b);
       }
 
@@ -938,11 +938,11 @@ namespace MideVan
       if (dxpos)
       {
         // When ip0 is the last point there is no point ip0 + 1, so the interval that ends at ip0
-        // is checked instead, and ip0 itself is returned as the index.
+        // is checked instead, and ip0 - 1 is returned as the index.
         if (ip0 == m_p.Count - 1)
         {
-          // This returns ip0 rather than ip0 - 1 even though it checks the interval ending at ip0.
-          if ((m_p[ip0 - 1].Ele1 <= x) && (m_p[ip0].Ele1 >= x)) return ip0;
+          // The interval ending at ip0 starts at ip0 - 1.
+          if ((m_p[ip0 - 1].Ele1 <= x) && (m_p[ip0].Ele1 >= x)) return ip0 - 1;
         }
         else if ((m_p[ip0].Ele1 <= x) && (m_p[ip0 + 1].Ele1 >= x))
         {
@@ -1179,9 +1179,8 @@ namespace MideVan
 
     public static bool operator ==(MatFunLineaSpezzata a, MatFunLineaSpezzata b)
     {
-      // A null left operand always gives false, so a == b with both null is false as well, and !=
-      // is then true.
-      if ((object)a == null) return false;
+      // A null left operand gives true only when the right operand is also null.
+      if ((object)a == null) return (object)b == null;
       return a.Equals((object)b);
     }
 
