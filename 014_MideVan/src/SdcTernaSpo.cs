@@ -252,15 +252,15 @@ namespace MideVan
 		public static bool operator ==(SdcTernaSpo a, SdcTernaSpo b)
 		{
 			bool flag;
-			// A null left operand gives false even when b is also null, so a == b is false for two
-			// nulls and != is true.
+			// A null left operand gives true only when b is also null, so a == b is true for two
+			// nulls and != is false.
 			if ((object)a != null)
 			{
 				flag = a.Equals(b);
 			}
 			else
 			{
-				flag = false;
+				flag = (object)b == null;
 			}
 			return flag;
 		}
