@@ -133,7 +133,7 @@ namespace MideVan
 			}
 			else
 			{
-				flag = false;
+				flag = (object)b == null;
 			}
 			return flag;
 		}
