@@ -477,9 +477,8 @@ namespace MideVan
                     {
                         // The sample is ordered, so equal values are adjacent; a new dot is
                         // started only when the value changes and repeats add to the same dot. The
-                        // comparison uses the unscaled value against the stored scaled X, so it
-                        // only matches when CoefValoriX is 1.
-                        if (che_pallini.Count <= 0 || (double)si.CampioneOrdinato[i] != che_pallini[che_pallini.Count - 1].X)
+                        // comparison scales the value exactly like the stored X.
+                        if (che_pallini.Count <= 0 || (double)si.CampioneOrdinato[i] * opz.CoefValoriX != che_pallini[che_pallini.Count - 1].X)
                         {
                             che_pallini.Add(new CadDisegniStandard.DatiPallino());
                             che_pallini[che_pallini.Count - 1].LineaX = false;
@@ -500,7 +499,7 @@ namespace MideVan
                     for (int i1 = 0, loopTo4 = che_pallini.Count - 1; i1 <= loopTo4; i1++)
                     {
                         che_pallini[i1].Y *= ycoef;
-                        che_pallini[che_pallini.Count - 1].LarghezzaAreaSottesaY = ycoef * opz.CoefValoriX;
+                        che_pallini[i1].LarghezzaAreaSottesaY = opz.CoefValoriX / ycoef;
                     }
                 }
 
