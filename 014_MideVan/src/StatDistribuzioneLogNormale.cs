@@ -185,9 +185,9 @@ namespace MideVan
         /// </summary>
         public static bool operator ==(StatDistribuzioneLogNormale a, StatDistribuzioneLogNormale b)
         {
-            // A null left operand is never equal, even to null, so null == null returns false.
+            // A null left operand is equal only to another null.
             if (a is null)
-                return false;
+                return b is null;
             return a.Equals(b);
         }
 
