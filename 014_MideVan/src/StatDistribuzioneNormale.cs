@@ -192,10 +192,9 @@ namespace MideVan
 
         public static bool operator ==(StatDistribuzioneNormale a, StatDistribuzioneNormale b)
         {
-            // A null left operand always gives false, so null == null is false and null != null is
-            // true.
+            // A null left operand is equal only to a null right operand.
             if (((object)a) == null)
-                return false;
+                return ((object)b) == null;
             return a.Equals(b);
         }
 
