@@ -219,9 +219,9 @@ namespace MideVan
 
         public static bool operator ==(StatDistribuzioneStudentT a, StatDistribuzioneStudentT b)
         {
-            // A null left operand always gives false, even when both operands are null.
+            // A null left operand equals only a null right operand.
             if (((object)a) == null)
-                return false;
+                return ((object)b) == null;
             return a.Equals(b);
         }
 
