@@ -146,16 +146,21 @@ namespace MideVan
             m_pos.Minimo = m_aov[0];
             m_pos.Massimo = m_aov[n - 1];
             m_pos.MediaAritmetica = m_aov[0];
-            // The geometric mean is taken as a running product. Zeros or negatives in the sample
-            // make it zero or NaN, and long samples can overflow or underflow the product.
-            m_pos.MediaGeometrica = m_aov[0];
+            // The geometric mean is taken as a running sum of logarithms, with the sign kept
+            // apart. Zeros or negatives in the sample make it zero or NaN.
+            Double sgn = m_aov[0] < 0 ? -1.0 : 1.0;
+            m_pos.MediaGeometrica = Math.Log(Math.Abs(m_aov[0]));
             for (Int32 i = 1; i < n; i += 1)
             {
                 m_pos.MediaAritmetica += m_aov[i];
-                m_pos.MediaGeometrica *= m_aov[i];
+                m_pos.MediaGeometrica += Math.Log(Math.Abs(m_aov[i]));
+                if (m_aov[i] < 0)
+                    sgn = -sgn;
             }
             m_pos.MediaAritmetica /= n;
-            m_pos.MediaGeometrica = Math.Pow(m_pos.MediaGeometrica, 1.0 / (Double)n);
+            m_pos.MediaGeometrica = Math.Exp(m_pos.MediaGeometrica / n);
+            if (m_pos.MediaGeometrica != 0)
+                m_pos.MediaGeometrica *= Math.Pow(sgn, 1.0 / (Double)n);
             m_pos.Mediana = Stat.CalcolaMediana(m_aov, 0, n - 1);
             if (n == 1)
             {
@@ -334,7 +339,7 @@ namespace MideVan
         public static bool operator ==(StatIndici a, StatIndici b)
         {
             if (((object)a) == null)
-                return false;
+                return ((object)b) == null;
             return a.Equals(b);
         }
 
