@@ -84,9 +84,9 @@ namespace MideVan
 
         public static bool operator ==(StatIndiciForma a, StatIndiciForma b)
         {
-            // A null left operand always gives false, so null == null is false.
+            // A null left operand equals only a null right operand.
             if (((object)a) == null)
-                return false;
+                return ((object)b) == null;
             return a.Equals(b);
         }
 
