@@ -110,7 +110,7 @@ namespace MideVan {
         /// TRUE se gli oggetti sono uguali.
         /// </returns>
         public static bool operator ==(StatIndiciPosizione a,StatIndiciPosizione b) {
-            if(a as Object==null) return false;
+            if(a as Object==null) return b as Object==null;
             return a.Equals((Object)b);
         }
 
@@ -298,7 +298,7 @@ namespace MideVan {
         /// TRUE se gli oggetti sono uguali.
         /// </returns>
         public static bool operator ==(StatIndiciVariabilita a,StatIndiciVariabilita b) {
-            if(a as Object==null) return false;
+            if(a as Object==null) return b as Object==null;
             return a.Equals((Object)b);
         }
 
