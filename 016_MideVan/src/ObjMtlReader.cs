@@ -2,6 +2,7 @@ using System;
 using System.Collections.Generic;
 using System.Linq;
 using System.IO;
+using System.Globalization;
 namespace MideVan
 {
     /// <summary>
@@ -127,18 +128,17 @@ namespace MideVan
                     }
                     else if (m_cd.Length == 2)
                     {
-                        // Single.Parse uses the current culture, so a decimal point may be
-                        // rejected on comma-decimal systems. A malformed number throws and aborts
-                        // the whole Read.
-                        m_mtl[m_mtl.Count - 1].Ka.R = Single.Parse(m_cd[1]);
+                        // Numbers are parsed with the invariant culture. A malformed number throws
+                        // and aborts the whole Read.
+                        m_mtl[m_mtl.Count - 1].Ka.R = Single.Parse(m_cd[1], CultureInfo.InvariantCulture);
                         m_mtl[m_mtl.Count - 1].Ka.G = m_mtl[m_mtl.Count - 1].Ka.R;
                         m_mtl[m_mtl.Count - 1].Ka.B = m_mtl[m_mtl.Count - 1].Ka.R;
                     }
                     else if (m_cd.Length == 4)
                     {
-                        m_mtl[m_mtl.Count - 1].Ka.R = Single.Parse(m_cd[1]);
-                        m_mtl[m_mtl.Count - 1].Ka.G = Single.Parse(m_cd[2]);
-                        m_mtl[m_mtl.Count - 1].Ka.B = Single.Parse(m_cd[3]);
+                        m_mtl[m_mtl.Count - 1].Ka.R = Single.Parse(m_cd[1], CultureInfo.InvariantCulture);
+                        m_mtl[m_mtl.Count - 1].Ka.G = Single.Parse(m_cd[2], CultureInfo.InvariantCulture);
+                        m_mtl[m_mtl.Count - 1].Ka.B = Single.Parse(m_cd[3], CultureInfo.InvariantCulture);
                     }
                     else
                     {
@@ -153,15 +153,15 @@ namespace MideVan
                     }
                     else if (m_cd.Length == 2)
                     {
-                        m_mtl[m_mtl.Count - 1].Kd.R = Single.Parse(m_cd[1]);
+                        m_mtl[m_mtl.Count - 1].Kd.R = Single.Parse(m_cd[1], CultureInfo.InvariantCulture);
                         m_mtl[m_mtl.Count - 1].Kd.G = m_mtl[m_mtl.Count - 1].Kd.R;
                         m_mtl[m_mtl.Count - 1].Kd.B = m_mtl[m_mtl.Count - 1].Kd.R;
                     }
                     else if (m_cd.Length == 4)
                     {
-                        m_mtl[m_mtl.Count - 1].Kd.R = Single.Parse(m_cd[1]);
-                        m_mtl[m_mtl.Count - 1].Kd.G = Single.Parse(m_cd[2]);
-                        m_mtl[m_mtl.Count - 1].Kd.B = Single.Parse(m_cd[3]);
+                        m_mtl[m_mtl.Count - 1].Kd.R = Single.Parse(m_cd[1], CultureInfo.InvariantCulture);
+                        m_mtl[m_mtl.Count - 1].Kd.G = Single.Parse(m_cd[2], CultureInfo.InvariantCulture);
+                        m_mtl[m_mtl.Count - 1].Kd.B = Single.Parse(m_cd[3], CultureInfo.InvariantCulture);
                     }
                     else
                     {
@@ -176,15 +176,15 @@ namespace MideVan
                     }
                     else if (m_cd.Length == 2)
                     {
-                        m_mtl[m_mtl.Count - 1].Ks.R = Single.Parse(m_cd[1]);
+                        m_mtl[m_mtl.Count - 1].Ks.R = Single.Parse(m_cd[1], CultureInfo.InvariantCulture);
                         m_mtl[m_mtl.Count - 1].Ks.G = m_mtl[m_mtl.Count - 1].Ks.R;
                         m_mtl[m_mtl.Count - 1].Ks.B = m_mtl[m_mtl.Count - 1].Ks.R;
                     }
                     else if (m_cd.Length == 4)
                     {
-                        m_mtl[m_mtl.Count - 1].Ks.R = Single.Parse(m_cd[1]);
-                        m_mtl[m_mtl.Count - 1].Ks.G = Single.Parse(m_cd[2]);
-                        m_mtl[m_mtl.Count - 1].Ks.B = Single.Parse(m_cd[3]);
+                        m_mtl[m_mtl.Count - 1].Ks.R = Single.Parse(m_cd[1], CultureInfo.InvariantCulture);
+                        m_mtl[m_mtl.Count - 1].Ks.G = Single.Parse(m_cd[2], CultureInfo.InvariantCulture);
+                        m_mtl[m_mtl.Count - 1].Ks.B = Single.Parse(m_cd[3], CultureInfo.InvariantCulture);
                     }
                     else
                     {
@@ -216,7 +216,7 @@ namespace MideVan
                     if (m_cd.Length == 2)
                     {
                         // The value is stored as given, with no range check.
-                        m_mtl[m_mtl.Count - 1].D = Single.Parse(m_cd[1]);
+                        m_mtl[m_mtl.Count - 1].D = Single.Parse(m_cd[1], CultureInfo.InvariantCulture);
                     }
                     else
                     {
@@ -231,7 +231,7 @@ namespace MideVan
                     }
                     if (m_cd.Length == 2)
                     {
-                        m_mtl[m_mtl.Count - 1].Ns = Single.Parse(m_cd[1]);
+                        m_mtl[m_mtl.Count - 1].Ns = Single.Parse(m_cd[1], CultureInfo.InvariantCulture);
                     }
                     else
                     {
@@ -246,7 +246,7 @@ namespace MideVan
                     }
                     if (m_cd.Length == 2)
                     {
-                        m_mtl[m_mtl.Count - 1].Ni = Single.Parse(m_cd[1]);
+                        m_mtl[m_mtl.Count - 1].Ni = Single.Parse(m_cd[1], CultureInfo.InvariantCulture);
                     }
                     else
                     {
@@ -344,9 +344,9 @@ namespace MideVan
         /// <param name="mt">Texture mapping da riempire con i dati in "m_cd"</param>
         void DecodeTextureMapStatements(ObjMaterialTexture mt)
         {
-            //Parto da 2 (non saltando quanto è certamente comunque il nome del file texture 
+            //Parto da 1 (non saltando quanto è certamente comunque il nome del file texture 
             //che è sempre l'ultimo parametro)
-            for (int i = 2; i < m_cd.Length - 1; i++)
+            for (int i = 1; i < m_cd.Length - 1; i++)
             {
                 //A seconda del token corrente
                 switch (m_cd[i])
@@ -420,7 +420,7 @@ namespace MideVan
                         if (i + 1 < m_cd.Length - 1 && !m_cd[i + 1].StartsWith("-"))
                         {
                             //Primo elemento dell'offset
-                            mt.Offset.U = Single.Parse(m_cd[i + 1]);
+                            mt.Offset.U = Single.Parse(m_cd[i + 1], CultureInfo.InvariantCulture);
                             //Salto
                             i++;
 
@@ -428,7 +428,7 @@ namespace MideVan
                             if (i + 1 < m_cd.Length - 1 && !m_cd[i + 1].StartsWith("-"))
                             {
                                 //Secondo elemento dell'offset
-                                mt.Offset.V = Single.Parse(m_cd[i + 1]);
+                                mt.Offset.V = Single.Parse(m_cd[i + 1], CultureInfo.InvariantCulture);
                                 //Salto
                                 i++;
 
@@ -436,7 +436,7 @@ namespace MideVan
                                 if (i + 1 < m_cd.Length - 1 && !m_cd[i + 1].StartsWith("-"))
                                 {
                                     //Terzo elemento dell'offset
-                                    mt.Offset.W = Single.Parse(m_cd[i + 1]);
+                                    mt.Offset.W = Single.Parse(m_cd[i + 1], CultureInfo.InvariantCulture);
                                     //Salto
                                     i++;
                                 }
@@ -453,7 +453,7 @@ namespace MideVan
                         if (i + 1 < m_cd.Length - 1 && !m_cd[i + 1].StartsWith("-"))
                         {
                             //Primo elemento della scala
-                            mt.Scale.U = Single.Parse(m_cd[i + 1]);
+                            mt.Scale.U = Single.Parse(m_cd[i + 1], CultureInfo.InvariantCulture);
                             //Salto
                             i++;
 
@@ -461,7 +461,7 @@ namespace MideVan
                             if (i + 1 < m_cd.Length - 1 && !m_cd[i + 1].StartsWith("-"))
                             {
                                 //Secondo elemento della scala
-                                mt.Scale.V = Single.Parse(m_cd[i + 1]);
+                                mt.Scale.V = Single.Parse(m_cd[i + 1], CultureInfo.InvariantCulture);
                                 //Salto
                                 i++;
 
@@ -469,7 +469,7 @@ namespace MideVan
                                 if (i + 1 < m_cd.Length - 1 && !m_cd[i + 1].StartsWith("-"))
                                 {
                                     //Terzo elemento della scala
-                                    mt.Scale.W = Single.Parse(m_cd[i + 1]);
+                                    mt.Scale.W = Single.Parse(m_cd[i + 1], CultureInfo.InvariantCulture);
                                     //Salto
                                     i++;
                                 }
@@ -486,7 +486,7 @@ namespace MideVan
                         if (i + 1 < m_cd.Length - 1 && !m_cd[i + 1].StartsWith("-"))
                         {
                             //Primo elemento della turbolenza
-                            mt.Turbulence.U = Single.Parse(m_cd[i + 1]);
+                            mt.Turbulence.U = Single.Parse(m_cd[i + 1], CultureInfo.InvariantCulture);
                             //Salto
                             i++;
 
@@ -494,7 +494,7 @@ namespace MideVan
                             if (i + 1 < m_cd.Length - 1 && !m_cd[i + 1].StartsWith("-"))
                             {
                                 //Secondo elemento della turbolenza
-                                mt.Turbulence.V = Single.Parse(m_cd[i + 1]);
+                                mt.Turbulence.V = Single.Parse(m_cd[i + 1], CultureInfo.InvariantCulture);
                                 //Salto
                                 i++;
 
@@ -502,7 +502,7 @@ namespace MideVan
                                 if (i + 1 < m_cd.Length - 1 && !m_cd[i + 1].StartsWith("-"))
                                 {
                                     //Terzo elemento della turbolenza
-                                    mt.Turbulence.W = Single.Parse(m_cd[i + 1]);
+                                    mt.Turbulence.W = Single.Parse(m_cd[i + 1], CultureInfo.InvariantCulture);
                                     //Salto
                                     i++;
                                 }
