@@ -478,7 +478,7 @@ namespace MideVan
                     }
 
                     // p1 -> p0 B
-                    if (G2d.DistanzaPuntoPunto2(ls[i].p1, PP[0]) <= prec2)
+                    if (fs[i] == 0 && G2d.DistanzaPuntoPunto2(ls[i].p1, PP[0]) <= prec2)
                     {
                         // OK: p1 -> p0 B
                         fs[i] = 1;
@@ -489,7 +489,7 @@ namespace MideVan
                         i = 0;
                     }
                     // p1 -> p1 E
-                    else if (G2d.DistanzaPuntoPunto2(ls[i].p1, PP[checked(PP.Count - 1)]) <= prec2)
+                    else if (fs[i] == 0 && G2d.DistanzaPuntoPunto2(ls[i].p1, PP[checked(PP.Count - 1)]) <= prec2)
                     {
                         // OK: p1 -> p1 E
                         fs[i] = 1;
@@ -1990,7 +1990,7 @@ namespace MideVan
         {
             if (a is null)
             {
-                return false;
+                return b is null;
             }
 
             return a.Equals(b);
