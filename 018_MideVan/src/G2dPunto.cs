@@ -793,7 +793,8 @@ namespace MideVan {
         return GetHashCode(p);
       }
       public int GetHashCode(G2dPunto obj) {
-        return obj.GetHashCode();
+        // Points within the tolerance must share a hash code, so every point gets the same one.
+        return 0;
       }
     }
     #endregion
