@@ -179,10 +179,10 @@ public void LatoVicino(G3dPunto p, ref int indl, ref int indv, ref double d2){
       d= Math.Sqrt(G3d.DistanzaPuntoPunto2(m_v[i - 1], m_v[i]));
       // s is the running fraction of length reached at vertex i and st the fraction at vertex i-1.
       // Example: segments 3 and 1 (l = 4), t = 0.5 stops on the first segment with s = 0.75, st =
-      // 0, giving l*(s-st)/d = 4*0.75/3 = 1.
+      // 0, giving l*(t-st)/d = 4*0.5/3 = 2/3.
       s += d / l;
       if (s >= t)
-        return G3d.PuntoMedio(m_v[i - 1], m_v[i], l * (s - st) / d);
+        return G3d.PuntoMedio(m_v[i - 1], m_v[i], l * (t - st) / d);
       st = s;
     }  
     // Reached only if no segment reaches t, for example with a single vertex or zero length.
