@@ -620,11 +620,11 @@ public static G3dPunto Parse(string s,  NumberStyles ns, IFormatProvider fp){
     }
 
    /// <summary>
-   /// The hash is that of the exact coordinates, so two points counted equal within dmax usually
-   /// have different hashes; hash-based collections will then keep both.
+   /// The hash is the same for every point, so two points counted equal within dmax always
+   /// have the same hash, as the comparer contract requires.
    /// </summary>
    public int GetHashCode(G3dPunto obj){
-      return obj.GetHashCode();
+      return 0;
     }
 
     #endregion
