@@ -1279,7 +1279,7 @@ namespace MideVan
 			else if (vmin < 0 && vmax < 0)
 			{
 				cvp = 0;
-				cvn = h / vmax;
+				cvn = -h / vmin;
 			}
 			else
 			{
