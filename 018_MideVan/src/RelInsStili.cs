@@ -511,11 +511,11 @@ namespace MideVan
 
         public static bool operator ==(RelInsStili a, RelInsStili b)
         {
-            // A null left operand gives false even when b is null as well, so null == null is
-            // false for this type.
+            // A null left operand is equal only to a null b, so null == null is
+            // true for this type.
             if ((object)a == null)
             {
-                return false;
+                return (object)b == null;
             }
             return a.Equals(b);
         }
