@@ -187,11 +187,10 @@ namespace MideVan
 
         public static bool operator ==(RelOpzRelazione a, RelOpzRelazione b)
         {
-            // A null left operand gives false even when b is null as well, so null == null is
-            // false for this type.
+            // A null left operand is equal only to another null reference.
             if ((object)a == null)
             {
-                return false;
+                return (object)b == null;
             }
             return a.Equals(b);
         }
