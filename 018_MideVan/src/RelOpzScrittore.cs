@@ -144,11 +144,10 @@ namespace MideVan
 
         public static bool operator ==(RelOpzScrittore a, RelOpzScrittore b)
         {
-            // A null left operand gives false even when b is null as well, so null == null is
-            // false for this type.
+            // A null left operand is equal only to a null right operand.
             if ((object)a == null)
             {
-                return false;
+                return (object)b == null;
             }
             return a.Equals(b);
         }
