@@ -377,11 +377,10 @@ namespace MideVan
 
         public static bool operator ==(RelRelazione a, RelRelazione b)
         {
-            // A null left operand gives false even when b is null as well, so null == null is
-            // false for this type.
+            // A null left operand gives true only when b is null as well.
             if ((object)a == null)
             {
-                return false;
+                return (object)b == null;
             }
             return a.Equals(b);
         }
