@@ -244,9 +244,9 @@ namespace MideVan
 		/// <returns>Vero se gli oggetti sono uguali</returns>
 		public static Boolean operator ==(RelStileCel a, RelStileCel b)
 		{
-			// A null left operand returns false without calling Equals. A null right operand
-			// reaches Equals, which returns false.
-			if ((Object)a == null) return false;
+			// A null left operand equals only a null right operand, without calling Equals. A null
+			// right operand reaches Equals, which returns false.
+			if ((Object)a == null) return (Object)b == null;
 			return a.Equals(b);
 		}
 		/// <summary>
