@@ -130,7 +130,7 @@ namespace MideVan
 		/// <returns>Vero se gli oggetti sono uguali</returns>
 		public static Boolean operator ==(RelStileImg a, RelStileImg b)
 		{
-			if ((Object)a == null) return false;
+			if ((Object)a == null) return (Object)b == null;
 			return a.Equals(b);
 		}
 		/// <summary>
@@ -249,6 +249,7 @@ namespace MideVan
 				// CompareTo does when only the argument is null.
 				if ((Object)a == null && (Object)b == null) return 0;
 				if ((Object)a == null) return 1;
+				if ((Object)b == null) return -1;
 				return a.CompareTo(b);
 			}
 		}
