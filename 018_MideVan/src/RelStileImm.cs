@@ -137,8 +137,8 @@ namespace MideVan
 		/// <returns>Vero se gli oggetti sono uguali</returns>
 		public static Boolean operator ==(RelStileImm a, RelStileImm b)
 		{
-			// A null left operand returns false without calling Equals.
-			if ((Object)a == null) return false;
+			// A null left operand equals only a null right operand, without calling Equals.
+			if ((Object)a == null) return (Object)b == null;
 			return a.Equals(b);
 		}
 		/// <summary>
