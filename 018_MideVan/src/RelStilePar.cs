@@ -125,7 +125,7 @@ namespace MideVan
 		/// <returns>Vero se gli oggetti sono uguali</returns>
 		public static Boolean operator ==(RelStilePar a, RelStilePar b)
 		{
-			if ((Object)a == null) return false;
+			if ((Object)a == null) return (Object)b == null;
 			return a.Equals(b);
 		}
 		/// <summary>
@@ -242,6 +242,7 @@ namespace MideVan
 				// This comparer puts null entries after all non-null ones.
 				if ((Object)a == null && (Object)b == null) return 0;
 				if ((Object)a == null) return 1;
+				if ((Object)b == null) return -1;
 				return a.CompareTo(b);
 			}
 		}
