@@ -70,13 +70,15 @@ namespace MideVan
 
 			public int Compare(RelStileTab a, RelStileTab b)
 			{
-				// Null sorts after any style. When b alone is null, CompareTo returns 1, which is
-				// the opposite sign. Both paths are consistent only because of how CompareTo
-				// treats a null argument.
+				// Null sorts after any style. When b alone is null, the result is -1 and CompareTo
+				// is not called, because CompareTo returns 1 for a null argument, which is the
+				// opposite sign.
 				if ((object)a == null && (object)b == null)
 					return 0;
 				else if ((object)a == null)
 					return 1;
+				else if ((object)b == null)
+					return -1;
 				else
 					return a.CompareTo(b);
 			}
