@@ -362,7 +362,19 @@ Public Module Fis
     Dim s, v As Double
     s = 0
     v = 0
-    MotoUniAccelerato(s0, mvt, mat + maf, t, s, v)
+    Dim at As Double = mat + maf
+    If mvt = 0 AndAlso Math.Abs(maf) >= Math.Abs(mat) Then at = 0
+    ' Past the instant the speed reaches zero, the body restarts from rest and moves only if the
+    ' push exceeds friction.
+    If mvt * at < 0 AndAlso t > -mvt / at Then
+      Dim ts As Double = -mvt / at
+      MotoUniAccelerato(s0, mvt, at, ts, s, v)
+      at = 0
+      If Math.Abs(mat) > Math.Abs(maf) Then at = mat - Math.Sign(mat) * Math.Abs(maf)
+      MotoUniAccelerato(s, 0, at, t - ts, s, v)
+    Else
+      MotoUniAccelerato(s0, mvt, at, t, s, v)
+    End If
     pt = p0s + so * s
     vt = so * v
   End Sub
@@ -385,13 +397,13 @@ Public Module Fis
     MotoScorrimento(v0, a, vnp, fi, mvt, mat, maf, prec)
     ' moto uniformemente accelerato
     Dim aq As G3dVettore = mat + maf
+    If mvt.Modulo2 < prec AndAlso maf.Modulo2 >= mat.Modulo2 Then aq = G3dVettore.Zero
     Dim so As G3dVettore = G3dVettore.Zero
-    ' A moving body follows its velocity direction; from rest it follows the net tangential
-    ' acceleration.
+    ' A moving body follows its velocity direction; from rest it follows the tangential push.
     If mvt.Modulo2 >= prec Then
       so = mvt
     Else
-      so = aq
+      so = mat
     End If
     so.Versore()
     ' Here s0 is the starting speed along so, and the 1D motion starts at 0 from p0.
@@ -400,6 +412,13 @@ Public Module Fis
     Dim s, v As Double
     s = 0
     v = 0
+    If s0 * sa < 0 AndAlso t > -s0 / sa Then
+      ' Past the instant the speed reaches zero, the body restarts from rest where it stopped.
+      Dim ts As Double = -s0 / sa
+      MotoUniAccelerato(0, s0, sa, ts, s, v)
+      MotoScorrimento(p0 + so * s, G3dVettore.Zero, a, vnp, fi, t - ts, pt, vt, prec)
+      Return
+    End If
     MotoUniAccelerato(0, s0, sa, t, s, v)
     pt = p0 + so * s
     vt = so * v
