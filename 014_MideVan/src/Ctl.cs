@@ -242,9 +242,8 @@ namespace MideVan
         /// TRUE se gli oggetti sono uguali, FALSE se non lo sono</returns>
         public static bool operator ==(CtlCatalogo a, CtlCatalogo b)
         {
-            // A null left operand always gives false here. Comparisons against null should be
-            // written with a cast to object or with ReferenceEquals.
-            if ((object)a == null) return false;
+            // A null left operand equals only a null right operand.
+            if ((object)a == null) return (object)b == null;
             return a.Equals(b);
         }
 
@@ -525,9 +524,8 @@ namespace MideVan
         /// TRUE se gli oggetti sono uguali, FALSE se non lo sono</returns>
         public static bool operator ==(CtlElemento a, CtlElemento b)
         {
-            // A null on the left always gives false, including null == null. Use ReferenceEquals
-            // to test for null.
-            if ((object)a == null) return false;
+            // A null left operand equals only a null right operand.
+            if ((object)a == null) return (object)b == null;
             return a.Equals(b);
         }
 

@@ -207,9 +207,8 @@ Public MustInherit Class CtlCatalogo
   ''' <returns>True se risulta a = b</returns>
   ''' <remarks></remarks>
   Public Shared Operator =(ByVal a As CtlCatalogo, ByVal b As CtlCatalogo) As Boolean
-    ' A Nothing left operand gives False even when b is also Nothing, so Nothing = Nothing is
-    ' False and Nothing <> Nothing is True.
-    If (a Is Nothing) Then Return False
+    ' A Nothing left operand equals only a Nothing right operand.
+    If (a Is Nothing) Then Return b Is Nothing
     Return a.Equals(b)
   End Operator
 
@@ -447,7 +446,7 @@ Public MustInherit Class CtlElemento
   ''' <returns>True se risulta a = b</returns>
   ''' <remarks></remarks>
   Public Shared Operator =(ByVal a As CtlElemento, ByVal b As CtlElemento) As Boolean
-    If (a Is Nothing) Then Return False
+    If (a Is Nothing) Then Return b Is Nothing
     Return a.Equals(b)
   End Operator
 

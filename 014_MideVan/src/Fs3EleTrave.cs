@@ -1209,10 +1209,9 @@ namespace MideVan
 
         public static bool operator ==(Fs3EleTrave a, Fs3EleTrave b)
         {
-            // A null left operand always gives false, even when both operands are null, so a ==
-            // null cannot be used to test for null.
+            // A null left operand equals only a null right operand.
             if ((object)a == null)
-                return false;
+                return (object)b == null;
             return a.Equals(b);
         }
 

@@ -1500,8 +1500,8 @@ Public NotInheritable Class Fs3EleTrave
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Shared Operator =(ByVal a As Fs3EleTrave, ByVal b As Fs3EleTrave) As Boolean
-        ' This returns False whenever a is Nothing, whatever b is.
-        If a Is Nothing Then Return False
+        ' A Nothing left operand equals only a Nothing right operand.
+        If a Is Nothing Then Return b Is Nothing
         Return a.Equals(b)
     End Operator
 

@@ -1353,11 +1353,11 @@ namespace MideVan
 
         public static bool operator ==(Fs3EleTraveWinkler a, Fs3EleTraveWinkler b)
         {
-            // A null left operand gives false even when the right one is also null.
+            // A null left operand equals only a null right operand.
             if (!(a is null))
                 return a.Equals(b);
             else
-                return false;
+                return b is null;
         }
 
         public static bool operator !=(Fs3EleTraveWinkler a, Fs3EleTraveWinkler b)

@@ -118,14 +118,14 @@ namespace MideVan
                 return true;
             }
             /// <summary>
-            /// A null left operand gives false even when both sides are null.
+            /// A null left operand equals only a null right operand.
             /// </summary>
             public static bool operator ==(DatiVertice a, DatiVertice b)
             {
                 // controllo nothing
                 if ((object)a == null)
                 {
-                    return false;
+                    return (object)b == null;
                 }
 
                 // ritorno confronto
@@ -316,7 +316,7 @@ namespace MideVan
                 // controllo nothing
                 if ((object)a == null)
                 {
-                    return false;
+                    return (object)b == null;
                 }
 
                 // ritorno confronto
@@ -1297,15 +1297,14 @@ namespace MideVan
             return true;
         }
         /// <summary>
-        /// A null left operand gives false even when both are null, so a == null never yields true
-        /// here.
+        /// A null left operand equals only a null right operand.
         /// </summary>
         public static bool operator ==(G2dTagliaPoligono a, G2dTagliaPoligono b)
         {
             // controllo nothing
             if ((object)a == null)
             {
-                return false;
+                return (object)b == null;
             }
 
             // ritorno confronto

@@ -213,10 +213,9 @@ namespace MideVan
 		}
 		public static bool operator ==(RelStileTab a, RelStileTab b)
 		{
-			// A null left operand always gives false, even when the right operand is also null. As
-			// a result, (null != null) is true.
+			// A null left operand equals only a null right operand.
 			if ((object)a == null)
-				return false;
+				return (object)b == null;
 			else
 				return a.Equals((Object)b);
 		}
@@ -696,7 +695,7 @@ namespace MideVan
 		public static bool operator ==(RelStileTes a, RelStileTes b)
 		{
 			if ((object)a == null)
-				return false;
+				return (object)b == null;
 			else
 				return a.Equals((Object)b);
 		}
@@ -1233,7 +1232,7 @@ namespace MideVan
 		public static bool operator ==(RelTabCella a, RelTabCella b)
 		{
 			if ((object)a == null)
-				return false;
+				return (object)b == null;
 			else
 				return a.Equals((Object)b);
 		}

@@ -110,13 +110,12 @@ Public Class ModSuperFondIndicazioniDisegno
         '
     End Function
     ''' <summary>
-    ''' A Nothing left operand always gives False, even when the right one is Nothing too, so
-    ''' Nothing &lt;&gt; Nothing is True.
+    ''' A Nothing left operand equals only a Nothing right operand.
     ''' </summary>
     Public Overloads Shared Operator =(ByVal a As ModSuperFondIndicazioniDisegno, ByVal b As ModSuperFondIndicazioniDisegno) As Boolean
         '
         If a Is Nothing Then
-            Return False
+            Return b Is Nothing
         Else
             Return a.Equals(b)
         End If

@@ -1102,9 +1102,8 @@ Public NotInheritable Class GeoDatiFondSupCapPortDrenata
     End Function
 
     Public Shared Operator =(ByVal a As GeoDatiFondSupCapPortDrenata, ByVal b As GeoDatiFondSupCapPortDrenata) As Boolean
-        ' Returns False whenever a is Nothing, even when b is also Nothing. Operator <> is the
-        ' negation, so it returns True in that case.
-        If a Is Nothing Then Return False
+        ' A Nothing left operand equals only a Nothing right operand.
+        If a Is Nothing Then Return b Is Nothing
         Return a.Equals(b)
     End Operator
     Public Shared Operator <>(ByVal a As GeoDatiFondSupCapPortDrenata, ByVal b As GeoDatiFondSupCapPortDrenata) As Boolean

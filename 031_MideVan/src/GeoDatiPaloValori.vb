@@ -2551,7 +2551,7 @@ Public NotInheritable Class GeoDatiPaloValori
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Shared Operator =(ByVal a As GeoDatiPaloValori, ByVal b As GeoDatiPaloValori) As Boolean
-        If a Is Nothing Then Return False
+        If a Is Nothing Then Return b Is Nothing
         Return a.Equals(b)
     End Operator
     ''' <summary>

@@ -811,9 +811,8 @@ Public Class GeoDatiSondaggio
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Shared Operator =(ByVal a As GeoDatiSondaggio, ByVal b As GeoDatiSondaggio) As Boolean
-        ' When a is Nothing this returns False even if b is also Nothing, so Nothing <>
-        ' Nothing is True.
-        If a Is Nothing Then Return False
+        ' A Nothing left operand equals only a Nothing right operand.
+        If a Is Nothing Then Return b Is Nothing
 
         Return a.Equals(b)
     End Operator

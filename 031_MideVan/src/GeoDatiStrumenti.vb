@@ -227,7 +227,7 @@ Public NotInheritable Class GeoDatiStrumentoSpt
     End Function
 
     Public Overloads Shared Operator =(ByVal a As GeoDatiStrumentoSpt, ByVal b As GeoDatiStrumentoSpt) As Boolean
-        If a Is Nothing Then Return False
+        If a Is Nothing Then Return b Is Nothing
         Return a.Equals(b)
     End Operator
 
@@ -540,7 +540,7 @@ Public NotInheritable Class GeoDatiStrumentoCpt
     End Function
 
     Public Overloads Shared Operator =(ByVal a As GeoDatiStrumentoCpt, ByVal b As GeoDatiStrumentoCpt) As Boolean
-        If a Is Nothing Then Return False
+        If a Is Nothing Then Return b Is Nothing
         Return a.Equals(b)
     End Operator
 
@@ -885,7 +885,7 @@ Public NotInheritable Class GeoDatiStrumentoDp
     End Function
 
     Public Overloads Shared Operator =(ByVal a As GeoDatiStrumentoDp, ByVal b As GeoDatiStrumentoDp) As Boolean
-        If a Is Nothing Then Return False
+        If a Is Nothing Then Return b Is Nothing
         Return a.Equals(b)
     End Operator
 

@@ -1177,10 +1177,8 @@ Public NotInheritable Class GeoIntCptDr
   ''' -------------------------------------------------------------------------------
   '''
   Public Overloads Shared Operator =(ByVal a As GeoIntCptDr, ByVal b As GeoIntCptDr) As Boolean
-    ' When a is Nothing the result is False even if b is Nothing too. So (Nothing = Nothing) gives
-    ' False, and the <> operator below gives True. A non-Nothing a compared with a Nothing b also
-    ' gives False, through Equals.
-    If CObj(a) Is Nothing Then Return False
+    ' A Nothing left operand equals only a Nothing right operand.
+    If CObj(a) Is Nothing Then Return CObj(b) Is Nothing
     Return a.Equals(b)
   End Operator
 
@@ -2499,9 +2497,8 @@ Public NotInheritable Class GeoIntCptDr
     ''' -------------------------------------------------------------------------------
     '''
     Public Overloads Shared Operator =(ByVal a As GeoIntCptDr.Risultati, ByVal b As GeoIntCptDr.Risultati) As Boolean
-      ' When a is Nothing the result is False even if b is also Nothing, so two Nothing results
-      ' never compare equal. A non-Nothing a against a Nothing b returns False through Equals.
-      If CObj(a) Is Nothing Then Return False
+      ' A Nothing left operand equals only a Nothing right operand.
+      If CObj(a) Is Nothing Then Return CObj(b) Is Nothing
       Return a.Equals(b)
     End Operator
 
@@ -2519,7 +2516,7 @@ Public NotInheritable Class GeoIntCptDr
     ''' -------------------------------------------------------------------------------
     '''
     Public Overloads Shared Operator <>(ByVal a As GeoIntCptDr.Risultati, ByVal b As GeoIntCptDr.Risultati) As Boolean
-      ' Defined as the negation of =, so two Nothing operands compare as different.
+      ' Defined as the negation of =.
       Return Not a = b
     End Operator
 

@@ -744,7 +744,7 @@ Public NotInheritable Class GeoIntCptFi
     End Function
     'Operatore ==
     Public Overloads Shared Operator =(ByVal a As GeoIntCptFi, ByVal b As GeoIntCptFi) As Boolean
-        If a Is Nothing Then Return False
+        If a Is Nothing Then Return b Is Nothing
         Return (a.Equals(b))
     End Operator
     'Operatore <>
@@ -1244,7 +1244,7 @@ Public NotInheritable Class GeoIntCptFi
         End Function
         'Operatore ==
         Public Overloads Shared Operator =(ByVal a As Risultati, ByVal b As Risultati) As Boolean
-            If a Is Nothing Then Return False
+            If a Is Nothing Then Return b Is Nothing
             Return (a.Equals(b))
         End Operator
         'Operatore <>

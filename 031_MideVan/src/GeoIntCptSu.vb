@@ -848,7 +848,7 @@ Public NotInheritable Class GeoIntCptSu
 	''' <returns>Ritorna vero se i due oggetti hanno le stesse proprietà, altrimenti ritorna falso</returns>
 	''' <remarks></remarks>
 	Public Shared Operator =(ByVal a As GeoIntCptSu, ByVal b As GeoIntCptSu) As Boolean
-		If (a Is Nothing) Then Return False
+		If (a Is Nothing) Then Return b Is Nothing
 		Return a.Equals(b)
 	End Operator
 	''' <summary>
@@ -1622,7 +1622,7 @@ Public NotInheritable Class GeoIntCptSu
 		''' <returns>Ritorna vero se i due oggetti hanno le stesse proprietà, altrimenti ritorna falso</returns>
 		''' <remarks></remarks>
 		Public Shared Operator =(ByVal a As Risultati, ByVal b As Risultati) As Boolean
-			If (a Is Nothing) Then Return False
+			If (a Is Nothing) Then Return b Is Nothing
 			Return a.Equals(b)
 		End Operator
 		''' <summary>

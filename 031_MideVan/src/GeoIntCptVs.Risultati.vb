@@ -323,9 +323,8 @@ Partial Public NotInheritable Class GeoIntCptVs
 
     ''' <summary>Uguaglianza</summary>
     Public Shared Operator =(ByVal a As GeoIntCptVs.Risultati, ByVal b As GeoIntCptVs.Risultati) As Boolean
-      ' A Nothing left operand always gives False, so Nothing = Nothing is False and Nothing <>
-      ' Nothing is True.
-      If a Is Nothing Then Return False
+      ' A Nothing left operand equals only a Nothing right operand.
+      If a Is Nothing Then Return b Is Nothing
       Return a.Equals(b)
     End Operator
 

@@ -894,11 +894,10 @@ Public NotInheritable Class GeoIntSptDr
     End Function
 
     ''' <summary>
-    ''' This returns False whenever a is Nothing, even when b is also Nothing. So comparing two
-    ''' Nothing references with = gives False, and &lt;&gt; gives True. Test for Nothing with Is.
+    ''' A Nothing left operand equals only a Nothing right operand.
     ''' </summary>
     Public Shared Operator =(ByVal a As GeoIntSptDr, ByVal b As GeoIntSptDr) As Boolean
-        If a Is Nothing Then Return False
+        If a Is Nothing Then Return b Is Nothing
         Return a.Equals(b)
     End Operator
 
@@ -1734,9 +1733,8 @@ Public NotInheritable Class GeoIntSptDr
         End Function
 
         Public Shared Operator =(ByVal a As Risultati, ByVal b As Risultati) As Boolean
-            ' This returns False whenever a is Nothing, even when b is also Nothing. So two
-            ' Nothing references compare unequal with =. Use Is for Nothing checks.
-            If a Is Nothing Then Return False
+            ' A Nothing left operand equals only a Nothing right operand.
+            If a Is Nothing Then Return b Is Nothing
             Return a.Equals(b)
         End Operator
 

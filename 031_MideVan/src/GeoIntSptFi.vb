@@ -1247,10 +1247,8 @@ Public NotInheritable Class GeoIntSptFi
     Public Shared Operator =(ByVal a As GeoIntSptFi, _
                              ByVal b As GeoIntSptFi _
                              ) As Boolean
-        ' Nothing on the left always gives False, even when b is also Nothing. So Nothing =
-        ' Nothing is False and Nothing <> Nothing is True; use Is Nothing for null tests. A
-        ' non-Nothing a with a Nothing b gives False through Equals.
-        If a Is Nothing Then Return False
+        ' A Nothing left operand equals only a Nothing right operand.
+        If a Is Nothing Then Return b Is Nothing
         Return a.Equals(b)
     End Operator
 
@@ -2251,9 +2249,8 @@ Public NotInheritable Class GeoIntSptFi
         Public Shared Operator =(ByVal a As Risultati, _
                                  ByVal b As Risultati _
                                  ) As Boolean
-            ' Nothing on the left always gives False, even when b is Nothing, so test for null
-            ' with Is Nothing.
-            If a Is Nothing Then Return False
+            ' A Nothing left operand equals only a Nothing right operand.
+            If a Is Nothing Then Return b Is Nothing
             Return a.Equals(b)
         End Operator
 

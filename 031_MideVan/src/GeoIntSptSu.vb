@@ -756,11 +756,10 @@ Public NotInheritable Class GeoIntSptSu
         Return True
     End Function
     ''' <summary>
-    ''' Nothing on the left gives False even when the right is also Nothing. &lt;&gt; therefore
-    ''' gives True for two Nothing operands.
+    ''' A Nothing left operand equals only a Nothing right operand.
     ''' </summary>
     Public Shared Operator =(ByVal a As GeoIntSptSu, ByVal b As GeoIntSptSu) As Boolean
-        If a Is Nothing Then Return False
+        If a Is Nothing Then Return b Is Nothing
         Return a.Equals(b)
     End Operator
     Public Shared Operator <>(ByVal a As GeoIntSptSu, ByVal b As GeoIntSptSu) As Boolean
@@ -1283,10 +1282,10 @@ Public NotInheritable Class GeoIntSptSu
             Return True
         End Function
         ''' <summary>
-        ''' As in the outer class, Nothing on the left gives False even when both are Nothing.
+        ''' A Nothing left operand equals only a Nothing right operand.
         ''' </summary>
         Public Shared Operator =(ByVal a As Risultati, ByVal b As Risultati) As Boolean
-            If a Is Nothing Then Return False
+            If a Is Nothing Then Return b Is Nothing
             Return a.Equals(b)
         End Operator
         Public Shared Operator <>(ByVal a As Risultati, ByVal b As Risultati) As Boolean

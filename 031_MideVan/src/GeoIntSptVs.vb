@@ -709,7 +709,7 @@ Public NotInheritable Class GeoIntSptVs
 
     End Function
     Public Overloads Shared Operator =(ByVal a As GeoIntSptVs, ByVal b As GeoIntSptVs) As Boolean
-        If a Is Nothing Then Return False
+        If a Is Nothing Then Return b Is Nothing
         Return a.Equals(b)
     End Operator
     Public Overloads Shared Operator <>(ByVal a As GeoIntSptVs, ByVal b As GeoIntSptVs) As Boolean
@@ -1165,7 +1165,7 @@ Public NotInheritable Class GeoIntSptVs
         End Function
 
         Public Overloads Shared Operator =(ByVal a As Risultati, ByVal b As Risultati) As Boolean
-            If a Is Nothing Then Return False
+            If a Is Nothing Then Return b Is Nothing
             Return a.Equals(b)
         End Operator
         Public Overloads Shared Operator <>(ByVal a As Risultati, ByVal b As Risultati) As Boolean

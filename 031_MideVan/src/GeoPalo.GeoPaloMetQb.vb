@@ -1131,12 +1131,11 @@ Public Overrides Function Equals(ByVal obj As Object) As Boolean
   Return True
 End Function
 ''' <summary>
-''' A Nothing left operand gives False even when the right one is also Nothing. So Nothing =
-''' Nothing is False, and Nothing &lt;&gt; Nothing is True.
+''' A Nothing left operand equals only a Nothing right operand.
 ''' </summary>
 Public Overloads Shared Operator =(ByVal a As GeoPaloMetQb, ByVal b As GeoPaloMetQb) As Boolean
   If a Is Nothing Then
-    Return False
+    Return b Is Nothing
   End If
   Return a.Equals(b)
 End Operator

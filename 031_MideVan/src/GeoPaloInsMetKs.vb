@@ -136,8 +136,8 @@ Public NotInheritable Class GeoPaloInsMetKs
 #Region "Operatori"
 
         Public Shared Operator =(ByVal a As MetAttivi, ByVal b As MetAttivi) As Boolean
-            ' Nothing on the left never compares equal, not even to Nothing.
-            If a Is Nothing Then Return False
+            ' A Nothing left operand equals only a Nothing right operand.
+            If a Is Nothing Then Return b Is Nothing
             Return a.Equals(b)
         End Operator
 
@@ -291,7 +291,7 @@ Public NotInheritable Class GeoPaloInsMetKs
 #Region "Operatori"
 
         Public Shared Operator =(ByVal a As MetCoefficienti, ByVal b As MetCoefficienti) As Boolean
-            If a Is Nothing Then Return False
+            If a Is Nothing Then Return b Is Nothing
             Return a.Equals(b)
         End Operator
 
@@ -1101,7 +1101,7 @@ Public NotInheritable Class GeoPaloInsMetKs
 #Region "Operatori"
 
     Public Shared Operator =(ByVal a As GeoPaloInsMetKs, ByVal b As GeoPaloInsMetKs) As Boolean
-        If a Is Nothing Then Return False
+        If a Is Nothing Then Return b Is Nothing
         Return a.Equals(b)
     End Operator
 

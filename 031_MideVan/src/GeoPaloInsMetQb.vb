@@ -360,12 +360,11 @@ Imports System.Xml
       Return True
     End Function
     ''' <summary>
-    ''' Nothing on the left gives False even against Nothing, so = and &lt;&gt; on two missing
-    ''' objects give False and True.
+    ''' A Nothing left operand equals only a Nothing right operand.
     ''' </summary>
     Public Shared Operator =(ByVal a As MetAttivi, _
                              ByVal b As MetAttivi) As Boolean
-      If a Is Nothing Then Return False
+      If a Is Nothing Then Return b Is Nothing
       Return a.Equals(b)
     End Operator
     Public Shared Operator <>(ByVal a As MetAttivi, _
@@ -732,11 +731,11 @@ Imports System.Xml
       Return True
     End Function
     ''' <summary>
-    ''' As for MetAttivi: Nothing = Nothing is False here.
+    ''' A Nothing left operand equals only a Nothing right operand.
     ''' </summary>
     Public Shared Operator =(ByVal a As MetCoefficienti, _
                              ByVal b As MetCoefficienti) As Boolean
-      If a Is Nothing Then Return False
+      If a Is Nothing Then Return b Is Nothing
       Return a.Equals(b)
     End Operator
     Public Shared Operator <>(ByVal a As MetCoefficienti, _
@@ -1133,11 +1132,11 @@ Imports System.Xml
       Return True
     End Function
     ''' <summary>
-    ''' As for the other settings classes: Nothing = Nothing is False here.
+    ''' A Nothing left operand equals only a Nothing right operand.
     ''' </summary>
     Public Shared Operator =(ByVal a As CurveTrasferimento, _
                              ByVal b As CurveTrasferimento) As Boolean
-      If a Is Nothing Then Return False
+      If a Is Nothing Then Return b Is Nothing
       Return a.Equals(b)
     End Operator
     Public Shared Operator <>(ByVal a As CurveTrasferimento, _
@@ -3003,13 +3002,11 @@ Imports System.Xml
     Return True
   End Function
   ''' <summary>
-  ''' Nothing on the left gives False even when the right side is also Nothing. So Nothing =
-  ''' Nothing is False and Nothing &lt;&gt; Nothing is True; use Is Nothing to test for a missing
-  ''' object.
+  ''' A Nothing left operand equals only a Nothing right operand.
   ''' </summary>
   Public Shared Operator =(ByVal a As GeoPaloInsMetQb, _
                            ByVal b As GeoPaloInsMetQb) As Boolean
-    If a Is Nothing Then Return False
+    If a Is Nothing Then Return b Is Nothing
     Return a.Equals(b)
   End Operator
   Public Shared Operator <>(ByVal a As GeoPaloInsMetQb, _

@@ -362,13 +362,12 @@ Option Explicit On
           End Function
           ' Overload degli operatori di uguaglianza/diversita
           Public Overloads Shared Operator =(ByVal a As MetAttivi, ByVal b As MetAttivi) As Boolean
-               ' Returns False whenever a is Nothing, even if b is also Nothing. With b Nothing,
-               ' Equals returns False.
-               If a Is Nothing Then Return False
+               ' A Nothing left operand equals only a Nothing right operand.
+               If a Is Nothing Then Return b Is Nothing
                Return a.Equals(b)
           End Operator
           Public Overloads Shared Operator <>(ByVal a As MetAttivi, ByVal b As MetAttivi) As Boolean
-               ' The negation of =, so two Nothing operands give True here.
+               ' Defined as the negation of =.
                Return Not (a = b)
           End Operator
 #End Region
@@ -766,7 +765,7 @@ Option Explicit On
           End Function
           ' Overload degli operatori di uguaglianza/diversita
           Public Overloads Shared Operator =(ByVal a As MetCoefficienti, ByVal b As MetCoefficienti) As Boolean
-               If a Is Nothing Then Return False
+               If a Is Nothing Then Return b Is Nothing
                Return a.Equals(b)
           End Operator
           Public Overloads Shared Operator <>(ByVal a As MetCoefficienti, ByVal b As MetCoefficienti) As Boolean
@@ -1208,7 +1207,7 @@ Option Explicit On
           End Function
           ' Overload degli operatori di uguaglianza/diversita
           Public Overloads Shared Operator =(ByVal a As CurveTrasferimento, ByVal b As CurveTrasferimento) As Boolean
-               If a Is Nothing Then Return False
+               If a Is Nothing Then Return b Is Nothing
                Return a.Equals(b)
           End Operator
           Public Overloads Shared Operator <>(ByVal a As CurveTrasferimento, ByVal b As CurveTrasferimento) As Boolean
@@ -2867,7 +2866,7 @@ Option Explicit On
      End Function
      ' Overload degli operatori di uguaglianza/diversita
      Public Overloads Shared Operator =(ByVal a As GeoPaloInsMetQs, ByVal b As GeoPaloInsMetQs) As Boolean
-          If a Is Nothing Then Return False
+          If a Is Nothing Then Return b Is Nothing
           Return a.Equals(b)
      End Operator
      Public Overloads Shared Operator <>(ByVal a As GeoPaloInsMetQs, ByVal b As GeoPaloInsMetQs) As Boolean

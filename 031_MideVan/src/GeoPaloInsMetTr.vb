@@ -1057,7 +1057,7 @@ Public NotInheritable Class GeoPaloInsMetTr
   End Function
   ''
   Public Shared Operator =(ByVal a As GeoPaloInsMetTr, ByVal b As GeoPaloInsMetTr) As Boolean
-    If a Is Nothing Then Return False
+    If a Is Nothing Then Return b Is Nothing
     Return a.Equals(b)
   End Operator
   ''
@@ -1352,7 +1352,7 @@ Public NotInheritable Class GeoPaloInsMetTr
     End Function
     ''
     Public Shared Operator =(ByVal a As MetAttivi, ByVal b As MetAttivi) As Boolean
-      If a Is Nothing Then Return False
+      If a Is Nothing Then Return b Is Nothing
       Return a.Equals(b)
     End Operator
     ''
@@ -1576,7 +1576,7 @@ Public NotInheritable Class GeoPaloInsMetTr
     End Function
     ''
     Public Shared Operator =(ByVal a As MetCoefficienti, ByVal b As MetCoefficienti) As Boolean
-      If a Is Nothing Then Return False
+      If a Is Nothing Then Return b Is Nothing
       Return a.Equals(b)
     End Operator
     ''

@@ -924,9 +924,8 @@ Imports MideVan.Err
     Return True
   End Function
   Public Shared Operator =(ByVal a As GeoPaloMetQbProvaCPT, ByVal b As GeoPaloMetQbProvaCPT) As Boolean
-    ' A Nothing left operand always gives False, even when b is also Nothing. So <> returns True
-    ' for two Nothing values.
-    If a Is Nothing Then Return False
+    ' A Nothing left operand equals only a Nothing right operand.
+    If a Is Nothing Then Return b Is Nothing
     Return (a.Equals(b))
   End Operator
   Public Shared Operator <>(ByVal a As GeoPaloMetQbProvaCPT, ByVal b As GeoPaloMetQbProvaCPT) As Boolean

@@ -676,7 +676,7 @@ Partial Public NotInheritable Class GeoPaloMetQbProvaSPT
 
   Public Shared Operator =(ByVal a As GeoPaloMetQbProvaSPT, ByVal b As GeoPaloMetQbProvaSPT) As Boolean
     If CObj(a) Is Nothing Then
-      Return (False)
+      Return (CObj(b) Is Nothing)
     End If
 
     Return (a.Equals(b))

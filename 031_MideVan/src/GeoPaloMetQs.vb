@@ -661,11 +661,10 @@ Public MustInherit Class GeoPaloMetQs
 
 
   ''' <summary>
-  ''' A Nothing left operand gives False even when b is also Nothing. In that case, &lt;&gt; gives
-  ''' True.
+  ''' A Nothing left operand equals only a Nothing right operand.
   ''' </summary>
   Public Overloads Shared Operator =(ByVal a As GeoPaloMetQs, ByVal b As GeoPaloMetQs) As Boolean
-    If a Is Nothing Then Return False
+    If a Is Nothing Then Return b Is Nothing
     Return a.Equals(b)
   End Operator
 

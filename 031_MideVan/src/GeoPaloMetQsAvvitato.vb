@@ -1546,7 +1546,7 @@ Public NotInheritable Class GeoPaloMetQsAvvitato
     ''' <returns></returns>
     ''' <remarks></remarks>
     Public Shared Overloads Operator =(ByVal a As GeoPaloMetQsAvvitato, ByVal b As GeoPaloMetQsAvvitato) As Boolean
-        If a Is Nothing Then Return False
+        If a Is Nothing Then Return b Is Nothing
         Return a.Equals(b)
     End Operator
     ''' <summary>

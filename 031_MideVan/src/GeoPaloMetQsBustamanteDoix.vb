@@ -1181,14 +1181,12 @@ come_esegue:
     End Function
 
     Public Overloads Shared Operator =(ByVal a As GeoPaloMetQsBustamanteDoix, ByVal b As GeoPaloMetQsBustamanteDoix) As Boolean
-        ' A Nothing left operand gives False even when b is also Nothing. Otherwise the result
-        ' comes from Equals.
-        If CObj(a) Is Nothing Then Return False
+        ' A Nothing left operand equals only a Nothing right operand.
+        If CObj(a) Is Nothing Then Return CObj(b) Is Nothing
         Return a.Equals(b)
     End Operator
     Public Overloads Shared Operator <>(ByVal a As GeoPaloMetQsBustamanteDoix, ByVal b As GeoPaloMetQsBustamanteDoix) As Boolean
-        ' Not binds more loosely than =, so this is Not (a = b). With a equal to Nothing it gives
-        ' True.
+        ' Defined as the negation of =.
         Return Not a = b
     End Operator
 

@@ -252,10 +252,10 @@ Public NotInheritable Class GeoPaloMetQsDisattivo
 
 
   ''' <summary>
-  ''' A Nothing left operand gives False even when b is also Nothing.
+  ''' A Nothing left operand equals only a Nothing right operand.
   ''' </summary>
   Public Overloads Shared Operator =(ByVal a As GeoPaloMetQsDisattivo, ByVal b As GeoPaloMetQsDisattivo) As Boolean
-    If a Is Nothing Then Return False
+    If a Is Nothing Then Return b Is Nothing
     Return a.Equals(b)
   End Operator
 

@@ -1171,9 +1171,8 @@ Public NotInheritable Class GeoPaloMetQsGenerale
         Return True
     End Function
     Public Shared Operator =(a As GeoPaloMetQsGenerale, b As GeoPaloMetQsGenerale) As Boolean
-        ' A Nothing left operand gives False even when b is also Nothing. The <> operator is
-        ' the plain negation of this one.
-        If a Is Nothing Then Return False
+        ' A Nothing left operand equals only a Nothing right operand.
+        If a Is Nothing Then Return b Is Nothing
         Return a.Equals(b)
     End Operator
     Public Shared Operator <>(a As GeoPaloMetQsGenerale, b As GeoPaloMetQsGenerale) As Boolean

@@ -856,10 +856,10 @@ Imports System.Xml
   End Function
 
   ''' <summary>
-  ''' Returns False whenever a is Nothing, even when b is also Nothing.
+  ''' A Nothing left operand equals only a Nothing right operand.
   ''' </summary>
   Public Overloads Shared Operator =(ByVal a As GeoPaloMetQsKulhavy, ByVal b As GeoPaloMetQsKulhavy) As Boolean
-    If (CObj(a) Is Nothing) Then Return (False)
+    If (CObj(a) Is Nothing) Then Return (CObj(b) Is Nothing)
 
     Return (a.Equals(b))
   End Operator

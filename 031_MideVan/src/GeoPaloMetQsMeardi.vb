@@ -409,9 +409,8 @@ Public NotInheritable Class GeoPaloMetQsMeardi
     End Function
 
     Public Shared Operator =(ByVal a As GeoPaloMetQsMeardi, ByVal b As GeoPaloMetQsMeardi) As Boolean
-        ' Nothing on the left always gives False, even when b is also Nothing, and so <> gives
-        ' True.
-        If a Is Nothing Then Return False
+        ' A Nothing left operand equals only a Nothing right operand.
+        If a Is Nothing Then Return b Is Nothing
         Return a.Equals(b)
     End Operator
     Public Shared Operator <>(ByVal a As GeoPaloMetQsMeardi, ByVal b As GeoPaloMetQsMeardi) As Boolean

@@ -322,8 +322,8 @@ Public NotInheritable Class GeoPaloMetQsMeyerhof
     End Function
 
     Public Shared Operator =(ByVal a As GeoPaloMetQsMeyerhof, ByVal b As GeoPaloMetQsMeyerhof) As Boolean
-        ' Nothing on the left always gives False, even when b is also Nothing.
-        If a Is Nothing Then Return False
+        ' A Nothing left operand equals only a Nothing right operand.
+        If a Is Nothing Then Return b Is Nothing
         Return a.Equals(b)
     End Operator
     Public Shared Operator <>(ByVal a As GeoPaloMetQsMeyerhof, ByVal b As GeoPaloMetQsMeyerhof) As Boolean

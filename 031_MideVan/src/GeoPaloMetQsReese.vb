@@ -410,9 +410,8 @@ Public NotInheritable Class GeoPaloMetQsReese
         Return True
     End Function
     Public Shared Operator =(ByVal a As GeoPaloMetQsReese, ByVal b As GeoPaloMetQsReese) As Boolean
-        ' A Nothing left operand always gives False, so Nothing = Nothing is False and Nothing <>
-        ' Nothing is True.
-        If (a Is Nothing) Then Return False
+        ' A Nothing left operand equals only a Nothing right operand.
+        If (a Is Nothing) Then Return b Is Nothing
         Return a.Equals(b)
     End Operator
     Public Shared Operator <>(ByVal a As GeoPaloMetQsReese, ByVal b As GeoPaloMetQsReese) As Boolean

@@ -352,8 +352,8 @@ Public NotInheritable Class GeoPaloMetQsReeseONeill
         Return True
     End Function
     Public Shared Operator =(ByVal a As GeoPaloMetQsReeseONeill, ByVal b As GeoPaloMetQsReeseONeill) As Boolean
-        ' A Nothing left operand always gives False, so Nothing = Nothing is False.
-        If a Is Nothing Then Return False
+        ' A Nothing left operand equals only a Nothing right operand.
+        If a Is Nothing Then Return b Is Nothing
         Return a.Equals(b)
     End Operator
     Public Shared Operator <>(ByVal a As GeoPaloMetQsReeseONeill, ByVal b As GeoPaloMetQsReeseONeill) As Boolean

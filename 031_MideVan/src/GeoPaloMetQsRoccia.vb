@@ -878,9 +878,8 @@ EndProc:
   ''' <param name="a">Primo metodo da confrontare.</param>
   ''' <param name="b">Secondo metodo da confrontare.</param>
   Public Overloads Shared Operator =(ByVal a As GeoPaloMetQsRoccia, ByVal b As GeoPaloMetQsRoccia) As Boolean
-    ' A Nothing left operand gives False even when the right one is Nothing too. Consequently,
-    ' <> gives True for two Nothing operands.
-    If a Is Nothing Then Return False
+    ' A Nothing left operand equals only a Nothing right operand.
+    If a Is Nothing Then Return b Is Nothing
     Return a.Equals(b)
   End Operator
   ''' <summary>

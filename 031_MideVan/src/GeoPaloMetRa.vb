@@ -879,13 +879,12 @@ Public MustInherit Class GeoPaloMetRa
     End Function
 
     ''' <summary>
-    ''' A Nothing left operand always gives False, so Nothing = Nothing is False and &lt;&gt;
-    ''' then gives True.
+    ''' A Nothing left operand equals only a Nothing right operand.
     ''' </summary>
     Public Overloads Shared Operator =(ByVal a As GeoPaloMetRa, ByVal b As GeoPaloMetRa) As Boolean
 
         If a Is Nothing Then
-            Return False
+            Return b Is Nothing
         End If
 
         Return a.Equals(b)

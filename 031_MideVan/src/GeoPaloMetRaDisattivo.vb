@@ -321,9 +321,9 @@ Public NotInheritable Class GeoPaloMetRaDisattivo
 
     Public Overloads Shared Operator =(ByVal a As GeoPaloMetRaDisattivo, ByVal b As GeoPaloMetRaDisattivo) As Boolean
 
-        ' As in the base, a Nothing left operand always gives False.
+        ' A Nothing left operand equals only a Nothing right operand.
         If a Is Nothing Then
-            Return False
+            Return b Is Nothing
         End If
 
         Return a.Equals(b)

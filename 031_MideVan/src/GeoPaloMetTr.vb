@@ -196,10 +196,9 @@ Public MustInherit Class GeoPaloMetTr
     ''' <returns>True se i due oggetti hanno lo stesso valore, False altrimenti</returns>
     ''' <remarks></remarks>
     Public Overloads Shared Operator =(ByVal a As GeoPaloMetTr, ByVal b As GeoPaloMetTr) As Boolean
-        ' A Nothing left operand always gives False, even when b is also Nothing, so <> returns
-        ' True for two Nothing values.
+        ' A Nothing left operand equals only a Nothing right operand.
         If a Is Nothing Then
-            Return False
+            Return b Is Nothing
         End If
         Return a.Equals(b)
     End Operator
@@ -964,7 +963,7 @@ Public NotInheritable Class GeoPaloMetTrDisattivo
     ''' <remarks></remarks>
     Public Overloads Shared Operator =(ByVal a As GeoPaloMetTrDisattivo, ByVal b As GeoPaloMetTrDisattivo) As Boolean
         If a Is Nothing Then
-            Return False
+            Return b Is Nothing
         End If
         Return a.Equals(b)
     End Operator

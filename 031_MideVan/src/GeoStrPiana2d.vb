@@ -2378,9 +2378,8 @@ Partial Public Class GeoStrPiana2d
     ''' sono uguali.
     ''' </summary>
     Public Overloads Shared Operator =(ByVal a As GeoStrPiana2d, ByVal b As GeoStrPiana2d) As Boolean
-        ' A Nothing left operand always gives False, also when b is Nothing, and <> then gives
-        ' True.
-        If a Is Nothing Then Return False
+        ' A Nothing left operand equals only a Nothing right operand.
+        If a Is Nothing Then Return b Is Nothing
         Return a.Equals(b)
     End Operator
     ''' <summary>
@@ -2666,8 +2665,8 @@ Partial Public Class GeoStrPiana2d
         ''' <param name="a">Primo membro.</param>
         ''' <param name="b">Confronto col primo.</param>
         Public Overloads Shared Operator =(ByVal a As GeoStrPiana2d.GeoStrato, ByVal b As GeoStrPiana2d.GeoStrato) As Boolean
-            ' A Nothing left operand always gives False, also when b is Nothing.
-            If a Is Nothing Then Return False
+            ' A Nothing left operand equals only a Nothing right operand.
+            If a Is Nothing Then Return b Is Nothing
             Return a.Equals(b)
         End Operator
         ''' <summary>
@@ -2922,8 +2921,8 @@ Partial Public Class GeoStrPiana2d
         ''' <param name="a">Primo membro.</param>
         ''' <param name="b">Confronto col primo.</param>
         Public Overloads Shared Operator =(ByVal a As GeoStrPiana2d.GeoFalda, ByVal b As GeoStrPiana2d.GeoFalda) As Boolean
-            ' A Nothing left operand always gives False, also when b is Nothing.
-            If a Is Nothing Then Return False
+            ' A Nothing left operand equals only a Nothing right operand.
+            If a Is Nothing Then Return b Is Nothing
             Return a.Equals(b)
         End Operator
         ''' <summary>

@@ -1389,10 +1389,10 @@ Imports System.Xml
 	End Function
 
 	''' <summary>
-	''' A Nothing left operand always gives False, so Nothing = Nothing is False.
+	''' A Nothing left operand equals only a Nothing right operand.
 	''' </summary>
 	Public Shared Operator =(ByVal a As GeoTerreno, ByVal b As GeoTerreno) As Boolean
-		If a Is Nothing Then Return (False)
+		If a Is Nothing Then Return (b Is Nothing)
 		Return (a.Equals(b))
 	End Operator
 

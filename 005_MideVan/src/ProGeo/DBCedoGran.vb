@@ -1411,11 +1411,10 @@ Public NotInheritable Class DBCedoGran
     End Function
 
     ''' <summary>
-    ''' A Nothing left operand always gives False, so Nothing = Nothing is False and Nothing
-    ''' &lt;&gt; Nothing is True.
+    ''' A Nothing left operand equals only a Nothing right operand.
     ''' </summary>
     Public Shared Operator =(ByVal a As DBCedoGran, ByVal b As DBCedoGran) As Boolean
-        If a Is Nothing Then Return False
+        If a Is Nothing Then Return b Is Nothing
         Return a.Equals(b)
     End Operator
     Public Shared Operator <>(ByVal a As DBCedoGran, ByVal b As DBCedoGran) As Boolean

@@ -665,12 +665,12 @@ Namespace Global.MideVan.ProGeo
             Return True
         End Function
         Public Shared Operator =(ByVal a As DBPortaPal, ByVal b As DBPortaPal) As Boolean
-            ' A Nothing left operand always gives False, also when b is Nothing.
-            If a Is Nothing Then Return False
+            ' A Nothing left operand equals only a Nothing right operand.
+            If a Is Nothing Then Return b Is Nothing
             Return a.Equals(b)
         End Operator
         Public Shared Operator <>(ByVal a As DBPortaPal, ByVal b As DBPortaPal) As Boolean
-            ' Defined as the negation of =, so two Nothing operands compare as different.
+            ' Defined as the negation of =.
             Return Not (a = b)
         End Operator
 
@@ -732,7 +732,7 @@ Namespace Global.MideVan.ProGeo
             Return True
         End Function
         Public Shared Operator =(ByVal a As DatiSpintaMuro, ByVal b As DatiSpintaMuro) As Boolean
-            If a Is Nothing Then Return False
+            If a Is Nothing Then Return b Is Nothing
             Return a.Equals(b)
         End Operator
         Public Shared Operator <>(ByVal a As DatiSpintaMuro, ByVal b As DatiSpintaMuro) As Boolean
@@ -909,8 +909,8 @@ Namespace Global.MideVan.ProGeo
             Return True
         End Function
         Public Shared Operator =(ByVal a As DBSpintaMuro, ByVal b As DBSpintaMuro) As Boolean
-            ' A Nothing left operand always gives False, also when b is Nothing.
-            If a Is Nothing Then Return False
+            ' A Nothing left operand equals only a Nothing right operand.
+            If a Is Nothing Then Return b Is Nothing
             Return a.Equals(b)
         End Operator
         Public Shared Operator <>(ByVal a As DBSpintaMuro, ByVal b As DBSpintaMuro) As Boolean

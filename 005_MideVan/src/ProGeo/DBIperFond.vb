@@ -2539,11 +2539,10 @@ errore:
       Return True
     End Function
     ''' <summary>
-    ''' A Nothing left operand always gives False, even when b is also Nothing. So &lt;&gt; is True
-    ''' for two Nothing values.
+    ''' A Nothing left operand equals only a Nothing right operand.
     ''' </summary>
     Public Shared Operator =(ByVal a As DBIperFond, ByVal b As DBIperFond) As Boolean
-      If CObj(a) Is Nothing Then Return False
+      If CObj(a) Is Nothing Then Return CObj(b) Is Nothing
       Return a.Equals(b)
     End Operator
     Public Shared Operator <>(ByVal a As DBIperFond, ByVal b As DBIperFond) As Boolean
