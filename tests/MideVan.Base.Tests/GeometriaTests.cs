@@ -102,4 +102,26 @@ public class GeometriaTests
 		Assert.Equal(4.0, G2d.DistanzaPuntoRetta(new G2dPunto(7, 4), a, new G2dVettore(b, a)), 9);
 		Assert.Equal(5.0, G2d.DistanzaPuntoPunto(new G2dPunto(1, 1), new G2dPunto(4, 5)), 9);
 	}
+
+	// Il punto a metà lunghezza di una polilinea con lati 3 e 1 cade dentro il primo lato; una
+	// funzione lineare a tratti letta dall'ultimo punto verso destra interpola l'ultimo
+	// intervallo; un poligono nullo è uguale a null.
+	[Fact]
+	public void Polilinea_PuntoEFunzioneLineaSpezzata_Interpolati()
+	{
+		var pl = new G3dPolilinea();
+		pl.Aggiungi(0, 0, 0);
+		pl.Aggiungi(3, 0, 0);
+		pl.Aggiungi(3, 1, 0);
+		Assert.Equal(2.0, pl.Punto(0.5).x, 9);
+
+		var f = new MatFunLineaSpezzata();
+		f.PuntoAggiungi(0, 10);
+		f.PuntoAggiungi(4, 30);
+		f.PuntoAggiungi(6, 40);
+		Assert.Equal(35.0, f.Valore(5.0, 2, true), 9);
+
+		G2dPoligono nessuno = null;
+		Assert.True(nessuno == null);
+	}
 }

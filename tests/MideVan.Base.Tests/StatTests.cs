@@ -25,6 +25,11 @@ public class StatTests
 		Assert.Equal(27.25, si.CalcolaPercentile(0.25), 12);
 		Assert.Equal(25.0, si.CalcolaPercentile(0.0));
 		Assert.Equal(33.0, si.CalcolaPercentile(1.0));
+
+		// Un campione di qualche centinaio di valori non fa traboccare la media geometrica
+		var lungo = new StatIndici();
+		lungo.Calcola(i => 30.0, 0, 399);
+		Assert.Equal(30.0, lungo.IndiciPosizione.MediaGeometrica, 9);
 	}
 
 	// Valori caratteristici al 5%: del valor medio con la t di Student a n-1 gradi di libertà e
