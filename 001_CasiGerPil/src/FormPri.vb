@@ -376,6 +376,7 @@ Public Class FormPri
 
         If ntrc >= 0 Then
 
+            nomeFile = ""
             ' Dir returns an empty string when the .trc files run out, and in VB "" = Nothing is
             ' True, so the loop ends.
             nomeFileTmp = Dir(gest.Gestionale.ge2_dir.dirlav & "\*.trc")
@@ -393,7 +394,7 @@ Public Class FormPri
                         linea = sr.ReadLine()
 
                         If InStr(linea.ToUpper, "[ID_ELEMENTO]") > 0 Then
-                            If InStr(linea.ToUpper, ntrc.ToString) > 0 Then
+                            If Valore_(linea) = ntrc.ToString Then
                                 astaTrovata = True
                                 nomeFile = gest.Gestionale.ge2_dir.dirlav & "\" & nomeFileTmp
                             End If
