@@ -127,7 +127,7 @@ Public Class BU3_dati  'multiplo
     ''' </summary>
     Public Function Ares_(Optional ByVal puntip As Integer = -1) As Double
         If puntip = -1 Then puntip = tipo
-        If puntip = 0 Then Return 0.386
+        If puntip = 0 Then Return 0.366
         If puntip = 1 Then Return 0.58
         If puntip = 2 Then Return 0.843
         If puntip = 3 Then Return 1.15
@@ -137,7 +137,7 @@ Public Class BU3_dati  'multiplo
         If puntip = 7 Then Return 3.03
         If puntip = 8 Then Return 3.53
         If puntip = 9 Then Return 4.59
-        If puntip = 10 Then Return 5.81
+        If puntip = 10 Then Return 5.61
         If puntip = 11 Then Return 6.94
         If puntip = 12 Then Return 8.17
         If puntip = 13 Then Return 9.76
