@@ -137,7 +137,7 @@ Module MA1_modulo
         If tipo = 2 Then Return 3350
         If tipo = 3 Then Return 4200
         If tipo = 4 Then Return 2550
-        If tipo = 5 Then Return 3550
+        If tipo = 5 Then Return 3350
         If tipo = 6 Then Return 3900
         If tipo = 7 Then Return 4300
         If tipo = 8 Then Return 2550
@@ -320,7 +320,7 @@ Module MA1_modulo
         If tipo = 0 Then Return 2400
         If tipo = 1 Then Return 3000
         If tipo = 2 Then Return 4800
-        If tipo = 3 Then Return 6490
+        If tipo = 3 Then Return 6400
         Return 9000
     End Function
     '
