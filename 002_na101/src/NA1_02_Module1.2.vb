@@ -659,6 +659,8 @@ Partial Module NA1_02_Module1
 
         If NA1_31_nerv_num = 0 Then
 
+            minimo = 999999.0#
+
             ' anima compressione
             If NA1_34_ver_anima_FcwEd <= 0.0# Then
 
