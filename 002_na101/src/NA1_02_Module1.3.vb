@@ -38,7 +38,7 @@ Partial Module NA1_02_Module1
 
         ' dist_gola1 reaches the throat centreline of the outer pair of welds. The inner pair sits
         ' one throat plus faz_spe·UML nearer the axis.
-        dist_gola1 = NA1_32_arc.b * UML / 2 - NA1_31_faz_rientr + a / 2
+        dist_gola1 = NA1_32_arc.b * UML / 2 - NA1_31_faz_rientr * UML + a / 2
         dist_gola2 = dist_gola1 - a - NA1_31_faz_spe * UML
         ' Corner order is 0 (-Y,+Z), 1 (+Y,+Z), 2 (+Y,-Z), 3 (-Y,-Z), going round the rectangle at
         ' the outer throat edge. Every sign pattern below depends on this order.
@@ -538,7 +538,7 @@ Partial Module NA1_02_Module1
     ''' the comparison is a strict &lt;, an earlier check wins on a tie. All four checks always run,
     ''' and each failing one appends its code 1–4 to messaggio.
     ''' </summary>
-    Public Function NA1_50_ver_bul_controllo_(ByVal punsol As Integer, ByVal punbul As Integer, Optional ByVal fsmin As Double = 1, Optional ByRef da_dove_fsmin As Integer = 0, Optional ByRef messaggio As String = "") As String
+    Public Function NA1_50_ver_bul_controllo_(ByVal punsol As Integer, ByVal punbul As Integer, Optional ByRef fsmin As Double = 1, Optional ByRef da_dove_fsmin As Integer = 0, Optional ByRef messaggio As String = "") As String
 
         ' RITORNO DELLA FUNZIONE: 
         ' "SI"   "NO"
