@@ -196,7 +196,7 @@ Partial Module NA1_02_Module1
 
         pBox.BackColor = NA1_50_gen_colWinsfondo_()
         ' The colour code is also stored in the drawing database.
-        dgfd.dbg_colsfondo = NA1_34_coloresfondo
+        dg1.dbg_colsfondo = NA1_34_coloresfondo
 
     End Sub
 
