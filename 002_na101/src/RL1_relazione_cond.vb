@@ -536,7 +536,7 @@ Public Class RL1_relazione_cond
     Else
       ' .txt
       For i = 0 To numero - 1
-        RL3_pf1.WriteLine(vbLf & vbCr)
+        RL3_pf1.WriteLine("")
       Next
     End If
   End Sub
@@ -579,10 +579,11 @@ Public Class RL1_relazione_cond
       ' pos0 is passed so that txt tabs can account for the column where the escape starts.
       Dim rr2 As String = RL6_rtf_eccezioni_nucleo_(rr1, pos0)
       stringa = Left(stringa, pos0 - 1) & rr2 & Right(stringa, Len(stringa) - pos1)
-      ' The next "{" is searched in the rewritten string, starting after pos0.
-      pos2 = InStr(Right(stringa, stringa.Length - pos0), "{")
+      ' The next "{" is searched in the rewritten string, starting after the inserted text.
+      Dim fineins As Integer = pos0 - 1 + rr2.Length
+      pos2 = InStr(Right(stringa, stringa.Length - fineins), "{")
       If (pos2 = 0) Then Exit While
-      pos0 = pos0 + pos2
+      pos0 = fineins + pos2
     End While
   End Sub
 
@@ -727,7 +728,7 @@ Public Class RL1_relazione_cond
     strsudd(0) = strini & " "
     indire = 0
     ' Splitting stops after index 9, so strsudd never needs more than its declared slots.
-    While (indire <= 9)
+    While (indire <= 9 AndAlso indire < nrosudd)
       If (strsudd(indire) Is Nothing OrElse strsudd(indire).Length <= RL3_vari_nroc) Then
         strsudd(indire) = Trim(strsudd(indire))
         If (strsudd(indire) = "") Then
