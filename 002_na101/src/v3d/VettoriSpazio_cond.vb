@@ -29,16 +29,19 @@ Module VettoriSpazio_cond
         Dim Mod_V As Double
         Mod_V = modulo_vettore_spazio_(v)
         ' The new angle is the current projected angle plus ang. Example: v=(1,0,0), asse=2 and
-        ' ang=PI/2 give v≈(0,1,0). The two rewritten components take the full modulus Mod_V, and
+        ' ang=PI/2 give v≈(0,1,0). The two rewritten components take the projected length Mod_V, and
         ' the component along asse is not touched.
         ang = angolo_proiezione_vettore_(v, asse) + ang
         If asse = 0 Then
+            Mod_V = Sqrt(v(1) * v(1) + v(2) * v(2))
             v(1) = Mod_V * Cos(ang)
             v(2) = Mod_V * Sin(ang)
         ElseIf asse = 1 Then
+            Mod_V = Sqrt(v(0) * v(0) + v(2) * v(2))
             v(0) = Mod_V * Cos(ang)
             v(2) = Mod_V * Sin(ang)
         Else
+            Mod_V = Sqrt(v(0) * v(0) + v(1) * v(1))
             v(0) = Mod_V * Cos(ang)
             v(1) = Mod_V * Sin(ang)
         End If
@@ -440,7 +443,7 @@ Module VettoriSpazio_cond
     End Sub
 
 
-    Public Function IntersezioneSegmentoPiano_(ByVal x1 As Double, ByVal y1 As Double, ByVal z1 As Double, ByVal x2 As Double, ByVal Y2 As Double, ByVal z2 As Double, ByVal a As Double, ByVal b As Double, ByVal c As Double, ByVal d As Double, ByVal xInt As Double, ByVal yInt As Double, ByVal zInt As Double) As Integer
+    Public Function IntersezioneSegmentoPiano_(ByVal x1 As Double, ByVal y1 As Double, ByVal z1 As Double, ByVal x2 As Double, ByVal Y2 As Double, ByVal z2 As Double, ByVal a As Double, ByVal b As Double, ByVal c As Double, ByVal d As Double, ByRef xInt As Double, ByRef yInt As Double, ByRef zInt As Double) As Integer
         '*****************************************************************
         '* Cerca l'intersezione del segmento passante per (x1, y1, z1) e (x2, Y2, z2)
         '* con il piano di equazione passante per (a, b, c, d)
