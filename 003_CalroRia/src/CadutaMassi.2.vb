@@ -216,11 +216,14 @@ Partial Public Class CadutaMassi
             P2 = G2d.PuntoMedio(P1, P0, 0.5)
             ' Runs from the top index down, so each vertex is copied up one slot before its own
             ' slot is overwritten.
-            For i As Integer = cm_vrs_VertNum - 1 To ivr + 1 Step -1
+            For i As Integer = cm_vrs_VertNum - 2 To ivr + 1 Step -1
                 cm_vrs_VertX(i + 1) = cm_vrs_VertX(i)
                 cm_vrs_VertZ(i + 1) = cm_vrs_VertZ(i)
+                cm_vrs_PunTer(i + 1) = cm_vrs_PunTer(i)
             Next
 
+            ' Both halves of the split segment keep its terrain type.
+            cm_vrs_PunTer(ivr + 1) = cm_vrs_PunTer(ivr)
             cm_vrs_VertX(ivr + 1) = Math.Round(P2.x, 1)
             cm_vrs_VertZ(ivr + 1) = Math.Round(P2.y, 1)
             AggiornaControlliGrigliaVersante()
