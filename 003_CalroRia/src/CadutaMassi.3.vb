@@ -95,13 +95,16 @@ Partial Public Class CadutaMassi
         With SaveFileDialog1
             .Filter = "File GeoRocce (*.jpg )|*.jpg|Tutti i file (*.*)|*.*"
             .FilterIndex = 1
-            .DefaultExt = "grc"
+            .DefaultExt = "jpg"
         End With
 
         If SaveFileDialog1.ShowDialog = DialogResult.OK Then
             BmpDisegno = cad_cm.CadImmagineBitmap(1000)
-            BmpDisegno.Save(SaveFileDialog1.FileName, Imaging.ImageFormat.Jpeg)
-            BmpDisegno.Dispose()
+            Try
+                BmpDisegno.Save(SaveFileDialog1.FileName, Imaging.ImageFormat.Jpeg)
+            Finally
+                BmpDisegno.Dispose()
+            End Try
         End If
     End Sub
 
