@@ -142,7 +142,7 @@ Partial Public Class CadutaMassi
 
             CtrGri_vers.GriTitoloColLar = 40
             Dim i As Int32
-            If CtrGri_vers.GriNumRig <> cm_vrs_VertNum Or CtrGri_TipTer.GriNumCol <> 3 Then
+            If CtrGri_vers.GriNumRig <> cm_vrs_VertNum Or CtrGri_vers.GriNumCol <> 3 Then
                 ' Reshaping to cm_vrs_VertNum rows and 3 columns comes before every header write,
                 ' because the header collections are indexed by row and column.
                 CtrGri_vers.GriImposta(cm_vrs_VertNum, 3, False)
@@ -169,10 +169,6 @@ Partial Public Class CadutaMassi
                 CtrGri_vers.GriTitoloColonne(2).Titolo = "tipo terreno"
                 CtrGri_vers.GriTitoloColonne(2).Descrizione = "tipo terreno"
                 CtrGri_vers.GriTitoloColonne(2).TipoDato = CtrGriStringhe.TabTipoDato.Elenco
-                ' The choice list is assigned only when the grid is reshaped. A renamed terrain
-                ' type with unchanged counts keeps the earlier list here, even though the cell
-                ' texts below are reloaded.
-                CtrGri_vers.GriTitoloColonne(2).TipoDatoElenco = ArrayTipiTerreno()
                 CtrGri_vers.GriTitoloColonne(2).Larghezza = 180
                 CtrGri_vers.GriTitoloColonne(2).ColSfondo = Color.LightCyan
                 For i = 0 To cm_vrs_VertNum - 1
@@ -180,6 +176,9 @@ Partial Public Class CadutaMassi
                     CtrGri_vers.GriTitoloRighe(i).Descrizione = (i + 1).ToString
                 Next
             End If
+            ' The choice list is reloaded on every refresh, so added or renamed terrain types
+            ' can be chosen although the grid keeps its shape.
+            CtrGri_vers.GriTitoloColonne(2).TipoDatoElenco = ArrayTipiTerreno()
 
             'Carico i valori
             For i = 0 To cm_vrs_VertNum - 1
