@@ -195,7 +195,7 @@ Partial Public Class Cuneo3D_fin
         G3d.ProiettaPuntoSuRetta(stc_pcn_fend(2), V, stc_pcn_fend(6), P_D)
 
         V2D_D_sopra_ter.x = Math.Sqrt(G3d.DistanzaPuntoPunto2(stc_pcn_fend(2), P_D))
-        V2D_D_sopra_ter.y = Math.Sqrt(G3d.DistanzaPuntoRetta2(stc_pcn_fend(5), stc_pcn_fend(2), V)) + z_traslato
+        V2D_D_sopra_ter.y = Math.Sqrt(G3d.DistanzaPuntoRetta2(stc_pcn_fend(6), stc_pcn_fend(2), V)) + z_traslato
 
         'punto E: base acq
         d_pd = Math.Sqrt(G3d.DistanzaPuntoPunto2(stc_pcn_fend(3), stc_pcn_fend(12)))
