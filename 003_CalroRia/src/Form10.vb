@@ -33,6 +33,8 @@ Public Class Form10
         ' Only an empty box fails; spaces alone count as filled.
         If txt_impresa.Text.Length > 0 Then
             dg_impresa = txt_impresa.Text
+            txt_impresa.BackColor = System.Drawing.SystemColors.Window
+            err_prov.SetError(txt_impresa, "")
         Else
             listErr = True
             txt_impresa.BackColor = System.Drawing.Color.Red
@@ -41,6 +43,8 @@ Public Class Form10
 
         If txt_committente.Text.Length > 0 Then
             dg_commit = txt_committente.Text
+            txt_committente.BackColor = System.Drawing.SystemColors.Window
+            err_prov.SetError(txt_committente, "")
         Else
             listErr = True
             txt_committente.BackColor = System.Drawing.Color.Red
@@ -49,6 +53,8 @@ Public Class Form10
 
         If txt_locsito.Text.Length > 0 Then
             dg_locsito = txt_locsito.Text
+            txt_locsito.BackColor = System.Drawing.SystemColors.Window
+            err_prov.SetError(txt_locsito, "")
         Else
             listErr = True
             txt_locsito.BackColor = System.Drawing.Color.Red
@@ -60,6 +66,7 @@ Public Class Form10
         err_prov.SetError(txt_dataril, "")
         Try
             dg_dataril = Date.Parse(txt_dataril.Text)
+            txt_dataril.BackColor = System.Drawing.SystemColors.Window
         Catch ex As Exception
             listErr = True
             txt_dataril.BackColor = System.Drawing.Color.Red
@@ -68,6 +75,8 @@ Public Class Form10
 
         If txt_operatore.Text.Length > 0 Then
             dg_oper = txt_operatore.Text
+            txt_operatore.BackColor = System.Drawing.SystemColors.Window
+            err_prov.SetError(txt_operatore, "")
         Else
             listErr = True
             txt_operatore.BackColor = System.Drawing.Color.Red
@@ -76,6 +85,8 @@ Public Class Form10
 
         If txt_caratteristiche.Text.Length > 0 Then
             dg_caratt = txt_caratteristiche.Text
+            txt_caratteristiche.BackColor = System.Drawing.SystemColors.Window
+            err_prov.SetError(txt_caratteristiche, "")
         Else
             listErr = True
             txt_caratteristiche.BackColor = System.Drawing.Color.Red
