@@ -26,6 +26,7 @@ Public Class Form2
             Me.Invalidate()
             txt_noteClassEseguite.Invalidate()
         End If
+        Form.Dispose()
         ' No index is passed, so the rebuilt summary has no highlighted section after the dialog
         ' returns.
         TestoRisultatiClassificazione()
