@@ -371,12 +371,17 @@ Partial Public Class FormRMR_89
     Private Sub SalvaImmagineToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SalvaImmagineToolStripMenuItem.Click
         SaveFileDialog1.Filter = "File GeoRocce (*.jpg )|*.jpg|Tutti i file (*.*)|*.*"
         SaveFileDialog1.FilterIndex = 1
-        SaveFileDialog1.DefaultExt = "grc"
+        SaveFileDialog1.DefaultExt = "jpg"
         If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
             ' The bitmap is disposed right after saving.
             Dim bmp As Bitmap = Me.cad_P1.CadImmagineBitmap(500)
-            bmp.Save(SaveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Jpeg)
-            bmp.Dispose()
+            Try
+                bmp.Save(SaveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Jpeg)
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
+            Finally
+                bmp.Dispose()
+            End Try
         End If
     End Sub
     ''' <summary>
