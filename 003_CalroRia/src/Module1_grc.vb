@@ -1025,7 +1025,8 @@ Public Module Module1_grc
         If f1_ok Then
             ' A dip direction difference over 30° fixes F1 at its minimum. Otherwise F1 = (1 − sin
             ' diff)². Example: 10° gives (1 − 0.174)² = 0.68.
-            Dim b As Double = Math.Abs(immGiunto - immFronte)
+            Dim b As Double = Math.Abs(immGiunto - immFronte) Mod 360
+            b = Math.Min(b, 360 - b)
             If b > 30 Then
                 F1 = 0.15
             Else
@@ -1052,9 +1053,9 @@ Public Module Module1_grc
                 F3 = -5
                 roma_F3_txt = "Favorevole (inclinazione giunti 10° ~ 0°)"
             ElseIf a = 0 Then
-                F3 = -7
+                F3 = -25
                 roma_F3_txt = "Discreto (inclinazione giunti  0°)"
-            ElseIf a < 0 And a > -10 Then
+            ElseIf a < 0 And a >= -10 Then
                 F3 = -50
                 roma_F3_txt = "Sfavorevole (inclinazione giunti  0° ~ -10°)"
             ElseIf a < -10 Then
@@ -1665,7 +1666,8 @@ Public Module Module1_grc
         roma_F1_valore = 0
         roma_F2_inclGiunto = 0
         roma_F2_valore = 0
-        roma_F2_inclGiunto = 0
+        roma_F4 = 0
+        roma_F4_valore = 0
         roma_F3_inclVers = 0
         roma_F3_valore = 0
     End Sub
@@ -3180,10 +3182,10 @@ Public Module Module1_grc
         ' Downward kv adds pSmin to both the normal load and the driving load. The kvSu formula
         ' below subtracts it from both. The horizontal load pSmaj enters both formulas the same
         ' way.
-        st2d_fs_ssm_kvGiu = (C * A + (FS * Math.Cos(ALFAS) - W - T * Math.Sin(ALFAS) + P * Math.Sin(B) + pSmin * Math.Cos(ALFAS) + pSmaj * Math.Sin(ALFAS)) * Math.Tan(FIRIS)) / _
+        st2d_fs_ssm_kvGiu = (C * A + (FS * Math.Cos(ALFAS) - W - T * Math.Sin(ALFAS) + P * Math.Sin(B) + pSmin * Math.Cos(ALFAS) - pSmaj * Math.Sin(ALFAS)) * Math.Tan(FIRIS)) / _
                   (FS * Math.Sin(ALFAS) + T * Math.Cos(ALFAS) - P * Math.Cos(B) + pSmin * Math.Sin(ALFAS) + pSmaj * Math.Cos(ALFAS))
 
-        st2d_fs_ssm_kvSu = (C * A + (FS * Math.Cos(ALFAS) - W - T * Math.Sin(ALFAS) + P * Math.Sin(B) - pSmin * Math.Cos(ALFAS) + pSmaj * Math.Sin(ALFAS)) * Math.Tan(FIRIS)) / _
+        st2d_fs_ssm_kvSu = (C * A + (FS * Math.Cos(ALFAS) - W - T * Math.Sin(ALFAS) + P * Math.Sin(B) - pSmin * Math.Cos(ALFAS) - pSmaj * Math.Sin(ALFAS)) * Math.Tan(FIRIS)) / _
                   (FS * Math.Sin(ALFAS) + T * Math.Cos(ALFAS) - P * Math.Cos(B) - pSmin * Math.Sin(ALFAS) + pSmaj * Math.Cos(ALFAS))
 
 
