@@ -6,6 +6,7 @@ Module ModuleCadutaMAssi
     Private Const NULLOPERSCIVOLA As Double = 0.00001 '[m]
     Private Const NULLOPERRIMBALZO As Double = 0.000000001 '[m]
     Private Const NULLOPERTRAIETTORIA As Double = 0 '[m]
+    Private m_sndRocce As Media.SoundPlayer
 
     ''' <summary>
     ''' Layers are created only when missing, so existing layers keep their settings. Display layers
@@ -363,9 +364,11 @@ Module ModuleCadutaMAssi
         Dim cev As Integer = -1
 
         ' Suono
-        Dim msp As New Media.SoundPlayer()
-        msp.Stream = My.Resources.rb_rocce_1
-        msp.Load()
+        If m_sndRocce Is Nothing Then
+            m_sndRocce = New Media.SoundPlayer(My.Resources.rb_rocce_1)
+            m_sndRocce.Load()
+        End If
+        Dim msp As Media.SoundPlayer = m_sndRocce
 
         For i As Integer = 0 To cm_cin_rm.DatiTraiettorie.NumeroTraiettorie - 1
             Dim Xt As G2dPunto = Nothing, Vt As G2dVettore = Nothing, P As Double = Nothing
@@ -739,8 +742,8 @@ Module ModuleCadutaMAssi
             Dim dg0 As New CadDisegniStandard.DatiGrafico
             Dim ds0(-1) As CadDisegniStandard.DatiSerie, dp0(-1) As CadDisegniStandard.DatiPallino
             ReDim ds0(1)
-            ds0(0) = New CadDisegniStandard.DatiSerie(dx0.ToArray(), dy0.ToArray(), cm_col_grafMin, cm_col_grafMin, "Vmin")
-            ds0(1) = New CadDisegniStandard.DatiSerie(dx1.ToArray(), dy1.ToArray(), cm_col_grafMax, cm_col_grafMax, "Vmax")
+            ds0(0) = New CadDisegniStandard.DatiSerie(dx0.ToArray(), dy0.ToArray(), cm_col_grafMin, cm_col_grafMin, "Hmin")
+            ds0(1) = New CadDisegniStandard.DatiSerie(dx1.ToArray(), dy1.ToArray(), cm_col_grafMax, cm_col_grafMax, "Hmax")
             dg0.Origine = New G2dPunto(Math.Min(dx0.Elemento(0), dx1.Elemento(0)) * 100.0, pr0.y)
             dg0.AsseX = svx
             dg0.AsseY = svy
@@ -924,7 +927,7 @@ Module ModuleCadutaMAssi
             FrmExec.BringToFront()
             FrmExec.ShowDialog(frm)
         Catch ex As Exception
-
+            MessageBox.Show(ex.Message, g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
     End Sub
 
@@ -1072,6 +1075,7 @@ Module ModuleCadutaMAssi
             cm_cin_rm = cm.CalcolaCadutaMassi()
         Catch ex As Exception
             cm_cin_rm = Nothing
+            ies.MsgAscoltatore.Messaggio(ex.Message, Msg.TipoMessaggio.Errore)
         End Try
 
         ies.MsgAscoltatore.Messaggio("*** ANALISI TERMINATA ***", Msg.TipoMessaggio.Info)
