@@ -2,8 +2,8 @@ Module ModuleDensita
 
     ''' <summary>
     ''' Weight of pole ind with respect to the direction (dip_s, dipdir_s), in degrees: 1 /
-    ''' |cos| of the angle between that direction and the one built from g_dip(ind),
-    ''' g_dipdir(ind) + 90.
+    ''' |cos| of the angle between that direction and the pole of the plane, with plunge
+    ''' 90 - g_dip(ind) and trend g_dipdir(ind) + 180.
     ''' </summary>
     Public Function PesoPolo(ByVal dip_s As Double, ByVal dipdir_s As Double, ByVal ind As Integer) As Double
         ' When s_usapeso is False every pole weighs 1, so the grid becomes a plain count.
@@ -12,8 +12,8 @@ Module ModuleDensita
             Dim coseno As Double
 
             'metto in radianti per il calcolo
-            Dim MedioDip As Double = g_dip(ind) * Math.PI / 180
-            Dim MedioAzimut As Double = (g_dipdir(ind) + 90) * Math.PI / 180   ' perchè i poli sono opposti alla media della giacitura jointset
+            Dim MedioDip As Double = (90 - g_dip(ind)) * Math.PI / 180
+            Dim MedioAzimut As Double = (g_dipdir(ind) + 180) * Math.PI / 180   ' perchè i poli sono opposti alla media della giacitura jointset
 
             dip_s = dip_s * Math.PI / 180
             dipdir_s = dipdir_s * Math.PI / 180
@@ -227,6 +227,7 @@ Module ModuleDensita
 
         g.ResetClip()
         totReg.Dispose()
+        totPath.Dispose()
 
         Dim x1, x2, y1, y2 As Integer
 
@@ -720,6 +721,10 @@ Module ModuleDensita
 
 
         slpen.Dispose()
+        spen.Dispose()
+        sbrush.Dispose()
+        f1.Dispose()
+        f2.Dispose()
 
 
     End Sub
@@ -803,6 +808,10 @@ Module ModuleDensita
             cellRectF = New RectangleF(cellrec03.X, cellrec03.Y + cellrec03.Height, cellrecOrg.Width, CInt(cellrecOrg.Height / 5))
             g.DrawString("Correzione NO", f1, Brushes.Blue, cellRectF)
         End If
+
+        f1.Dispose()
+        f2.Dispose()
+        slpen.Dispose()
 
     End Sub
 End Module
