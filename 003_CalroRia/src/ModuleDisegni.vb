@@ -195,6 +195,7 @@ Module ModuleDisegni
 
         sf.Dispose()
         fo.Dispose()
+        fo2.Dispose()
         pen.Dispose()
     End Sub
 
@@ -222,9 +223,13 @@ Module ModuleDisegni
             ModuleStereogramma.DisegnaSemiEllissi(g, rsx, rdx, larf, -1, False)
         End If
 
+        g.Dispose()
         ' Saved as JPEG at lar × alt pixels on a white background.
-        bm.Save(nf, Drawing.Imaging.ImageFormat.Jpeg)
-        bm.Dispose()
+        Try
+            bm.Save(nf, Drawing.Imaging.ImageFormat.Jpeg)
+        Finally
+            bm.Dispose()
+        End Try
     End Sub
 
     Public Sub SalvaDisegnoPoli(ByVal nf As String, ByVal lar As Integer, ByVal alt As Integer)
@@ -244,9 +249,13 @@ Module ModuleDisegni
         ' A fixed 10 is passed here, where the other saves pass Module1_grc.s_paster.
         ModuleStereogramma.DisegnaStereogrammaPolare(g, rsx, rdx, larf, False, 10)
         ModuleStereogramma.DisegnaPoli(g, rsx, rdx, larf, False, -1)
+        g.Dispose()
 
-        bm.Save(nf, Drawing.Imaging.ImageFormat.Jpeg)
-        bm.Dispose()
+        Try
+            bm.Save(nf, Drawing.Imaging.ImageFormat.Jpeg)
+        Finally
+            bm.Dispose()
+        End Try
     End Sub
 
     Public Sub SalvaDisegnoDensita(ByVal nf As String, ByVal lar As Integer, ByVal alt As Integer)
@@ -267,9 +276,13 @@ Module ModuleDisegni
         ModuleDensita.DisegnaReticolo(g, rsx, rdx, larf)
         ModuleDensita.LegendaDensitaSX(g, rsx, rdx, larf)
         ModuleDensita.LegendaDensitaDX(g, rsx, rdx, larf)
+        g.Dispose()
 
-        bm.Save(nf, Drawing.Imaging.ImageFormat.Jpeg)
-        bm.Dispose()
+        Try
+            bm.Save(nf, Drawing.Imaging.ImageFormat.Jpeg)
+        Finally
+            bm.Dispose()
+        End Try
     End Sub
 
     Public Sub SalvaDisegnoMarkland(ByVal nf As String, ByVal lar As Integer, ByVal alt As Integer, ByVal ind As Integer)
@@ -288,9 +301,13 @@ Module ModuleDisegni
         ModuleStereogramma.QuadratoStereogramma(rl, rsx, rdx, larf)
         ModuleStereogramma.DisegnaStereogrammaPolare(g, rsx, rdx, larf, False, Module1_grc.s_paster)
         ModuleStereogramma.DisegnaSemiCerchi_Markland(g, rsx, rdx, larf, 0, True, ind)
+        g.Dispose()
 
-        bm.Save(nf, Drawing.Imaging.ImageFormat.Jpeg)
-        bm.Dispose()
+        Try
+            bm.Save(nf, Drawing.Imaging.ImageFormat.Jpeg)
+        Finally
+            bm.Dispose()
+        End Try
     End Sub
 
     'Determina il colore da usare per i disegni a colori
