@@ -133,6 +133,7 @@ Module ModuleStereogramma
         Next dipaster
         font_.Dispose()
         penna_.Dispose()
+        brush_.Dispose()
     End Sub
     Sub DisegnaStereogrammaPolare_piccolo(ByVal g As Graphics, ByVal xq As Integer, ByVal yq As Integer, ByVal lq As Integer, ByVal colster As Boolean, ByVal paster As Integer)
         'Disegna reticolo e assi
@@ -202,6 +203,7 @@ Module ModuleStereogramma
         Next dipaster
         font_.Dispose()
         penna_.Dispose()
+        brush_.Dispose()
     End Sub
     ''' <summary>
     ''' Draws one pole per stored joint, labelled 1-based. The joint whose index equals rc gets the
@@ -410,6 +412,9 @@ Module ModuleStereogramma
             pen.Dispose()
         End If
         pen0.Dispose()
+        brush.Dispose()
+        font_.Dispose()
+        sf.Dispose()
     End Sub
 
     ''' <summary>
@@ -454,6 +459,7 @@ Module ModuleStereogramma
             End If
             g.DrawString("fronte", font_, brush, 0, -sin, sf)
             g.Transform = matr
+            pen.Dispose()
             '-------------------------------disegno D1----------------------------------
             rc_f = RaggioCerchioDaDipDipdir_mark_1(xq, yq, lq, 0, ind, sin, rc_r, rc_ang)
 
@@ -471,6 +477,7 @@ Module ModuleStereogramma
             End If
             g.DrawString("D 1", font_, brush, 0, -sin, sf)
             g.Transform = matr
+            pen.Dispose()
             '''''''''''''''''''''''''disegnoD2''''''''''
 
 
@@ -491,6 +498,7 @@ Module ModuleStereogramma
             End If
             g.DrawString("D 2", font_, brush, 0, -sin, sf)
             g.Transform = matr
+            pen.Dispose()
 
 
             ''''''''''''''''''''''''''''''Colore per l'attrito ''''''''''
@@ -506,8 +514,12 @@ Module ModuleStereogramma
             pen.Color = Color.Orange
 
             g.DrawEllipse(pen, rc_x - comp, rc_y - comp, comp * 2, comp * 2)
+            pen.Dispose()
 
         End If
+        brush.Dispose()
+        font_.Dispose()
+        sf.Dispose()
 
     End Sub
 
@@ -555,6 +567,7 @@ Module ModuleStereogramma
         End If
         g.DrawString("Jfr", font_, brush, 0, -sin, sf)
         g.Transform = matr
+        pen.Dispose()
 
 
         'Cerchio J1
@@ -573,6 +586,7 @@ Module ModuleStereogramma
         End If
         g.DrawString("J1", font_, brush, 0, -sin, sf)
         g.Transform = matr
+        pen.Dispose()
 
         'cerchio J2
         rc_f = RaggioCerchioDaDipDipdir_3Dj2(xq, yq, lq, 0, sin, rc_r, rc_ang)
@@ -590,6 +604,7 @@ Module ModuleStereogramma
         End If
         g.DrawString("J2", font_, brush, 0, -sin, sf)
         g.Transform = matr
+        pen.Dispose()
 
         'Cerchio Jtr
         If stc_metodo = 1 Then
@@ -607,8 +622,12 @@ Module ModuleStereogramma
                 End If
                 g.DrawString("Jtr", font_, brush, 0, -sin, sf)
                 g.Transform = matr
+                pen.Dispose()
             End If
         End If
+        brush.Dispose()
+        font_.Dispose()
+        sf.Dispose()
     End Sub
 
     ''' <summary>
@@ -655,12 +674,13 @@ Module ModuleStereogramma
         Dim angrad As Double
         Call CentroCerchio(xq, yq, lq, xc, yc)
         dist = Math.Sqrt((xm - xc) * (xm - xc) + (ym - yc) * (ym - yc))
+        If dist = 0 Then Return 0
         ' Screen y grows downward, so ym < yc means north of the centre.
-        If xm > xc And ym < yc Then
+        If xm > xc And ym <= yc Then
             seno = (xm - xc) / dist
             angrad = Math.Asin(seno)
             Return angrad * 180 / Math.PI
-        ElseIf xm > xc And ym > yc Then
+        ElseIf xm >= xc And ym > yc Then
             seno = (xm - xc) / dist
             angrad = Math.PI - Math.Asin(seno)
             Return angrad * 180 / Math.PI
