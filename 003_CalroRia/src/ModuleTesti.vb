@@ -637,6 +637,7 @@ Module ModuleTesti
         ' DisegnaIntestazione works in millimetres, so the pixel width is converted using the
         ' bitmap's resolution. For example, 650 px at 96 dpi is 650 × 25.4 / 96 ≈ 172 mm.
         DisegnaIntestazione(g, lar * 25.4! / g.DpiX())
+        g.Dispose()
 
         bmp.Save(nf, Imaging.ImageFormat.Jpeg)
         bmp.Dispose()
@@ -741,6 +742,7 @@ Module ModuleTesti
         Dim img2 As Image = LogoOmniaPiccolo()
         DisegnaImmagineCentrata(g, img2, rct3)
         img2.Dispose()
+        pen.Dispose()
         pen = New Pen(Color.Black, 0.2)
         g.DrawRectangle(pen, rct3.Left, rct3.Top, rct3.Width, rct3.Height)
         pen.Dispose()
@@ -773,6 +775,7 @@ Module ModuleTesti
 
         Dim img As Image = Cad.ImmagineBitmap(cdg, 600)
         img.Save(nf, Imaging.ImageFormat.Jpeg)
+        img.Dispose()
     End Sub
 
     ''' <summary>
@@ -787,6 +790,7 @@ Module ModuleTesti
 
         Dim img As Image = Cad.ImmagineBitmap(cdg, 600)
         img.Save(nf, Imaging.ImageFormat.Jpeg)
+        img.Dispose()
     End Sub
 
     ''' <summary>
@@ -801,6 +805,7 @@ Module ModuleTesti
 
         Dim img As Image = Cad.ImmagineBitmap(cdg, 600)
         img.Save(nf, Imaging.ImageFormat.Jpeg)
+        img.Dispose()
     End Sub
 
 #End Region
@@ -2197,6 +2202,8 @@ Module ModuleTesti
             ' segments, so the last vertex has no soil and gets a placeholder.
             If I = cm_vrs_VertNum - 1 Then
                 c.Inserisci("//  //  //")
+            ElseIf cm_vrs_PunTer(I) < 0 Then
+                c.Inserisci(" - ")
             Else
                 c.Inserisci(cm_ter_desc(cm_vrs_PunTer(I)))
             End If
