@@ -186,11 +186,11 @@ Public Overrides Function Distanza(ByVal p0 As MideVan.G2dPunto, ByVal dis As Mi
     ' converted through tr_rf.
     If (Module1_grc.cm_mas_tipo = 1) Then
         '
-        d = MideVan.G2d.DistanzaPuntoSegmento(p0, m_p0, m_p1)
+        d = MideVan.G2d.DistanzaPuntoSegmento(p0_fo, m_p0, m_p1)
         '
     Else
         '
-        d = MideVan.G2d.DistanzaPuntoPunto(p0, m_p0)
+        d = MideVan.G2d.DistanzaPuntoPunto(p0_fo, m_p0)
         '
     End If
     '
