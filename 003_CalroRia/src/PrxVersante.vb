@@ -43,10 +43,10 @@ Friend Class PrxVersante
       Dim XBar0 As Double = cm_bar_X0(i)
       Dim XBar As Double = XBar0
       ' The barrier end X is clamped from above to the X of the last vertex, then from below to
-      ' cm_vrs_VertX(i). Max runs last, so it wins when the two bounds cross. Example: last
+      ' cm_vrs_VertX(0). Max runs last, so it wins when the two bounds cross. Example: last
       ' vertex X = 120 and X0 = 150 give XBar = 120.
       XBar = Math.Min(XBar, cm_vrs_VertX(m_p.NumVertici - 1))
-      XBar = Math.Max(XBar, cm_vrs_VertX(i))
+      XBar = Math.Max(XBar, cm_vrs_VertX(0))
       ' Both the clamped X and the unclamped cm_bar_X0 are passed, so the stored cm_bar_X0 is
       ' left unchanged.
       cm_bar_Z0(i) = ZBarrieraDaX(i, XBar, XBar0)
