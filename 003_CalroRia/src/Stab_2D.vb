@@ -296,9 +296,14 @@ Public Class Stab_2D
             i_img = cad_cm.CadImmagineBitmap(800)
             ' The file is always written as JPEG, even if the user picks "all files" and types
             ' another extension.
-            i_img.Save(SaveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Jpeg)
-            ' The bitmap is created on each save, and it is disposed here after writing.
-            i_img.Dispose()
+            Try
+                i_img.Save(SaveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Jpeg)
+            Catch ex As System.Runtime.InteropServices.ExternalException
+                MessageBox.Show(ex.Message)
+            Finally
+                ' The bitmap is created on each save, and it is disposed here once the write ends.
+                i_img.Dispose()
+            End Try
         End If
     End Sub
 
