@@ -91,9 +91,9 @@ Public Class classif_DEERE
             ErrorProvider1.SetError(txt_rqd_sm, "")
             txt_rqd_sm.Text = deere_rqd.ToString
         End If
-        ' Confirm stays disabled at zero, so an RQD of 0, though accepted by the direct entry
-        ' check, can never be confirmed.
-        If deere_rqd > 0 Then
+        ' Confirm is enabled for any RQD from 0 up, so an RQD of 0 accepted by the direct entry
+        ' check can be confirmed.
+        If deere_rqd >= 0 Then
             Button1.Enabled = True
         Else
             Button1.Enabled = False
