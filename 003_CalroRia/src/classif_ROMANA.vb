@@ -246,7 +246,7 @@ Public Class classif_ROMANA
 
         Try
             valore_b = Integer.Parse(txt_f3_1.Text)
-            If valore < 0 Or valore > 90 Then
+            If valore_b < 0 Or valore_b > 90 Then
                 errore = "Esprimere un valore fra 0° e 90°"
             End If
         Catch ex As Exception
@@ -272,10 +272,10 @@ Public Class classif_ROMANA
         ' positive F3 as missing.
         roma_F3_valore = 1
 
-        Call txt_inclinazioneGiunto()
         ' Same mirror as in txt_f2_1_TextChanged; both boxes edit the single value
         ' roma_F2_inclGiunto.
         txt_f2_1.Text = txt_f3_1.Text
+        Call txt_inclinazioneGiunto()
     End Sub
 
     Private Sub txt_f3_2_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_f3_2.TextChanged
@@ -301,7 +301,6 @@ Public Class classif_ROMANA
         Else
             ErrorProvider1.SetError(txt_f3_2, errore)
         End If
-        Call ImpostaControlli()
     End Sub
 
     Private Sub bt_calcola_f1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_calcola_f1.Click
@@ -355,6 +354,7 @@ Public Class classif_ROMANA
     End Sub
 
     Private Sub rb_F4_1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rb_F4_1.CheckedChanged
+        If Not rb_F4_1.Checked Then Exit Sub
         'modalità di scavo : Scarpata naturale
         roma_F4 = 1
         ' roma_F4_valore matches the number printed on the button.
@@ -363,6 +363,7 @@ Public Class classif_ROMANA
         ImpostaControlli()
     End Sub
     Private Sub rb_F4_2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rb_F4_2.CheckedChanged
+        If Not rb_F4_2.Checked Then Exit Sub
         'modalità di scavo : Presplitting
         roma_F4 = 2
         roma_F4_valore = 10
@@ -371,6 +372,7 @@ Public Class classif_ROMANA
     End Sub
 
     Private Sub rb_F4_3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rb_F4_3.CheckedChanged
+        If Not rb_F4_3.Checked Then Exit Sub
         'modalità di scavo : Smooth-blasting
         roma_F4 = 3
         roma_F4_valore = 8
@@ -378,6 +380,7 @@ Public Class classif_ROMANA
         ImpostaControlli()
     End Sub
     Private Sub rb_F4_4_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rb_F4_4.CheckedChanged
+        If Not rb_F4_4.Checked Then Exit Sub
         'modalità di scavo: Esplosivo o meccanico
         roma_F4 = 4
         roma_F4_valore = 0
@@ -386,6 +389,7 @@ Public Class classif_ROMANA
     End Sub
 
     Private Sub rb_F4_5_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rb_F4_5.CheckedChanged
+        If Not rb_F4_5.Checked Then Exit Sub
         'modalità di scavo : Deficient blasting
         roma_F4 = 5
         roma_F4_valore = -8
