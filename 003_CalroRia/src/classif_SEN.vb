@@ -761,15 +761,17 @@ Public Class classif_SEN
 
 
         ' Bands are tested from top to bottom. Is <= 20 also takes negative ratings, and a rating
-        ' above 100 ends up in Case Else.
+        ' above 100 is reported as an error.
         Select Case sen_calcolato
-            Case 81 To 100
+            Case Is > 100
+                sen_cls = "errore"
+            Case Is > 80
                 sen_cls = "- classe : I, molto buono"
-            Case 61 To 80
+            Case Is > 60
                 sen_cls = "- classe : II, buono"
-            Case 41 To 60
+            Case Is > 40
                 sen_cls = "- classe : III, mediocre"
-            Case 21 To 40
+            Case Is > 20
                 sen_cls = "- classe : IV, scadente"
             Case Is <= 20
                 sen_cls = "- classe : V, molto scadente"
@@ -780,11 +782,11 @@ Public Class classif_SEN
         ' Cohesion is linear in the rating: 57.52 gives 3.625 * 57.52 = 208.52 kPa.
         sen_coe = "c = " & Math.Round(3.625 * sen_calcolato, 2).ToString & " kPa"
 
-        ' Two formulas split at a rating of 20. A rating of 57.52 gives 25 * 0.5752 = 14.38
+        ' Two formulas split at a rating of 20. A rating of 57.52 gives 25 * 1.5752 = 39.38
         ' degrees, while 15 would give 1.5 * 15 = 22.5.
         If sen_calcolato >= 20 Then
 
-            sen_phi = "phi =" & Math.Round(25 * (0.01 * sen_calcolato), 2).ToString & " °"
+            sen_phi = "phi =" & Math.Round(25 * (1 + 0.01 * sen_calcolato), 2).ToString & " °"
 
         Else
 
