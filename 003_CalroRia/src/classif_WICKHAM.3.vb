@@ -219,7 +219,7 @@ Partial Public Class classif_WICKHAM
         If Me.br_A2_2_1.Checked = True Then a = 27
         If Me.br_A2_2_2.Checked = True Then a = 20
         If Me.br_A2_2_3.Checked = True Then a = 13
-        If Me.br_A2_2_4.Checked = True Then a = 9
+        If Me.br_A2_2_4.Checked = True Then a = 8
         If Me.br_A2_3_1.Checked = True Then a = 24
         If Me.br_A2_3_2.Checked = True Then a = 18
         If Me.br_A2_3_3.Checked = True Then a = 12
