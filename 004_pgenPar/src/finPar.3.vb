@@ -85,10 +85,11 @@ Partial Public Class finPar
         If gp2_dt.tipo(VariantePar) = 0 Then
             ' Val reads the leading number and ignores the rest, always with '.' as decimal point:
             ' "12abc" gives 12, "2,5" gives 2 and "" gives 0. CInt then rounds half to even, so
-            ' "2.5" gives 2 and "3.5" gives 4. A value beyond the Integer range raises
-            ' OverflowException.
-            valore_i = CInt(Val(cValore_(punrig).Text))
-            If (gp2_dt.EsiLiS(VariantePar) = 1 And valore_i > gp2_dt.LimSuI(VariantePar)) Or (gp2_dt.EsiLiI(VariantePar) = 1 And valore_i < gp2_dt.LimInI(VariantePar)) Then
+            ' "2.5" gives 2 and "3.5" gives 4. A value beyond the Integer range is treated as
+            ' out of limits.
+            valore_d = Val(cValore_(punrig).Text)
+            valore_i = CInt(Max(Integer.MinValue, Min(Integer.MaxValue, valore_d)))
+            If valore_d > Integer.MaxValue Or valore_d < Integer.MinValue Or (gp2_dt.EsiLiS(VariantePar) = 1 And valore_i > gp2_dt.LimSuI(VariantePar)) Or (gp2_dt.EsiLiI(VariantePar) = 1 And valore_i < gp2_dt.LimInI(VariantePar)) Then
                 buono = 0
             Else
                 buono = 1
