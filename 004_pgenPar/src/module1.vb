@@ -212,10 +212,10 @@ Public Module module1
     Public Sub gp3_Maxparametri(ByVal dt1 As parametri_database, ByVal ppar As Integer, ByRef ritorno As Integer)
         ritorno = 1
         If ppar <= dt1.nroPar - 1 Then Exit Sub
-        ' ppar + 1 >= 500 also refuses index 499, so 498 is the highest index accepted. This runs
+        ' ppar + 1 > 500 accepts index 499, so 499 is the highest index accepted. This runs
         ' before gp3_controllaParametroEsistente reads punme0(ppar), so an index of 500 or more is
         ' refused before it is used.
-        If ppar + 1 >= GP1_MaxParam Then
+        If ppar + 1 > GP1_MaxParam Then
             ritorno = 0
             MsgBox("E' stato raggiunto il numero massimo di parametri inseribili.", MsgBoxStyle.Exclamation, TITOLOLOC)
         Else
