@@ -226,7 +226,7 @@ Public NotInheritable Class DBCedoGran
         Dim cutr As RelRelazione = m_mod.CreaRelazione(indr)
         App.RelGeneraRtf(cutr, frel, False)
         AppMod.ModelSalvaXML(Me.m_mod, diso, s_nome, dp.Release, comin, Me.m_du)
-        Dim nfiletxt As String = frel.Substring(0, frel.Length - 4) & "txt"
+        Dim nfiletxt As String = frel.Substring(0, frel.Length - 3) & "txt"
         ' The same IndicazioniRelazione is reused, with True as the second argument, for the text
         ' version.
         cutr = m_mod.CreaRelazione(indr, True)
@@ -482,12 +482,14 @@ Public NotInheritable Class DBCedoGran
         Dim valsol As New List(Of Double)
         If idgus.Length <= 0 Then
             eer.Errore("L'insieme di gusci è vuoto.", Err.LivelloErrore.errore)
+            m_mod.Dati.ControllaOgniDatoInserito = True
             Return False
         End If
         lst = New LegStr()
         lst.legstr(dp.DirLavoro, "struttur.str", ret, 1, 0)
         If ret = 0 Then
             eer.Errore("Impossibile leggere il file struttura di PrineraWin.", Err.LivelloErrore.errore)
+            m_mod.Dati.ControllaOgniDatoInserito = True
             Return False
         End If
         ' indgus(i) holds the index for idgus(i), in the same order.
@@ -496,6 +498,7 @@ Public NotInheritable Class DBCedoGran
             indgus(i) = EstPLeggi3D.Dol3dCercaGuscioDaNome(idgus(i), lst)
             If indgus(i) < 0 Then
                 eer.Errore("Nessun guscio ha l'ID specificato.", Err.LivelloErrore.errore)
+                m_mod.Dati.ControllaOgniDatoInserito = True
                 Return False
             End If
         Next
@@ -604,6 +607,7 @@ Public NotInheritable Class DBCedoGran
                 lst.legstr(dp.DirLavoro, "struttur.str", ret, 1, 0)
                 If ret = 0 Then
                     eer.Errore("Impossibile leggere il file struttura di PrineraWin.", Err.LivelloErrore.errore)
+                    m_mod.Dati.ControllaOgniDatoInserito = True
                     Return False
                 End If
                 Dim idgus As IList(Of Integer) = m_du.OriDWGusciId
@@ -744,7 +748,7 @@ Public NotInheritable Class DBCedoGran
             If idcas IsNot Nothing AndAlso idcas.Length > 0 Then
                 Dim rea As New LegRea()
                 For i As Integer = 0 To idcas.Length - 1
-                    rea.LegRea(dp.DirLavoro, 1, cas.nomcas_cas(idcas(i)), 1)
+                    rea.LegRea(dp.DirLavoro, 1, cas.nomcas_cas(idcas(i)), ret)
                     If ret = 0 Then
                         eer.Errore("Impossibile leggere le reazioni vincolari di PrineraWin.", Err.LivelloErrore.errore)
                         Return False
@@ -778,7 +782,7 @@ Public NotInheritable Class DBCedoGran
             If idcas IsNot Nothing AndAlso idcas.Length > 0 Then
                 Dim rea As New LegRea()
                 For i As Integer = 0 To idcas.Length - 1
-                    rea.LegRea(dp.DirLavoro, 1, cas.nomcas_cas(idcas(i)), 1)
+                    rea.LegRea(dp.DirLavoro, 1, cas.nomcas_cas(idcas(i)), ret)
                     If ret = 0 Then
                         eer.Errore("Impossibile leggere le reazioni vincolari di PrineraWin.", Err.LivelloErrore.errore)
                         Return False
@@ -810,7 +814,7 @@ Public NotInheritable Class DBCedoGran
             If idcas IsNot Nothing AndAlso idcas.Length > 0 Then
                 Dim rea As New LegRea()
                 For i As Integer = 0 To idcas.Length - 1
-                    rea.LegRea(dp.DirLavoro, 1, cas.nomcas_cas(idcas(i)), 1)
+                    rea.LegRea(dp.DirLavoro, 1, cas.nomcas_cas(idcas(i)), ret)
                     If ret = 0 Then
                         eer.Errore("Impossibile leggere le reazioni vincolari di PrineraWin.", Err.LivelloErrore.errore)
                         Return False
@@ -915,7 +919,7 @@ Public NotInheritable Class DBCedoGran
         ' The angle is folded with IEEERemainder(|ang|, 180). A value of 90 stays 90 and swaps
         ' width and height, while 0 and 180 both give 0 and keep them.
         ang = ori.angolo_ori(lst.m3d_punori(indast(0)))
-        angc = Math.IEEERemainder(Math.Abs(ang), 180)
+        angc = Math.Abs(Math.IEEERemainder(Math.Abs(ang), 180))
         If angc >= 45 AndAlso angc <= 135 Then
             Gen.Scambia(l, h)
         End If
