@@ -132,7 +132,7 @@ Namespace Global.MideVan.ProGeo
             MideVan.AppMod.ModelSalvaXML(m_mod, salvaxml, s_nome, dp.Release, infprg, m_du)
 
             'esporta testo asci mini relazione
-            Dim sptxt As String = salvarel.Substring(0, salvarel.Length - 4) & "txt"
+            Dim sptxt As String = salvarel.Substring(0, salvarel.Length - 3) & "txt"
             ' With the second argument True the report is rebuilt for the text export, and rl is
             ' overwritten after the RTF was written.
             rl = m_mod.CreaRelazione(indrt, True)
