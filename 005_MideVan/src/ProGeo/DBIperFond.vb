@@ -100,7 +100,7 @@ Namespace Global.MideVan.ProGeo
       ' The explorer info from the first call is stored in the data file.
       AppMod.ModelSalvaXML(m_mod, ndi, s_nome, dp.Release, ier, m_du)
 
-      nre_vrf = nre.Substring(0, nre.Length - 4) & "txt"
+      nre_vrf = nre.Substring(0, nre.Length - 3) & "txt"
       ' A second report, built with the extra flag, is written as plain text.
       rll_vrf = m_mod.CreaRelazione(ir, True)
       App.RelGeneraTxt(rll_vrf, nre_vrf, False)
@@ -1237,7 +1237,7 @@ errore:
       angr = ori.angolo_ori(lst.m3d_punori(ind(0)))
       ' IEEERemainder folds the absolute angle around multiples of 180. An angle of 90 gives 90,
       ' so width and height swap. An angle of 30 gives 30 and 180 gives 0, so they stay.
-      rest = Math.IEEERemainder(Math.Abs(angr), 180)
+      rest = Math.Abs(Math.IEEERemainder(Math.Abs(angr), 180))
       If (rest >= 45 AndAlso rest <= 135) Then
         ' After the swap, rx is the plan width and hf the foundation height.
         Gen.Scambia(rx, hf)
@@ -2045,8 +2045,8 @@ errore:
       'Calcolo il baricentro e l'angolo di rotazione del guscio
       pgus = ing.Baricentro()
       ' Both the shell pressure resultant and the reaction resultant are reduced to this point:
-      ' the quadrilateral centroid at z os1.
-      pcg3 = New G3dPunto(pgus.x, pgus.y, os1) 'Punto nel centro geometrico del macroguscio a quota media
+      ' the quadrilateral centroid at the mean of os1 and os0.
+      pcg3 = New G3dPunto(pgus.x, pgus.y, 0.5 * (os0 + os1)) 'Punto nel centro geometrico del macroguscio a quota media
 
       'Cerco l'angolo di rotazione di tutta la fondazione
       vgus = New G2dVettore(ing.Vertice(0), ing.Vertice(1))
