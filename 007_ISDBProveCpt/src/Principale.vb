@@ -74,6 +74,7 @@ Public Class Principale
         MyBase.StartPosition = FormStartPosition.Manual
         MyBase.Location = myobj.Location
         MyBase.Visible = True
+        myobj.Dispose()
     End Sub
 
     Private Sub c_bt_cop_Click(sender As System.Object, e As System.EventArgs) Handles c_bt_cop.Click
@@ -97,6 +98,7 @@ Public Class Principale
         MyBase.StartPosition = FormStartPosition.Manual
         MyBase.Location = myobj.Location
         MyBase.Visible = True
+        myobj.Dispose()
     End Sub
 
     Private Sub c_bt_lav_Click(sender As System.Object, e As System.EventArgs) Handles c_bt_lav.Click
@@ -120,6 +122,7 @@ Public Class Principale
         MyBase.StartPosition = FormStartPosition.Manual
         MyBase.Location = myobj.Location
         MyBase.Visible = True
+        myobj.Dispose()
     End Sub
 
     Private Sub c_menu_file_esci_Click(sender As System.Object, e As System.EventArgs) Handles c_menu_file_esci.Click
