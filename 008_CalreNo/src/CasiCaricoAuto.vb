@@ -11,7 +11,7 @@ Public Class CasiCaricoAuto
     ''' -1 means no case is selected. The per-case handlers exit early, or ignore the edit, while it
     ''' is negative.
     ''' </summary>
-    Private m_pca As Integer 'indice del caso di carico selezionato
+    Private m_pca As Integer = -1 'indice del caso di carico selezionato
 
 #Region "Gestione Form"
 
@@ -731,6 +731,7 @@ Public Class CasiCaricoAuto
             di = MessageBox.Show("Per ogni caso di carico creato verranno ""incollati"" da excel per ogni punto maglia i sestetti di sollecitazioni." & vbCrLf & "(Formato colonne: ind.Caso - punto maglia - ind. sestetto - N[daN] - Mx[daN*cm] - My[daN*cm] - Tx[daN] - Ty[daN]) " & vbCrLf & "Proseguire?", g_dp.TitoloProg, MessageBoxButtons.OKCancel, MessageBoxIcon.Information)
             If di = Windows.Forms.DialogResult.OK Then
                 IncollaExcel()
+                Module1_plt.RelazioneOk = False
             End If
         End If
     End Sub
@@ -842,7 +843,7 @@ Public Class CasiCaricoAuto
 
         ' aggiorna controlli
 
-        AggiornaControlliGrigliaCombAutoValori(0)
+        AggiornaControlliGrigliaCombAutoValori(m_pca)
     End Sub
 
     Private Sub Label58_Click(sender As System.Object, e As System.EventArgs) Handles Label58.Click
