@@ -788,10 +788,10 @@ Public Class InfoVer
 
         For i = 0 To PL1_n_plinti - 1
             If PL1_tipo_plinto(i) <> tipo_plinto.nessuno Then
-                ' For shear, unlike flexure, PositiveInfinity on any side puts the footing in the
-                ' verified list. Only NegativeInfinity marks missing data.
-                If PL9_ver(i).flex_tag_fs_x_sx = Double.PositiveInfinity Or PL9_ver(i).flex_tag_fs_x_dx = Double.PositiveInfinity Or _
-                    PL9_ver(i).flex_tag_fs_y_sx = Double.PositiveInfinity Or PL9_ver(i).flex_tag_fs_y_dx = Double.PositiveInfinity Then 'e' infinito ad uno dei momenti resistenti
+                ' For shear, unlike flexure, PositiveInfinity on a side counts as a passing side
+                ' rather than missing data. Only NegativeInfinity marks missing data.
+                If PL9_ver(i).flex_tag_fs_x_sx = Double.PositiveInfinity And PL9_ver(i).flex_tag_fs_x_dx = Double.PositiveInfinity And _
+                    PL9_ver(i).flex_tag_fs_y_sx = Double.PositiveInfinity And PL9_ver(i).flex_tag_fs_y_dx = Double.PositiveInfinity Then 'e' infinito a tutti i tagli resistenti
                     Verif_str_pl_tagl_ver.Aggiungi(i)
                 ElseIf PL9_ver(i).flex_tag_fs_x_sx = Double.NegativeInfinity Or PL9_ver(i).flex_tag_fs_x_dx = Double.NegativeInfinity Or _
                     PL9_ver(i).flex_tag_fs_y_sx = Double.NegativeInfinity Or PL9_ver(i).flex_tag_fs_y_dx = Double.NegativeInfinity Then
