@@ -745,7 +745,7 @@ Partial Module ModuloRelazione
             r1_rg = New MideVan.RelTabRiga(tab_plt)
             r1_cl = New MideVan.RelTabCella(r1_rg)
 
-            r1_cl.IntervalloColonne = 8
+            r1_cl.IntervalloColonne = 10
             r1_cl.StileCrea()
             r1_cl.Stile.RigaInf = False
             r1_cl.Stile.RigaDes = False
@@ -754,7 +754,7 @@ Partial Module ModuloRelazione
             r1_rg = New MideVan.RelTabRiga(tab_plt)
             r1_cl = New MideVan.RelTabCella(r1_rg)
 
-            r1_cl.IntervalloColonne = 8
+            r1_cl.IntervalloColonne = 10
             r1_cl.StileCrea()
             r1_cl.Stile.RigaInf = False
             r1_cl.Stile.RigaDes = False
@@ -1086,7 +1086,7 @@ Partial Module ModuloRelazione
                 r1_rg = New MideVan.RelTabRiga(tab_plt)
                 r1_cl = New MideVan.RelTabCella(r1_rg)
 
-                r1_cl.IntervalloColonne = 8
+                r1_cl.IntervalloColonne = 10
                 r1_cl.StileCrea()
                 r1_cl.Stile.RigaInf = False
                 r1_cl.Stile.RigaDes = False
@@ -1095,7 +1095,7 @@ Partial Module ModuloRelazione
                 r1_rg = New MideVan.RelTabRiga(tab_plt)
                 r1_cl = New MideVan.RelTabCella(r1_rg)
 
-                r1_cl.IntervalloColonne = 8
+                r1_cl.IntervalloColonne = 10
                 r1_cl.StileCrea()
                 r1_cl.Stile.RigaInf = False
                 r1_cl.Stile.RigaDes = False
