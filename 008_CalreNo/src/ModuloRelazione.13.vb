@@ -216,8 +216,8 @@ Partial Module ModuloRelazione
                         cella = New RelTabCella(riga)
                         Call cella.Inserisci(String.Format("{0:N2}", yyys, StileNormale))
                         cella = New RelTabCella(riga)
-                        If PL9_tra(i).travi_Afr = 0 Then
-                            Call cella.Inserisci(String.Format("{0:N2}", PL9_tra(i).travi_Afr), StileErrore)
+                        If PL9_tra(i).travi_Afstaf = 0 Then
+                            Call cella.Inserisci(String.Format("{0:N2}", PL9_tra(i).travi_Afstaf), StileErrore)
                         ElseIf yyys > PL9_tra(i).travi_Afstaf Then
                             Call cella.Inserisci(String.Format("{0:N2}", PL9_tra(i).travi_Afstaf), StileOK)
                         Else
@@ -385,7 +385,7 @@ Partial Module ModuloRelazione
                             Call cella.Inserisci(String.Format("{0:N2}", PL9_tra(i).travi_Afr), StileErrore)
                         ElseIf yyy > PL9_tra(i).travi_Afr Then
                             Call cella.Inserisci(String.Format("{0:N2}", PL9_tra(i).travi_Afr), StileOK)
-                        ElseIf yyy = 0 Then
+                        Else
                             Call cella.Inserisci(String.Format("{0:N2}", PL9_tra(i).travi_Afr), StileErrore)
                         End If
                         cella = New RelTabCella(riga)
