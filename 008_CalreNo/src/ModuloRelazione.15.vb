@@ -425,6 +425,7 @@ Partial Module ModuloRelazione
         m = MideVan.Cad.ImmagineBitmap(d, g_dp.ParGlo(1).ParInteger(3))
         ' JPEG data is written whatever the extension of nf.
         m.Save(nf, Imaging.ImageFormat.Jpeg)
+        m.Dispose()
     End Sub
 
     ''' -----------------------------------------------------------------------------------------------------------
@@ -471,6 +472,7 @@ Partial Module ModuloRelazione
         '---------
         m = MideVan.Cad.ImmagineBitmap(d, g_dp.ParGlo(1).ParInteger(3))
         m.Save(nf, Imaging.ImageFormat.Jpeg)
+        m.Dispose()
     End Sub
 
     ''' -----------------------------------------------------------------------------------------------------------
@@ -488,6 +490,7 @@ Partial Module ModuloRelazione
         '---------
         m = MideVan.Cad.ImmagineBitmap(d, 200)
         m.Save(nf, Imaging.ImageFormat.Jpeg)
+        m.Dispose()
     End Sub
 
     ''' -----------------------------------------------------------------------------------------------------------
