@@ -9,6 +9,7 @@ Partial Module ModuloRelazione
         DisegnaGrafici.DisegnaSPT(d, PL3_spt_numSpt(ind), ind)
         Dim img As Image = MideVan.Cad.ImmagineBitmap(d, g_dp.ParGlo(1).ParInteger(3))
         img.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
+        img.Dispose()
     End Sub
     Public Sub SalvaImmagineCPT(ByVal nf As String, ByVal ind As Integer)
 
@@ -18,6 +19,7 @@ Partial Module ModuloRelazione
         DisegnaGrafici.DisegnaCPT(d, PL3_cpt_numCpt(ind), ind)
         Dim img As Image = MideVan.Cad.ImmagineBitmap(d, g_dp.ParGlo(1).ParInteger(3))
         img.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
+        img.Dispose()
     End Sub
 
     Public Sub SalvaImmagineArmaturaPLinto(ByVal nf As String,
@@ -77,6 +79,7 @@ Partial Module ModuloRelazione
 
         Dim img As Image = MideVan.Cad.ImmagineBitmap(d, g_dp.ParGlo(1).ParInteger(3))
         img.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
+        img.Dispose()
 
     End Sub
 
@@ -91,6 +94,7 @@ Partial Module ModuloRelazione
         ' Converts the pixel width to millimetres at the bitmap's DPI. Example: 800 px at 96 dpi
         ' gives 211.67 mm.
         DisegnaIntestazione(g, 25.4 * lar / g.DpiX)
+        g.Dispose()
         bmp.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
         bmp.Dispose()
 
@@ -176,6 +180,7 @@ Partial Module ModuloRelazione
         img = LogoCalraraPiccolo()
         Disegni.DisegnaImmagineCentrata(g, img, logo_calrara)
         img.Dispose()
+        p.Dispose()
 
         p = New Pen(Color.Black, 0.2)
         g.DrawRectangle(p, logo_calrara.Left, logo_calrara.Top, logo_calrara.Width, logo_calrara.Height)
@@ -390,11 +395,10 @@ Partial Module ModuloRelazione
     End Sub
 
     ''' <summary>
-    ''' Returns text, not a number, formatted N0 (rounded to whole units, with culture group
-    ''' separators). CalcolaComputo adds this text to a Double, so changing the format changes the
-    ''' computed steel weight.
+    ''' Returns the unrounded weight of the footing's bars, which CalcolaComputo adds up before
+    ''' rounding the totals.
     ''' </summary>
-    Public Function PesoFerri(ByVal tpl As tipo_plinto, ByVal indPl As Integer) As String
+    Public Function PesoFerri(ByVal tpl As tipo_plinto, ByVal indPl As Integer) As Double
 
         Dim ind_ferro As Integer
 
@@ -408,7 +412,7 @@ Partial Module ModuloRelazione
             End If
         Next
 
-        Return String.Format("{0:N0}", pes)
+        Return pes
 
     End Function
 
