@@ -731,6 +731,8 @@ Partial Module ModuloRelazione
             ' Ends the chapter with no beam title when every beam has type nessuno, and also when
             ' PL1_n_travi is 0, because cont is then 0 as well.
             If cont = PL1_n_travi Then
+                'ripristino unita,valori,sistemi decimali trattati dalla relazione
+                UnVisRelSalva(cms_old, opt_old)
                 Exit Sub
             End If
 
