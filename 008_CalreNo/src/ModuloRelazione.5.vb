@@ -605,10 +605,10 @@ Partial Module ModuloRelazione
             par.Inserisci(" alpha cc = " & PL4_NTC_cls_alfacc(0), stile_tabella)
 
             par = New RelEParagrafo(rl)
-            par.Inserisci(" epsilon c2 = " & String.Format("{0:N4}", PL4_NTC_cls_epsilonC2(0)) & " %", stile_tabella)
+            par.Inserisci(" epsilon c2 = " & String.Format("{0:N4}", PL4_NTC_cls_epsilonC2(0) * 1000) & " ‰", stile_tabella)
 
             par = New RelEParagrafo(rl)
-            par.Inserisci(" epsilon cu2 = " & String.Format("{0:N4}", PL4_NTC_cls_epsilonCu2(0)) & " %", stile_tabella)
+            par.Inserisci(" epsilon cu2 = " & String.Format("{0:N4}", PL4_NTC_cls_epsilonCu2(0) * 1000) & " ‰", stile_tabella)
 
             If PL4_clsUguale = False Then
 
