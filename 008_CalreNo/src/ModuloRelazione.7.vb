@@ -482,7 +482,7 @@ Partial Module ModuloRelazione
                         cella.Inserisci(String.Format("{0:0.0}", PL9_ver(ind_pl).cp_q_lim_d), str_stile)
                         cella = New MideVan.RelTabCella(riga)
 
-                        If capor_VerCoe(ind_cas) Then
+                        If capor_VerCoe(ind_pl) Then
                             cella.Inserisci(String.Format("{0:0.0}", PL9_ver(ind_pl).cp_q_lim_nd), str_stile)
                         Else
                             cella.Inserisci(" - - -", str_stile)
@@ -636,6 +636,8 @@ Partial Module ModuloRelazione
                 cella.Inserisci("FS", str_stile)
                 cella.StileCrea()
                 cella.Stile.RigaInf = False
+                cella.Stile.Allineamento = MideVan.RelStileCel.RelAllCella.VCentroHCentro
+                cella.Stile.SfoColore = Color.LightGray
 
                 riga = New MideVan.RelTabRiga(tab)
                 cella = New MideVan.RelTabCella(riga)
