@@ -224,7 +224,7 @@ Partial Module VerificheStrGeo
         End Select
 
         cedimlt = cedimLunTer
-        interp = CdgMdl.Risultati.CedDatiInterpolati(MideVan.ProGeo.ModCedoGran.ModMetodo.Schmertmann)
+        interp = CdgMdl.Risultati.CedDatiInterpolati(If(tipoprv = tipo_prova.SPT, MideVan.ProGeo.ModCedoGran.ModMetodo.Burland, MideVan.ProGeo.ModCedoGran.ModMetodo.Schmertmann))
 
         Return True
 
