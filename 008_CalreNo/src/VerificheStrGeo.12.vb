@@ -69,7 +69,7 @@ Partial Module VerificheStrGeo
                     pp.Dati.StrTipo(i) = Geo.TipoTerreno.Coesivo
                     pp.Dati.StrClasseTerreno(i) = GeoClasseTerreno.ClasseArgillaMedia
                 Case tipo_terreno.non_coesivo
-                    pp.Dati.StrTipo(i) = Geo.TipoTerreno.Coesivo
+                    pp.Dati.StrTipo(i) = Geo.TipoTerreno.Terreno
                     pp.Dati.StrClasseTerreno(i) = GeoClasseTerreno.ClasseSabbiaMedia
             End Select
             pp.Dati.StrGd(i) = PL3_tr_pesoVol(ic)
@@ -231,7 +231,7 @@ Partial Module VerificheStrGeo
                     ipf.Dati.StrClasseTerreno(ip) = GeoClasseTerreno.ClasseArgillaMedia
                     ipf.Dati.StrRQD(ip) = 0
                 Case tipo_terreno.non_coesivo
-                    ipf.Dati.StrTipo(ip) = Geo.TipoTerreno.Coesivo
+                    ipf.Dati.StrTipo(ip) = Geo.TipoTerreno.Terreno
                     ipf.Dati.StrClasseTerreno(ip) = GeoClasseTerreno.ClasseSabbiaMedia
                     ipf.Dati.StrRQD(ip) = 0
                 Case tipo_terreno.roccia
@@ -393,6 +393,10 @@ Partial Module VerificheStrGeo
                     End If
                 End If
             Next
+            ic = PL3_str_punter(PL3_str_num(is_) - 1, is_)
+            If q_pl < PL3_str_quota(PL3_str_num(is_) - 1, is_) And PL3_tr_tipo(ic) = tipo_terreno.coesivo Then
+                Return (True)
+            End If
         End If
         Return (False)
     End Function
@@ -501,7 +505,7 @@ Partial Module VerificheStrGeo
             Geo.SMeyerhof(fi, larg, lung, Sqd, Sc, Sg)
             Geo.DBrinchHansen(fi, larg, d, Nc, Dqd, Dc, 1)
             Geo.IbVesic(fi, coe, larg, lung, Nor, kp, Nc, ibq, ibDren, ibg)
-            qlim_d = 0.5 * gdd * larg * Nq * Sg * ibg + coe * Nc * Sc * Dc * ibDren + gg * Nato * Sqd * ibq
+            qlim_d = 0.5 * gdd * larg * Nq * Sg * ibg + coe * Nc * Sc * Dc * ibDren + gg * Nato * Sqd * Dqd * ibq
             ' EC is tested before NTC. An NTC approach 1 case that is neither SLU nor SLU_GEO
             ' stays unfactored.
             If PL5_EC_ok Then
