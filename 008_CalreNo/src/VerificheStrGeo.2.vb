@@ -326,7 +326,7 @@ Partial Module VerificheStrGeo
                     ' case.
                     Dim pltCed, msgced1, msgced2 As String
                     pltCed = NomePuntoMaglia(A)
-                    pltCed = pltCed & ", caso " & (i + 1).ToString & "-" & (n_p_Ok + 1).ToString & ":"
+                    pltCed = pltCed & ", caso " & (i + 1).ToString & "-" & n_p_Ok.ToString & ":"
                     msgced1 = ", ced b.t. = " & cedBreve.ToString() & " cm,"
                     msgced2 = " ced l.t. = " & cedLungo.ToString() & " cm"
                     msg.MsgAscoltatore.Messaggio(pltCed & msgced1 & msgced2, g_dp.TitoloProg)
