@@ -182,22 +182,22 @@ Partial Module VerificheStrGeo
                         testo_massimi = String.Format("{0}, caso {1}-{2} (x_sx):", NomePuntoMaglia(i), j + 1, k + 1)
                         ' The arguments are out of placeholder order. {4} is the negative
                         ' resisting moment and {2} the safety factor.
-                        testo_massimi = testo_massimi + String.Format("Momento agente = {0:N2}, Momento resistente pos.= {1:N2},Momento resistente neg.= {4:N2}, Fattore di Sicurezza = {2:N3}, Coord sezione = {3:N1}{0}", Math.Round(PL9_ver(i).momag_x_sx, 2), Math.Round(PL9_ver(i).momres_x_sx_pos, 2), Math.Round(PL9_ver(i).flex_mom_fs_x_sx, 2), Math.Round(PL9_ver(i).xsez_x_sxMom, 2), Math.Round(PL9_ver(i).momres_x_sx_neg, 2))
+                        testo_massimi = testo_massimi + String.Format("Momento agente = {0:N2}, Momento resistente pos.= {1:N2},Momento resistente neg.= {4:N2}, Fattore di Sicurezza = {2:N3}, Coord sezione = {3:N1}", Math.Round(PL9_ver(i).momag_x_sx, 2), Math.Round(PL9_ver(i).momres_x_sx_pos, 2), Math.Round(PL9_ver(i).flex_mom_fs_x_sx, 2), Math.Round(PL9_ver(i).xsez_x_sxMom, 2), Math.Round(PL9_ver(i).momres_x_sx_neg, 2))
                         msg.MsgAscoltatore.Messaggio(testo_massimi, g_dp.TitoloProg(), 1)
 
                         '''''''''x_dx
                         testo_massimi = String.Format("{0}, caso {1}-{2} (x_dx):", NomePuntoMaglia(i), j + 1, k + 1)
-                        testo_massimi = testo_massimi + String.Format("Momento agente = {0:N2}, Momento resistente pos.= {1:N2},Momento resistente neg.= {4:N2}, Fattore di Sicurezza = {2:N3}, Coord sezione = {3:N1}{0}", Math.Round(PL9_ver(i).momag_x_dx, 2), Math.Round(PL9_ver(i).momres_x_dx_pos, 2), Math.Round(PL9_ver(i).flex_mom_fs_x_dx, 2), Math.Round(PL9_ver(i).xsez_x_dxMom, 2), Math.Round(PL9_ver(i).momres_x_dx_neg, 2))
+                        testo_massimi = testo_massimi + String.Format("Momento agente = {0:N2}, Momento resistente pos.= {1:N2},Momento resistente neg.= {4:N2}, Fattore di Sicurezza = {2:N3}, Coord sezione = {3:N1}", Math.Round(PL9_ver(i).momag_x_dx, 2), Math.Round(PL9_ver(i).momres_x_dx_pos, 2), Math.Round(PL9_ver(i).flex_mom_fs_x_dx, 2), Math.Round(PL9_ver(i).xsez_x_dxMom, 2), Math.Round(PL9_ver(i).momres_x_dx_neg, 2))
                         msg.MsgAscoltatore.Messaggio(testo_massimi, g_dp.TitoloProg(), 1)
 
                         '''''''''y_sx
                         testo_massimi = String.Format("{0}, caso {1}-{2} (y_sx):", NomePuntoMaglia(i), j + 1, k + 1)
-                        testo_massimi = testo_massimi + String.Format("Momento agente = {0:N2}, Momento resistente pos.= {1:N2},Momento resistente neg.= {4:N2}, Fattore di Sicurezza = {2:N3}, Coord sezione = {3:N1}{0}", Math.Round(PL9_ver(i).momag_y_sx, 2), Math.Round(PL9_ver(i).momres_y_sx_pos, 2), Math.Round(PL9_ver(i).flex_mom_fs_y_sx, 2), Math.Round(PL9_ver(i).xsez_y_sxMom, 2), Math.Round(PL9_ver(i).momres_y_sx_neg, 2))
+                        testo_massimi = testo_massimi + String.Format("Momento agente = {0:N2}, Momento resistente pos.= {1:N2},Momento resistente neg.= {4:N2}, Fattore di Sicurezza = {2:N3}, Coord sezione = {3:N1}", Math.Round(PL9_ver(i).momag_y_sx, 2), Math.Round(PL9_ver(i).momres_y_sx_pos, 2), Math.Round(PL9_ver(i).flex_mom_fs_y_sx, 2), Math.Round(PL9_ver(i).xsez_y_sxMom, 2), Math.Round(PL9_ver(i).momres_y_sx_neg, 2))
                         msg.MsgAscoltatore.Messaggio(testo_massimi, g_dp.TitoloProg(), 1)
 
                         '''''''y_dx
                         testo_massimi = String.Format("{0}, caso {1}-{2} (y_dx):", NomePuntoMaglia(i), j + 1, k + 1)
-                        testo_massimi = testo_massimi + String.Format("Momento agente = {0:N2}, Momento resistente pos.= {1:N2},Momento resistente neg.= {4:N2}, Fattore di Sicurezza = {2:N3}, Coord sezione = {3:N1}{0}", Math.Round(PL9_ver(i).momag_y_dx, 2), Math.Round(PL9_ver(i).momres_y_dx_pos, 2), Math.Round(PL9_ver(i).flex_mom_fs_y_dx, 2), Math.Round(PL9_ver(i).xsez_y_dxMom, 2), Math.Round(PL9_ver(i).momres_y_dx_neg, 2))
+                        testo_massimi = testo_massimi + String.Format("Momento agente = {0:N2}, Momento resistente pos.= {1:N2},Momento resistente neg.= {4:N2}, Fattore di Sicurezza = {2:N3}, Coord sezione = {3:N1}", Math.Round(PL9_ver(i).momag_y_dx, 2), Math.Round(PL9_ver(i).momres_y_dx_pos, 2), Math.Round(PL9_ver(i).flex_mom_fs_y_dx, 2), Math.Round(PL9_ver(i).xsez_y_dxMom, 2), Math.Round(PL9_ver(i).momres_y_dx_neg, 2))
                         msg.MsgAscoltatore.Messaggio(testo_massimi, g_dp.TitoloProg(), 1)
 
                     Next
