@@ -418,7 +418,7 @@ Partial Module VerificheStrGeo
                     b = PL1_pl_rett_A(indpiecol) + (2 * PL1_pl_rett_magrS_largh(indpiecol))
                     a = PL1_pl_rett_B(indpiecol) + (2 * PL1_pl_rett_magrS_largh(indpiecol))
                 End If
-                H_magr = PL1_pl_quad_magrS_spess(indpiecol)
+                H_magr = PL1_pl_rett_magrS_spess(indpiecol)
                 If sxodx = 0 Then
                     d_magr_x_lato_M = -0.5 * b + PL1_pl_rett_magrS_largh(indpiecol)
                 ElseIf sxodx = 1 Then
@@ -594,6 +594,8 @@ Partial Module VerificheStrGeo
         Dim spost As MideVan.MatVettore = New MideVan.MatVettore(6)
         For i = 0 To num_pali_plinto - 1
             palisol.Risultati.RisultatiPalo(i, 0, sol, spost)
+            ' RisultatiPalo fills its third vector with displacements and its fourth with actions,
+            ' so spost holds the forces here.
             ' Component mapping: 0 normal force, 1 shear y, 2 shear x, 4 moment y, 5 moment x.
             PL9_ver(ipm).pali_calc(indcas, indses, i) = True
             PL9_ver(ipm).pali_Norm(indcas, indses, i) = spost.Ele(0)
@@ -614,6 +616,7 @@ Partial Module VerificheStrGeo
         PL9_ver(ipm).pali_Mxmin_rx(indcas, indses) = palisol.Risultati.SpostRotX(0) * 180.0 / Math.PI
         PL9_ver(ipm).pali_MyMax_ry(indcas, indses) = palisol.Risultati.SpostRotY(0) * 180.0 / Math.PI
         PL9_ver(ipm).pali_Mymin_ry(indcas, indses) = palisol.Risultati.SpostRotY(0) * 180.0 / Math.PI
+        Return True
     End Function
 
     Public Sub VerificaPlintoTaglio(ByVal indpl As Integer, ByVal tp As tipo_plinto, ByVal indpil As Integer, ByVal tpil As tipo_bicch, ByVal xoy As Integer, ByRef Arm As Double)
