@@ -109,7 +109,7 @@ Partial Module VerificheStrGeo
                     B2 = Module1_plt.PL1_pl_rett_B(indpl)
 
                 End If
-                h = Module1_plt.PL1_pl_quad_H(indpl) - Module1_plt.PL6_rett_inf_r2(indpl)
+                h = Module1_plt.PL1_pl_rett_H(indpl) - Module1_plt.PL6_rett_inf_r2(indpl)
             ' Any other footing type leaves h at 0, so ass_q comes out 0.
             Case Else
 
@@ -510,7 +510,7 @@ Partial Module VerificheStrGeo
             Else
                 c = Math.Min(PL1_bc_rastr_e(PL1_puntat_bicch(ipm)), PL1_bc_rastr_f(PL1_puntat_bicch(ipm)))
             End If
-            cp = 0.35 + (f * d * c)
+            cp = 0.35 * (f * d * c)
             PL11_BicchResAgg_val(ipm) = cp
         End If
 
