@@ -443,7 +443,7 @@ Partial Module VerificheStrGeo
                 If xoy = 0 Then
                     baseplinto = PL1_pl_quad_A(PL1_puntat_plinto(indpm))
                     ' n is the width divided by the first PL7 table entry for this direction,
-                    ' rounded. Only the EC call uses it.
+                    ' rounded. No call uses it.
                     n = Math.Round(baseplinto / PL7_quad_camp_numCam(PL1_puntat_plinto(indpm), 0, 0))
                 Else
                     baseplinto = PL1_pl_quad_B(PL1_puntat_plinto(indpm))
@@ -467,14 +467,14 @@ Partial Module VerificheStrGeo
         ' Both outputs stay 0 when no code branch matches.
         tagRes = 0.0#
         tagResNonRid = 0
-        If (PL5_DM_ok And PL4_DM_SLU_ok) Or PL5_EC_ok Then
+        If PL5_DM_ok And PL4_DM_SLU_ok Then
             tagRes = MideVan.NorDM16gen96.SluTagNoArmVrd(PL4_DM_cls_Rck(0), PL4_DM_cls_gammac(0), fer.m_afer, baseplinto, altezza - fer.m_zmed, 1)
         ElseIf PL5_DM_ok And PL4_DM_TA_ok Then
             ' This is 0.9·d·b, an area with no strength factor. For example, d = 55 and b = 100
             ' give 4950.
             tagRes = 0.9 * (altezza - fer.m_zmed) * baseplinto
         ElseIf PL5_EC_ok Then
-            tagRes = MideVan.NorEC2p1v2002.TagArmAswMax(PL4_EC_cls_fck(0), PL4_EC_cls_gammac(0), PL4_EC_acc_fyk, PL4_EC_acc_gammaS, n, baseplinto, 90, 0)
+            tagRes = MideVan.NorEC2p1v2010.SluTagNoArmVrdc(PL4_EC_cls_fck(0), PL4_EC_cls_gammac(0), fer.m_afer, baseplinto, altezza - fer.m_zmed, 0)
         ElseIf PL5_NTC_ok Then
             Dim d As Double
             d = altezza - fer.m_zmed
