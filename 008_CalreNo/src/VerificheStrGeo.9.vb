@@ -75,10 +75,10 @@ Partial Module VerificheStrGeo
             End Select
             If imu > 0 Then
                 ' For these plinths no solve is done. Each combination and ise entry gets the
-                ' fixed value 0.0001, written for vertex slots 1 up to vp.Length - 1.
+                ' fixed value 0.0001, written for vertex slots 0 up to vp.Length - 1.
                 ReDim PL9_ver(ipm).con_pl_sig_magr_TC(vp.Length - 1)
                 Dim iv As Integer
-                For iv = 1 To vp.Length - 1
+                For iv = 0 To vp.Length - 1
                     PL9_ver(ipm).con_pl_sig_magr_TC(iv) = New InfoSigmaVertice(PL2_cascar_num)
                     Dim ic As Integer
                     For ic = 0 To PL2_cascar_num - 1
@@ -520,6 +520,11 @@ Partial Module VerificheStrGeo
                 End Try
 
                 Dim sig(vp.Length - 1) As Double
+                If pfd.errore_ec2 <> 0 Then
+                    Dim st As String
+                    st = String.Format("{0}, caso {1}-{2}: plinto instabile [cod.={3}]", NomePuntoMaglia(ipm), ic + 1, ise + 1, pfd.errore_ec2)
+                    msg.ErrAscoltatore.Errore(st, g_dp.TitoloProg, LivelloErrore.Avviso)
+                Else
                 sig(0) = pfd.Utl_SigmaVertice_(0, 0)
                 emax = sig(0)
                 emin = sig(0)
@@ -529,6 +534,7 @@ Partial Module VerificheStrGeo
                     emax = Math.Max(sig(iv), emax)
                     emin = Math.Min(sig(iv), emin)
                 Next
+                End If
 
 
                 For iv = 0 To vp.Length - 1
