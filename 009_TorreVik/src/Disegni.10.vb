@@ -269,15 +269,15 @@ Partial Module Disegni
         End If
         Select Case (CombinaTipoRisultati(rvg_pac, rvg_pat))
             Case RisultatoVerificaMuro.Superata
-                Dis.AggiungiCasellaTestoMultiplo(CasellaB1, LarghezzaCasella, DatoCalcolo2, rispal, 0, Cad.MCAdattamento.Ridocasella, MarginiRett.Uguali(2), 1, stile_txt2)
+                Dis.AggiungiCasellaTestoMultiplo(CasellaC1, LarghezzaCasella, DatoCalcolo2, rispal, 0, Cad.MCAdattamento.Ridocasella, MarginiRett.Uguali(2), 1, stile_txt2)
             Case RisultatoVerificaMuro.NonSuperata
-                Dis.AggiungiCasellaTestoMultiplo(CasellaB1, LarghezzaCasella, DatoCalcolo2, rispal, 0, Cad.MCAdattamento.Ridocasella, MarginiRett.Uguali(2), 1, stile_txt)
+                Dis.AggiungiCasellaTestoMultiplo(CasellaC1, LarghezzaCasella, DatoCalcolo2, rispal, 0, Cad.MCAdattamento.Ridocasella, MarginiRett.Uguali(2), 1, stile_txt)
             Case Else
                 Select Case lc
                     Case "en" : rispal = "Verification not needed"
                     Case Else : rispal = "Verifica non prevista"
                 End Select
-                Dis.AggiungiCasellaTestoMultiplo(CasellaB1, LarghezzaCasella, DatoCalcolo2, rispal, 0, Cad.MCAdattamento.Ridocasella, MarginiRett.Uguali(2), 1, stile_txt)
+                Dis.AggiungiCasellaTestoMultiplo(CasellaC1, LarghezzaCasella, DatoCalcolo2, rispal, 0, Cad.MCAdattamento.Ridocasella, MarginiRett.Uguali(2), 1, stile_txt)
         End Select
 
 #End Region
@@ -447,7 +447,7 @@ Partial Module Disegni
                         Case "en" : ris_g = " ----- Overturning -----  :" & vbNewLine & "	 Verification not needed. "
                         Case Else : ris_g = " ----- Ribaltamento -----  :" & vbNewLine & "	 Verifica non prevista. "
                     End Select
-                    Dis.AggiungiCasellaTestoMultiplo(CasellaA2, LarghezzaCasella, DatoCalcolo1, ris_g, 0, Cad.MCAdattamento.Ridocasella, MarginiRett.Uguali(2), 1, stile_txt2)
+                    Dis.AggiungiCasellaTestoMultiplo(CasellaA2, LarghezzaCasella, DatoCalcolo1, ris_g, 0, Cad.MCAdattamento.Ridocasella, MarginiRett.Uguali(2), 1, stile_txt)
             End Select
         Else
             Dim ris_g As String = String.Empty
