@@ -160,12 +160,12 @@ Partial Module Disegni
         Next i
         ' Clamping to ±10000 stops a single extreme value from flattening the rest of the curve.
         ' The per-point values are clamped the same way in the loop, so no point leaves the strip.
-        max = Math.Min(max, 10000.0#)
+        max = Math.Max(Math.Min(max, 10000.0#), -10000.0#)
         min = RIS_sol_fnd_TensAccMax(0, ccas)
         For i = 1 To RIS_num_fnd - 1
             min = Math.Min(min, RIS_sol_fnd_TensAccMax(i, ccas))
         Next i
-        min = Math.Max(min, -10000.0#)
+        min = Math.Min(Math.Max(min, -10000.0#), 10000.0#)
 
 
         '-------------------------
