@@ -230,7 +230,7 @@ Partial Module Disegni
         ' units above the baseline.
         dis.AggiungiQuota(tmp.Traslato(-RIS_sol_fnd_daSupFnd_dist(ccas), 0), tmp, tmp.Traslato(0, 5), _
                           Cad.TipoQuota.MisuraSkew, _
-                          New G2d.Allineamento(G2d.AllinOriz.al_centro, G2d.AllinVert.in_alto), "", Color.Black)
+                          New G2d.Allineamento(G2d.AllinOriz.al_centro, G2d.AllinVert.in_alto), "", Color.Black, ss_qu_rd.Indice)
 
         colvet = Color.Red
 
@@ -241,11 +241,11 @@ Partial Module Disegni
         If RIS_sol_fnd_daSupFnd_H(ccas) < 0 Then
             notaH = String.Format("{0:N1}", -RIS_sol_fnd_daSupFnd_H(ccas))
             dis.AggiungiVettore(tmp, G2dVettore.VersoreIx, True, _
-                notaH, New G2d.Allineamento(G2d.AllinOriz.al_centro, G2d.AllinVert.in_basso), "", Color.Gray, ss_vt_rd_ot.Indice)
+                notaH, New G2d.Allineamento(G2d.AllinOriz.al_centro, G2d.AllinVert.in_basso), "", colvet, ss_vt_rd_ot.Indice)
         Else
             notaH = String.Format("{0:N1}", RIS_sol_fnd_daSupFnd_H(ccas))
             dis.AggiungiVettore(tmp, -G2dVettore.VersoreIx, True, _
-                notaH, New G2d.Allineamento(G2d.AllinOriz.al_centro, G2d.AllinVert.in_basso), "", Color.Gray, ss_vt_rd_ot.Indice)
+                notaH, New G2d.Allineamento(G2d.AllinOriz.al_centro, G2d.AllinVert.in_basso), "", colvet, ss_vt_rd_ot.Indice)
         End If
 
 
