@@ -294,8 +294,9 @@ Partial Module Disegni
                     End If
                 Else
                     sdstr = System.Math.Round(RIS_sol_fnd_TensClsMax(i, ccas), 1).ToString
-                    ' Only reinforced concrete walls show sd in brackets next to the stress.
-                    If ESG1_tipo = Tipo_Muro.a_ca Then
+                    ' Reinforced concrete walls and masonry-shaft walls on concrete foundations show
+                    ' sd in brackets next to the stress.
+                    If ESG1_tipo = Tipo_Muro.a_ca OrElse ESG1_tipo = Tipo_Muro.a_fusmur_fonca Then
                         sdstr += " (" + System.Math.Round(sd, 1).ToString + ")"
                     End If
 
