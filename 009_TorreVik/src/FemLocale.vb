@@ -248,14 +248,14 @@ OPM_fine:
             For q As Integer = 0 To fe_armT_numTratti - 1
 
                 'Orizzontali
-                PuntalePassoF += CInt(fe_armT_altTratti(q) / fe_armT_M_passoT(q))
+                PuntalePassoF = CInt(fe_armT_altTratti(q) / fe_armT_M_passoT(q))
                 RIS_LunFustoAcc_trv += ESG1_intmod_val * PuntalePassoF
 
                 Area = fe_armT_M_diamT(q) * fe_armT_M_diamT(q) * Math.PI / 4.0
                 RIS_PesFustoAcc_trv += ESG1_intmod_val * Area * 0.00785 * PuntalePassoF
 
                 'Verticali
-                Puntale100F += CInt(fe_armT_altTratti(q) / fe_armT_V_passoT(q))
+                Puntale100F = CInt(fe_armT_altTratti(q) / fe_armT_V_passoT(q))
                 RIS_LunFustoAcc_trv += ESG1_intmod_val * Puntale100F
 
                 Area = fe_armT_V_diamT(q) * fe_armT_V_diamT(q) * Math.PI / 4.0
@@ -656,7 +656,7 @@ riprova_fondazione:
 
     End Sub
 
-    Public Sub fe3_AssegnaSezioniVerifica(ByVal ritorno As Integer)
+    Public Sub fe3_AssegnaSezioniVerifica(ByRef ritorno As Integer)
 
         Dim stringa As String = ""
         RIS_num_elv = 0
@@ -719,7 +719,7 @@ riprova_fondazione:
 
     End Sub
 
-    Private Sub fe3_memorizzarisultati(ByVal PunCas As Integer, ByVal TagliRaccordati As Boolean, ByVal ritorno As Integer)
+    Private Sub fe3_memorizzarisultati(ByVal PunCas As Integer, ByVal TagliRaccordati As Boolean, ByRef ritorno As Integer)
 
         Dim Mom, Tag, Nor As Double
         Dim jf As Integer
@@ -2104,7 +2104,7 @@ riprova_fondazione:
         End If
     End Sub
 
-    Public Sub fe3_CreazioneMatriceIncidenza(ByVal ritorno As Integer)
+    Public Sub fe3_CreazioneMatriceIncidenza(ByRef ritorno As Integer)
 
 
         'Aggiungo le equazioni della rotazione, verticale e orizzontale per ogni nodo
