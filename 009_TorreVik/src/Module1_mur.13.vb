@@ -516,7 +516,7 @@ Partial Module Module1_mur
                 Return RisultatoVerificaMuro.Nessuno
 
             Case TipoVerificaMuro.GeoCapacitaPortanteNonDrenata
-                If RIS_Cp_QappND(ccas) = 0 AndAlso RIS_Cp_QappND(ccas) = 0 Then
+                If RIS_Cp_QappND(ccas) = 0 AndAlso RIS_Cp_QlimND(ccas) = 0 Then
                     fsmin = 100
                     fsmax = 100
                     Return RisultatoVerificaMuro.Nessuno
