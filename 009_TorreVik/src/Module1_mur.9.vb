@@ -147,6 +147,8 @@ Partial Module Module1_mur
 
                     RIS_sol_Ali_Mom_FS(iEl, icas) = Round(Tag1, 3)
                     RIS_sol_Ali_Tag_FS(iEl, icas) = Round(Tag2, 3)
+                    RIS_sol_Ali_Tag_res(iEl, icas) = Round(Vr2, 1)
+                    RIS_sol_Ali_Tag_ag(iEl, icas) = Round(qv, 1)
 
                     RIS_sol_Ali_TensAccMax(iEl, icas) = M1
                     RIS_sol_Ali_TensClsMax(iEl, icas) = M2
@@ -347,6 +349,7 @@ Partial Module Module1_mur
                     ' turns negative whenever H3 < 4*L3.
                     aperturaTP5 = 0.5 * Sup * H3 * (0.5 * L4 - 0.25 * H3)
 
+                    prepara_pfd_aliCAP(icas, z0, pfd2, mat2, aperturaTP1, bf0, aperturaTP5)
                     Dim tensioneTmax1 As Double = 0
                     Dim tensioneTmin1 As Double = 0
                     If pfd2.nrofer_ec2 > 0 Then
