@@ -88,6 +88,7 @@ Public Class OpzioniRelazione
         For Each ff In fam
             Me.c_s0.Items.Add(ff.Name)
         Next
+        f.Dispose()
         ' Seleziona elemento
         i = Me.c_s0.Items.IndexOf(g_dp.Parglo(1).ParString(0))
         ' If the saved font is not installed, nothing is selected, and ParScrivi then keeps the
@@ -134,9 +135,10 @@ Public Class OpzioniRelazione
 
     Private Sub c_bt_re_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_bt_re.Click
         ' Reset writes the defaults straight into the global parameters, not only into the
-        ' controls. Only Cancel undoes this.
+        ' controls. Closing without OK undoes this.
         g_dp.Parglo(1).Reimposta()
         ParLeggi()
+        AggiornaLingua(False)
     End Sub
 
     Private Sub c_bt_ok_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles c_bt_ok.Click
@@ -149,6 +151,10 @@ Public Class OpzioniRelazione
         g_dp.Parglo(1).Copia(m_p1)
         Me.DialogResult = Windows.Forms.DialogResult.Cancel
         Me.Close()
+    End Sub
+
+    Private Sub OpzioniRelazione_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        If Me.DialogResult <> Windows.Forms.DialogResult.OK Then g_dp.Parglo(1).Copia(m_p1)
     End Sub
 
 End Class
