@@ -269,8 +269,9 @@ Partial Module Relazione
 
         ' Any save error is swallowed. The file is simply missing and the caller is not told.
         Try
-            Dim img = Cad.ImmagineBitmap(dcd, 1000)
-            img.Save(nf, ImageFormat.Jpeg)
+            Using img = Cad.ImmagineBitmap(dcd, 1000)
+                img.Save(nf, ImageFormat.Jpeg)
+            End Using
         Catch ex As System.Exception
         End Try
     End Sub
