@@ -38,6 +38,7 @@ Partial Module Relazione
         StileCar_gr.Grassetto = True
         StileCar_gr8 = New MideVan.RelStileTes
         StileCar_gr8.Grassetto = True
+        StileCar_gr8.CarAltezza = 8
         StileCar_cor = New MideVan.RelStileTes
         StileCar_cor.Corsivo = True
 
