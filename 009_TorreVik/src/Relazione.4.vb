@@ -172,14 +172,6 @@ Partial Module Relazione
             rlTC.ACapo()
             rlTC.Inserisci(lin_txt_("- peso = ", "- weight = ", lc) & Math.Round(RIS_PesFustoAcc_trv, 1) & " daN", sc)
         End If
-        If fe_atf_si Then
-            rlTC.ACapo()
-            rlTC.Inserisci(lin_txt_("- Arm. a taglio in fondazione:", "- Shear reinforcements in the footing:", lc), sT_2)
-            rlTC.ACapo()
-            rlTC.Inserisci(lin_txt_("- lung. = ", "- length = ", lc) & Math.Round(RIS_LunFondAcc_atf, 2) & " m", sc)
-            rlTC.ACapo()
-            rlTC.Inserisci(lin_txt_("- peso = ", "- weight = ", lc) & Math.Round(RIS_PesFondAcc_atf, 1) & " daN", sc)
-        End If
 
         ' Fondazione
         rlTC = New RelTabCella(rlTR)                                    ' vol cls
@@ -191,6 +183,14 @@ Partial Module Relazione
         rlTC.Inserisci(lin_txt_("- lung. = ", "- length = ", lc) & Math.Round(RIS_LunFondazAcc, 2) & " m", sc)
         rlTC.ACapo()
         rlTC.Inserisci(lin_txt_("- peso = ", "- weight = ", lc) & Math.Round(RIS_PesFondazAcc, 1) & " daN", sc)
+        If fe_atf_si Then
+            rlTC.ACapo()
+            rlTC.Inserisci(lin_txt_("- Arm. a taglio in fondazione:", "- Shear reinforcements in the footing:", lc), sT_2)
+            rlTC.ACapo()
+            rlTC.Inserisci(lin_txt_("- lung. = ", "- length = ", lc) & Math.Round(RIS_LunFondAcc_atf, 2) & " m", sc)
+            rlTC.ACapo()
+            rlTC.Inserisci(lin_txt_("- peso = ", "- weight = ", lc) & Math.Round(RIS_PesFondAcc_atf, 1) & " daN", sc)
+        End If
 
         ' Totale
         rlTC = New RelTabCella(rlTR)                                    ' vol cls
