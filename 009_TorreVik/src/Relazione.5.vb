@@ -842,7 +842,8 @@ Partial Module Relazione
                 EPar.Inserisci(" ")
 
                 EPar = New RelEParagrafo(rl)
-                EPar.Inserisci("Coefficienti resistenze fondazione :", Sty_Ver1)
+                EPar.Inserisci(lin_txt_("Coefficienti resistenze fondazione :", _
+                                        "Partial resistance factors :", lc), Sty_Ver1)
                 EPar = New RelEParagrafo(rl)
                 EPar.Inserisci(vbTab & _
                                lin_txt_(String.Format("- Capacità portante = {0}", NOR_NTC_R3_cap), _
@@ -1678,7 +1679,7 @@ Partial Module Relazione
                     EPar = New RelEParagrafo(rl)
                     EPar.Inserisci(" ", Sty_Stan)
                     ' The location line is shown only when the location string holds text.
-                    If Not String.IsNullOrEmpty(SSM1_desloc) Then
+                    If Not String.IsNullOrEmpty(SSM1_desloc_ec) Then
                         EPar = New RelEParagrafo(rl)
                         EPar.Inserisci(vbTab & lin_txt_("- località = ", _
                                                  "- seismic zone = ", lc) & SSM1_desloc_ec, Sty_Stan)
