@@ -461,11 +461,11 @@ Partial Module Relazione
                     ' Same rule as the stem: MAT1_EC_cls_tipoCls_fnd is a position in the sorted
                     ' enum array, not an enum value.
                     Dim arr_cls As Array = System.Enum.GetValues(GetType(MideVan.NorEC2p1v2010.ClasseCLS))
-                    ' This label is a fixed Italian string and does not pass through lin_txt_.
-                    tbc.Inserisci("- Descrizione = " & MideVan.NorEC2p1v2010.ClsNome(arr_cls.GetValue(MAT1_EC_cls_tipoCls_fnd)), stl_nrm)
+                    ' This label passes through lin_txt_ like the stem label.
+                    tbc.Inserisci(lin_txt_("- Descrizione = ", "- Description = ", lc) & MideVan.NorEC2p1v2010.ClsNome(arr_cls.GetValue(MAT1_EC_cls_tipoCls_fnd)), stl_nrm)
                 Else
                     Dim arr_cls As Array = System.Enum.GetValues(GetType(MideVan.NorNTC14gen08.ClasseCLS))
-                    tbc.Inserisci("- Descrizione = " & MideVan.NorNTC14gen08.ClsNome(arr_cls.GetValue(MAT1_NTC_cls_tipoCls_fnd)), stl_nrm)
+                    tbc.Inserisci(lin_txt_("- Descrizione = ", "- Description = ", lc) & MideVan.NorNTC14gen08.ClsNome(arr_cls.GetValue(MAT1_NTC_cls_tipoCls_fnd)), stl_nrm)
                 End If
 
                 tbc.ACapo()
