@@ -326,6 +326,7 @@ Partial Module Relazione
                 ' A horizon can have several polygons (first index k, second index the horizon).
                 ' Vertex numbers restart at 1 for each polygon.
                 For k = 0 To Module1_mur.poldb_str_n(h_i) - 1
+                    If k > 0 Then cella.ACapo()
                     For S = 0 To Module1_mur.poldb_str(k, h_i).NumVertici - 1
                         ' The vertex's y value is the vertical coordinate printed under the (x;z)
                         ' header.
