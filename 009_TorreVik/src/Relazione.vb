@@ -107,8 +107,8 @@ Partial Module Relazione
 		' pixels, not 163.
 		Dim alt As Integer = lar / 4
 
-		Dim bmp As New Bitmap(lar, alt)
-		Dim gr As Graphics = Graphics.FromImage(bmp)
+		Using bmp As New Bitmap(lar, alt)
+		Using gr As Graphics = Graphics.FromImage(bmp)
 
 		gr.Clear(Color.White)
 		' This converts the bitmap width to millimetres so the drawing fills it. At 96 dpi, 650 px
@@ -116,7 +116,8 @@ Partial Module Relazione
 		' boxes.
 		DisegnaIntestazione(gr, 25.4F * lar / gr.DpiX)
 		bmp.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
-		bmp.Dispose()
+		End Using
+		End Using
 
 	End Sub
 
@@ -211,6 +212,7 @@ Partial Module Relazione
 		img = LogoCalraraPiccolo()
 		DisegnaImmagineCentrata(g, img, rou)
 		img.Dispose()
+		pn.Dispose()
 
 		pn = New Pen(Color.Black, 0.2)
 		g.DrawRectangle(pn, rou.Left, rou.Top, rou.Width, rou.Height)
@@ -241,10 +243,13 @@ Partial Module Relazione
 		a = System.Reflection.Assembly.GetExecutingAssembly
 
 		Dim nr = "TorreVik.LogoMideVan3.jpg"
-		Dim s = a.GetManifestResourceStream(nr)
 		Dim img As Image
 
-		img = Image.FromStream(s, True)
+		Using s = a.GetManifestResourceStream(nr)
+			Using tmp As Image = Image.FromStream(s, True)
+				img = New Bitmap(tmp)
+			End Using
+		End Using
 
 		Return img
 
@@ -351,6 +356,7 @@ Partial Module Relazione
 				TorreVik.Img_Geometria_Pianta(fn)
 				rc.Immagine(fn, RelImmagine.RelImgFormato.Jpeg, RelStileImm.RelDimImmagine.Massime, 8, 6)
 			Else
+				rr = New RelTabRiga(rt)
 				rc = New RelTabCella(rr)
 				rc.Inserisci("")
 			End If
