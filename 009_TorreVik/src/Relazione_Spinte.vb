@@ -1050,15 +1050,15 @@ salta_sollecitazioni:
 
                             Dim r As Boolean = False
                             If g_dp(0).ParBoolean(25) = True Then
-                                ' The row verdict needs every factor strictly above 1. The factors
-                                ' are read from the arrays, whatever the factor cells above
-                                ' showed.
-                                r = (RIS_sol_elv_TensCls_fs(i, s) > 1) And _
-                                    (RIS_sol_elv_TensAcc_fs(i, s) > 1) And _
-                                    (RIS_sol_elv_Tens_AF_fs(i, s) > 1)
+                                ' The row verdict needs the factor of every active check to be 1
+                                ' or more. The factors are read from the arrays, whatever the
+                                ' factor cells above showed.
+                                r = (Not RisultatiPerCaso(TipoVerificaMuro.FustoTensioneLimCls, s) OrElse RIS_sol_elv_TensCls_fs(i, s) >= 1) And _
+                                    (Not RisultatiPerCaso(TipoVerificaMuro.FustoTensioneLimAcciaio, s) OrElse RIS_sol_elv_TensAcc_fs(i, s) >= 1) And _
+                                    (Not RisultatiPerCaso(TipoVerificaMuro.FustoFessure, s) OrElse RIS_sol_elv_Tens_AF_fs(i, s) >= 1)
                             Else
-                                r = (RIS_sol_elv_TensCls_fs(i, s) > 1) And _
-                                    (RIS_sol_elv_TensAcc_fs(i, s) > 1)
+                                r = (Not RisultatiPerCaso(TipoVerificaMuro.FustoTensioneLimCls, s) OrElse RIS_sol_elv_TensCls_fs(i, s) >= 1) And _
+                                    (Not RisultatiPerCaso(TipoVerificaMuro.FustoTensioneLimAcciaio, s) OrElse RIS_sol_elv_TensAcc_fs(i, s) >= 1)
                             End If
                             If r = True Then
                                 cel = New MideVan.RelTabCella(ril)
@@ -1347,11 +1347,11 @@ salta_sollecitazioni:
                     ' g_dp(0).ParBoolean(27) decides whether the flange table has crack columns;
                     ' the header, units and data rows test it.
                     If g_dp(0).ParBoolean(27) = True Then
-                        cel.Inserisci(lin_txt_("Elevazione, tensioni di esercizio cls, tensioni di esercizio acciaio - ali pannello", _
-                                               "Stem, concrete service stress, rebar steel service stress - panel flange", lc), sdt2)
-                    Else
                         cel.Inserisci(lin_txt_("Elevazione, tensioni di esercizio cls, tensioni di esercizio acciaio, apertura fessure - ali pannello", _
                                                "Stem, concrete service stress, rebar steel service stress, crack opening - panel flange", lc), sdt2)
+                    Else
+                        cel.Inserisci(lin_txt_("Elevazione, tensioni di esercizio cls, tensioni di esercizio acciaio - ali pannello", _
+                                               "Stem, concrete service stress, rebar steel service stress - panel flange", lc), sdt2)
                     End If
                     cel.IntervalloColonne = 8 : cel.StileCrea() : cel.Stile.SfoColore = Drawing.Color.LightGray
 
@@ -1478,8 +1478,8 @@ salta_sollecitazioni:
 
                         Dim r As Boolean = False
                         If g_dp(0).ParBoolean(27) = True Then
-                            ' Same combined verdict as the stem table: each listed factor must be
-                            ' strictly above 1 for "Satisfactory".
+                            ' Combined verdict: each listed factor must be strictly above 1 for
+                            ' "Satisfactory".
                             r = (RIS_sol_Ali_TensCls_fs(i, s) > 1) And _
                                 (RIS_sol_Ali_TensAcc_fs(i, s) > 1) And _
                                 (RIS_sol_Ali_Tens_AF_fs(i, s) > 1)
@@ -2067,7 +2067,7 @@ fine2_ciclo_nodi:
 
                             Dim r As Boolean = False
                             If g_dp(0).ParBoolean(26) = True Then
-                                ' Same combined verdict as for stem and flanges. With the crack
+                                ' Same combined verdict as for flanges. With the crack
                                 ' option (ParBoolean(26)), the crack factor must also exceed 1.
                                 r = (RIS_sol_fnd_TensCls_fs(i, s) > 1) And _
                                     (RIS_sol_fnd_TensAcc_fs(i, s) > 1) And _
