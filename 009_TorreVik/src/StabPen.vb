@@ -539,13 +539,14 @@ Module StabPen
                         End If
                         ' Keeps the lowest factored safety factor per grid centre, over all radii
                         ' and all selected methods. -1 means no value yet.
+                        Dim crit As Boolean = (RIS_Sp_Ic(ic) < 0 OrElse RIS_Sp_FsCen(ic, RIS_Sp_Ic(ic)) > fs)
                         If (RIS_Sp_FsCen(ic, k) < 0 OrElse RIS_Sp_FsCen(ic, k) > fs) Then
                             RIS_Sp_FsCen(ic, k) = fs
                         End If
                         ' The critical centre is replaced only when fs is strictly lower than the
                         ' stored minimum of the current critical centre. Ties keep the first
                         ' centre found.
-                        If (RIS_Sp_Ic(ic) < 0 OrElse RIS_Sp_FsCen(ic, RIS_Sp_Ic(ic)) > fs) Then
+                        If crit Then
                             RIS_Sp_Ic(ic) = k
                             RIS_Sp_Mc(ic) = met(j)
                             ' Points = strips + 1, capped at 500. Example: 30 strips give 31
