@@ -912,11 +912,11 @@ Public Class MS1_meshasez_cond
                               ycoor_mc(punnod_mc(ln)) > ycoor_mc(punnod_mc(p4ele_mc(l))) + NULLOLOC_generico) Then
                     Else '' trova se il punto è su un lato
                         For le = 0 To ncl - 1
-                            If v2.punto_su_segmento_(xcoor_mc(punnod_mc(MS6_PunEle_(l, le))),
+                            If v2.punto_su_segmento_(xcoor_mc(punnod_mc(ln)), ycoor_mc(punnod_mc(ln)), _
+                                                     xcoor_mc(punnod_mc(MS6_PunEle_(l, le))),
                                                      ycoor_mc(punnod_mc(MS6_PunEle_(l, le))), _
                                                      xcoor_mc(punnod_mc(MS6_PunEle_(l, le + 1))),
                                                      ycoor_mc(punnod_mc(MS6_PunEle_(l, le + 1))), _
-                                                     xcoor_mc(punnod_mc(ln)), ycoor_mc(punnod_mc(ln)), _
                                                      NULLOLOC_geometria, app1) = 1 Then
 
                                 ' Only app1 = 0 leads to a split; eletrattati counts the splits.
@@ -1755,7 +1755,7 @@ Public Class MS1_meshasez_cond
             ' another contour is built, because building the second overwrites se6.
             Call se3_crea_contorno_diservizio(puncon, 0, 0)
             nverm = se6_nver
-            For k = 0 To nverm - 1
+            For k = 0 To nverm
                 zPMV(k + 1) = se6_zver(k)
                 yPMV(k + 1) = se6_yver(k)
             Next
@@ -1872,13 +1872,20 @@ Public Class MS1_meshasez_cond
         For contver = 0 To CInt(se2_nver(puncon) / 2) - 1
             zap = se2_zver(puncon, contver)
             yap = se2_yver(puncon, contver)
-            xap = se2_rver(puncon, contver)
             se2_zver(puncon, contver) = se2_zver(puncon, se2_nver(puncon) - contver - 1)
             se2_yver(puncon, contver) = se2_yver(puncon, se2_nver(puncon) - contver - 1)
-            se2_rver(puncon, contver) = -se2_rver(puncon, se2_nver(puncon) - contver - 1)
             se2_zver(puncon, se2_nver(puncon) - contver - 1) = zap
             se2_yver(puncon, se2_nver(puncon) - contver - 1) = yap
-            se2_rver(puncon, se2_nver(puncon) - contver - 1) = -xap
+        Next contver
+        ' Each radius belongs to an edge: every edge changes direction, and the edges 0..nver-2
+        ' are reversed in order while the closing edge nver-1 keeps its place.
+        For contver = 0 To se2_nver(puncon) - 1
+            se2_rver(puncon, contver) = -se2_rver(puncon, contver)
+        Next contver
+        For contver = 0 To (se2_nver(puncon) - 1) \ 2 - 1
+            xap = se2_rver(puncon, contver)
+            se2_rver(puncon, contver) = se2_rver(puncon, se2_nver(puncon) - contver - 2)
+            se2_rver(puncon, se2_nver(puncon) - contver - 2) = xap
         Next contver
     End Sub
     Private Function se3_con_senso_antiorario_(puncon As Integer) As Integer
