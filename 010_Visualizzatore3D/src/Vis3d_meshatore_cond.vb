@@ -173,10 +173,18 @@ Module Vis3d_meshatore_cond
             If Ere = 0 Then Continue For
             ' Cap 0 is placed on concio frame 0 and cap 1 on frame conci_numero. The two caps are
             ' given opposite normals and windings in Vis3d_mh_51_inserisci_mesh_sezione.
+            If Vis3d_db_31_estrusi_punse2(IES) <> -1 Then
+                Vis3d_mh_51_meshasezione(IES, 0, Ere)
+                If Ere = 0 Then Continue For
+            End If
             Vis3d_mh_51_inserisci_mesh_sezione(IES, 0, ritorno)
             ' Exiting here also skips the Y mirroring below, so the buffers keep the unmirrored
             ' points and counts written so far.
             If ritorno = 0 Then Exit Sub
+            If Vis3d_db_31_estrusi_punse2(IES) <> -1 Then
+                Vis3d_mh_51_meshasezione(IES, 1, Ere)
+                If Ere = 0 Then Continue For
+            End If
             Vis3d_mh_51_inserisci_mesh_sezione(IES, 1, ritorno)
             If ritorno = 0 Then Exit Sub
             For IC As Integer = 0 To Vis3s_mh_32_conci_numero - 1
@@ -672,11 +680,12 @@ Module Vis3d_meshatore_cond
                     y2 = .ycoor_mc(Icon1)
                     Vis3d_mh_51_mesh_inseriscitriangolo(x1, y1, x2, y2, x3, y3, ritorno)
                     If ritorno = 0 Then Exit Sub
+                Else
+                    ' For a triangular element this adds corners 1, 2, 3, so the element is stored in
+                    ' both windings.
+                    Vis3d_mh_51_mesh_inseriscitriangolo(x1, y1, x2, y2, x3, y3, ritorno)
+                    If ritorno = 0 Then Exit Sub
                 End If
-                ' For a triangular element this adds corners 1, 2, 3, so the element is stored in
-                ' both windings. When p4ele_mc is not -1, x2 and y2 hold node 4 at this point.
-                Vis3d_mh_51_mesh_inseriscitriangolo(x1, y1, x2, y2, x3, y3, ritorno)
-                If ritorno = 0 Then Exit Sub
             Next
         End With
     End Sub
