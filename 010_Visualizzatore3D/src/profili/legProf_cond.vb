@@ -406,13 +406,14 @@ Module legProf_cond
                     If (nr1 <> nropro And soloNro = 0) Then
                         ritorno = controlloDimMax_(nropro, UBound(nomipr), "lettura PROFPRO - numero profili", 1)
                         If ritorno = 0 Then
+                            Cmd.Close()
                             Exit Sub
                         End If
                         nomipr(nropro - 1) = Stringa
                     End If
                     'filtro sui tipi di profilo
                     If filtro <> "" And lettura <> 0 Then
-                        If Not (InStr(filtro, tipoPro) > 0 Or (lettura = 2 And InStr(filtro, "SEZIONI_a_I") > 0)) Then
+                        If Not (TipoInFiltro(filtro, tipoPro) Or (lettura = 2 And InStr(filtro, "SEZIONI_a_I") > 0)) Then
                             nropro = nropro - 1
                         End If
                     End If
@@ -430,6 +431,18 @@ Module legProf_cond
             MsgBox("nome file : " & nomFil & ControlChars.Cr & "Try: " & myerror.Message, MsgBoxStyle.Exclamation, "ERRORE IN LETTURA FILE")
         End Try
     End Sub
+    Private Function TipoInFiltro(ByVal filtro As String, ByVal tipo As String) As Boolean
+        Dim pos As Integer = InStr(filtro, tipo)
+        While pos > 0
+            Dim fine As Integer = pos + Len(tipo)
+            If (pos = 1 OrElse Not Char.IsLetterOrDigit(filtro(pos - 2))) AndAlso _
+               (fine > Len(filtro) OrElse Not Char.IsLetterOrDigit(filtro(fine - 1))) Then
+                Return True
+            End If
+            pos = InStr(pos + 1, filtro, tipo)
+        End While
+        Return False
+    End Function
     Public Sub CreaProfilo(ByVal profilo As datiProfilo _
     , ByRef nCont As Integer, ByVal nVert() As Integer, ByVal xP(,) As Double, ByVal yP(,) As Double, ByVal rp(,) As Double)
         'consideriamo sezioni generiche compresi UPN e IPN
