@@ -826,6 +826,7 @@ Module Vis3d_database_cond
         Else
             punto_medio_piano(p2(0), p2(1), p0(0), p0(1), zcambio, ycambio)
         End If
+        vis3d_db_51_sezione_sposta(punsez, -zcambio, -ycambio)
         ' p0, p1 and p2 are arrays changed in place, so the caller sees the shifted points.
         p0(0) = p0(0) - zcambio
         p0(1) = p0(1) - ycambio
