@@ -26,26 +26,27 @@ Public Class finMat
             aggiorna_pannello_08()
 
         ElseIf Tb Is fck_c Then
-            ' Val never throws. Empty or non-numeric text stores 0, and reading stops at the first
-            ' character it cannot parse.
-            dt.m81_ClAfck = Val(fck_c.Text)
+            ' Never throws. Text is read with the current culture's decimal separator first;
+            ' otherwise Val is used, so empty or non-numeric text stores 0, and reading stops at
+            ' the first character it cannot parse.
+            dt.m81_ClAfck = LeggiNumero(fck_c.Text)
             aggiorna_pannello_08()
 
         ElseIf Tb Is Ec2_c Then
             ' Strains are shown in percent and stored as plain ratios: typing 0.35 stores 0.0035.
-            dt.m81_ClAec2 = Val(Ec2_c.Text) / 100.0
+            dt.m81_ClAec2 = LeggiNumero(Ec2_c.Text) / 100.0
             aggiorna_pannello_08()
 
         ElseIf Tb Is Ecu_c Then
-            dt.m81_ClAecu = Val(Ecu_c.Text) / 100.0
+            dt.m81_ClAecu = LeggiNumero(Ecu_c.Text) / 100.0
             aggiorna_pannello_08()
 
         ElseIf Tb Is gammac_c Then
-            dt.m81_ClAgammaC = Val(gammac_c.Text)
+            dt.m81_ClAgammaC = LeggiNumero(gammac_c.Text)
             aggiorna_pannello_08()
 
         ElseIf Tb Is Alfacc_c Then
-            dt.m81_alfacc = Val(Alfacc_c.Text)
+            dt.m81_alfacc = LeggiNumero(Alfacc_c.Text)
             aggiorna_pannello_08()
 
             '-----------------'ACCIAIO
@@ -55,33 +56,33 @@ Public Class finMat
             aggiorna_pannello_08()
 
         ElseIf Tb Is fyk_c Then
-            dt.m81_AcAfyk = Val(fyk_c.Text)
+            dt.m81_AcAfyk = LeggiNumero(fyk_c.Text)
             aggiorna_pannello_08()
 
         ElseIf Tb Is Euk_c Then
-            dt.m81_AcAEuk = Val(Euk_c.Text) / 100.0
+            dt.m81_AcAEuk = LeggiNumero(Euk_c.Text) / 100.0
             aggiorna_pannello_08()
 
         ElseIf Tb Is kacc_c Then
             ' k is kept per steel type, indexed by the current TipoAcciaio_c selection, so the
             ' edit applies only to that type.
-            dt.m81_AccK(TipoAcciaio_c.SelectedIndex) = Val(kacc_c.Text)
+            dt.m81_AccK(TipoAcciaio_c.SelectedIndex) = LeggiNumero(kacc_c.Text)
             aggiorna_pannello_08()
 
         ElseIf Tb Is gammas_c Then
-            dt.m81_AcAgammaS = Val(gammas_c.Text)
+            dt.m81_AcAgammaS = LeggiNumero(gammas_c.Text)
             aggiorna_pannello_08()
 
         ElseIf Tb Is Es_c Then
-            dt.m81_AcAEs = Val(Es_c.Text)
+            dt.m81_AcAEs = LeggiNumero(Es_c.Text)
             aggiorna_pannello_08()
 
         ElseIf Tb Is omog_c Then
-            dt.m81_AcAomog = Val(omog_c.Text)
+            dt.m81_AcAomog = LeggiNumero(omog_c.Text)
             aggiorna_pannello_08()
 
         ElseIf Tb Is alfa_c Then
-            dt.m81_alfa = Val(alfa_c.Text)
+            dt.m81_alfa = LeggiNumero(alfa_c.Text)
             aggiorna_pannello_08()
 
         End If
@@ -283,6 +284,12 @@ Public Class finMat
         TestoArr__ = (Math.Round(valore, decimali))
 
         TestoArr_ = TestoArr__
+    End Function
+
+    Private Function LeggiNumero(ByVal testo As String) As Double
+        Dim v As Double
+        If Double.TryParse(testo, Globalization.NumberStyles.Float, Globalization.CultureInfo.CurrentCulture, v) Then Return v
+        Return Val(testo)
     End Function
 
 
