@@ -157,8 +157,9 @@ Public Class Principale
     Private Sub CtrlOpzioniRelazione()
 
         Try
-            Dim dlgOpzioniREL As New DlgOpzioniRelazione
-            dlgOpzioniREL.ShowDialog(Me)
+            Using dlgOpzioniREL As New DlgOpzioniRelazione
+                dlgOpzioniREL.ShowDialog(Me)
+            End Using
 
         Catch ex As Exception
             MessageBox.Show(ex.Message, NaviGeo.g_dp.TitoloProg, _
