@@ -868,7 +868,7 @@ Public NotInheritable Class Fs3EleTrave
         Dim ss0 As Double = 0
         ' No distributed torque is modelled, so both end torque terms are zero.
         Dim ss1 As Double = 0
-        sest.MomX = Sdc.MomentoTorcenteTrave(l, m_Ax, m_E, rsx0, rsx1, ss0, ss1, x)
+        sest.MomX = Sdc.MomentoTorcenteTrave(l, m_Jx, m_G, rsx0, rsx1, ss0, ss1, x)
 
         Return sest
 
