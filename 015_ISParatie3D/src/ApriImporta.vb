@@ -68,6 +68,7 @@ Module ApriImporta
         ' caught in this method.
         stream = System.IO.File.OpenRead(nomefile)
         lettore = New System.IO.StreamReader(stream)
+        Try
 
         '  lettura formato e versione
 
@@ -75,6 +76,7 @@ Module ApriImporta
 
         ' The header is consumed before the record loop, so the loop never sees it as a record.
         VersioneFileDati(Stringa, r0, unita)
+        ver = r0
 
         ' lettura dei record
         While lettore.EndOfStream = False
@@ -256,10 +258,10 @@ Module ApriImporta
 
                     End If
                     If RecordFileDati(Stringa, "mod_val_cim", valore, nrec) Then
-                        PR3_vp_valImp(nrec(0)) = 0
+                        PR3_vp_valImp(nrec(0)) = Double.Parse(valore, FI)
                     End If
                     If RecordFileDati(Stringa, "mod_val_cim", valore, nrec) Then
-                        PR3_vp_valImp(nrec(0)) = 0
+                        PR3_vp_valImp(nrec(0)) = Double.Parse(valore, FI)
                     End If
                     If RecordFileDati(Stringa, "mod_ppa_cim", valore, nrec) Then
 
@@ -753,8 +755,10 @@ Module ApriImporta
 
         Next
 
-        ' Closing the reader also closes the underlying FileStream.
-        lettore.Close()
+        Finally
+            ' Closing the reader also closes the underlying FileStream.
+            lettore.Close()
+        End Try
 
     End Sub
 
