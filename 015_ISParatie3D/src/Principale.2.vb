@@ -1473,7 +1473,7 @@ Partial Public Class Principale
                         Ly = Lng * Math.Tan(PR4_pun_rot(I) * Math.PI / 180)
 
                         Ly = Lng * Math.Tan(PR4_pun_rot(I) * Math.PI / 180)
-                        Pa2 = P0.Traslato(-Hsx - Lng, 0, PR4_pun_Z0(I) - Ly)
+                        Pa2 = P0.Traslato(-H - Lng, 0, PR4_pun_Z0(I) - Ly)
 
                         Dim v1 As G3dVettore
                         v1 = New G3dVettore(Pa1, Pa2)
@@ -1608,7 +1608,7 @@ Partial Public Class Principale
                         hc = (Ln * Math.Min(Module1_prt.PR5_cNasSx_int1(I), Module1_prt.PR5_cNasSx_int2(I))) / H1
                         If hc < 0 Or Double.IsNaN(hc) Then hc = 0
                         PT1 = New G3dPunto( _
-                            -Module1_prt.PR2_prt_dist - (Module1_prt.PR5_cNasSx_dist(I) + Module1_prt.PR5_cNasSx_larg(I)) * 0.5, 0, Module1_prt.PR5_cNasSx_Z0(I) + hc * 0.5)
+                            -Module1_prt.PR2_prt_dist - Module1_prt.PR5_cNasSx_dist(I) - Module1_prt.PR5_cNasSx_larg(I) * 0.5, 0, Module1_prt.PR5_cNasSx_Z0(I) + hc * 0.5)
                         Dim PT2 As G3dPunto
                         PT2 = PT1.Traslato(0, -dy * 0.5, hc * 0.5 + 15)
 
@@ -2185,8 +2185,8 @@ Partial Public Class Principale
                     poliE.set_Vertice(4, poliE.Vertice(0))
 
                     PoliEs = New G3dPolilinea(2)
-                    PoliEs.set_Vertice(0, poliE.Vertice(0))
-                    PoliEs.set_Vertice(1, poliE.Vertice(1))
+                    PoliEs.set_Vertice(0, poliE.Vertice(3))
+                    PoliEs.set_Vertice(1, poliE.Vertice(2))
 
                     Dim poliEs1, poliE1 As G3dPolilinea
                     poliE1 = New G3dPolilinea(5)
