@@ -502,6 +502,7 @@ Partial Public Class Principale
             c_dirx.BackColor() = FrmColore1.ColColore
             Button1.BackColor() = FrmColore1.ColColore
         End If
+        FrmColore1.Dispose()
     End Sub
 
     Private Sub SalvaImmagineToolStripMenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles SalvaImmagineToolStripMenuItem.Click
