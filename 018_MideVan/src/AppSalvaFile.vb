@@ -391,6 +391,7 @@ Namespace MideVan
                               ByVal ird As InfoRecordDati)
             'Apri creazione
             m_wrt = New XmlTextWriter(nome_file, Encoding.UTF8)
+            Try
             m_wrt.Formatting = Formatting.Indented
             m_wrt.Indentation = 2
             m_wrt.QuoteChar = """"c
@@ -428,6 +429,11 @@ Namespace MideVan
             m_wrt.WriteAttributeString("data", _
                                        App.XmlNsURIOmnia, _
                                        XmlConvert.ToString(ds, XmlDateTimeSerializationMode.Utc))
+            Catch
+                m_wrt.Close()
+                m_wrt = Nothing
+                Throw
+            End Try
 
         End Sub
 
