@@ -48,6 +48,7 @@ Public Class Form1
                 dg_note = lineaTesto.Remove(n_col, "[commento_]".Length)
             End If
         End While
+        aswrd.Close()
         ' Runs at load only, so "_U_" files added or removed later are picked up on the next
         ' start.
         ControllaFilePers()
@@ -1039,7 +1040,12 @@ Public Class Form1
         If SaveFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
             ' The default stream type writes RTF with formatting. An existing file of the same
             ' name is overwritten.
-            RTB_1.SaveFile(SaveFileDialog1.FileName)
+            Try
+                RTB_1.SaveFile(SaveFileDialog1.FileName)
+            Catch ex As Exception
+                MessageBox.Show("Errore nel salvataggio del file", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                Exit Sub
+            End Try
             ' Set only after a confirmed save, so a cancelled dialog keeps the previous value.
             nome_file = SaveFileDialog1.FileName
         End If
