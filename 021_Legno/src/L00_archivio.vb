@@ -94,6 +94,7 @@ Public Class L00_archivio
     End Sub
 
     Private Sub immagine_c_Click(sender As Object, e As EventArgs) Handles immagine_c.Click
+        If l52_punfil < 0 Then Return
         Dim tit As String = l52_fil_norma(l52_punfil) + " - " + l52_fil_descriz_norma(l52_punfil)
         Dim var_immagine As String = gest.Gestionale.ge2_dir.dirCus + "\legno\" + VarieBanali.nomebase_(l52_fil_nome(l52_punfil), 0) + ".jpg"
         If Dir(var_immagine) <> "" Then
@@ -114,7 +115,7 @@ Public Class L00_archivio
 
     Private Sub carica_c_Click(sender As Object, e As EventArgs) Handles carica_c.Click
         '....aggiorno (se esiste) il materiale corrente
-        If l52_puncla < 0 Then
+        If l52_puncla < 0 Or l52_punfil < 0 Then
             MsgBox("Classe non valida.", MsgBoxStyle.Information, gest.Gestionale.ge2_TITOLOPROG)
         Else
             l21_copia_mat(l52_datimat(l52_puncla), l32_mat)
@@ -255,10 +256,10 @@ Public Class L00_archivio
                     ElseIf VarieBanali.recordfiledati(stringa, "mat_Gm", risultato, punt) = 1 Then
                         l52_datimat(punt(0)).Gm = risultato
                     ElseIf VarieBanali.recordfiledati(stringa, "mat_Rok", risultato, punt) = 1 Then
-                        l52_datimat(punt(0)).Rok = risultato
+                        l52_datimat(punt(0)).Rok = Val(risultato)
                     ElseIf VarieBanali.recordfiledati(stringa, "mat_Rom", risultato, punt) = 1 Then
-                        ' Val always reads a dot as the decimal point, while the implicit string
-                        ' conversions above follow the current culture.
+                        ' Val always reads a dot as the decimal point, while the other implicit
+                        ' string conversions above follow the current culture.
                         l52_datimat(punt(0)).Rom = Val(risultato)
                     End If
                 Loop
