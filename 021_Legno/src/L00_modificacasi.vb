@@ -47,6 +47,9 @@ Public Class L00_modificacasi
         ' selection.
         l11_cas_generaPuntatoria3D()
         genera_lista(-1)
+        l31_disattivaclick = 1
+        associa_cladur_c.SelectedIndex = cb_cladur_indice_(l31_cas3D_puncladur(lista_casi_c.SelectedIndex))
+        l31_disattivaclick = 0
     End Sub
 
     Sub genera_lista(Optional ByVal puncas As Integer = -1)
