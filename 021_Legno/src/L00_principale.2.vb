@@ -70,17 +70,17 @@ Partial Public Class L00_principale
 
         'Aggiorna il form
         l32_str3d.legstr(gest.Gestionale.ge2_dir.dirlav, "struttur.str", Risultato1, 1, 0)
-        If Risultato1 = 0 Then Me.Close()
+        If Risultato1 = 0 Then Me.Close() : Exit Sub
         l32_mat3d.legmat(gest.Gestionale.ge2_dir.dirlav, Risultato1)
-        If Risultato1 = 0 Then Me.Close()
+        If Risultato1 = 0 Then Me.Close() : Exit Sub
         l32_desast3d.legdesast(gest.Gestionale.ge2_dir.dirlav, Risultato1)
-        If Risultato1 = 0 Then Me.Close()
+        If Risultato1 = 0 Then Me.Close() : Exit Sub
         l32_casi3d.legcas(gest.Gestionale.ge2_dir.dirlav, "", Risultato1)
-        If Risultato1 = 0 Then Me.Close()
+        If Risultato1 = 0 Then Me.Close() : Exit Sub
         l32_sez3d.legsez(gest.Gestionale.ge2_dir.dirlav, Risultato1)
-        If Risultato1 = 0 Then Me.Close()
+        If Risultato1 = 0 Then Me.Close() : Exit Sub
         l32_ins3D.legIns(gest.Gestionale.ge2_dir.dirlav, Risultato1)
-        If Risultato1 = 0 Then Me.Close()
+        If Risultato1 = 0 Then Me.Close() : Exit Sub
 
         ' This runs only after all the model data above has been read.
         Call l10_gen_imposta_canarini()
