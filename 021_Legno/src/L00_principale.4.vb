@@ -324,12 +324,14 @@ Partial Public Class L00_principale
           'poi riletti all'interno delle progressive e dei casi.
 
           l10_cas_leggisollecitazioni(l32_str3d.m3d_nomast(l31_ast_pun3D(ii)), ritorno)
-          ' Exit For leaves the member loop, so the remaining members are not written. The files
-          ' are then closed normally, and the graphic file still declares l31_ast_numero members
-          ' in its header.
+          ' On a read error the member loop stops, so the remaining members are not written. The
+          ' reader has already shown the error; the files are closed before leaving.
           If ritorno = 0 Then
             'errore in lettura
-            Exit For
+            fr.Close()
+            fs.Close()
+            fgrafico.Close()
+            Exit Sub
           End If
 
           '-----------------------------------------------------------------------------------------------------------------------
