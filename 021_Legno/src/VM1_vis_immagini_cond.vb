@@ -75,9 +75,9 @@ L0:
         End If
 
         MyImage = New System.Drawing.Bitmap(MyStream)
-        MyStream.Close()
         PB_immagine_c.Image = MyImage
         VM4_interna(titoloform, pos_X, pos_y)
+        MyStream.Close()
 
 
     End Sub
