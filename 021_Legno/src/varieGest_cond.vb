@@ -191,7 +191,7 @@ Module varieGest_cond
         Dim wrkdat As String = ""
         Dim daconfr As String, ainconfr As String
         Dim pos1 As Integer, pos2 As Integer
-        If edStampe <> "" Then vg3_editStampe = edStampe
+        If edStampe <> "" Then vg3_editStampe = edStampe : Exit Sub
         wrkdat = gest.Gestionale.ge2_dir.dirimp & "\prinera.ini"
         ' wrkdat goes in as the ini file path. From here on it is treated as the editor path.
         If VarBan.VarieBanali.impostazionesufile_(wrkdat, "MENU.editor", wrkdat, "", 0, " ") = 1 Then
@@ -226,7 +226,7 @@ Module varieGest_cond
         End If
         If vg3_editStampe <> "" Then
             ' Process.Start does not wait for the editor to close.
-            Process.Start(vg3_editStampe, nomfil)
+            Process.Start(vg3_editStampe, Chr(34) & nomfil & Chr(34))
         Else
             MsgBox("Nessun editor previsto per la visualizzazione delle stampe!", MsgBoxStyle.Exclamation, gest.Gestionale.ge2_TITOLOPROG)
         End If
