@@ -320,6 +320,7 @@ Partial Public NotInheritable Class ModSuperFond
     Dim pol As G2dPoligono
 
     Dim vet As New G2dVettore(1.0, 0.0)
+    Dim vetLat As New G2dVettore(1.0, 0.0)
     Dim luta As Double
     Dim lutb As Double
 
@@ -335,9 +336,9 @@ Partial Public NotInheritable Class ModSuperFond
       End Select
 
       If (.RvXl = Me.m_d.Fondazione.XMaxFon) Then
-        vet.Modulo = 0.075 * Me.m_d.Fondazione.Base
+        vetLat.Modulo = 0.075 * Me.m_d.Fondazione.Base
       Else
-        vet.Modulo = -0.075 * Me.m_d.Fondazione.Base
+        vetLat.Modulo = -0.075 * Me.m_d.Fondazione.Base
       End If
 
       'quota pressioni laterali terreno
@@ -484,8 +485,8 @@ Partial Public NotInheritable Class ModSuperFond
         pol.set_Vertice(3, New G2dPunto(.RvXl, .RvZl1))
 
         ' Scaled by the larger of the two stresses, so that one reaches the full offset.
-        pol.set_Vertice(1, New G2dPunto(pol.get_Vertice(0), vet, luta / Math.Max(luta, lutb)))
-        pol.set_Vertice(2, New G2dPunto(pol.get_Vertice(3), vet, lutb / Math.Max(luta, lutb)))
+        pol.set_Vertice(1, New G2dPunto(pol.get_Vertice(0), vetLat, luta / Math.Max(luta, lutb)))
+        pol.set_Vertice(2, New G2dPunto(pol.get_Vertice(3), vetLat, lutb / Math.Max(luta, lutb)))
 
       Else
         pol = Nothing
