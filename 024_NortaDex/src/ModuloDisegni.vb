@@ -394,7 +394,12 @@ Partial Public Module ModuloDisegni
                     Next
                     ' The Exit For above only leaves the j loop, so this check is needed to stop
                     ' the i loop as well.
-                    If corr >= 2600 Then Exit For
+                    If corr >= 2600 Then
+                        If j > gp_ynum And i < gp_xnum Then
+                            MessageBox.Show("Raggiunto il numero massimo di centri.", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Error)
+                        End If
+                        Exit For
+                    End If
                     '
                 Next
                 '
