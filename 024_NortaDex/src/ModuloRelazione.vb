@@ -211,12 +211,12 @@ Partial Module ModuloRelazione
         cel.Stile.SfoColore = Color.LightGray
         cel.Inserisci("Ribaltamento [daN*cm], Fs")
         cel = New RelTabCella(rig)
-        ' Each check shows the demand over the resistance as "md/Mr = fc". Fc is the factor of
+        ' Each check shows the resistance over the demand as "md/Mr = fc". Fc is the factor of
         ' safety divided by the partial factor. Below 1 it is shown in the critical colour. For
         ' example, Fs 1.30 with a factor of 1.15 gives 1.13, which is shown as satisfied.
         fc = dati.VerificheEsterne.RibaltamentoFs / GammaMuroMr
-        Mr = dati.VerificheEsterne.RibaltamentoMrd
-        md = dati.VerificheEsterne.RibaltamentoMsd / GammaMuroMr
+        Mr = dati.VerificheEsterne.RibaltamentoMsd
+        md = dati.VerificheEsterne.RibaltamentoMrd / GammaMuroMr
         cel.Inserisci(String.Format("{0:N0}/{1:N0} = ", md, Mr))
         If fc < 1.0# Then
             cel.Inserisci(String.Format("{0:N2}", fc), New RelStileTes(gp_col_scritic))
@@ -343,6 +343,7 @@ Partial Module ModuloRelazione
         DisegnaTutto(cd, New OpzioniDisegnoPendio())
         Dim img As Image = Cad.ImmagineBitmap(cd, 800)
         img.Save(nf, ImageFormat.Jpeg)
+        img.Dispose()
     End Sub
 
     Public Sub SalvaImmagineTirante(ByVal nf As String, ByVal ind As Integer)
@@ -355,6 +356,7 @@ Partial Module ModuloRelazione
         Dim img As Image = Cad.ImmagineBitmap(cd, 400)
 
         img.Save(nf, ImageFormat.Jpeg)
+        img.Dispose()
     End Sub
 
     Public Sub SalvaImmagineTerraRinf(ByVal nf As String, ByVal ind As Integer)
@@ -367,6 +369,7 @@ Partial Module ModuloRelazione
         Dim img As Image = Cad.ImmagineBitmap(cd, 200)
 
         img.Save(nf, ImageFormat.Jpeg)
+        img.Dispose()
     End Sub
 
     Public Sub SalvaImmagineMuro(ByVal nf As String, ByVal ind As Integer)
@@ -379,6 +382,7 @@ Partial Module ModuloRelazione
         Dim img As Image = Cad.ImmagineBitmap(cd, 200)
 
         img.Save(nf, ImageFormat.Jpeg)
+        img.Dispose()
     End Sub
 
     Public Sub SalvaImmagineGradonatura(ByVal nf As String, ByVal ind As Integer)
@@ -391,6 +395,7 @@ Partial Module ModuloRelazione
         Dim img As Image = Cad.ImmagineBitmap(cd, 200)
 
         img.Save(nf, ImageFormat.Jpeg)
+        img.Dispose()
     End Sub
 
     Public Sub SalvaImmaginePalificata(ByVal nf As String, ByVal ind As Integer)
@@ -403,6 +408,7 @@ Partial Module ModuloRelazione
         Dim img As Image = Cad.ImmagineBitmap(cd, 400)
 
         img.Save(nf, ImageFormat.Jpeg)
+        img.Dispose()
     End Sub
 
     Public Sub SalvaImmagineRinterro(ByVal nf As String, ByVal ind As Integer)
@@ -415,6 +421,7 @@ Partial Module ModuloRelazione
         Dim img As Image = Cad.ImmagineBitmap(cd, 200)
 
         img.Save(nf, ImageFormat.Jpeg)
+        img.Dispose()
     End Sub
 
     Public Sub SalvaImmagineSuperfici(ByVal nf As String)
@@ -436,6 +443,7 @@ Partial Module ModuloRelazione
         Dim img As Image = Cad.ImmagineBitmap(cd, 800)
 
         img.Save(nf, ImageFormat.Jpeg)
+        img.Dispose()
     End Sub
 
     Public Sub SalvaImmagineStrisce(ByVal nf As String, ByVal icen As Integer, ByVal isup As Integer)
@@ -553,6 +561,7 @@ Partial Module ModuloRelazione
 
         Dim img As Image = Cad.ImmagineBitmap(cd, Lim)
         img.Save(nf, ImageFormat.Jpeg)
+        img.Dispose()
     End Sub
 
     Public Function SupRottura() As System.Drawing.Image
@@ -582,13 +591,17 @@ Partial Module ModuloRelazione
         ' The header is a quarter as tall as it is wide. For example, 800 px gives 200 px.
         Dim nal As Integer = CInt(lar / 4)
         Dim bmp As New Bitmap(lar, nal)
-        Dim g As Graphics = Graphics.FromImage(bmp)
-        g.Clear(Color.White)
-        ' This converts the pixel width to millimetres at the bitmap's DPI. For example, 800 px at
-        ' 96 dpi gives about 211.7 mm.
-        DisegnaIntestazione(g, 25.4F * lar / g.DpiX)
-        bmp.Save(nf, ImageFormat.Jpeg)
-        bmp.Dispose()
+        Try
+            Using g As Graphics = Graphics.FromImage(bmp)
+                g.Clear(Color.White)
+                ' This converts the pixel width to millimetres at the bitmap's DPI. For example, 800 px at
+                ' 96 dpi gives about 211.7 mm.
+                DisegnaIntestazione(g, 25.4F * lar / g.DpiX)
+            End Using
+            bmp.Save(nf, ImageFormat.Jpeg)
+        Finally
+            bmp.Dispose()
+        End Try
     End Sub
 
     Public Function LogoOmniaPiccolo() As System.Drawing.Image
