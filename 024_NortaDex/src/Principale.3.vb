@@ -114,8 +114,8 @@ Partial Public Class Principale
                 Dim cancella As Boolean
                 Dim icb, is1, i As Integer
                 Dim ct As GenCoppiaStr(Of Integer, Integer)
-                icb = 0
-                While icb < gp_numstra
+                icb = gp_numstra - 1
+                While icb >= 0
                     istr = icb
                     cancella = False
                     For is1 = 0 To f_ipunistr.Numero - 1
@@ -134,11 +134,9 @@ Partial Public Class Principale
                             Exit For
                         End If
                     Next
-                    ' When a layer is removed, the layers after it are re-read from the same index
-                    ' instead of skipping one.
-                    If cancella = False Then
-                        icb = icb + 1
-                    End If
+                    ' Layers are visited from the last one down, so removing a layer shifts only
+                    ' layers that were already visited.
+                    icb = icb - 1
                 End While
                 CadDisegnaTutto(False)
                 If gp_numstra > 0 Then
@@ -281,6 +279,7 @@ Partial Public Class Principale
                     End If
 
                     FunzAvvia(NumeroFunzione.DisegnaRaggio)
+                    Exit Sub
                 End If
             Case NumeroFunzione.DisegnaCarico
                 If gp_inserx(gp_carsel) = 1 Then
