@@ -79,30 +79,30 @@ Partial Public Class Principale
         Else
             Module1.EliminaTipoCarico(gp_carsel)
             CadDisegnaTutto()
+        End If
 
-            ' Deleting the last load leaves one inactive placeholder at index 0 instead of an
-            ' empty list. EliminaCarichiToolStripMenuItem_Click reads gp_numcar = 1 with
-            ' gp_caratt(0) = False as "no loads defined".
-            If gp_numcar = 0 Then
-                gp_numcar = 1
-                ' The placeholder is marked inactive, so it is kept but not treated as a defined
-                ' load.
-                gp_caratt(0) = False
-                gp_nomcar(0) = "Carico 1"
-                gp_colcar(0) = Color.Coral
-                gp_tipcar(0) = 1
-                gp_durcar(0) = DurataCarico.permanente
-                gp_xinizi(0) = 10
-                gp_xfinal(0) = 20
-                gp_qinizi(0) = 1
-                gp_qfinal(0) = 1.2
-                gp_inserx(0) = 1
-                gp_insery(0) = 0
-                gp_yinizi(0) = 50
-                gp_yfinal(0) = 50
-                gp_dircar(0) = DirezCarico.normale
-                gp_inccar(0) = 30
-            End If
+        ' Deleting the last load leaves one inactive placeholder at index 0 instead of an
+        ' empty list. EliminaCarichiToolStripMenuItem_Click reads gp_numcar = 1 with
+        ' gp_caratt(0) = False as "no loads defined".
+        If gp_numcar = 0 Then
+            gp_numcar = 1
+            ' The placeholder is marked inactive, so it is kept but not treated as a defined
+            ' load.
+            gp_caratt(0) = False
+            gp_nomcar(0) = "Carico 1"
+            gp_colcar(0) = Color.Coral
+            gp_tipcar(0) = 1
+            gp_durcar(0) = DurataCarico.permanente
+            gp_xinizi(0) = 10
+            gp_xfinal(0) = 20
+            gp_qinizi(0) = 1
+            gp_qfinal(0) = 1.2
+            gp_inserx(0) = 1
+            gp_insery(0) = 0
+            gp_yinizi(0) = 50
+            gp_yfinal(0) = 50
+            gp_dircar(0) = DirezCarico.normale
+            gp_inccar(0) = 30
         End If
     End Sub
 
@@ -208,7 +208,7 @@ Partial Public Class Principale
         If messaggio = Windows.Forms.DialogResult.Yes Then
             'gestisci salvataggio
             If g_dp.NomeFile = "gs_nuovo.gst" Then
-                Call Nuovo_Click(sender, e)
+                g_dp.ProgSalvaFileConNome(SaveFileDialog1, AddressOf FileSalva, True)
             Else
                 Call FileSalva(g_dp.NomeFile)
                 g_dp.DatiModificati = False
@@ -235,7 +235,7 @@ Partial Public Class Principale
         If messaggio = Windows.Forms.DialogResult.Yes Then
             'gestisci salvataggio
             If g_dp.NomeFile = g_dp.NomeNuovoFile Then
-                Call Nuovo_Click(sender, e)
+                g_dp.ProgSalvaFileConNome(SaveFileDialog1, AddressOf FileSalva, True)
             Else
                 Call FileSalva(g_dp.NomeFile)
                 g_dp.DatiModificati = False
