@@ -128,6 +128,7 @@ Partial Public Class Principale
         frm.StartPosition = FormStartPosition.Manual
         frm.Location = New Point(100, 100)
         Risp = frm.ShowDialog(Me)
+        frm.Dispose()
 
         ' OK generates the surfaces at once. Yes instead starts an interactive drawing function
         ' for a tangent segment or a generic surface, and the surfaces come from that function.
@@ -718,6 +719,7 @@ Partial Public Class Principale
             ' whatever extension the user types.
             immagine = m_minicad.CadImmagineBitmap(1200)
             immagine.Save(SaveFileDialog1.FileName, Drawing.Imaging.ImageFormat.Jpeg)
+            immagine.Dispose()
         End If
     End Sub
 
