@@ -468,6 +468,7 @@ Partial Public Class Principale
             bk_nomefile.Rimuovi()
             If bk_nomefile.Numero = 0 Then Annulla.Enabled = False
         Catch ex As Exception
+            MessageBox.Show(ex.Message, g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Stop)
             Return False
         End Try
         'Questa parte di codice si deve subito dopo la riapertura del file
