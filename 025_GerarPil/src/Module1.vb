@@ -141,13 +141,13 @@ Module Module1
                 'Lettura Sollecitazioni
                 leggiSollecitazioni(ritorno)
                 ' Loads must be read after the member, since they are matched to segments by name.
-                If ritorno = 0 Then Exit Sub
+                If ritorno = 0 Then pfi.Close() : Exit Sub
 
                 'Calcolo dei momenti di rottura a Nsd
                 cacoloMomentiRottura(nomfilInfo, ritorno)
 
                 'Aggiornamento del file membratura multipla (Sollecitazioni agenti e sollecitazioni resistenti
-                aggiornaMembMult(nomfilconfer, ritorno)
+                If ritorno <> 0 Then aggiornaMembMult(nomfilconfer, ritorno)
             End If
         End If
 
@@ -170,7 +170,7 @@ Module Module1
     End Sub
     '------------------------------------------------------------------------------
     'Imposta la classe del calculstruzzo
-    Sub impostaClasseCls(nomfil As String, ritorno As Integer)
+    Sub impostaClasseCls(nomfil As String, ByRef ritorno As Integer)
         ' Takes fck from the first line carrying the tag. If the tag is absent, fck stays 0 and
         ' the run is rejected below.
         Dim linea As String
@@ -371,7 +371,7 @@ Module Module1
 
     End Sub
     '
-    Sub aggiungiInfoStaffe(punast As Integer, proast As Double, xstaffPre As Double, incrementa As Integer, ritorno As Integer)
+    Sub aggiungiInfoStaffe(punast As Integer, proast As Double, xstaffPre As Double, incrementa As Integer, ByRef ritorno As Integer)
         Dim i, punsez As Integer
         Dim base, altez As Double
 
