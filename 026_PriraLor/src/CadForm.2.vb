@@ -414,6 +414,7 @@ Partial Public Class CadForm
 
     ' Visualizzo l'oggetto
     printf.ShowDialog(Me)
+    printf.Dispose()
 
   End Sub
 
