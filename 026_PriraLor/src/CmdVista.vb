@@ -297,8 +297,8 @@ Friend Class CmdVistaZoom
 
   Friend Sub New(ByVal f As CadForm)
     m_f = f
-    ' The zoom is captured when the command is built, not when it starts, and cancelling
-    ' restores this value.
+    ' The zoom is captured again when the command starts, and cancelling restores that
+    ' value.
     m_vz = m_f.c_cad.CadZoom
   End Sub
 
@@ -311,6 +311,7 @@ Friend Class CmdVistaZoom
   Protected Overrides Function OnAvvia(ByVal info As MideVan.IAppCmdRichieste) As Boolean
     ' Snapping is turned off while the value is typed.
     m_f.ImpostaCadTrappola(False, G2dPunto.Zero, False)
+    m_vz = m_f.c_cad.CadZoom
     info.RichiediDato(Nome, "Inserire il valore di zoom (%).")
     Return False
   End Function
