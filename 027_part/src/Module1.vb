@@ -1294,7 +1294,7 @@ Module Module1
 			tes = New RelTesto("- 30 minuti per costruzioni ad un piano fuori terra, senza interrati.")
 			tes.StileCrea()
 			tes.Stile.Grassetto = True
-			par = New RelEParagrafo(rel)
+			par.Inserisci(tes)
 			tes = New RelTesto("- 30 minuti per costruzioni ad un piano fuori terra, senza interrati.")
 			tes.StileCrea()
 			tes.Stile.Grassetto = True
