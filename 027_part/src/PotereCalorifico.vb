@@ -83,9 +83,9 @@ Public Class PotereCalorifico
         For i = 0 To mt1_nromat - 1
             If (mt1_PunCat(i) = pcat) Then
                 indnew = indnew + 1
-            End If
-            If (indnew = indincat) Then
-                Return i
+                If (indnew = indincat) Then
+                    Return i
+                End If
             End If
         Next i
         Return -1
@@ -739,9 +739,9 @@ Public Class PotereCalorifico
 
         mt1_nromat = mt1_nromat + 1
         For i = mt1_nromat - 1 To ind + 1 Step -1
-            mt1_desmat(i) = "Materiale " & i
-            mt1_potmat(i) = 0.0
-            mt1_PunCat(i) = cat
+            mt1_desmat(i) = mt1_desmat(i - 1)
+            mt1_potmat(i) = mt1_potmat(i - 1)
+            mt1_PunCat(i) = mt1_PunCat(i - 1)
         Next i
         mt1_desmat(ind) = "Materiale " & ind
         mt1_potmat(ind) = 0.0
@@ -1096,6 +1096,15 @@ Public Class PotereCalorifico
     'metti i dati di default
     Private Sub b_reset_Click(sender As System.Object, e As System.EventArgs) Handles b_reset.Click
         Call MaterialiDiDefault()
+        PreparaTabellaMobilio()
+        PreparaTabellaMatCostruzione()
+        PreparaTabellaMatPlastici()
+        PreparaTabellaMatCartacei()
+        PreparaTabellaMatTessili()
+        PreparaTabellaMatCombustibili()
+        PreparaTabellaAlimentari()
+        PreparaTabellaLiquidi()
+        PreparaTabellaVarie()
         Call RiempiTabelle()
     End Sub
     'conferma i dati
