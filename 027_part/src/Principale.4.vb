@@ -28,8 +28,10 @@ Partial Public Class Principale
 
         ' Until a nominal load has been computed, the placeholder "q" with its subscript label is
         ' shown instead of a number.
+        Static posCarnomSegnaposto As Point = lb_carnom.Location
         If cn_calces = False Then
             txt_cariconom.Text = "0"
+            lb_carnom.Location = posCarnomSegnaposto
             lb_carnom.Text = "q"
             lb_carnom.Font = New Drawing.Font("Arial", 14, Drawing.FontStyle.Bold, Drawing.GraphicsUnit.Point)
             lb_carnom_ped.Visible = True
@@ -429,6 +431,7 @@ Partial Public Class Principale
                 posF.Y = posF.Y - 50
                 F.Location = posF
                 R = F.ShowDialog(Me)
+                F.Dispose()
                 ' Only OK refreshes the table. Any other result leaves the grid as it was.
                 If R = DialogResult.OK Then
                     Call AggiornaTabella()
@@ -445,6 +448,7 @@ Partial Public Class Principale
                 posF.Y = posF.Y - 50
                 F.Location = posF
                 R = F.ShowDialog(Me)
+                F.Dispose()
                 If R = DialogResult.OK Then
                     Call AggiornaTabella()
                 ElseIf R = DialogResult.No Then
@@ -461,6 +465,7 @@ Partial Public Class Principale
                 posF.Y = posF.Y - 50
                 F.Location = posF
                 R = F.ShowDialog(Me)
+                F.Dispose()
                 If R = DialogResult.OK Then
                     Call AggiornaTabella()
                 End If
@@ -473,6 +478,7 @@ Partial Public Class Principale
                 posF.Y = posF.Y - 50
                 F.Location = posF
                 R = F.ShowDialog(Me)
+                F.Dispose()
                 If R = DialogResult.OK Then
                     Call AggiornaTabella()
                 End If
