@@ -129,8 +129,9 @@ Partial Public Class Principale
                 e.ConsentiModifica = False
         End Select
         ' Any edit made after a calculation puts the nominal-load display back to its placeholder,
-        ' so a stale value is never shown. cn_calces itself stays True.
+        ' so a stale value is never shown. cn_calces is cleared, so the stale value is not reused.
         If cn_calces Then
+            cn_calces = False
             txt_cariconom.Text = "0"
             lb_carnom.Text = "q"
             lb_carnom.Font = New Font("Arial", 14, FontStyle.Bold, GraphicsUnit.Point)
@@ -194,9 +195,7 @@ Partial Public Class Principale
             ' Selecting every row is refused with a message, so the list cannot be emptied.
             If gri_combustibili.GriSelRighe(i, j) = com_ncombu Then
                 MessageBox.Show("Impossibile eliminare tutti i combustibili.", "Errore", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-                For k = 2 To com_ncombu
-                    EliminaCombustibile(k)
-                Next
+                Exit Sub
             Else
                 If gri_combustibili.GriSelRighe(i, j) > 0 Then
                     ' Row i is removed once for each selected row (j - i + 1 times). The whole
