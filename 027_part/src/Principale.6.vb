@@ -152,12 +152,10 @@ Partial Public Class Principale
 
             'Imposta lo stato della variabile corrispondente al valore dopo l'eventuale click
             If ci_estinz_acqua = True Then
-                BackUpCrea()
                 ' Setting Checked raises rb_n1_CheckedChanged, which updates ci_estinz_acqua and
                 ' recalculates. If rb_n1 is already checked, no event is raised.
                 rb_n1.Checked = True
             Else
-                BackUpCrea()
                 rb_n2.Checked = True
             End If
 
@@ -309,11 +307,9 @@ Partial Public Class Principale
 
             'Imposta lo stato della variabile corrispondente al valore dopo l'eventuale click
             If ci_idrica_inter = True Then
-                BackUpCrea()
                 ' Setting Checked raises rb_n6_CheckedChanged only if the value actually changes.
                 rb_n6.Checked = True
             Else
-                BackUpCrea()
                 rb_n7.Checked = True
             End If
 
@@ -432,7 +428,7 @@ Partial Public Class Principale
             ' handler clears its flag and recalculates, so one click here can cause several
             ' recalculations before the final one below.
             rb_n1.Checked = False
-            rb_n1.Checked = False
+            rb_n2.Checked = False
             ' rb_n1, rb_n2, rb_n6 and rb_n7 are disabled too, which matches the state cb_estinz
             ' and cb_idrica leave them in when unchecked.
             rb_n1.Enabled = False
