@@ -156,8 +156,8 @@ Public Class Inserimento_Soll
 
 
         'controllo sui valori inseriti
-        If val1_num >= 0 Or val1_num <= 0 And val2_num >= 0 Or val2_num <= 0 And _
-            val3_num >= 0 Or val3_num <= 0 Then
+        If Not (Double.IsNaN(val1_num) Or Double.IsInfinity(val1_num) Or Double.IsNaN(val2_num) Or Double.IsInfinity(val2_num) Or _
+            Double.IsNaN(val3_num) Or Double.IsInfinity(val3_num)) Then
 
         Else
 
