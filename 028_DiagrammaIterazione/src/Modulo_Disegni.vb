@@ -125,7 +125,7 @@ Public Module Modulo_Disegni
         ac = New G2dPunto(0, hh / 64)
         bc = New G2dPunto(0, -hh / 64)
 
-        For il = 1 To numeinix
+        For il = 1 To CInt(Math.Ceiling(Math.Abs(DI1_ascpun_maxmax * scasc) / ritinix)) + 1
             ac.x = ac.x + ritinix
             bc.x = ac.x
             ' A tick past the maximum is pulled back onto it and ends the loop, so the outermost
@@ -167,7 +167,7 @@ Public Module Modulo_Disegni
         ' Ticks on the y axis take their length from the x span.
         ac = New G2dPunto(ll / 64, 0)
         bc = New G2dPunto(-ll / 64, 0)
-        For il = 1 To numeiniy
+        For il = 1 To CInt(Math.Ceiling(Math.Abs(DI1_ordpun_maxmax * scord) / ritiniy)) + 1
             ac.y = ac.y + ritiniy
             bc.y = ac.y
             If ac.y > DI1_ordpun_maxmax * scord Then
