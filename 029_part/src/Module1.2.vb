@@ -227,10 +227,9 @@ Partial Module Module1
         b350a57
         b450a51
         ''' <summary>
-        ''' The explicit 6 gives this member the same value as b350a57, so the two compare equal and
-        ''' converting 6 back to a name yields only one of them.
+        ''' This member takes its value from declared order, like the members before it.
         ''' </summary>
-        b450a70 = 6
+        b450a70
     End Enum
 
     Enum bmin_a_mu07_1l
