@@ -173,6 +173,7 @@ Partial Module Module1
         Try
             Application.Run(frmA)
         Catch ex As Exception
+            MessageBox.Show(ex.ToString(), "IS FuocTab", MessageBoxButtons.OK, MessageBoxIcon.Error)
 
         End Try
     End Sub
