@@ -244,7 +244,7 @@ Public Class Piastre_piane
 
     Private Sub Relazione_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Relazione.Click
         ' A result is shown only after a Calcola click with no selection change since then.
-        If txt_rei_arrivo.Text <> "" Or txt_dim_arrivo.Text <> "" Then
+        If (piap_calcol = 1 And txt_rei_arrivo.Text <> "") Or (piap_calcol = 2 And txt_dim_arrivo.Text <> "") Then
             g_dp.ProgSalvaRelazione(SaveFileDialog1, AddressOf CreaRelazione, True, True, String.Empty)
         Else
             System.Windows.Forms.MessageBox.Show("Occorre eseguire il calcolo!", "Attenzione", System.Windows.Forms.MessageBoxButtons.OK, System.Windows.Forms.MessageBoxIcon.Exclamation)
