@@ -134,6 +134,10 @@ Partial Public Class PilastriA
                 Err_Prov.SetError(txt_largh, "Testo non adatto perchè:" & ex.Message)
                 Exit Sub
             End Try
+            If per <= 0 Then
+                Err_Prov.SetError(txt_largh, "Valore non corretto")
+                Exit Sub
+            End If
             pilA_larghe = per
             txt_rminuti.Text = ""
         End If
