@@ -183,7 +183,7 @@ Partial Public Class PilastriA
         tes.StileCrea()
         tes.Stile.CarTipo = RelStileTes.RelCarTipo.Greco
         par.Inserisci(tes)
-        par.Inserisci(" ))")
+        par.Inserisci(" )))")
         par = New RelEParagrafo(rel)
         par.Inserisci("In cui:")
 
