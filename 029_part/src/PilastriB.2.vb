@@ -224,7 +224,7 @@ Partial Public Class PilastriB
                 cb_bmin_a.Items.Add("200/25")
                 cb_bmin_a.Items.Add("200/40")
                 cb_bmin_a.Items.Add("300/25")
-                cb_bmin_a.Items.Add("250a50")
+                cb_bmin_a.Items.Add("250/50")
                 cb_bmin_a.Items.Add("400/25")
                 cb_bmin_a.Items.Add("450/50")
                 cb_bmin_a.Items.Add("550/25")
