@@ -1966,8 +1966,8 @@ Partial Public Class PilastriB
                 ElseIf (pilB_omegau = 1) Then
 
 
-                    ' n 0.7, ω 1: two pairs from R30 to R90. R120 and R180 give one pair at 600
-                    ' mm, and R240 prints only b_min > 600 mm.
+                    ' n 0.7, ω 1: two pairs from R30 to R90. R120 gives one pair at 600 mm, and
+                    ' R180 and R240 print only b_min > 600 mm.
                     Select Case pilB_rminut
 
                         Case Is = Resistenza.R030
@@ -2040,10 +2040,7 @@ Partial Public Class PilastriB
                         Case Is = Resistenza.R180
                             relEParagrafo = New RelEParagrafo(rel)
                             relEParagrafo.Inserisci("b") : relTestoCK1 = New RelTesto("min") : relTestoCK1.StileCrea : relTestoCK1.Stile.Posizione = RelStileTes.RelPosTesto.Pedice : relEParagrafo.Inserisci(relTestoCK1)
-                            relEParagrafo.Inserisci(" = 600 mm")
-
-                            relEParagrafo = New RelEParagrafo(rel)
-                            relEParagrafo.Inserisci("a = 75 mm")
+                            relEParagrafo.Inserisci(" > 600 mm")
 
 
                         Case Is = Resistenza.R240
