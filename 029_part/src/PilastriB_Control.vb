@@ -78,6 +78,7 @@ Partial Public Class PilastriB
 
     Public Sub AggiornaControlli()
 
+        Dim b_eventoff_prec As Boolean = b_eventoff
         b_eventoff = True
 
         ' N2 and Double.Parse both follow the current culture, so the text parses back. Group
@@ -140,9 +141,9 @@ Partial Public Class PilastriB
         cb_rminuti.EndUpdate()
 
 
-        ' This resets the flag even when the caller had set it, so later SelectedIndex changes
-        ' raise the handlers.
-        b_eventoff = False
+        ' The flag goes back to the value the caller had, so a caller that suppressed events keeps
+        ' them suppressed.
+        b_eventoff = b_eventoff_prec
 
     End Sub
 
@@ -288,7 +289,7 @@ Partial Public Class PilastriB
 #Region "Leggere input (txt_nfuoco)"
 
     ''' <summary>
-    ''' Same parse-and-keep rule as the areas. This field does not clear the earlier results.
+    ''' Same parse-and-keep rule as the areas. Like the areas, a valid value clears the earlier results.
     ''' </summary>
     Private Sub txt_nfuoco_TextChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_nfuoco.TextChanged
         If b_eventoff Then Exit Sub
@@ -308,6 +309,8 @@ Partial Public Class PilastriB
         End If
 
         pilB_nfuoco = temp
+        txt_rminuti.Text = ""
+        cb_bmin_a_ricav.Items.Clear()
     End Sub
 
     Private Sub txt_nfuoco_Leave(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles txt_nfuoco.Leave
