@@ -40,6 +40,7 @@ Public Class Principale
         ' This blocks until the calculation window closes. ScriviTesto must come after it to read
         ' the done flag that window may have set.
         frm.ShowDialog(Me)
+        frm.Dispose()
         ScriviTesto(0)
     End Sub
     Private Sub bt_pilastri_b_Click(sender As Object, e As EventArgs) Handles bt_pilastri_b.Click
@@ -50,6 +51,7 @@ Public Class Principale
         pnt.X = 50 : pnt.Y = 50
         frm.Location = pnt
         frm.ShowDialog(Me)
+        frm.Dispose()
         ScriviTesto(1)
     End Sub
     Private Sub bt_muro_non_port_Click(sender As Object, e As EventArgs) Handles bt_muro_non_port.Click
@@ -60,6 +62,7 @@ Public Class Principale
         pnt.X = 50 : pnt.Y = 50
         frm.Location = pnt
         frm.ShowDialog(Me)
+        frm.Dispose()
         ScriviTesto(2)
     End Sub
     Private Sub bt_muro_port_Click(sender As Object, e As EventArgs) Handles bt_muro_port.Click
@@ -70,6 +73,7 @@ Public Class Principale
         pnt.X = 50 : pnt.Y = 50
         frm.Location = pnt
         frm.ShowDialog(Me)
+        frm.Dispose()
         ScriviTesto(3)
     End Sub
     Private Sub bt_travi_Click(sender As Object, e As EventArgs) Handles bt_travi.Click
@@ -80,6 +84,7 @@ Public Class Principale
         pnt.X = 50 : pnt.Y = 50
         frm.Location = pnt
         frm.ShowDialog(Me)
+        frm.Dispose()
         ScriviTesto(4)
     End Sub
     Private Sub bt_solai_Click(sender As Object, e As EventArgs) Handles bt_solai.Click
@@ -90,6 +95,7 @@ Public Class Principale
         pnt.X = 50 : pnt.Y = 50
         frm.Location = pnt
         frm.ShowDialog(Me)
+        frm.Dispose()
         ScriviTesto(5)
     End Sub
     Private Sub bt_piastre_piane_Click(sender As Object, e As EventArgs) Handles bt_piastre_piane.Click
@@ -100,6 +106,7 @@ Public Class Principale
         pnt.X = 50 : pnt.Y = 50
         frm.Location = pnt
         frm.ShowDialog(Me)
+        frm.Dispose()
         ScriviTesto(6)
     End Sub
     Private Sub bt_piastre_nerv_Click(sender As Object, e As EventArgs) Handles bt_piastre_nerv.Click
@@ -110,6 +117,7 @@ Public Class Principale
         pnt.X = 50 : pnt.Y = 50
         frm.Location = pnt
         frm.ShowDialog(Me)
+        frm.Dispose()
         ScriviTesto(7)
     End Sub
     ''' <summary>
