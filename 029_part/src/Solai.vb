@@ -152,6 +152,7 @@ Public Class Solai
     Private Sub rb_calcola_resist_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rb_calcola_resist.CheckedChanged
         If rb_calcola_resist.Checked Then
             gb_calcola_resist.Enabled = True
+            gb_calcola_dimensioni.Enabled = False
             sola_calcol = 1
             ' Reloading makes the shown item match the stored index of the current layout.
             CaricaDimensioni()
