@@ -113,7 +113,7 @@ Public Class CPTGen
 
     Private Sub num_apertura_ISNumTextChanging(ByVal sender As Object, ByVal e As MideVan.CtrNumero.ISNumTextChangingEventArgs) Handles num_apertura.ISNumTextChanging
         Err.SetError(num_apertura, "")
-        If e.ValoreNuovo > 0.0# Then
+        If CInt(e.ValoreNuovo) > 0 Then
             e.ConsentiModifica = True
             ' CInt rounds halves to even, so 2.5 stores 2 and 3.5 stores 4.
             gs_aperpu = CInt(e.ValoreNuovo)
@@ -168,8 +168,9 @@ Public Class CPTGen
 
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
         If gs_punstru = TipoPenetrometroCPT.elettr Or gs_punstru = TipoPenetrometroCPT.meccan Then
-            Dim frmgen As New CPTdatiRicava()
-            frmgen.ShowDialog(Me)
+            Using frmgen As New CPTdatiRicava()
+                frmgen.ShowDialog(Me)
+            End Using
         Else
             MessageBox.Show("Funzione non disponibile per il piezocono.", "IS GeoStrati", MessageBoxButtons.OK, MessageBoxIcon.Information)
         End If
@@ -185,6 +186,12 @@ Public Class CPTGen
         ' the backup.
         backup_ripristina()
         Close()
+    End Sub
+
+    Private Sub CPTGen_FormClosing(ByVal sender As Object, ByVal e As System.Windows.Forms.FormClosingEventArgs) Handles MyBase.FormClosing
+        If DialogResult <> DialogResult.OK Then
+            backup_ripristina()
+        End If
     End Sub
 
 End Class
