@@ -34,7 +34,7 @@ Public Class CPTapplicabilita
 
     End Sub
     Private Sub tsb_proppag_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsb_proppag.Click
-        wb_cpt.ShowPrintDialog()
+        wb_cpt.ShowPageSetupDialog()
     End Sub
 
     Private Sub tsb_stampa_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsb_stampa.Click
