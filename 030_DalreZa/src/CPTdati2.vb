@@ -269,11 +269,21 @@ Public Class CPTdati2
             If cols = 3 Then
                 datimix = MideVan.AppAppunti.CSVIncolla()
                 datimix = gri_cpt.GriTraduciValoriStringhe(datimix)
+                If rows > 2000 Then
+                    MessageBox.Show("Raggiunto il numero limite di sondaggi.", "Errore", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+                    Exit Sub
+                End If
+                Dim nz(rows - 1), nqc(rows - 1), nfs(rows - 1) As Double
+                For i = 0 To rows - 1
+                    nz(i) = Double.Parse(datimix(i, 0)) / 100
+                    nqc(i) = Double.Parse(datimix(i, 1)) / 10
+                    nfs(i) = Double.Parse(datimix(i, 2)) / 10
+                Next
                 gs_numcpt = rows
                 For i = 0 To rows - 1
-                    gs_zcpt(i) = Double.Parse(datimix(i, 0)) / 100
-                    gs_qc(i) = Double.Parse(datimix(i, 1)) / 10
-                    gs_fs(i) = Double.Parse(datimix(i, 2)) / 10
+                    gs_zcpt(i) = nz(i)
+                    gs_qc(i) = nqc(i)
+                    gs_fs(i) = nfs(i)
                 Next
                 For i = 0 To rows - 1
                     If (gs_zcpt(i) > 0) Then
