@@ -16,6 +16,8 @@ Public Class CPTdatiRicava
     ''' Declared 0 To 2000, which gives 2001 slots.
     ''' </summary>
     Dim bk_zcpt(2000) As Double
+    Dim bk_qc(2000) As Double
+    Dim bk_fs(2000) As Double
     Dim bk_zforz_cpt(2000) As Double                'Profondità da p.c.m se -, da p.c.l se +
     Dim bk_forza_ass(2000) As Double
     Dim bk_forza_att(2000) As Double
@@ -63,8 +65,8 @@ Public Class CPTdatiRicava
     End Sub
 
     ''' <summary>
-    ''' Only the formula, the point count, depth, forces and gs_zultim are saved. The computed
-    ''' gs_zcpt, gs_qc, gs_fs, gs_numcpt and gs_cpt_attfs are not part of the backup.
+    ''' The formula, the point count, depth, forces, gs_zultim and the computed gs_zcpt, gs_qc,
+    ''' gs_fs and gs_numcpt are saved. gs_cpt_attfs is not part of the backup.
     ''' </summary>
     Private Sub backup_crea()
 
@@ -79,6 +81,13 @@ Public Class CPTdatiRicava
         Next
 
         bk_zultim = gs_zultim
+
+        bk_numcpt = gs_numcpt
+        For a_rig = 0 To bk_numcpt - 1
+            bk_zcpt(a_rig) = gs_zcpt(a_rig)
+            bk_qc(a_rig) = gs_qc(a_rig)
+            bk_fs(a_rig) = gs_fs(a_rig)
+        Next
 
     End Sub
 
@@ -95,6 +104,13 @@ Public Class CPTdatiRicava
         Next
 
         gs_zultim = bk_zultim
+
+        gs_numcpt = bk_numcpt
+        For a_rig = 0 To gs_numcpt - 1
+            gs_zcpt(a_rig) = bk_zcpt(a_rig)
+            gs_qc(a_rig) = bk_qc(a_rig)
+            gs_fs(a_rig) = bk_fs(a_rig)
+        Next
 
     End Sub
 
@@ -292,7 +308,7 @@ Public Class CPTdatiRicava
 
         ' The For bound is evaluated once, so the loop runs the original count minus one times
         ' even if each call changes gs_numfor_cpt.
-        For j = 2 To gs_numfor_cpt
+        For j = gs_numfor_cpt To 2 Step -1
             Call EliminaSondaggioCpt_2(j)
         Next j
 
@@ -341,14 +357,26 @@ Public Class CPTdatiRicava
             datiincollatiproveniexcel = AppAppunti.CSVIncolla
             datiincollatiproveniexcel = gri_cpt.GriTraduciValoriStringhe(datiincollatiproveniexcel)
 
-            ' The count is set before any row is parsed. If Double.Parse throws part way through,
-            ' the count is numrow, earlier rows hold pasted values and later rows keep whatever
-            ' the arrays held before. Parsing follows the current culture.
+            ' All rows are parsed before the count and the arrays are changed. If Double.Parse
+            ' throws part way through, the previous points stay as they were. Parsing follows the
+            ' current culture.
+            If numrow > 2000 Then
+                MessageBox.Show("Raggiunto il numero limite di sondaggi.", "Errore", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                Exit Sub
+            End If
+            Dim zf(numrow - 1) As Double
+            Dim fa(numrow - 1) As Double
+            Dim ft(numrow - 1) As Double
+            For i_row = 0 To numrow - 1
+                zf(i_row) = Double.Parse(datiincollatiproveniexcel(i_row, 0)) / 100.0
+                fa(i_row) = Double.Parse(datiincollatiproveniexcel(i_row, 1))
+                ft(i_row) = Double.Parse(datiincollatiproveniexcel(i_row, 2))
+            Next
             gs_numfor_cpt = numrow
             For i_row = 0 To numrow - 1
-                gs_zforz_cpt(i_row) = Double.Parse(datiincollatiproveniexcel(i_row, 0)) / 100.0
-                gs_forza_ass(i_row) = Double.Parse(datiincollatiproveniexcel(i_row, 1))
-                gs_forza_att(i_row) = Double.Parse(datiincollatiproveniexcel(i_row, 2))
+                gs_zforz_cpt(i_row) = zf(i_row)
+                gs_forza_ass(i_row) = fa(i_row)
+                gs_forza_att(i_row) = ft(i_row)
             Next
 
             For i_row = 0 To numrow - 1
@@ -377,16 +405,15 @@ Public Class CPTdatiRicava
         Dim fs(gs_numfor_cpt) As Double
         Dim rig As Integer
 
-        ' gs_numcpt is set before the values are computed. If a negative side resistance aborts
-        ' the calculation, gs_numcpt already holds the new count while gs_zcpt, gs_qc and gs_fs
-        ' still hold the old results.
-        gs_numcpt = gs_numfor_cpt
+        ' gs_numcpt is set only after every row has passed its check. If a negative side
+        ' resistance aborts the calculation, gs_numcpt, gs_zcpt, gs_qc and gs_fs keep the old
+        ' results.
 
         If gs_formul = 0 Then
 
             'qc=Qc/ap
             'qs=Qs/Am
-            For rig = 0 To gs_numcpt - 1
+            For rig = 0 To gs_numfor_cpt - 1
                 ' Each result is divided by 10 here and multiplied by 10 again for display, so the
                 ' shown value is force over area. With Qc = 50 and gs_areapu = 10, 0.5 is stored
                 ' and 5 is shown. A zero gs_areapu or gs_supman gives Infinity or NaN, because
@@ -400,7 +427,7 @@ Public Class CPTdatiRicava
 
             'qc=(Qc*ct)/ap
             'qs=(Qs-Qc)*ct/Am
-            For rig = 0 To gs_numcpt - 1
+            For rig = 0 To gs_numfor_cpt - 1
                 qc(rig) = gs_forza_ass(rig) * gs_coetra / gs_areapu / 10.0
                 fs(rig) = (gs_forza_att(rig) - gs_forza_ass(rig)) * gs_coetra / gs_supman / 10.0
                 ' With positive gs_coetra and gs_supman, this aborts on any point where Qs is less
@@ -416,7 +443,7 @@ Public Class CPTdatiRicava
 
             'qc=(Qc*ct)/ap
             'qs=(Qc-Qs)*ct/Am
-            For rig = 0 To gs_numcpt - 1
+            For rig = 0 To gs_numfor_cpt - 1
                 qc(rig) = gs_forza_ass(rig) * gs_coetra / gs_areapu / 10.0
                 fs(rig) = (gs_forza_ass(rig) - gs_forza_att(rig)) * gs_coetra / gs_supman / 10.0
                 If fs(rig) < 0 Then
@@ -429,6 +456,7 @@ Public Class CPTdatiRicava
 
         ' Results are copied out only after every row has passed its check, so an abort leaves the
         ' earlier results in place.
+        gs_numcpt = gs_numfor_cpt
         For rig = 0 To gs_numcpt - 1
             gs_zcpt(rig) = gs_zforz_cpt(rig)
             gs_qc(rig) = qc(rig)
