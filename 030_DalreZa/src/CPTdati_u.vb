@@ -332,16 +332,26 @@ Public Class CPTdati_u
 
                 s = gri_cpt.GriTraduciValoriStringhe(s)
 
-                ' s(riga, colonna)
-                gs_numcpt = numcpt
+                If numcpt > 2000 Then
+                    MessageBox.Show("Raggiunto il numero limite di sondaggi.", "Errore", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    Exit Sub
+                End If
+                ' s(riga, colonna); every cell is parsed before the arrays are changed.
+                Dim v(numcpt - 1, 5) As Double
                 For i = 0 To numcpt - 1
-                    gs_zcpt(i) = Double.Parse(s(i, 0)) / 100.0
-                    gs_qc(i) = Double.Parse(s(i, 1)) / 10.0
-                    gs_fs(i) = Double.Parse(s(i, 2)) / 10.0
-                    gs_u1(i) = Double.Parse(s(i, 3)) / 10.0
-                    gs_u2(i) = Double.Parse(s(i, 4)) / 10.0
-                    gs_u3(i) = Double.Parse(s(i, 5)) / 10.0
+                    For j As Integer = 0 To 5
+                        v(i, j) = Double.Parse(s(i, j))
+                    Next
                 Next
+                For i = 0 To numcpt - 1
+                    gs_zcpt(i) = v(i, 0) / 100.0
+                    gs_qc(i) = v(i, 1) / 10.0
+                    gs_fs(i) = v(i, 2) / 10.0
+                    gs_u1(i) = v(i, 3) / 10.0
+                    gs_u2(i) = v(i, 4) / 10.0
+                    gs_u3(i) = v(i, 5) / 10.0
+                Next
+                gs_numcpt = numcpt
                 ' A positive depth only raises a warning; the pasted values are kept.
                 For i = 0 To numcpt - 1
                     If gs_zcpt(i) > 0 Then
@@ -365,7 +375,7 @@ Public Class CPTdati_u
     Private Sub EliminaTutto_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EliminaTutto.Click
         Dim i As Integer
 
-        For i = 2 To gs_numcpt
+        For i = gs_numcpt To 2 Step -1
             EliminaSondaggioCpt(i)
         Next
 
