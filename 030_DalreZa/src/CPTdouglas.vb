@@ -88,7 +88,7 @@ Public Class CPTdouglas
 
         bmp = ModuleCPT.CreaImmagineDouglas()
         grafigs.DrawImage(bmp, 0, 0)
-        grafigs.Dispose()
+        bmp.Dispose()
     End Sub
 
 #End Region
