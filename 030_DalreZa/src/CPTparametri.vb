@@ -493,14 +493,15 @@ Public Class CPTparametri
     End Sub
 
     Private Sub bt_indiceplast_Click(ByVal sender As Object, ByVal e As EventArgs) Handles bt_indiceplast.Click
-        Dim tabella As New Cpt_IP_strati
+        Using tabella As New Cpt_IP_strati
 
-        ' Only OK marks the plasticity indices as defined. Closing that dialog any other way
-        ' leaves gs_cpt_ip as it was.
-        Dim res As DialogResult = tabella.ShowDialog(Me)
-        If res = Windows.Forms.DialogResult.OK Then
-            gs_cpt_ip = True
-        End If
+            ' Only OK marks the plasticity indices as defined. Closing that dialog any other way
+            ' leaves gs_cpt_ip as it was.
+            Dim res As DialogResult = tabella.ShowDialog(Me)
+            If res = Windows.Forms.DialogResult.OK Then
+                gs_cpt_ip = True
+            End If
+        End Using
     End Sub
 
     Private Sub G_MayRix_MouseHover(ByVal sender As Object, ByVal e As System.EventArgs) Handles G_MayRix.MouseHover
@@ -701,9 +702,10 @@ Public Class CPTparametri
     End Sub
 
     Private Sub Applicabilità_Click(ByVal sender As Object, ByVal e As EventArgs) Handles Applicabilità.Click
-        Dim tabella As New CPTapplicabilita
+        Using tabella As New CPTapplicabilita
 
-        ' Shown modally only for reading; its result is not used.
-        tabella.ShowDialog(Me)
+            ' Shown modally only for reading; its result is not used.
+            tabella.ShowDialog(Me)
+        End Using
     End Sub
 End Class
