@@ -75,7 +75,8 @@ Public Class CPTrob86
         Dim grp As Graphics = e.Graphics
         Dim r As Rectangle = e.MarginBounds
         Dim img As Bitmap = CreaImmagineRob86(1.0F)
-        grp.DrawImage(img, 0, 0)
+        grp.DrawImage(img, r.Left, r.Top)
+        img.Dispose()
         grp.Dispose()
     End Sub
 
