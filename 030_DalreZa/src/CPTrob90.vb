@@ -47,7 +47,7 @@ Public Class CPTrob90
         ' The wildcard name shows the expected extension in the dialog's file box.
         SaveFileDialog1.FileName = ("*.jpg")
         If SaveFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
-            SalvaImmagineRob86(SaveFileDialog1.FileName)
+            SalvaImmagineRob90(SaveFileDialog1.FileName)
         End If
     End Sub
 
@@ -92,7 +92,7 @@ Public Class CPTrob90
         myImage = CreaImmagineRob90(1.0)
 
         g.DrawImage(myImage, 0, 0)
-        g.Dispose()
+        myImage.Dispose()
 
     End Sub
 
