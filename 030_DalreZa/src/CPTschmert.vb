@@ -77,7 +77,8 @@ Public Class CPTschmert
         Dim myRectangle As Rectangle = e.MarginBounds
         Dim myBitmap As Bitmap
         myBitmap = CreaImmagineSchmertmann()
-        g.DrawImage(myBitmap, 0, 0)
+        g.DrawImage(myBitmap, myRectangle.Left, myRectangle.Top)
+        myBitmap.Dispose()
         g.Dispose()
     End Sub
 
