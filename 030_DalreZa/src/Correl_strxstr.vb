@@ -196,7 +196,9 @@ Public Class Correl_strxstr
         End Select
         ' Redraws the whole table from the globals after an edit, so the grid shows what was
         ' stored.
+        b_eventoff = True
         AggiornaTabella()
+        b_eventoff = False
     End Sub
 
     Private Sub MediaStrato_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MediaStrato.Click
