@@ -134,6 +134,14 @@ Public Class Cpt_IP_strati
 
     End Sub
 
+    Private Sub Cpt_IP_strati_FormClosing(sender As Object, e As System.Windows.Forms.FormClosingEventArgs) Handles Me.FormClosing
+        ' Any close that is not a confirmation puts back the values saved at load.
+        If Me.DialogResult <> Windows.Forms.DialogResult.OK Then
+            Me.backup_ripristina()
+        End If
+
+    End Sub
+
     Sub New()
 
         ' Chiamata richiesta dalla finestra di progettazione.
