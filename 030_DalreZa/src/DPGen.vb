@@ -303,7 +303,10 @@ Public Class DPGen
         End If
         If Butt_3020.Checked Then
             gs_pundp = TipoDP.medleg
-            Me.Close()
+            If Errore Then
+            Else
+                Me.Close()
+            End If
         End If
         If Butt_utente.Checked Then
             gs_pundp = TipoDP.utente
@@ -342,6 +345,7 @@ Public Class DPGen
         appoggio.Y = appoggio.Y - 50 + Me.Height
         infomdl.Location = appoggio
         infomdl.ShowDialog()
+        infomdl.Dispose()
     End Sub
 
     Private Sub DefinisciMaglioUt_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles DefinisciMaglioUt.Click
@@ -376,6 +380,7 @@ Public Class DPGen
             Butt_dpl.BackColor = Color.FromName("Control")
 
         End If
+        defmagut.Dispose()
     End Sub
 
     ''' <summary>
