@@ -135,7 +135,7 @@ Public Class DPdati2_bis
         If gri_dp.GriSelRighe(rti, rtf) = gs_numdp Then
             MessageBox.Show("Impossibile eliminare tutti i sondaggi.", "Errore", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             For i = 2 To gs_numdp
-                Call EliminaSondaggioDp(i)
+                Call EliminaSondaggioDp(1)
             Next i
         ElseIf gri_dp.GriSelRighe(rti, rtf) > 0 Then
             For i = rti To rtf
@@ -200,7 +200,7 @@ Public Class DPdati2_bis
     Private Sub EliminaTutto_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles EliminaTutto.Click
         Dim i As Integer
         For i = 2 To gs_numdp
-            Call EliminaSondaggioDp(i)
+            Call EliminaSondaggioDp(1)
         Next i
         Call AggiornaTabella()
     End Sub
