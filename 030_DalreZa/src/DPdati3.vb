@@ -176,7 +176,7 @@ Public Class DPdati3
 
         If gri_dp.GriSelRighe(Irig, Acol) = gs_numdp Then
             MessageBox.Show("Impossibile eliminare tutti i sondaggi.", "Errore", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-            For Iriga = 2 To gs_numdp
+            For Iriga = gs_numdp To 2 Step -1
                 EliminaSondaggioDp(Iriga)
             Next
 
@@ -232,14 +232,20 @@ Public Class DPdati3
         datoincollato = AppAppunti.CSVIncolla
         datoincollato = gri_dp.GriTraduciValoriStringhe(datoincollato)
 
-        ' The count is set before parsing, so a parse exception keeps the new count with only the
-        ' rows read so far.
-        gs_numdp = ntq_cpt
+        ' All rows are parsed before the count and the arrays are changed, so a parse exception
+        ' leaves the previous data untouched.
+        Dim zdp_n(ntq_cpt - 1) As Double, ndp_n(ntq_cpt - 1) As Integer, uc_n(ntq_cpt - 1) As Integer
         For dato_i = 0 To ntq_cpt - 1
-            gs_zdp(dato_i) = Double.Parse(datoincollato(dato_i, 0)) / 100
-            gs_ndp(dato_i) = Integer.Parse(datoincollato(dato_i, 1))
-            gs_uc(dato_i) = Integer.Parse(datoincollato(dato_i, 2))
+            zdp_n(dato_i) = Double.Parse(datoincollato(dato_i, 0)) / 100
+            ndp_n(dato_i) = Integer.Parse(datoincollato(dato_i, 1))
+            uc_n(dato_i) = Integer.Parse(datoincollato(dato_i, 2))
         Next dato_i
+        For dato_i = 0 To ntq_cpt - 1
+            gs_zdp(dato_i) = zdp_n(dato_i)
+            gs_ndp(dato_i) = ndp_n(dato_i)
+            gs_uc(dato_i) = uc_n(dato_i)
+        Next dato_i
+        gs_numdp = ntq_cpt
 
         'controllo dato immesso
         For dato_i = 0 To ntq_cpt - 1
@@ -258,7 +264,7 @@ Public Class DPdati3
     'Elimina Tutto
     Private Sub EliminaTutto_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles EliminaTutto.Click
         Dim Iriga As Integer
-        For Iriga = 2 To gs_numdp
+        For Iriga = gs_numdp To 2 Step -1
             EliminaSondaggioDp(Iriga)
         Next
         AggiornaTabella()
