@@ -42,9 +42,9 @@ Public Class DatiGenerali
         txt_dataesecuz.Text = gs_dataes.ToString
         txt_strumento.Text = gs_strume
         txt_operatore.Text = gs_nomope
-        ' Two decimals with culture grouping; the parse run by TextChanged rounds the global, e.g.
-        ' 1234.567 shows as "1,234.57" under en-US and gs_zinfor becomes 1234.57.
-        txt_quotaforo.Text = String.Format("{0:N2}", gs_zinfor)
+        ' Round-trip format in the current culture, so the parse run by TextChanged gives back
+        ' exactly the value held in gs_zinfor.
+        txt_quotaforo.Text = gs_zinfor.ToString("R")
         txt_prova.Text = gs_nprova
         txt_posiz.Text = gs_posiz
 
