@@ -72,16 +72,20 @@ Public Class GraficoCPTu
     Private Sub SalvaDisegno(ByVal nf As String)
         Dim Img As New Bitmap(foglio.AutoScrollMinSize.Width, foglio.AutoScrollMinSize.Height)
         Dim grImg As Graphics = Graphics.FromImage(Img)
-        ' Without the white fill the transparent background would not come out white in the saved
-        ' JPEG.
-        grImg.Clear(Color.White)
+        Try
+            ' Without the white fill the transparent background would not come out white in the saved
+            ' JPEG.
+            grImg.Clear(Color.White)
 
-        With grImg
-            DisegnaU(grImg, New Rectangle(0, 0, Img.Width, Img.Height))
+            With grImg
+                DisegnaU(grImg, New Rectangle(0, 0, Img.Width, Img.Height))
 
-            Img.Save(nf, Imaging.ImageFormat.Jpeg)
+                Img.Save(nf, Imaging.ImageFormat.Jpeg)
+            End With
+        Finally
+            grImg.Dispose()
             Img.Dispose()
-        End With
+        End Try
     End Sub
 #End Region
 
