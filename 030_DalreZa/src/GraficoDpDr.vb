@@ -74,9 +74,13 @@ Public Class GraficoDpDr
         With grAppunti
             Dim rett As New Rectangle(0, 0, bmAppunti.Width, bmAppunti.Height)
             ModuloDisegna.DisegnaDP(grAppunti, rett)
-            ' The file is written as JPEG whatever extension was typed.
-            bmAppunti.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
-            bmAppunti.Dispose()
+            grAppunti.Dispose()
+            Try
+                ' The file is written as JPEG whatever extension was typed.
+                bmAppunti.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
+            Finally
+                bmAppunti.Dispose()
+            End Try
         End With
     End Sub
 
