@@ -506,7 +506,7 @@ Namespace Global.MideVan.ProGeo
                 '
                 'Legge le reazioni in base al caso
                 d_rea = New p_leggi3D.LegRea
-                Call d_rea.LegRea(dp.DirLavoro, 1, d_cas.nomcas_cas(sndns(indice_cas)), 1)
+                Call d_rea.LegRea(dp.DirLavoro, 1, d_cas.nomcas_cas(sndns(indice_cas)), _ris)
                 If _ris = 0 Then
                     eer.Errore("Impossibile leggere le reazioni vincolari di PrineraWin.", Err.LivelloErrore.Errore)
                     Return False
@@ -558,7 +558,7 @@ Namespace Global.MideVan.ProGeo
                     End If
                     'Legge le reazioni in base al caso
                     d_rea = New p_leggi3D.LegRea
-                    Call d_rea.LegRea(dp.DirLavoro, 1, d_cas.nomcas_cas(sndns(indice_cas)), 1)
+                    Call d_rea.LegRea(dp.DirLavoro, 1, d_cas.nomcas_cas(sndns(indice_cas)), _ris)
                     If _ris = 0 Then
                         eer.Errore("Impossibile leggere le reazioni vincolari di PrineraWin.", Err.LivelloErrore.Errore)
                         Return False
@@ -592,7 +592,7 @@ Namespace Global.MideVan.ProGeo
                 End If
                 'Legge le reazioni in base al caso
                 d_rea = New p_leggi3D.LegRea
-                Call d_rea.LegRea(dp.DirLavoro, 1, d_cas.nomcas_cas(sndns(indice_cas)), 1)
+                Call d_rea.LegRea(dp.DirLavoro, 1, d_cas.nomcas_cas(sndns(indice_cas)), _ris)
                 If _ris = 0 Then
                     eer.Errore("Impossibile leggere le reazioni vincolari di PrineraWin.", Err.LivelloErrore.Errore)
                     Return False
