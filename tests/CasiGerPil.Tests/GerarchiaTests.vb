@@ -110,4 +110,31 @@ Public Class GerarchiaTests
         Assert.Equal(0.0, Momento_(sas, 1, 0, 2, True))
     End Sub
 
+    ''' <summary>
+    ''' La travata 9 non ha file .trc: il file della travata 19, il cui id contiene la cifra 9, non
+    ''' va preso al suo posto, e nel nodo i momenti di sisma X si annullano come quelli di sisma Y.
+    ''' </summary>
+    <Fact>
+    Public Sub Pilastrata_TravataSenzaFileTrc_NonPrendeQuelloDiUnAltroId()
+        IO.File.Delete(IO.Path.Combine(m_lav, "trave9.trc"))
+        Scrivi("trave19.trc", "19 [ID_ELEMENTO]", "100 [GERMOMININEG_AST 0]", "80 [GERMOMINIPOS_AST 0]")
+        Dim exe As String = IO.Path.Combine(IO.Path.GetDirectoryName(GetType(GerarchiaTests).Assembly.Location), "CasiGerPil.exe")
+        Dim sas As New p_leggi3D.LegAst
+        Dim r As Integer
+        Using programma As Process = Process.Start(New ProcessStartInfo("mono", """" & exe & """ ""|diroot=" & m_root & "|lavoro=telaio|""") With {.UseShellExecute = False})
+            Dim limite As Date = Now.AddSeconds(90)
+            Do
+                Threading.Thread.Sleep(250)
+                sas.LegAst(m_lav, 0, 2, r)
+            Loop Until (r = 1 AndAlso Momento_(sas, 2, 0, 0, True) = 0) OrElse Now > limite OrElse programma.HasExited
+            Threading.Thread.Sleep(500)
+            If Not programma.HasExited Then programma.Kill()
+        End Using
+
+        sas.LegAst(m_lav, 0, 1, r)
+        Assert.Equal(1, r)
+        Assert.Equal(0.0, Momento_(sas, 2, 0, 0, False))
+        Assert.Equal(0.0, Momento_(sas, 1, 0, 2, False))
+    End Sub
+
 End Class
