@@ -43,4 +43,24 @@ Public Class FinParTests
         IO.File.Delete(gp2_nomefilPar)
     End Sub
 
+    <Fact>
+    Public Sub InteroOltreIlCampoDegliInteri_RifiutatoSenzaEccezione()
+        Dim r As Integer
+        gp3_AnnullaDatabase(gp2_dt)
+        gp3_inserisciMen0(gp2_dt, 0, "Generale", r)
+        gp3_inserisciMen1(gp2_dt, 0, 0, "Bulloni e saldature", "Bulloni", r)
+        gp3_InserisciIntero(gp2_dt, 0, 0, 0, 4, "Numero di bulloni", 0, r, 1, 10)
+
+        Using f As New Form, p As New finPar
+            f.Controls.Add(p)
+            f.Show()
+            p.costruisciTutto(0, 0, r)
+            Dim buono As Integer
+            p.c_valore00.Text = "99999999999"
+            p.valoreDaTextBoxSeBuono(0, 1, buono)
+            Assert.Equal(0, buono)
+            Assert.Equal(4, gp2_dt.VuteI(0))
+        End Using
+    End Sub
+
 End Class
