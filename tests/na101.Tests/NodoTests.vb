@@ -226,6 +226,19 @@ Public Class NodoTests
     End Sub
 
     <Fact>
+    Public Sub SaldaturePiastra_RientroDeiFazzolettiInCentimetri()
+        Dim r As Integer
+        ApriNodo()
+        NA1_50_sol_aggiungi_(0, 0, 0, 0, 0, 10000, 0, "flessione")
+        NA1_50_ver_saldature_piastra(r)
+        Assert.Equal(1, r)
+        ' Gola a = 0.6 / radq(2) = 0.4243, L = 18: cordoni esterni a d1 = 8.2 / 2 - 0.5 + a / 2 =
+        ' 3.8121, interni a d2 = d1 - a - 1 = 2.3879; Jf = 4 L a^3 / 12 + 2 a L (d1^2 + d2^2) =
+        ' 309.506; nello spigolo 0 (Y = -(d1 + a / 2)) n = 10000 * 4.0243 / Jf.
+        Assert.Equal(130.022, NA1_34_ver_sal_n_orto(0, 0, 0), 3)
+    End Sub
+
+    <Fact>
     Public Sub FileNodo_SalvatoERiletto()
         Dim r As Integer
         ApriNodo()
