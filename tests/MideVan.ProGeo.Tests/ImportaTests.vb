@@ -62,4 +62,25 @@ Public Class ImportaTests
         Assert.True(db.Modello.Calcola())
     End Sub
 
+    ''' <summary>
+    ''' Travata 7 (la trave 2, sezione alta 50 e larga 30) ruotata di 100 gradi: come a 90 gradi
+    ''' larghezza e altezza della sezione si scambiano, la fondazione e' larga 50 e alta 30.
+    ''' </summary>
+    <Fact>
+    Public Sub IperFond_ImportaDaTravataRuotata()
+        Dim dp As EstDatiProgramma = DatiProgramma(CartellaTemp())
+        ScriviModello(dp.DirLavoro)
+        Dim str As New List(Of String)(File.ReadAllLines(Path.Combine(dp.DirLavoro, "struttur.str")))
+        str.InsertRange(str.Count - 1, New String() {"1 [travi]", "7 T1 0", "1", "2", "-", "-", "-", "-", "-"})
+        File.WriteAllLines(Path.Combine(dp.DirLavoro, "struttur.str"), str)
+        File.WriteAllLines(Path.Combine(dp.DirLavoro, "orientam.str"), New String() {"2", "0", "100"})
+        Dim db As New DBIperFond
+
+        ' La geometria e' importata per prima; il modello non ha sollecitazioni per la travata.
+        db.ImportaDaPrineraTravata(7, False, dp, New DBIperFond.OpzioniPrinera, MideVan.Err.PattumieraErroriEsteso)
+
+        Assert.Equal(50.0, db.Modello.Dati.FonRetLatoX)
+        Assert.Equal(30.0, db.Modello.Dati.FonAltezza)
+    End Sub
+
 End Class
