@@ -39,6 +39,7 @@ Public Class Form2
             Me.Invalidate()
             txt_noteClassEseguite.Invalidate()
         End If
+        Form.Dispose()
         TestoRisultatiClassificazione()
     End Sub
 
@@ -49,6 +50,7 @@ Public Class Form2
             Me.Invalidate()
             txt_noteClassEseguite.Invalidate()
         End If
+        Form.Dispose()
         TestoRisultatiClassificazione()
     End Sub
 
@@ -237,6 +239,7 @@ Public Class Form2
             Me.Invalidate()
             txt_noteClassEseguite.Invalidate()
         End If
+        Form.Dispose()
         TestoRisultatiClassificazione()
     End Sub
 
@@ -526,6 +529,7 @@ Public Class Form2
             Me.Invalidate()
             txt_noteClassEseguite.Invalidate()
         End If
+        Form.Dispose()
         TestoRisultatiClassificazione()
     End Sub
 
@@ -535,6 +539,7 @@ Public Class Form2
             Me.Invalidate()
             txt_noteClassEseguite.Invalidate()
         End If
+        Form.Dispose()
         TestoRisultatiClassificazione()
     End Sub
 
@@ -544,6 +549,7 @@ Public Class Form2
             Me.Invalidate()
             txt_noteClassEseguite.Invalidate()
         End If
+        Form.Dispose()
         TestoRisultatiClassificazione()
     End Sub
 
@@ -554,6 +560,7 @@ Public Class Form2
             Me.Invalidate()
             txt_noteClassEseguite.Invalidate()
         End If
+        Form.Dispose()
         TestoRisultatiClassificazione()
     End Sub
 
@@ -569,6 +576,7 @@ Public Class Form2
             Me.Invalidate()
             txt_noteClassEseguite.Invalidate()
         End If
+        form.Dispose()
         TestoRisultatiClassificazione()
 
     End Sub
@@ -587,6 +595,7 @@ Public Class Form2
             Me.Invalidate()
             txt_noteClassEseguite.Invalidate()
         End If
+        form.Dispose()
         TestoRisultatiClassificazione()
 
     End Sub
@@ -601,6 +610,7 @@ Public Class Form2
             Me.Invalidate()
             txt_noteClassEseguite.Invalidate()
         End If
+        form.Dispose()
         TestoRisultatiClassificazione()
 
     End Sub
@@ -623,6 +633,7 @@ Public Class Form2
             Me.Invalidate()
             txt_noteClassEseguite.Invalidate()
         End If
+        Form.Dispose()
         TestoRisultatiClassificazione()
     End Sub
 End Class
