@@ -768,7 +768,7 @@ Public Class Form6
     Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         SaveFileDialog1.Filter = "File GeoRocce (*.jpg )|*.jpg|Tutti i file (*.*)|*.*"
         SaveFileDialog1.FilterIndex = 1
-        SaveFileDialog1.DefaultExt = "grc"
+        SaveFileDialog1.DefaultExt = "jpg"
         If SaveFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
             ' The Markland image is saved at 600×600 for the test selected in cm_test.
             SalvaDisegnoMarkland(SaveFileDialog1.FileName, 600, 600, cm_test.SelectedIndex)

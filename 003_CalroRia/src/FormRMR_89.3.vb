@@ -397,11 +397,16 @@ Partial Public Class FormRMR_89
     Private Sub ToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem1.Click
         SaveFileDialog1.Filter = "File GeoRocce (*.jpg )|*.jpg|Tutti i file (*.*)|*.*"
         SaveFileDialog1.FilterIndex = 1
-        SaveFileDialog1.DefaultExt = "grc"
+        SaveFileDialog1.DefaultExt = "jpg"
         If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Dim bmp As Bitmap = Me.cad_P2.CadImmagineBitmap(500)
-            bmp.Save(SaveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Jpeg)
-            bmp.Dispose()
+            Try
+                bmp.Save(SaveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Jpeg)
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
+            Finally
+                bmp.Dispose()
+            End Try
         End If
     End Sub
     Private Sub ToolStripMenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem2.Click
@@ -412,11 +417,16 @@ Partial Public Class FormRMR_89
     Private Sub ToolStripMenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem3.Click
         SaveFileDialog1.Filter = "File GeoRocce (*.jpg )|*.jpg|Tutti i file (*.*)|*.*"
         SaveFileDialog1.FilterIndex = 1
-        SaveFileDialog1.DefaultExt = "grc"
+        SaveFileDialog1.DefaultExt = "jpg"
         If SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK Then
             Dim bmp As Bitmap = Me.cad_P3.CadImmagineBitmap(500)
-            bmp.Save(SaveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Jpeg)
-            bmp.Dispose()
+            Try
+                bmp.Save(SaveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Jpeg)
+            Catch ex As Exception
+                MessageBox.Show(ex.Message)
+            Finally
+                bmp.Dispose()
+            End Try
         End If
     End Sub
     Private Sub ToolStripMenuItem4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripMenuItem4.Click

@@ -413,8 +413,13 @@ Public Class Stab_2D
             ' Same as the image save, but with False passed as the second argument of
             ' CadImmagineBitmap.
             i_img = cad_cm.CadImmagineBitmap(800, False)
-            i_img.Save(SaveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Jpeg)
-            i_img.Dispose()
+            Try
+                i_img.Save(SaveFileDialog1.FileName, System.Drawing.Imaging.ImageFormat.Jpeg)
+            Catch ex As System.Runtime.InteropServices.ExternalException
+                MessageBox.Show(ex.Message)
+            Finally
+                i_img.Dispose()
+            End Try
         End If
     End Sub
 End Class
