@@ -508,7 +508,7 @@ Partial Class classif_WICKHAM
         Me.br_A2_2_4.Name = "br_A2_2_4"
         Me.br_A2_2_4.Size = New System.Drawing.Size(31, 18)
         Me.br_A2_2_4.TabIndex = 19
-        Me.br_A2_2_4.Text = "9"
+        Me.br_A2_2_4.Text = "8"
         '
         'gb_3
         '
