@@ -67,6 +67,20 @@ Public Class CadutaMassiTests
         IO.File.Delete(nf)
     End Sub
 
+    <Fact>
+    Public Sub Profilo_IlPuntoInseritoNonCambiaITerreni()
+        AvviaConChiave()
+        ' Profilo di default: terreni 0, 3, 7, 7; il punto nuovo sta a metà del primo tratto.
+        Using f As New CadutaMassi
+            f.Show()
+            f.CtrGri_vers.GriAttivaRiga(0)
+            f.Button1.PerformClick()
+            Assert.Equal(5, cm_vrs_VertNum)
+            Assert.Equal(150.0, cm_vrs_VertX(1))
+            Assert.Equal({0, 0, 3, 7, 7}, cm_vrs_PunTer.Take(5).ToArray())
+        End Using
+    End Sub
+
     ' Le caselle del masso tengono i valori del programma (cm, daN/cm³) e li mostrano nell'unità
     ' della loro etichetta, come la relazione: il punto di distacco si legge e si scrive in m.
     <Fact>
