@@ -101,6 +101,19 @@ Public Class StabilitaTests
     End Sub
 
     <Fact>
+    Public Sub FranaPlanare_LaSpintaSismicaOrizzontaleRiduceIlCaricoNormale()
+        AvviaConChiave()
+        Using f As New Stab_2D
+            f.Show()
+            SSm1_kh = 0.1
+            SSm1_kv = 0
+            calcolaFS()
+            ' kh W spinge il blocco verso il fronte: toglie kh W sin(psi) al carico normale.
+            Assert.Equal(0.758, Math.Round(st2d_fs_ssm_kvGiu, 3))
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Cuneo3D_MetodoSemplificatoECompleto()
         AvviaConChiave()
         Using f As New Cuneo3D
