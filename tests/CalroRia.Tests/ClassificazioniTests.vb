@@ -82,6 +82,38 @@ Public Class ClassificazioniTests
     End Sub
 
     <Fact>
+    Public Sub SMR_FattoriDiRomana_EAzzeramentoDelNuovoLavoro()
+        AvviaConChiave()
+        Using f As New classif_ROMANA
+            f.Show()
+            f.TabControl1.SelectedTab = f.TabPage2
+            Application.DoEvents()
+            ' Immersioni a 10° l'una dall'altra attraverso il nord: (1 - sin 10°)² = 0.68.
+            f.txt_f1_1.Text = "355"
+            f.txt_f1_2.Text = "5"
+            f.bt_calcola_f1.PerformClick()
+            Assert.Equal(0.68, roma_F1_valore)
+            ' Giunto inclinato come il versante: -25; dieci gradi meno: -50.
+            f.txt_f2_1.Text = "40"
+            f.txt_f3_2.Text = "40"
+            f.bt_calcola_f3.PerformClick()
+            Assert.Equal(-25, roma_F3_valore)
+            f.txt_f3_2.Text = "50"
+            f.bt_calcola_f3.PerformClick()
+            Assert.Equal(-50, roma_F3_valore)
+            f.rb_F4_2.Checked = True
+            Assert.Equal(10, roma_F4_valore)
+        End Using
+        ' Un nuovo lavoro toglie anche il metodo di scavo.
+        ResetTutto()
+        Using f As New classif_ROMANA
+            f.Show()
+            Assert.False(f.rb_F4_2.Checked)
+            Assert.Equal(0, roma_F4_valore)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub Q_FinestraCompleta_CalcolaDaiGruppiDiScelte()
         AvviaConChiave()
         q_rqd = 80
