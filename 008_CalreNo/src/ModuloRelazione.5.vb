@@ -643,10 +643,10 @@ Partial Module ModuloRelazione
                 par.Inserisci(" alpha cc = " & PL4_NTC_cls_alfacc(1), stile_tabella)
 
                 par = New RelEParagrafo(rl)
-                par.Inserisci(" epsilon c2 = " & String.Format("{0:N4}", PL4_NTC_cls_epsilonC2(1)) & " %", stile_tabella)
+                par.Inserisci(" epsilon c2 = " & String.Format("{0:N4}", PL4_NTC_cls_epsilonC2(1) * 1000) & " ‰", stile_tabella)
 
                 par = New RelEParagrafo(rl)
-                par.Inserisci(" epsilon cu2 = " & String.Format("{0:N4}", PL4_NTC_cls_epsilonCu2(1)) & " %", stile_tabella)
+                par.Inserisci(" epsilon cu2 = " & String.Format("{0:N4}", PL4_NTC_cls_epsilonCu2(1) * 1000) & " ‰", stile_tabella)
 
                 par = New RelEParagrafo(rl)
                 par.Inserisci(" ")
@@ -679,10 +679,10 @@ Partial Module ModuloRelazione
                 par.Inserisci(" alpha cc = " & PL4_NTC_cls_alfacc(2), stile_tabella)
 
                 par = New RelEParagrafo(rl)
-                par.Inserisci(" epsilon c2 = " & String.Format("{0:N4}", PL4_NTC_cls_epsilonC2(2)) & " %", stile_tabella)
+                par.Inserisci(" epsilon c2 = " & String.Format("{0:N4}", PL4_NTC_cls_epsilonC2(2) * 1000) & " ‰", stile_tabella)
 
                 par = New RelEParagrafo(rl)
-                par.Inserisci(" epsilon cu2 = " & String.Format("{0:N4}", PL4_NTC_cls_epsilonCu2(2)) & " %", stile_tabella)
+                par.Inserisci(" epsilon cu2 = " & String.Format("{0:N4}", PL4_NTC_cls_epsilonCu2(2) * 1000) & " ‰", stile_tabella)
 
             End If
 
@@ -711,10 +711,10 @@ Partial Module ModuloRelazione
             par.Inserisci(" ftk = " & PL4_NTC_acc_ftk & " daN/cmq", stile_tabella)
 
             par = New RelEParagrafo(rl)
-            par.Inserisci(" epsilon yd = " & String.Format("{0:N4}", PL4_NTC_acc_epsilonYD) & " %", stile_tabella)
+            par.Inserisci(" epsilon yd = " & String.Format("{0:N4}", PL4_NTC_acc_epsilonYD * 1000) & " ‰", stile_tabella)
 
             par = New RelEParagrafo(rl)
-            par.Inserisci(" epsilon ud = " & String.Format("{0:N4}", PL4_NTC_acc_epsilonUD) & " %", stile_tabella)
+            par.Inserisci(" epsilon ud = " & String.Format("{0:N4}", PL4_NTC_acc_epsilonUD * 1000) & " ‰", stile_tabella)
 
             par = New RelEParagrafo(rl)
             par.Inserisci(" Gamma s = " & PL4_NTC_acc_gammaS, stile_tabella)
