@@ -446,6 +446,7 @@ Partial Module ModuloRelazione
         '---------
         m = MideVan.Cad.ImmagineBitmap(d, g_dp.ParGlo(1).ParInteger(3))
         m.Save(nf, Imaging.ImageFormat.Jpeg)
+        m.Dispose()
     End Sub
 
     ''' -----------------------------------------------------------------------------------------------------------
@@ -506,6 +507,7 @@ Partial Module ModuloRelazione
         '---------
         m = MideVan.Cad.ImmagineBitmap(d, 200)
         m.Save(nf, Imaging.ImageFormat.Jpeg)
+        m.Dispose()
     End Sub
 
     ''' -----------------------------------------------------------------------------------------------------------
@@ -523,6 +525,7 @@ Partial Module ModuloRelazione
         '---------
         m = MideVan.Cad.ImmagineBitmap(d, 200)
         m.Save(nf, Imaging.ImageFormat.Jpeg)
+        m.Dispose()
     End Sub
 
     ''' -----------------------------------------------------------------------------------------------------------
@@ -538,6 +541,7 @@ Partial Module ModuloRelazione
         '---------
         m = MideVan.Cad.ImmagineBitmap(d, 200)
         m.Save(nf, Imaging.ImageFormat.Jpeg)
+        m.Dispose()
     End Sub
 
     ''' -----------------------------------------------------------------------------------------------------------
@@ -554,6 +558,7 @@ Partial Module ModuloRelazione
         '---------
         m = MideVan.Cad.ImmagineBitmap(d, 200)
         m.Save(nf, Imaging.ImageFormat.Jpeg)
+        m.Dispose()
     End Sub
 
     ''' -----------------------------------------------------------------------------------------------------------
@@ -569,6 +574,7 @@ Partial Module ModuloRelazione
         '---------
         m = MideVan.Cad.ImmagineBitmap(d, 200)
         m.Save(nf, Imaging.ImageFormat.Jpeg)
+        m.Dispose()
     End Sub
 
     ''' -----------------------------------------------------------------------------------------------------------
@@ -584,6 +590,7 @@ Partial Module ModuloRelazione
         '---------
         m = MideVan.Cad.ImmagineBitmap(d, 200)
         m.Save(nf, Imaging.ImageFormat.Jpeg)
+        m.Dispose()
     End Sub
 
     ''' -----------------------------------------------------------------------------------------------------------
@@ -599,6 +606,7 @@ Partial Module ModuloRelazione
         '---------
         m = MideVan.Cad.ImmagineBitmap(d, 200)
         m.Save(nf, Imaging.ImageFormat.Jpeg)
+        m.Dispose()
     End Sub
 
     ''' -----------------------------------------------------------------------------------------------------------
@@ -614,6 +622,7 @@ Partial Module ModuloRelazione
         '---------
         m = MideVan.Cad.ImmagineBitmap(d, 200)
         m.Save(nf, Imaging.ImageFormat.Jpeg)
+        m.Dispose()
     End Sub
 
     ''' -----------------------------------------------------------------------------------------------------------
@@ -630,6 +639,7 @@ Partial Module ModuloRelazione
         '---------
         m = MideVan.Cad.ImmagineBitmap(d, 100)
         m.Save(nf, Imaging.ImageFormat.Jpeg)
+        m.Dispose()
     End Sub
 
     ''' -----------------------------------------------------------------------------------------------------------
@@ -655,6 +665,7 @@ Partial Module ModuloRelazione
         '---------
         m = MideVan.Cad.ImmagineBitmap(d, g_dp.ParGlo(1).ParInteger(3))
         m.Save(nf, Imaging.ImageFormat.Jpeg)
+        m.Dispose()
     End Sub
 
     ''' -----------------------------------------------------------------------------------------------------------
@@ -672,6 +683,7 @@ Partial Module ModuloRelazione
         '---------
         m = MideVan.Cad.ImmagineBitmap(d, g_dp.ParGlo(1).ParInteger(3))
         m.Save(nf, Imaging.ImageFormat.Jpeg)
+        m.Dispose()
     End Sub
 
     ''' --------------------------------------------------------------------------------------------
