@@ -131,11 +131,12 @@ Public Class PlintoTests
             Assert.Contains(" SLU;", t)
             Assert.Contains("110 ; 110", t)
 
-            ' computo: 2,4 mc di plinto, 0,484 di magrone, 20 ø14 lunghi 190 cm (peso in daN interi)
+            ' computo: 2,4 mc di plinto, 0,484 di magrone, 20 ø14 lunghi 190 cm (peso in daN al
+            ' centesimo: si arrotonda il totale, non il peso di ogni plinto)
             Dim c As String = Testo(f.RelazioneComputo())
             Assert.Equal(2.4, cmp_v_pl, 6)
             Assert.Equal(0.48, cmp_v_mgr, 6)
-            Assert.Equal(Math.Round(20 * 190 * Math.PI * 1.4 ^ 2 / 4 * 0.00785), cmp_p_acc_pl, 6)
+            Assert.Equal(Math.Round(20 * 190 * Math.PI * 1.4 ^ 2 / 4 * 0.00785, 2), cmp_p_acc_pl, 6)
             Assert.Contains("Computo metrico", c)
         End Using
     End Sub
