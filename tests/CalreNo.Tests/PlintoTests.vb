@@ -114,6 +114,38 @@ Public Class PlintoTests
     End Sub
 
     <Fact>
+    Public Sub CapacitaPortante_BaseNellUltimoStratoCoesivo_NonDrenata()
+        Using f As New Principale
+            f.Show()
+            DatiPlintoQuadrato(f, "200")
+            ' sotto 50 cm di sabbia l'argilla (cu = 0,5 daN/cm²), ultimo strato: la base a -100 vi sta dentro
+            Riga(f.dgv_terreni, "Argilla", "coesivo", "0.0019", "0.002", "0", "0", "0.5", "0")
+            Riga(f.dgv_strati, "1", "-50", "2", "Argilla")
+            f.LeggiDati()
+            VerificheStrGeo.EseguiAnalisi(New MsgEsecuzionePattumiera)
+            Assert.True(capor_VerCoe(0))
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub RiassuntoVerifiche_TaglioNonVerificatoSuUnLato()
+        Using f As New Principale
+            f.Show()
+            DatiPlintoQuadrato(f, "200")
+            VerificheStrGeo.EseguiAnalisi(New MsgEsecuzionePattumiera)
+            ' un lato senza taglio (fattore infinito), un altro con fattore 0,5
+            PL9_ver(0).flex_tag_fs_x_sx = Double.PositiveInfinity
+            PL9_ver(0).flex_tag_fs_y_dx = 0.5
+            Using iv As New InfoVer
+                iv.Show()
+                Assert.Equal("- verif. Taglio PLINTO", iv.CtrGri_infoVer.GriValoreStringa(6, 0))
+                Assert.Equal("", iv.CtrGri_infoVer.GriValoreStringa(6, 1))
+                Assert.Equal("1", iv.CtrGri_infoVer.GriValoreStringa(6, 2))
+            End Using
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub TensioniSulTerreno_ComputoEOpzioni()
         Using f As New Principale
             f.Show()
@@ -170,6 +202,26 @@ Public Class PlintoTests
             ' alla base del magrone anche i pesi, per lo stesso coefficiente
             SollTotali(1, 0, 0, 3, n, mx, my, tx, ty)
             Assert.Equal(75000.0 + 1.3 * (1000.0 + 6000.0 + 1210.0 + 2764.8), n, 6)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub CasiDiCarico_SenzaCasoScelto_AssegnaNonTocca()
+        Using f As New Principale
+            f.Show()
+            DatiPlintoQuadrato(f, "200")
+            ' finestra riaperta: nessun caso scelto ("Nessuno"), sblocca e assegna N = 1
+            Using c As New CasiCaricoAuto
+                c.FormPrincipale = f
+                c.Show()
+                c.cb_casi_blocca.Checked = False
+                c.c_coeff.NumValore = 1
+                c.c_N.NumValore = 1
+                c.cb_N.Checked = True
+                c.rb_sollTuttiSVR.Checked = True
+                c.bt_assegnaSoll.PerformClick()
+            End Using
+            Assert.Equal(50000.0, PL2_cascar_N(0, 0, 0))
         End Using
     End Sub
 
