@@ -322,7 +322,7 @@ Partial Module Disegni
                 Else
 
                     msg_txt = Math.Round(RIS_sol_fnd_TensAccMax(i, ccas), 1).ToString()
-                    If ESG1_tipo = Tipo_Muro.a_ca Then
+                    If ESG1_tipo = Tipo_Muro.a_ca OrElse ESG1_tipo = Tipo_Muro.a_fusmur_fonca Then
                         msg_txt = msg_txt & " (" & Math.Round(tens_verab, 1).ToString() & ")"
                     End If
                     ' Ratios of 1 or more use the green style. Anything below 1 uses the red

@@ -231,9 +231,9 @@ Partial Module Disegni
                     End If
                 Else
                     Dim stxt As String = Math.Round(RIS_sol_fnd_Tens_AF_val(i, ccas) * 10, 3).ToString
-                    ' The factor is appended only for a_ca walls, while the not-run placeholder
-                    ' above also covers a_fusmur_fonca.
-                    If ESG1_tipo = Tipo_Muro.a_ca Then
+                    ' The factor is appended for the same wall types as the not-run placeholder
+                    ' above.
+                    If ESG1_tipo = Tipo_Muro.a_ca OrElse ESG1_tipo = Tipo_Muro.a_fusmur_fonca Then
                         stxt = stxt + " (" + Math.Round(ff_esg, 1).ToString + ")"
                     End If
                     ' The label colour follows the station factor, not the overall result: 1 or
