@@ -136,12 +136,12 @@ Partial Module Disegni
         For i = 1 To RIS_num_fnd - 1
             fs_min_cls = Math.Max(fs_min_cls, RIS_sol_fnd_TensClsMax(i, ccas))
         Next
-        fs_min_cls = Math.Min(fs_min_cls, 10000)
+        fs_min_cls = Math.Max(Math.Min(fs_min_cls, 10000), -10000)
         val_max_cls = RIS_sol_fnd_TensClsMax(0, ccas)
         For i = 1 To RIS_num_fnd - 1
             val_max_cls = Math.Min(val_max_cls, RIS_sol_fnd_TensClsMax(i, ccas))
         Next
-        val_max_cls = Math.Max(val_max_cls, -10000)
+        val_max_cls = Math.Min(Math.Max(val_max_cls, -10000), 10000)
 
         Dim fatt_scala As Double = 1
         ' Maps the stress range onto a band opz_larg_grafici high. For example, stresses from -5
