@@ -317,8 +317,9 @@ Partial Module Relazione
         Next
 
         Try
-            Dim img = Cad.ImmagineBitmap(dcd, 1000)
-            img.Save(nf, ImageFormat.Jpeg)
+            Using img = Cad.ImmagineBitmap(dcd, 1000)
+                img.Save(nf, ImageFormat.Jpeg)
+            End Using
         Catch ex As System.Exception
         End Try
 
@@ -373,8 +374,9 @@ Partial Module Relazione
             Disegni.DisegnaConcio_Prospetto(dcd, ic, Disegni.Tipo_Disegno.Standard, poldb_prfM.Vertice(poldb_prfM.NumVertici - 1).x, 0)
         Next
         Try
-            Dim img = Cad.ImmagineBitmap(dcd, 1000)
-            img.Save(nf, ImageFormat.Jpeg)
+            Using img = Cad.ImmagineBitmap(dcd, 1000)
+                img.Save(nf, ImageFormat.Jpeg)
+            End Using
         Catch ex As System.Exception
         End Try
 
@@ -387,8 +389,9 @@ Partial Module Relazione
         Disegni.dis_prop_sezione(psez, dcd, True, True) 'verificato 30.08.2018
 
         Try
-            Dim img = Cad.ImmagineBitmap(dcd, 800)
-            img.Save(nf, ImageFormat.Jpeg)
+            Using img = Cad.ImmagineBitmap(dcd, 800)
+                img.Save(nf, ImageFormat.Jpeg)
+            End Using
         Catch ex As System.Exception
         End Try
     End Sub
@@ -419,8 +422,9 @@ Partial Module Relazione
         End If
 
         Try
-            Dim img = Cad.ImmagineBitmap(dcd, 1000)
-            img.Save(nf, ImageFormat.Jpeg)
+            Using img = Cad.ImmagineBitmap(dcd, 1000)
+                img.Save(nf, ImageFormat.Jpeg)
+            End Using
         Catch ex As System.Exception
         End Try
     End Sub
@@ -433,8 +437,9 @@ Partial Module Relazione
         Disegni.DisegnaSollecitazioni_fnd_assi(dcd, -opz_dist_grafici - opz_larg_grafici, True)
 
         Try
-            Dim img = Cad.ImmagineBitmap(dcd, 1000)
-            img.Save(nf, ImageFormat.Jpeg)
+            Using img = Cad.ImmagineBitmap(dcd, 1000)
+                img.Save(nf, ImageFormat.Jpeg)
+            End Using
         Catch ex As System.Exception
         End Try
     End Sub
@@ -458,8 +463,9 @@ Partial Module Relazione
             Disegni.DisegnaSollecitazioni_fnd_assi(dcd, (-opz_dist_grafici - opz_larg_grafici) * 2, True)
         End If
         Try
-            Dim img = Cad.ImmagineBitmap(dcd, 1000)
-            img.Save(nf, ImageFormat.Jpeg)
+            Using img = Cad.ImmagineBitmap(dcd, 1000)
+                img.Save(nf, ImageFormat.Jpeg)
+            End Using
         Catch ex As System.Exception
         End Try
     End Sub
@@ -511,8 +517,9 @@ Partial Module Relazione
 
         Disegni.DisegnaStabilitaPendio(dcd, ic, ep, sp, False, False, True, False, mcp, lc)
         Try
-            Dim img = Cad.ImmagineBitmap(dcd, 800)
-            img.Save(nf, ImageFormat.Jpeg)
+            Using img = Cad.ImmagineBitmap(dcd, 800)
+                img.Save(nf, ImageFormat.Jpeg)
+            End Using
         Catch ex As System.Exception
         End Try
         Return True
@@ -541,8 +548,9 @@ Partial Module Relazione
         Disegni.DisegnaFondazione(dcd, Disegni.Tipo_Disegno.Standard, False, False, False, "")
         Disegni.DisegnaSpintaMonte(dcd, sp, ka, False, True)
         Try
-            Dim img = Cad.ImmagineBitmap(dcd, 800)
-            img.Save(nf, ImageFormat.Jpeg)
+            Using img = Cad.ImmagineBitmap(dcd, 800)
+                img.Save(nf, ImageFormat.Jpeg)
+            End Using
         Catch ex As System.Exception
         End Try
         Return True
@@ -569,8 +577,9 @@ Partial Module Relazione
         pfd_dd.DisegnaPfdEC2(pfd_con, CD)
 
         Try
-            Dim img = Cad.ImmagineBitmap(CD, 800)
-            img.Save(nf, ImageFormat.Jpeg)
+            Using img = Cad.ImmagineBitmap(CD, 800)
+                img.Save(nf, ImageFormat.Jpeg)
+            End Using
         Catch ex As System.Exception
         End Try
         Return True
