@@ -215,11 +215,11 @@ Partial Module Relazione
                         par = New MideVan.RelEParagrafo(rl)
                         par.Inserisci(vbTab & lin_txt_(" - tipologia = ", " - type = ", lc) & CAR1_Tst_tipo.ToString.Replace("_", " "), stilep)
                         par = New MideVan.RelEParagrafo(rl)
-                        par.Inserisci(vbTab & lin_txt_(" - N = ", " - N = ", lc) & CAR1_Tst_N.ToString & " daN a modulo", stilep)
+                        par.Inserisci(vbTab & lin_txt_(" - N = ", " - N = ", lc) & CAR1_Tst_N.ToString & lin_txt_(" daN a modulo", " daN per module", lc), stilep)
                         par = New MideVan.RelEParagrafo(rl)
-                        par.Inserisci(vbTab & lin_txt_(" - M = ", " - M = ", lc) & CAR1_Tst_M.ToString & " daN*cm a modulo", stilep)
+                        par.Inserisci(vbTab & lin_txt_(" - M = ", " - M = ", lc) & CAR1_Tst_M.ToString & lin_txt_(" daN*cm a modulo", " daN*cm per module", lc), stilep)
                         par = New MideVan.RelEParagrafo(rl)
-                        par.Inserisci(vbTab & lin_txt_(" - T = ", " - T = ", lc) & CAR1_Tst_T.ToString & " daN a modulo", stilep)
+                        par.Inserisci(vbTab & lin_txt_(" - T = ", " - T = ", lc) & CAR1_Tst_T.ToString & lin_txt_(" daN a modulo", " daN per module", lc), stilep)
                     End If
 
                     If CAR1_Tst_2_si = True Then
