@@ -1478,14 +1478,14 @@ salta_sollecitazioni:
 
                         Dim r As Boolean = False
                         If g_dp(0).ParBoolean(27) = True Then
-                            ' Combined verdict: each listed factor must be strictly above 1 for
-                            ' "Satisfactory".
-                            r = (RIS_sol_Ali_TensCls_fs(i, s) > 1) And _
-                                (RIS_sol_Ali_TensAcc_fs(i, s) > 1) And _
-                                (RIS_sol_Ali_Tens_AF_fs(i, s) > 1)
+                            ' Same combined verdict as the stem table: the factor of every active
+                            ' check must be 1 or more for "Satisfactory".
+                            r = (Not RisultatiPerCaso(TipoVerificaMuro.AliCAPTensioneLimCls, s) OrElse RIS_sol_Ali_TensCls_fs(i, s) >= 1) And _
+                                (Not RisultatiPerCaso(TipoVerificaMuro.AliCAPTensioneLimAcciaio, s) OrElse RIS_sol_Ali_TensAcc_fs(i, s) >= 1) And _
+                                (Not RisultatiPerCaso(TipoVerificaMuro.AliCAPFessure, s) OrElse RIS_sol_Ali_Tens_AF_fs(i, s) >= 1)
                         Else
-                            r = (RIS_sol_Ali_TensCls_fs(i, s) > 1) And _
-                                (RIS_sol_Ali_TensAcc_fs(i, s) > 1)
+                            r = (Not RisultatiPerCaso(TipoVerificaMuro.AliCAPTensioneLimCls, s) OrElse RIS_sol_Ali_TensCls_fs(i, s) >= 1) And _
+                                (Not RisultatiPerCaso(TipoVerificaMuro.AliCAPTensioneLimAcciaio, s) OrElse RIS_sol_Ali_TensAcc_fs(i, s) >= 1)
                         End If
                         If r = True Then
                             cel = New MideVan.RelTabCella(ril)
@@ -2067,14 +2067,14 @@ fine2_ciclo_nodi:
 
                             Dim r As Boolean = False
                             If g_dp(0).ParBoolean(26) = True Then
-                                ' Same combined verdict as for flanges. With the crack
-                                ' option (ParBoolean(26)), the crack factor must also exceed 1.
-                                r = (RIS_sol_fnd_TensCls_fs(i, s) > 1) And _
-                                    (RIS_sol_fnd_TensAcc_fs(i, s) > 1) And _
-                                    (RIS_sol_fnd_Tens_AF_fs(i, s) > 1)
+                                ' Same combined verdict as for stem and flanges. With the crack
+                                ' option (ParBoolean(26)), the crack factor counts too.
+                                r = (Not RisultatiPerCaso(TipoVerificaMuro.FondTensioneLimCls, s) OrElse RIS_sol_fnd_TensCls_fs(i, s) >= 1) And _
+                                    (Not RisultatiPerCaso(TipoVerificaMuro.FondTensioneLimAcciaio, s) OrElse RIS_sol_fnd_TensAcc_fs(i, s) >= 1) And _
+                                    (Not RisultatiPerCaso(TipoVerificaMuro.FondFessure, s) OrElse RIS_sol_fnd_Tens_AF_fs(i, s) >= 1)
                             Else
-                                r = (RIS_sol_fnd_TensCls_fs(i, s) > 1) And _
-                                    (RIS_sol_fnd_TensAcc_fs(i, s) > 1)
+                                r = (Not RisultatiPerCaso(TipoVerificaMuro.FondTensioneLimCls, s) OrElse RIS_sol_fnd_TensCls_fs(i, s) >= 1) And _
+                                    (Not RisultatiPerCaso(TipoVerificaMuro.FondTensioneLimAcciaio, s) OrElse RIS_sol_fnd_TensAcc_fs(i, s) >= 1)
                             End If
                             If r Then
                                 cel = New MideVan.RelTabCella(ril)
