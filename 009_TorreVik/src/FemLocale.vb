@@ -2273,7 +2273,7 @@ riprova_fondazione:
 
     End Sub
 
-    Public Sub fe3_InserisciMollaVincoloEsterno_Tirante(ByVal ritorno As Integer)
+    Public Sub fe3_InserisciMollaVincoloEsterno_Tirante(ByRef ritorno As Integer)
 
         Dim i As Integer
         Dim num2 As Integer
