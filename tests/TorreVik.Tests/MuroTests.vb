@@ -144,6 +144,37 @@ Public Class MuroTests
         End Using
     End Sub
 
+    ' Argilla (φ 0, c 0,5) e un solo centro (100; 300) con sei raggi: il fattore scende dal primo
+    ' raggio valido ai successivi, e la superficie critica memorizzata (metodo e punti) resta quella
+    ' del fattore minimo.
+    <Fact>
+    Public Sub StabilitaGlobale_SuperficieCriticaDelFattoreMinimo()
+        Principale.NuovoMuro()
+        TRF1_ter_tipo(0) = Tipo_Ter.coesivo : TRF1_ter_coe_si(0) = True
+        TRF1_ter_phi(0) = 0 : TRF1_ter_coe(0) = 0.5
+        STB1_Ctr_num = 1 : STB1_Ctr_x(0) = 100 : STB1_Ctr_z(0) = 300 : STB1_Ctr_rg_num = 6
+        Using f As Principale = Calcola()
+            Dim ic As Integer = Caso(tipo_cas.Caratteristica)
+            Dim met() As Geo.MCalPendioEquLimite = {Geo.MCalPendioEquLimite.Fellenius, Geo.MCalPendioEquLimite.Bishop}
+            Dim da As GeoStabilitaPendioStrisce.DatiAnalisi = StabPen.ImpostaDatiPendio(ic, CAS1_Ssm_SI(ic)).CalcolaFattoriSicurezza(met)
+            Dim smin As Integer = -1, mmin As Geo.MCalPendioEquLimite, fmin As Double
+            For s As Integer = 0 To da.NumeroSuperfici - 1
+                If da.DatiPendio.Superficie(s).Origine <> GeoStabilitaPendioStrisce.OrigineSuperficie.OrigineCentroMaglia Then Continue For
+                For Each m As Geo.MCalPendioEquLimite In met
+                    Dim fe As GeoStabilitaPendioStrisce.ForzeIncogniteSuperficie = da.DatiSuperficie(s).ForzeIncognite(m)
+                    If fe Is Nothing OrElse fe.EsitoAnalisi <> GeoStabilitaPendioStrisce.EsitoAnalisiSuperficie.OK Then Continue For
+                    If smin < 0 OrElse fe.FattoreDiSicurezza < fmin Then smin = s : mmin = m : fmin = fe.FattoreDiSicurezza
+                Next
+            Next
+            Assert.Equal(fmin, RIS_Sp_FsCen(ic, RIS_Sp_Ic(ic)), 6)
+            Assert.Equal(mmin, RIS_Sp_Mc(ic))
+            Dim n As Integer = RIS_Sp_spnpt(ic) \ 2
+            Assert.Equal(da.DatiPendio.SuperficieNumeroStrisce(smin) + 1, RIS_Sp_spnpt(ic))
+            Assert.Equal(da.DatiPendio.SuperficiePuntoInf0(smin, n).x, RIS_Sp_spcx(ic, n), 6)
+            Assert.Equal(da.DatiPendio.SuperficiePuntoInf0(smin, n).y, RIS_Sp_spcz(ic, n), 6)
+        End Using
+    End Sub
+
     <Fact>
     Public Sub Relazione_RiportaIFattoriDiSicurezza()
         MuroSemplice(400, 40, 250, 0)
@@ -204,6 +235,25 @@ Public Class MuroTests
             Dim d As Double = 50 - cp1_Cprf - 0.7
             Assert.True(RIS_sol_elv_SMomResPos(i, Caso(tipo_cas.SLU)) >= 5 * Math.PI * 1.4 ^ 2 / 4 * MAT1_NTC_acc_fyd * 0.9 * d)
         End Using
+    End Sub
+
+    ' Computo dell'armatura orizzontale in due tratti di 200 cm: ogni tratto conta le sue barre
+    ' (200/20 + 200/40 e 200/25 + 200/50), lunghe quanto il modulo.
+    <Fact>
+    Public Sub Computo_ArmaturaOrizzontaleATratti()
+        MuroSemplice(400, 40, 60, 140)
+        fe_armT_si = True : fe_armT_numTratti = 2
+        fe_armT_altTratti(0) = 200 : fe_armT_M_passoT(0) = 20 : fe_armT_V_passoT(0) = 40
+        fe_armT_altTratti(1) = 200 : fe_armT_M_passoT(1) = 25 : fe_armT_V_passoT(1) = 50
+        For q As Integer = 0 To 1
+            fe_armT_M_diamT(q) = 1.2 : fe_armT_V_diamT(q) = 1.0
+        Next
+        Dim lun As Double
+        Using f As Principale = Calcola()
+            lun = RIS_LunFustoAcc_trv
+        End Using
+        fe_armT_si = False : fe_armT_numTratti = 0
+        Assert.Equal(Math.Round(ESG1_intmod_val * (10 + 5 + 8 + 4) / 100, 1), lun)
     End Sub
 
     <Fact>
