@@ -28,6 +28,8 @@ namespace MideVan
             // Creating the writer opens and overwrites the target file at once, so a failure later
             // on leaves a partial file behind.
             m_wrt = new XmlTextWriter(nome_file, System.Text.Encoding.UTF8);
+            try
+            {
             m_wrt.Formatting = Formatting.Indented;
             m_wrt.Indentation = 2;
             m_wrt.QuoteChar = '"';
@@ -48,6 +50,13 @@ namespace MideVan
             // Saved in UTC form, while the header comment uses local time fields from the same
             // value.
             m_wrt.WriteAttributeString("data", App.XmlNsURIOmnia, XmlConvert.ToString(dt_sal, XmlDateTimeSerializationMode.Utc));
+            }
+            catch
+            {
+                m_wrt.Close();
+                m_wrt = null;
+                throw;
+            }
         }
         /// <summary>
         /// Writes a readable header comment, with one item per line: the value is padded to column
