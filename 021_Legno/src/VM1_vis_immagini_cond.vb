@@ -46,7 +46,7 @@ Public Class VM1_vis_immagini_cond
         ' If the file fails to load, the handler jumps past VM4_interna, so no window is shown.
         On Error GoTo L0
         Using immagine As New System.IO.FileStream(nomfil, System.IO.FileMode.Open, System.IO.FileAccess.Read)
-            PB_immagine_c.Image = Image.FromStream(immagine)
+            PB_immagine_c.Image = New Bitmap(Image.FromStream(immagine))
         End Using
         On Error GoTo 0
         VM4_interna(titoloform, pos_X, pos_y)
