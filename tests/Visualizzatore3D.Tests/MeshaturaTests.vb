@@ -112,6 +112,31 @@ Public Class MeshaturaTests
         Assert.Equal(8, Vis3d_mh_31_nrocor)
     End Sub
 
+    <Fact>
+    Public Sub TriangoloDaProgrammaChiamante_SalvatoConLOrigineScelta()
+        Dim r As Integer
+        vis3d_db_50_reset(30, 45, 5, "prova")
+        vis3d_db_50_sezione_inserisci_triangolo(0, {10.0, 20.0}, {40.0, 20.0}, {10.0, 60.0}, 0, r)
+        Assert.Equal(1, r)
+        ' origine 0: il primo vertice va in (0, 0), gli altri lo seguono
+        Assert.Equal({0.0, 30.0, 0.0}, {vis3d_db_31_sezioni_Zver(0, 0, 0), vis3d_db_31_sezioni_Zver(0, 0, 1), vis3d_db_31_sezioni_Zver(0, 0, 2)})
+        Assert.Equal({0.0, 0.0, 40.0}, {vis3d_db_31_sezioni_Yver(0, 0, 0), vis3d_db_31_sezioni_Yver(0, 0, 1), vis3d_db_31_sezioni_Yver(0, 0, 2)})
+    End Sub
+
+    <Fact>
+    Public Sub SezioneFinaleDiversa_OgniTestataConLaSuaSezione()
+        Mesha({Estruso(0, 0, 1, 1, O, {100, 0, 0}, O)}, {Rettangolo(0, 20, 10), Rettangolo(1, 40, 20)})
+        ' testata iniziale (triangoli 0 e 1) sulla sezione 20 x 10, finale (2 e 3) sulla 40 x 20
+        For IT As Integer = 0 To 3
+            Dim m As Double = 0
+            For ID As Integer = 0 To 2
+                m = Math.Max(m, Math.Abs(Vis3d_mh_31_Ycoord(Vis3d_mh_31_tri_puncor(IT, ID))))
+                m = Math.Max(m, Math.Abs(Vis3d_mh_31_Zcoord(Vis3d_mh_31_tri_puncor(IT, ID))))
+            Next
+            Assert.Equal(If(IT < 2, 10.0, 20.0), m)
+        Next
+    End Sub
+
     ''' <summary>
     ''' Quarto di cerchio: i conci seguono il raggio (10 di arco ciascuno), tra 10 e 50; ogni concio
     ''' dà otto triangoli laterali, più quattro delle testate.
