@@ -76,6 +76,23 @@ Public Class ScenaTests
         End Try
     End Sub
 
+    <Fact>
+    Public Sub FilePrtAperto_CedimentiImpostiConIlValoreLetto()
+        Dim nf As String = Path.GetTempFileName()
+        File.WriteAllLines(nf, New String() {
+            "IS Paratie - [RELEASE=12]",
+            "mod_NroCedImposti = 1",
+            "mod_tv_cim 0 = 1",
+            "mod_val_cim 0 = 2.5"})
+        Try
+            FileApri(nf)
+            Assert.Equal(1, PR3_vp_num)
+            Assert.Equal(2.5, PR3_vp_valImp(0))
+        Finally
+            File.Delete(nf)
+        End Try
+    End Sub
+
     ''' <summary>
     ''' Un pulsante della vista manuale tenuto premuto manda il tasto della sua direzione a ogni
     ''' scatto del timer: le lettere (E, Q, I, K, U, J) come le frecce.
