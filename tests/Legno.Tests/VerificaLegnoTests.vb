@@ -179,4 +179,25 @@ Public Class VerificaLegnoTests
         Assert.Equal(1, l31_mat_tipo_legno)
     End Sub
 
+    <Fact>
+    Public Sub ClasseDallArchivio_DensitaColPuntoLetteAncheConLaVirgolaDecimale()
+        Dim dirleg As String = IO.Path.Combine(m_root, "Custom", "legno")
+        IO.Directory.CreateDirectory(dirleg)
+        IO.File.WriteAllLines(IO.Path.Combine(dirleg, "le_mat_EN338.dbs"), {
+            "mat_norma = UNI EN 338", "mat_nroclassi = 1", "mat_classe 0 = C24", "mat_tipolegno 0 = massiccio",
+            "mat_Rok 0 = 0.00035", "mat_Rom 0 = 0.00042"})
+        Dim cultura As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Using f As L00_principale = ApriPannello(), a As New L00_archivio
+            Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")
+            Try
+                a.Show()
+                a.carica_c.PerformClick()
+            Finally
+                Threading.Thread.CurrentThread.CurrentCulture = cultura
+            End Try
+        End Using
+        Assert.Equal(0.00035, l32_mat.Rok)
+        Assert.Equal(0.00042, l32_mat.Rom)
+    End Sub
+
 End Class
