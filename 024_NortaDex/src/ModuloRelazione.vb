@@ -477,6 +477,7 @@ Partial Module ModuloRelazione
         Dim img As Image = Cad.ImmagineBitmap(cd, 600)
 
         img.Save(nf, ImageFormat.Jpeg)
+        img.Dispose()
     End Sub
 
     Public Sub SalvaImmagineSuperficiFs(ByVal nf As String, ByVal nmet As MetodiStrisce)
@@ -505,6 +506,7 @@ Partial Module ModuloRelazione
         Dim img As Image = Cad.ImmagineBitmap(cd, 800)
 
         img.Save(nf, ImageFormat.Jpeg)
+        img.Dispose()
     End Sub
 
     Public Sub SalvaConfrontoFs(ByVal nf As String)
