@@ -816,6 +816,7 @@ Partial Public Class Principale
             bk_nomefile.Rimuovi()
             If bk_nomefile.Numero = 0 Then Annulla.Enabled = False
         Catch ex As Exception
+            MessageBox.Show(ex.Message, g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Stop)
             Return False
         End Try
         ' Controls are refreshed from the restored data only after a successful load.
