@@ -16,11 +16,12 @@ Module Module1
 		Application.DoEvents()
 		' Apri programma
 		Dim app_principale As New Principale
-		' An exception escaping the message loop is caught and discarded here, so Main returns and
-		' the process ends without showing it.
+		' An exception escaping the message loop is caught and shown here before Main returns and
+		' the process ends.
 		Try
 			Application.Run(app_principale)
 		Catch ex As Exception
+			MessageBox.Show(ex.ToString(), g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Error)
 		End Try
 
 	End Sub
