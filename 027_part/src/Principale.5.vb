@@ -171,6 +171,7 @@ Partial Public Class Principale
         AggiornaTabella()
         gri_combustibili.Invalidate()
         If cn_calces Then
+            cn_calces = False
             txt_cariconom.Text = "0"
             lb_carnom.Text = "q"
             lb_carnom.Font = New Font("Arial", 14, FontStyle.Bold, GraphicsUnit.Point)
@@ -211,6 +212,7 @@ Partial Public Class Principale
         AggiornaTabella()
         gri_combustibili.Invalidate()
         If cn_calces Then
+            cn_calces = False
             txt_cariconom.Text = "0"
             lb_carnom.Text = "q"
             lb_carnom.Font = New Font("Arial", 14, FontStyle.Bold, GraphicsUnit.Point)
