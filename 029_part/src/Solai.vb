@@ -421,8 +421,8 @@ Public Class Solai
     End Sub
 
     Private Sub Relazione_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Relazione.Click
-        ' Same test as Conferma: the report needs a result in one of the two boxes.
-        If txt_rei_arrivo.Text <> "" Or txt_dim_arrivo.Text <> "" Then
+        ' The report needs a result in the box of the current mode.
+        If (sola_calcol = 1 And txt_rei_arrivo.Text <> "") Or (sola_calcol = 2 And txt_dim_arrivo.Text <> "") Then
             ' CreaRelazione is passed as a delegate, so the report is built from the sola_* values
             ' as they stand whenever it is invoked.
             g_dp.ProgSalvaRelazione(SaveFileDialog1, New MideVan.Rel.GeneraRelazione(AddressOf CreaRelazione), True, True, String.Empty)
