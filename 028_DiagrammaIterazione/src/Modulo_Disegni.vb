@@ -146,10 +146,10 @@ Public Module Modulo_Disegni
 
         ac = New G2dPunto(0, hh / 64)
         bc = New G2dPunto(0, -hh / 64)
-        ' Reuses numeinix because it counts intervals over the whole span and so bounds the steps
-        ' in either direction. When every x is positive, the first step is already below the
-        ' minimum, so only a tick at the minimum is drawn.
-        For il = 1 To numeinix
+        ' The step count reaches past the minimum, like the loop above past the maximum. When
+        ' every x is positive, the first step is already below the minimum, so only a tick at the
+        ' minimum is drawn.
+        For il = 1 To CInt(Math.Ceiling(Math.Abs(DI1_ascpun_minmin * scasc) / ritinix)) + 1
             ac.x = ac.x - ritinix
             bc.x = ac.x
             If ac.x < DI1_ascpun_minmin * scasc Then
@@ -184,7 +184,7 @@ Public Module Modulo_Disegni
 
         ac = New G2dPunto(ll / 64, 0)
         bc = New G2dPunto(-ll / 64, 0)
-        For il = 1 To numeiniy
+        For il = 1 To CInt(Math.Ceiling(Math.Abs(DI1_ordpun_minmin * scord) / ritiniy)) + 1
             ac.y = ac.y - ritiniy
             bc.y = ac.y
             If ac.y < DI1_ordpun_minmin * scord Then
