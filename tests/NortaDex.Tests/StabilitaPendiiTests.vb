@@ -213,6 +213,25 @@ Public Class StabilitaPendiiTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' Terra rinforzata 4 x 4 m sul terreno del cuneo (D.M. 88, γ 1,5): Mrd = W·L/2 con
+    ''' W = 0,0019·400·400·100 = 30400 daN, Msd = Ka·γ·H²/2·100·H/3 con Ka = 1/3. La riga del
+    ''' ribaltamento riporta Mrd/1,5 su Msd, il cui rapporto è il fattore mostrato.
+    ''' </summary>
+    <Fact>
+    Public Sub Relazione_TerraRinforzata_RibaltamentoResistenteSuAgente()
+        CuneoPiano()
+        gp_nter = 0
+        gp_terlar(0) = 4 : gp_teralt(0) = 4 : gp_ternli(0) = 6 : gp_terres(0) = 40 : gp_tergam(0) = 19 : gp_terfia(0) = 32
+        Dim rl As New RelRelazione
+        RelazioneTerraRinf(0, rl)
+        Dim nf As String = Path.Combine(s_root, "terra.htm")
+        rl.Esegui(New RelScrittoreHtml(nf))
+        Dim testo As String = Net.WebUtility.HtmlDecode(File.ReadAllText(nf))
+        Dim msd As Double = 0.5 / 3 * 0.0019 * 400 ^ 2 * 100 * 400 / 3
+        Assert.Contains(String.Format("{0:N0}/{1:N0} = ", 30400 * 200 / 1.5, msd), testo)
+    End Sub
+
     <Fact>
     Public Sub Progetto_SalvatoERiaperto()
         Using f As New Principale
