@@ -139,6 +139,19 @@ Public Class DialoghiTests
     End Sub
 
     <Fact>
+    Public Sub PilastriA_Tabella07_UltimaSezioneDaR180()
+        ' 800 / 1000 dà mu = 0.7 (due lati esposti): l'ultima voce, 450/70, vale R 180.
+        pilA_nfuoco = 800
+        Using f As New PilastriA
+            f.Show()
+            f.Calcola_fattore.PerformClick()
+            f.cb_bmin_a.SelectedIndex = 8
+            f.bt_calcola1.PerformClick()
+            Assert.Equal("180 min", f.txt_rminuti_1.Text)
+        End Using
+    End Sub
+
+    <Fact>
     Public Sub PilastriA_FormulaNellaRelazioneGenerale()
         Using f As New PilastriA
             f.Show()
@@ -187,6 +200,21 @@ Public Class DialoghiTests
             Dim t As String = Testo(f.CreaRelazioneTabella())
             Assert.Contains("C45/55", t)
             Assert.Contains("90", t)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub PilastriB_DimensioniDaR180_n07Omega1_SoloBOltre600()
+        ' n = 300000 / (0,7·(1200·255 + 80·3913)) = 0,69 e omega = 80·3913 / (1200·255) = 1,02: la
+        ' tabella n 0.7 / omega 1. Come nel modo 1, R 180 chiede b > 600 mm e nessuna coppia.
+        pilB_nfuoco = 300000
+        pilB_acc_as = 80
+        pilB_calcol = 2
+        pilB_rminut = Resistenza.R180
+        Using f As New PilastriB
+            Dim t As String = Testo(f.CreaRelazioneTabella())
+            Assert.Contains("> 600 mm", t)
+            Assert.DoesNotContain("a = 75 mm", t)
         End Using
     End Sub
 
