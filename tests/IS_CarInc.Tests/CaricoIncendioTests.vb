@@ -75,6 +75,18 @@ Public Class CaricoIncendioTests
     End Sub
 
     <Fact>
+    Public Sub Relazione_LivelloII_DueClassiDiResistenza()
+        GeneraDatiEsempio()
+        ci_livell = Livello.livello2
+        Dim nr As String = Path.GetTempFileName()
+        App.RelGeneraTxt(CreaRelazione(), nr, False)
+        Dim t As String = File.ReadAllText(nr)
+        File.Delete(nr)
+        Assert.Contains("- 30 minuti per costruzioni ad un piano fuori terra, senza interrati.", t)
+        Assert.Contains("- 60 minuti per costruzioni fino a due piani fuori terra e un piano interrato.", t)
+    End Sub
+
+    <Fact>
     Public Sub Annulla_RipristinaICombustibiliPrimaDellEliminazione()
         Using f As New Principale
             f.Show()
@@ -85,6 +97,17 @@ Public Class CaricoIncendioTests
             f.Annulla.PerformClick()
             Assert.Equal(4, com_ncombu)
             Assert.False(f.Annulla.Enabled)
+        End Using
+    End Sub
+
+    <Fact>
+    Public Sub Elimina_TutteLeRigheSelezionate_RifiutataSenzaTogliereCombustibili()
+        Using f As New Principale
+            f.Show()
+            f.gri_combustibili.Controls.OfType(Of DataGridView)().First().SelectAll()
+            Assert.Equal({"Impossibile eliminare tutti i combustibili."}, Rispondi(Sub() f.b_elimina.PerformClick()))
+            Assert.Equal(4, com_ncombu)
+            Assert.Equal(4, f.gri_combustibili.GriNumRig)
         End Using
     End Sub
 
