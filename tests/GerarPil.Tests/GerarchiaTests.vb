@@ -95,6 +95,15 @@ Public Class GerarchiaTests
     End Sub
 
     <Fact>
+    Public Sub Criteri_SenzaFck_CalcoloFermato()
+        Scrivi("CRITERI_CA.001", "criteri di calcolo")
+        Dim r As Integer
+        Assert.Equal({"fck non valido."}, Rispondi(Sub() r = Esegui(0)))
+        Assert.Equal(0, r)
+        Assert.False(IO.File.Exists(IO.Path.Combine(m_lav, "cemarm", "membMult.007")))
+    End Sub
+
+    <Fact>
     Public Sub RiepilogoTaglio_SecondaMembraturaAccodata()
         Assert.Equal(1, Esegui(0))
         Assert.Equal(1, Esegui(1))
