@@ -45,10 +45,10 @@ Public Class SPTapplicabilita
     End Sub
 
     ''' <summary>
-    ''' Opens the browser's print dialog for the report currently shown.
+    ''' Opens the browser's page setup dialog for the report currently shown.
     ''' </summary>
     Private Sub tsb_proppag_Click(sender As Object, e As System.EventArgs) Handles tsb_proppag.Click
-        wb_spt.ShowPrintDialog()
+        wb_spt.ShowPageSetupDialog()
     End Sub
 
     ''' <summary>
