@@ -67,7 +67,6 @@ Public Class CPTbegemann
         bm = CreaImmagineBegermann()
         g.DrawImage(bm, 0, 0)
         bm.Dispose()
-        g.Dispose()
     End Sub
     Private Sub CPTbegemann_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         AggiornaTabella()

@@ -77,7 +77,6 @@ Public Class CPTrob86
         Dim img As Bitmap = CreaImmagineRob86(1.0F)
         grp.DrawImage(img, r.Left, r.Top)
         img.Dispose()
-        grp.Dispose()
     End Sub
 
     Private Sub CPTrob86_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load

@@ -79,7 +79,6 @@ Public Class CPTschmert
         myBitmap = CreaImmagineSchmertmann()
         g.DrawImage(myBitmap, myRectangle.Left, myRectangle.Top)
         myBitmap.Dispose()
-        g.Dispose()
     End Sub
 
     Private Sub CPTschmert_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
