@@ -65,7 +65,7 @@ Public Class CPTbegemann
         g = e.Graphics
         m = e.MarginBounds
         bm = CreaImmagineBegermann()
-        g.DrawImage(bm, 0, 0)
+        g.DrawImage(bm, m.Left, m.Top)
         bm.Dispose()
     End Sub
     Private Sub CPTbegemann_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load

@@ -87,7 +87,7 @@ Public Class CPTdouglas
         Dim bmp As Bitmap
 
         bmp = ModuleCPT.CreaImmagineDouglas()
-        grafigs.DrawImage(bmp, 0, 0)
+        grafigs.DrawImage(bmp, Area.Left, Area.Top)
         bmp.Dispose()
     End Sub
 

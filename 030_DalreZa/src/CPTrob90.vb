@@ -91,7 +91,7 @@ Public Class CPTrob90
 
         myImage = CreaImmagineRob90(1.0)
 
-        g.DrawImage(myImage, 0, 0)
+        g.DrawImage(myImage, rct.Left, rct.Top)
         myImage.Dispose()
 
     End Sub
