@@ -222,7 +222,7 @@ Public Class CPTdati2
         selezione = gri_cpt.GriSelRighe(selriga, selcolonna)
         If selezione = gs_numcpt Then
             MessageBox.Show("Impossibile eliminare tutti i sondaggi.", "Errore", MessageBoxButtons.OK, MessageBoxIcon.Warning)
-            For i = 2 To gs_numcpt
+            For i = gs_numcpt To 2 Step -1
                 EliminaSondaggioCpt(i)
             Next i
         Else
@@ -307,7 +307,7 @@ Public Class CPTdati2
     Private Sub EliminaTutto_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles EliminaTutto.Click
         Dim i As Integer
 
-        For i = 2 To gs_numcpt
+        For i = gs_numcpt To 2 Step -1
             EliminaSondaggioCpt(i)
         Next i
         AggiornaTabella()

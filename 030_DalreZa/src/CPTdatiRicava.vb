@@ -279,7 +279,7 @@ Public Class CPTdatiRicava
         If gri_cpt.GriSelRighe(k, i) = gs_numfor_cpt Then
 
             MessageBox.Show("Impossibile eliminare tutti i sondaggi.", "Errore", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            For j = 2 To gs_numfor_cpt
+            For j = gs_numfor_cpt To 2 Step -1
                 Call EliminaSondaggioCpt_2(j)
             Next j
 

@@ -282,7 +282,7 @@ Public Class CPTdati_u
         ' Every row is selected, so the deletion is refused.
         If gri_cpt.GriSelRighe(ri, rf) = gs_numcpt Then
             MessageBox.Show("Impossibile eliminare tutti i sondaggi.", "Errore", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            For i = 2 To gs_numcpt
+            For i = gs_numcpt To 2 Step -1
                 EliminaSondaggioCpt(i)
             Next
 

@@ -300,7 +300,7 @@ Public Class SPTdati2
 
         If gri_spt.GriSelRighe(rs, re) = gs_numspt Then
             MessageBox.Show("Impossibile eliminare tutti i sondaggi.", "Errore", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            For ncikl = 2 To gs_numspt
+            For ncikl = gs_numspt To 2 Step -1
                 EliminaSondaggioSpt(ncikl)
             Next ncikl
         ElseIf gri_spt.GriSelRighe(rs, re) > 0 Then
@@ -380,7 +380,7 @@ Public Class SPTdati2
     Private Sub EliminaTutto_Click(sender As Object, e As EventArgs) Handles EliminaTutto.Click
         Dim ncikl As Integer
 
-        For ncikl = 2 To gs_numspt
+        For ncikl = gs_numspt To 2 Step -1
             EliminaSondaggioSpt(ncikl)
         Next ncikl
 
