@@ -155,8 +155,7 @@ Public Class DPdati2_bis
         Catch ex As Exception
             MessageBox.Show("Errore nella trasposizione dati, controllare i dati da Excel.", "Attenzione", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
-        ' The table is refreshed even after a failed paste, so it shows whatever was written
-        ' before the error.
+        ' The table is refreshed even after a failed paste.
         b_eventoff = True
         Call AggiornaTabella()
         b_eventoff = False
@@ -171,13 +170,22 @@ Public Class DPdati2_bis
             If nct = 2 Then 'Sondaggio
                 v = AppAppunti.CSVIncolla()
                 v = gri_dp.GriTraduciValoriStringhe(v)
-                ' The count is set before parsing. If a value fails to parse, earlier rows are
-                ' already overwritten, and only Annulla restores them.
-                gs_numdp = nrt
+                If nrt > 2000 Then
+                    MessageBox.Show("Raggiunto il numero limite di sondaggi.", "Errore", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    Exit Sub
+                End If
+                ' Every row is parsed before the count and the arrays are changed, so a value that
+                ' fails to parse leaves the previous points as they were.
+                Dim z(nrt - 1) As Double, n(nrt - 1) As Integer
                 For i = 0 To nrt - 1
                     ' Pasted depths arrive in centimetres: -250 becomes -2.5 m.
-                    gs_zdp(i) = Double.Parse(v(i, 0)) / 100.0R
-                    gs_ndp(i) = Integer.Parse(v(i, 1))
+                    z(i) = Double.Parse(v(i, 0)) / 100.0R
+                    n(i) = Integer.Parse(v(i, 1))
+                Next
+                gs_numdp = nrt
+                For i = 0 To nrt - 1
+                    gs_zdp(i) = z(i)
+                    gs_ndp(i) = n(i)
                 Next
                 For i = 0 To nrt - 1
                     If gs_zdp(i) > 0 Then

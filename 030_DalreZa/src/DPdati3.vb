@@ -232,6 +232,10 @@ Public Class DPdati3
         datoincollato = AppAppunti.CSVIncolla
         datoincollato = gri_dp.GriTraduciValoriStringhe(datoincollato)
 
+        If ntq_cpt > 2000 Then
+            MessageBox.Show("Raggiunto il numero limite di sondaggi.", "Errore", MessageBoxButtons.OK, MessageBoxIcon.Warning)
+            Exit Sub
+        End If
         ' All rows are parsed before the count and the arrays are changed, so a parse exception
         ' leaves the previous data untouched.
         Dim zdp_n(ntq_cpt - 1) As Double, ndp_n(ntq_cpt - 1) As Integer, uc_n(ntq_cpt - 1) As Integer

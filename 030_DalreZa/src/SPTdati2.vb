@@ -326,8 +326,8 @@ Public Class SPTdati2
             MessageBox.Show("Errore nella trasposizione dati, controllare i dati da Excel.", "Attenzione", MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
-        ' The refresh runs even after a failed paste, because gs_numspt may already have changed.
-        ' It runs with events off so refilling the grid is not taken as user edits.
+        ' The refresh runs even after a failed paste, with events off so refilling the grid is not
+        ' taken as user edits.
         b_eventoff = True
         Call AggiornaTabella()
         b_eventoff = False
@@ -346,15 +346,25 @@ Public Class SPTdati2
             If ncr = 4 Then
                 data_in = AppAppunti.CSVIncolla
                 data_in = gri_spt.GriTraduciValoriStringhe(data_in)
-                ' The count is set before parsing, so a parse error partway through leaves earlier
-                ' rows replaced and later rows holding old values.
+                If ncc > 500 Then
+                    MessageBox.Show("Raggiunto il numero limite di sondaggi.", "Errore", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+                    Exit Sub
+                End If
+                ' Every row is parsed before the count and the arrays are changed, so a parse error
+                ' leaves the previous tests as they were.
+                Dim d(ncc - 1, 3) As Double
+                For ncikl = 0 To ncc - 1
+                    For j As Integer = 0 To 3
+                        d(ncikl, j) = Double.Parse(data_in(ncikl, j))
+                    Next
+                Next ncikl
                 gs_numspt = ncc
 
                 For ncikl = 0 To ncc - 1
-                    gs_zspt(ncikl) = Double.Parse(data_in(ncikl, 0)) / 100
-                    gs_nspt(ncikl) = Double.Parse(data_in(ncikl, 1))
-                    gs_d50(ncikl) = Double.Parse(data_in(ncikl, 2)) * 10
-                    gs_fc(ncikl) = Double.Parse(data_in(ncikl, 3))
+                    gs_zspt(ncikl) = d(ncikl, 0) / 100
+                    gs_nspt(ncikl) = d(ncikl, 1)
+                    gs_d50(ncikl) = d(ncikl, 2) * 10
+                    gs_fc(ncikl) = d(ncikl, 3)
 
                 Next ncikl
                 ' Positive depths are still stored; they only trigger a warning.
