@@ -287,7 +287,9 @@ Public Class str_x_str_dp
         End Select
 
         'Aggiornamento tabella
+        b_eventoff = True
         AggiornaTabella()
+        b_eventoff = False
 
     End Sub
 

@@ -255,7 +255,9 @@ Public Class strxstr_cpt
                 e.ConsentiModifica = False
         End Select
         ' Refills the grid from the globals so it shows what was actually stored.
+        b_eventoff = True
         AggiornaTabella()
+        b_eventoff = False
     End Sub
 
     Private Sub MediaStrato_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles MediaStrato.Click
