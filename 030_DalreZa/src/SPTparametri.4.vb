@@ -172,8 +172,9 @@ Partial Public Class SPTparametri
         ByVal e As System.EventArgs) Handles Applicabilità.Click
 
         ' The guide opens modally, owned by this dialog. It does not change any selection.
-        Dim fApplicabilità As New SPTapplicabilita
-        fApplicabilità.ShowDialog(Me)
+        Using fApplicabilità As New SPTapplicabilita
+            fApplicabilità.ShowDialog(Me)
+        End Using
 
     End Sub
 
