@@ -193,6 +193,40 @@ Public Class DalreZaTests
         End Using
     End Sub
 
+    ''' <summary>
+    ''' A pasted block with a cell that is not a number is refused whole: the readings stay.
+    ''' </summary>
+    <Fact>
+    Public Sub DatiCpt_IncollaConCellaNonNumerica_LasciaLeLetture()
+        ProfiloCpt()
+        Clipboard.SetText("-20" & vbTab & "10" & vbTab & "1" & vbLf & "x" & vbTab & "10" & vbTab & "1")
+        Using f As New CPTdati2
+            f.Show()
+            Assert.StartsWith("Errore nella trasposizione", Assert.Single(Rispondi(Sub() f.Incolla.PerformClick())))
+        End Using
+        Assert.Equal(4, gs_numcpt)
+        Assert.Equal(-0.6, gs_zcpt(3), 6)
+    End Sub
+
+    ''' <summary>
+    ''' qc and fs computed from the forces are undone by Annulla with the forces themselves.
+    ''' </summary>
+    <Fact>
+    Public Sub DatiCptDaForze_AnnullaRipristinaQcFs()
+        ProfiloCpt()
+        gs_formul = 0
+        gs_numfor_cpt = 1
+        gs_forza_ass(0) = 200
+        Using f As New CPTdatiRicava
+            f.Show()
+            f.Calcola.PerformClick()
+            Assert.Equal(1, gs_numcpt)
+            f.Annulla.PerformClick()
+        End Using
+        Assert.Equal(4, gs_numcpt)
+        Assert.Equal(1.0, gs_qc(0))
+    End Sub
+
     <Fact>
     Public Sub FileGst_SalvatoERiaperto()
         ProfiloSpt()
@@ -208,6 +242,18 @@ Public Class DalreZaTests
         Assert.Equal(3, gs_numspt)
         Assert.Equal(27.0, gs_nspt(1))
         Assert.Equal("Sabbia fine", gs_litolo(0))
+    End Sub
+
+    ''' <summary>
+    ''' Opening the survey data keeps the stored height as it is, not rounded to the two decimals.
+    ''' </summary>
+    <Fact>
+    Public Sub DatiGenerali_QuotaForoNonArrotondata()
+        gs_zinfor = 1234.567
+        Using f As New DatiGenerali
+            f.Show()
+            Assert.Equal(1234.567, gs_zinfor)
+        End Using
     End Sub
 
     <Fact>
