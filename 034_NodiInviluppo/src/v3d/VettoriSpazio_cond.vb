@@ -403,7 +403,7 @@ Namespace v3d
         Public Function IntersezioneSegmentoPiano_(ByVal x1 As Double, ByVal y1 As Double, ByVal z1 As Double,
                                          ByVal x2 As Double, ByVal Y2 As Double, ByVal z2 As Double,
                                          ByVal a As Double, ByVal b As Double, ByVal c As Double, ByVal d As Double,
-                                         ByVal xInt As Double, ByVal yInt As Double, ByVal zInt As Double) As Integer
+                                         ByRef xInt As Double, ByRef yInt As Double, ByRef zInt As Double) As Integer
 
             ' Only indices 0..2 of uu and kk are used.
             Dim uu(3) As Double, kk(3) As Double, t As Double
