@@ -184,15 +184,15 @@ Namespace v2d
 
         ''' <summary>
         ''' 1 when the point (xp, yp) lies on the segment from (x1, y1) to (x2, y2) within toll;
-        ''' posizione gives where its projection falls along the segment (0 at the first end, 1 at
-        ''' the second).
+        ''' posizione is 0 when the point falls between the ends, 1 on the first end and 2 on the
+        ''' second (within toll).
         ''' </summary>
         Public Shared Function punto_su_segmento_(ByVal xp As Double, ByVal yp As Double, ByVal x1 As Double, ByVal y1 As Double, _
                                            ByVal x2 As Double, ByVal y2 As Double, Optional ByVal toll As Double = NULLOLOC_geometria, _
-                                           Optional ByRef posizione As Double = 0) As Integer
+                                           Optional ByRef posizione As Integer = 0) As Integer
             Dim xt, yt As Double
             Dim dentro, interno As Integer
-            posizione = Proiezione_(x1, y1, x2, y2, xp, yp, xt, yt)
+            posizione = If(Math.Sqrt((xp - x1) ^ 2 + (yp - y1) ^ 2) <= toll, 1, If(Math.Sqrt((xp - x2) ^ 2 + (yp - y2) ^ 2) <= toll, 2, 0))
             proiezione_punto_su_segmento(x1, y1, x2, y2, xp, yp, xt, yt, dentro, interno, toll)
             Return dentro
         End Function
