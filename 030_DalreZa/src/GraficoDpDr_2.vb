@@ -30,7 +30,7 @@ Public Class GraficoDpDr_2
         SaveFileDialog1.FileName = "*.jpg"
         If (SaveFileDialog1.ShowDialog() = Windows.Forms.DialogResult.OK) Then
             ' The sheet size is passed so the file matches the clipboard image.
-            ModuloDisegna.SalvaDisegnoSptDr(SaveFileDialog1.FileName, foglio.AutoScrollMinSize.Width, foglio.AutoScrollMinSize.Height)
+            ModuloDisegna.SalvaDisegnoDpDr(SaveFileDialog1.FileName, foglio.AutoScrollMinSize.Width, foglio.AutoScrollMinSize.Height)
         End If
     End Sub
 
