@@ -36,7 +36,7 @@ Public Class GraficoSptFi_1e2
         SaveFileDialog1.FilterIndex = 1
         SaveFileDialog1.FileName = "*.jpg"
         If SaveFileDialog1.ShowDialog = Windows.Forms.DialogResult.OK Then
-            SalvaDisegnoSptFi_2(SaveFileDialog1.FileName, foglio.AutoScrollMinSize.Width, foglio.AutoScrollMinSize.Height)
+            SalvaDisegnoSptFi_1e2(SaveFileDialog1.FileName, foglio.AutoScrollMinSize.Width, foglio.AutoScrollMinSize.Height)
         End If
     End Sub
 
