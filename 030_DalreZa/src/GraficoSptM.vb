@@ -9,9 +9,9 @@ Public Class GraficoSptM
 
         ' Any other test type keeps the title set in the designer.
         If gs_punpro = TipoProva.spt Then
-            Me.Text = "Grafico G prova S.P.T."
+            Me.Text = "Grafico M prova S.P.T."
         ElseIf gs_punpro = TipoProva.dp Then
-            Me.Text = "Grafico G prova D.P."
+            Me.Text = "Grafico M prova D.P."
         End If
 
         ' Scroll della foglio 
