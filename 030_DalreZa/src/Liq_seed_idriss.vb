@@ -122,6 +122,7 @@ Public Class Liq_seed_idriss
             txt_ag_utente.Enabled = False
             cb_zona.Enabled = True
             'aggiorno la casella delle zone
+            cb_zona.BeginUpdate()
             cb_zona.Items.Clear()
             cb_zona.Items.Add("Zona 1")
             cb_zona.Items.Add("Zona 2")
