@@ -152,7 +152,7 @@ Module ModSalvaApri
         MideVan.AppSalvaFile.SalvaValore("gs_pundov", gs_pundov)                          'PUNTA SELEZIONATA indovinello
         MideVan.AppSalvaFile.SalvaValore("gs_pascal", gs_pascal)                          'PASSO CALCOLO
         MideVan.AppSalvaFile.SalvaValore("gs_numris", gs_numris)                          'numero risultati SCISSOMETRICI
-        For j = 0 To gs_numfal - 1
+        For j = 0 To gs_numris - 1
             MideVan.AppSalvaFile.SalvaValore("gs_risz", gs_risz(j), j)              'profondita risultato sci
         Next
         ' Each correlation method is stored as an on/off flag and read back with ValoreBoolean.
