@@ -151,6 +151,8 @@ Partial Public Class ModelloCPT1
 
         Next j
         riga.Dispose()
+        fnt.Dispose()
+        drawFormat.Dispose()
 
     End Sub
 
@@ -217,6 +219,9 @@ Partial Public Class ModelloCPT1
                 g.DrawString(val, fnt, Brushes.DarkBlue, oriz, drawFormat)
             End If
         Next j
+        riga.Dispose()
+        fnt.Dispose()
+        drawFormat.Dispose()
 
     End Sub
 
@@ -284,6 +289,7 @@ Partial Public Class ModelloCPT1
         Else
             DisegnaNoFs(imgGrafica, New PointF(0, 0))
         End If
+        imgGrafica.Dispose()
         ' The image is saved before it is disposed.
         immagine.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
         immagine.Dispose()
@@ -299,9 +305,9 @@ Partial Public Class ModelloCPT1
         rec = e.MarginBounds
 
         If gs_cpt_attfs Then
-            Disegna(e.Graphics, New PointF(rec.X, rec.Y))
+            Disegna(e.Graphics, New PointF(rec.X * 25.4F / 100, rec.Y * 25.4F / 100))
         Else
-            DisegnaNoFs(e.Graphics, New PointF(rec.X, rec.Y))
+            DisegnaNoFs(e.Graphics, New PointF(rec.X * 25.4F / 100, rec.Y * 25.4F / 100))
 
         End If
     End Sub
