@@ -115,6 +115,8 @@ Public Class ModelloCPT2
             If rd.Right - pv.X > rd.Width * dimnum / 40 Then g.DrawString((cont * tacca).ToString, font, Brushes.DarkBlue, pv, sf)
         Next
         p.Dispose()
+        font.Dispose()
+        sf.Dispose()
     End Sub
 
     Private Sub DisegnaGraficofs(ByVal fs() As Double, ByVal rd As Rectangle, ByVal g As Graphics)
@@ -163,6 +165,9 @@ Public Class ModelloCPT2
             pv = New PointF(rd.Left + cont * tacca * kp, rd.Top + rd.Width * dimnum / 64)
             If rd.Right - pv.X > rd.Width * dimnum / 40 Then g.DrawString((cont * tacca).ToString, font, Brushes.DarkBlue, pv, sf)
         Next
+        p.Dispose()
+        font.Dispose()
+        sf.Dispose()
 
     End Sub
 
@@ -226,6 +231,7 @@ Public Class ModelloCPT2
 
         Disegna(gdi, New PointF(0.0F, 0.0F))
 
+        gdi.Dispose()
         bmp.Save(nf, Drawing.Imaging.ImageFormat.Jpeg)
         bmp.Dispose()
 
@@ -272,7 +278,7 @@ Public Class ModelloCPT2
         g = e.Graphics
         rct = e.MarginBounds
 
-        Disegna(e.Graphics, New PointF(rct.X, rct.Y))
+        Disegna(e.Graphics, New PointF(rct.X * 0.254F, rct.Y * 0.254F))
     End Sub
 
     ''' <summary>
