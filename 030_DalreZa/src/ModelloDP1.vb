@@ -60,7 +60,7 @@ Public Class ModelloDP1
     End Sub
 
     Private Sub foglio_Resize1(ByVal sender As Object, ByVal e As System.EventArgs) Handles foglio.Resize
-        Invalidate()
+        foglio.Invalidate()
     End Sub
 
     Private Sub ImpostaScala()
@@ -136,11 +136,15 @@ Public Class ModelloDP1
         ' The image has the panel size, not AutoScrollMinSize, so anything beyond it is not saved.
         img = New Bitmap(foglio.Width, foglio.Height)
         grafico = Graphics.FromImage(img)
-        grafico.Clear(Color.White)
+        Try
+            grafico.Clear(Color.White)
 
-        Call Disegna(grafico, New PointF(0.0#, 0.0#))
-        img.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
-        img.Dispose()
+            Call Disegna(grafico, New PointF(0.0#, 0.0#))
+            img.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
+        Finally
+            grafico.Dispose()
+            img.Dispose()
+        End Try
     End Sub
 
     Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
@@ -150,7 +154,8 @@ Public Class ModelloDP1
         'Create variables for smaller calls to each PageSetting property
         grafico = e.Graphics
         margin = e.MarginBounds
-        Disegna(e.Graphics, New PointF(margin.X, margin.Y))
+        ' Margins are in hundredths of an inch; the origin is in millimetres.
+        Disegna(e.Graphics, New PointF(CSng(margin.X * 25.4# / 100.0#), CSng(margin.Y * 25.4# / 100.0#)))
     End Sub
 
 #End Region
