@@ -118,13 +118,17 @@ Public Class ModelloDP2
         Dim bmSalva As Bitmap
         Dim h As Graphics
 
-        ' Sized to the visible panel, not the scroll area.
-        bmSalva = New Bitmap(foglio.Width, foglio.Height)
+        ' Sized to the scroll area, like the clipboard copy.
+        bmSalva = New Bitmap(foglio.AutoScrollMinSize.Width, foglio.AutoScrollMinSize.Height)
         h = Graphics.FromImage(bmSalva)
-        h.Clear(Color.White)
-        Disegna(h, New PointF(0, 0))
-        bmSalva.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
-        bmSalva.Dispose()
+        Try
+            h.Clear(Color.White)
+            Disegna(h, New PointF(0, 0))
+            bmSalva.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
+        Finally
+            h.Dispose()
+            bmSalva.Dispose()
+        End Try
     End Sub
 
     Private Sub PrintDocument1_PrintPage(ByVal sender As System.Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
@@ -133,7 +137,7 @@ Public Class ModelloDP2
 
         g = e.Graphics
         T = e.MarginBounds
-        Disegna(e.Graphics, New PointF(T.X, T.Y))
+        Disegna(e.Graphics, New PointF(T.X * 25.4F / 100.0F, T.Y * 25.4F / 100.0F))
     End Sub
 
     Private Sub tsm_20_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsm_20.Click
