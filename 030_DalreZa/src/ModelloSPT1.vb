@@ -101,17 +101,21 @@ Public Class ModelloSPT1
         Dim bm As Bitmap, g As Graphics
         bm = New Bitmap(foglio.Width, foglio.Height)
         g = Graphics.FromImage(bm)
-        g.Clear(Color.White)
-        Disegna(g, New PointF(0, 0))
-        bm.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
-        bm.Dispose()
+        Try
+            g.Clear(Color.White)
+            Disegna(g, New PointF(0, 0))
+            bm.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
+        Finally
+            g.Dispose()
+            bm.Dispose()
+        End Try
     End Sub
     Private Sub PrintDocument1_PrintPage(ByVal sender As Object, ByVal e As System.Drawing.Printing.PrintPageEventArgs) Handles PrintDocument1.PrintPage
         Dim g As Graphics, r As Rectangle
         g = e.Graphics
         r = e.MarginBounds
         ' Drawing starts at the top-left corner of the page margins instead of the paper edge.
-        Disegna(e.Graphics, New PointF(r.X, r.Y))
+        Disegna(e.Graphics, New PointF(r.X * 0.254F, r.Y * 0.254F))
 
     End Sub
 #End Region
