@@ -130,7 +130,7 @@ Public Class ModelloSPT2
         Dim btmArea As Rectangle
         btmArea = e.MarginBounds
         ' HasMorePages is never set, so only one page is printed.
-        Disegna(e.Graphics, New PointF(btmArea.X, btmArea.Y))
+        Disegna(e.Graphics, New PointF(btmArea.X * 0.254F, btmArea.Y * 0.254F))
 
     End Sub
 
@@ -151,11 +151,12 @@ Public Class ModelloSPT2
 
     End Sub
     Private Sub SalvaDisegno(ByVal nf As String)
-        Dim btmSourceArea As New Bitmap(foglio.Width, foglio.Height)
+        Dim btmSourceArea As New Bitmap(foglio.AutoScrollMinSize.Width, foglio.AutoScrollMinSize.Height)
         Dim grf As Graphics = Graphics.FromImage(btmSourceArea)
         grf.Clear(Color.White) 'Does not have the default control color as background
 
         Disegna(grf, New PointF(0, 0))
+        grf.Dispose()
 
         btmSourceArea.Save(nf, Imaging.ImageFormat.Jpeg)
         btmSourceArea.Dispose()
