@@ -556,6 +556,7 @@ Public Module Module1
         Try
             Application.Run(fPrinc)
         Catch ex As Exception
+            MessageBox.Show(ex.Message, g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Error)
         End Try
 
     End Sub
@@ -1728,6 +1729,7 @@ Public Module Module1
             gs_dp_m(i) = MCorrelDP.nessun
             gs_dp_g(i) = GCorrelDP.nessun
             gs_dp_eu(i) = EuCorrelDP.nessun
+            gs_dp_vs(i) = VsCorrelDP.nessun
         Next i
         gs_pun_begemann = 0
         gs_ind_begemann = 0
@@ -1875,11 +1877,13 @@ Public Module Module1
             gs_risspt_m_medio(i) = 0
             gs_risspt_vs_ohtgot(i) = 0
             gs_risspt_vs_yosmot(i) = 0
+            gs_risspt_vs_medio(i) = 0
 
             gs_liq_fi_sid(i) = 0
             gs_liq_fi_iwa(i) = 0
             gs_liq_fi_see(i) = 0
             gs_liq_fi_tok(i) = 0
+            gs_liq_fi_med(i) = 0
 
             gs_riscpt_dr_baldi(i) = 0
             gs_riscpt_dr_jamiol(i) = 0
@@ -1899,6 +1903,8 @@ Public Module Module1
             gs_riscpt_Emin_jamiol(i) = 0
             gs_riscpt_Emax_jamiol(i) = 0
             gs_riscpt_E_debeer(i) = 0
+            gs_riscpt_Emin_bowles(i) = 0
+            gs_riscpt_Emax_bowles(i) = 0
             gs_riscpt_E_medio(i) = 0
             gs_riscpt_Sumin_levbal(i) = 0
             gs_riscpt_Sumax_levbal(i) = 0
@@ -1978,6 +1984,33 @@ Public Module Module1
             gs_punret(i) = gs_punret(i + 1)
             gs_gamma(i) = gs_gamma(i + 1)
             gs_OCR(i) = gs_OCR(i + 1)
+            gs_straip(i) = gs_straip(i + 1)
+            gs_spt_vs_etageo(i) = gs_spt_vs_etageo(i + 1)
+            gs_spt_dr(i) = gs_spt_dr(i + 1)
+            gs_spt_fi(i) = gs_spt_fi(i + 1)
+            gs_spt_e(i) = gs_spt_e(i + 1)
+            gs_spt_eu(i) = gs_spt_eu(i + 1)
+            gs_spt_g(i) = gs_spt_g(i + 1)
+            gs_spt_cu(i) = gs_spt_cu(i + 1)
+            gs_spt_m(i) = gs_spt_m(i + 1)
+            gs_spt_vs(i) = gs_spt_vs(i + 1)
+            gs_spt_liq(i) = gs_spt_liq(i + 1)
+            gs_cpt_dr(i) = gs_cpt_dr(i + 1)
+            gs_cpt_fi(i) = gs_cpt_fi(i + 1)
+            gs_cpt_e(i) = gs_cpt_e(i + 1)
+            gs_cpt_su(i) = gs_cpt_su(i + 1)
+            gs_cpt_g(i) = gs_cpt_g(i + 1)
+            gs_cpt_m(i) = gs_cpt_m(i + 1)
+            gs_cpt_ocr(i) = gs_cpt_ocr(i + 1)
+            gs_cpt_k0(i) = gs_cpt_k0(i + 1)
+            gs_dp_dr(i) = gs_dp_dr(i + 1)
+            gs_dp_fi(i) = gs_dp_fi(i + 1)
+            gs_dp_e(i) = gs_dp_e(i + 1)
+            gs_dp_cu(i) = gs_dp_cu(i + 1)
+            gs_dp_m(i) = gs_dp_m(i + 1)
+            gs_dp_g(i) = gs_dp_g(i + 1)
+            gs_dp_eu(i) = gs_dp_eu(i + 1)
+            gs_dp_vs(i) = gs_dp_vs(i + 1)
         Next i
         ' Removing the first layer resets the new first top to 0 so elevations stay referenced to
         ' the top of the profile. Deleting demo layer 0 lifts the top of the former second layer
@@ -1998,6 +2031,33 @@ Public Module Module1
             gs_punret(i) = gs_punret(i - 1)
             gs_gamma(i) = gs_gamma(i - 1)
             gs_OCR(i) = gs_OCR(i - 1)
+            gs_straip(i) = gs_straip(i - 1)
+            gs_spt_vs_etageo(i) = gs_spt_vs_etageo(i - 1)
+            gs_spt_dr(i) = gs_spt_dr(i - 1)
+            gs_spt_fi(i) = gs_spt_fi(i - 1)
+            gs_spt_e(i) = gs_spt_e(i - 1)
+            gs_spt_eu(i) = gs_spt_eu(i - 1)
+            gs_spt_g(i) = gs_spt_g(i - 1)
+            gs_spt_cu(i) = gs_spt_cu(i - 1)
+            gs_spt_m(i) = gs_spt_m(i - 1)
+            gs_spt_vs(i) = gs_spt_vs(i - 1)
+            gs_spt_liq(i) = gs_spt_liq(i - 1)
+            gs_cpt_dr(i) = gs_cpt_dr(i - 1)
+            gs_cpt_fi(i) = gs_cpt_fi(i - 1)
+            gs_cpt_e(i) = gs_cpt_e(i - 1)
+            gs_cpt_su(i) = gs_cpt_su(i - 1)
+            gs_cpt_g(i) = gs_cpt_g(i - 1)
+            gs_cpt_m(i) = gs_cpt_m(i - 1)
+            gs_cpt_ocr(i) = gs_cpt_ocr(i - 1)
+            gs_cpt_k0(i) = gs_cpt_k0(i - 1)
+            gs_dp_dr(i) = gs_dp_dr(i - 1)
+            gs_dp_fi(i) = gs_dp_fi(i - 1)
+            gs_dp_e(i) = gs_dp_e(i - 1)
+            gs_dp_cu(i) = gs_dp_cu(i - 1)
+            gs_dp_m(i) = gs_dp_m(i - 1)
+            gs_dp_g(i) = gs_dp_g(i - 1)
+            gs_dp_eu(i) = gs_dp_eu(i - 1)
+            gs_dp_vs(i) = gs_dp_vs(i - 1)
         Next i
         If ind = 0 Then
             ' A new first layer gets a top 3 above the old one, so gs_quosup(0) is no longer 0;
@@ -2636,12 +2696,11 @@ Public Module Module1
                                  ByVal x0 As Double, ByVal x1 As Double,
                                  ByVal y0 As Double, ByVal y1 As Double) As Double
         ' l is the drawn length of one decade on a log axis. Below 1 the logarithms are taken of x
-        ' times 10, shifting one decade up. Between 1 and 10 one decade length l is added. An x
-        ' equal to 1 or at or above 10 falls through both branches and returns 0. An x at or below
-        ' 0 gives a logarithm that is not finite.
+        ' times 10, shifting one decade up. From 1 upward one decade length l is added. An x at or
+        ' below 0 gives a logarithm that is not finite.
         If x < 1 Then
             InterpolaLog = y0 - (Math.Log10(x * 10) * l - Math.Log10(x0 * 10) * l) * (y0 - y1) / (Math.Log10(x1 * 10) * l - Math.Log10(x0 * 10) * l)
-        ElseIf x > 1 And x < 10 Then
+        Else
             InterpolaLog = y0 - (l + (Math.Log10(x) * l - Math.Log10(x0) * l)) * (y0 - y1) / (l + (Math.Log10(x1) * l - Math.Log10(x0) * l))
         End If
     End Function
