@@ -239,7 +239,7 @@ Partial Module ModuleCPT
                 gs_cpt_firobcam_sisab = True
 
                 ' Branches are tested in order, so the first match wins. Where regions overlap,
-                ' for example stress 15..260 with qc 7..10 in the 48 row against later rows, the
+                ' for example stress 85..125 with qc 5..7 in the 38 row against the 36 row, the
                 ' higher angle is returned. Reordering changes the results.
                 If tensv > 60 And tensv <= 90 And (qc > 30 And qc <= 48) Then
                     gs_cpt_firobcam_sigra = True
@@ -250,7 +250,7 @@ Partial Module ModuleCPT
                 ElseIf tensv > 20 And tensv <= 30 And (qc > 10 And qc <= 18) Then
                     gs_cpt_firobcam_sigra = True
                     Return 48
-                ElseIf tensv > 15 And tensv <= 260 And (qc > 7 And qc <= 10) Then
+                ElseIf tensv > 15 And tensv <= 20 And (qc > 7 And qc <= 10) Then
                     gs_cpt_firobcam_sigra = True
                     Return 48
                 ElseIf tensv > 10 And tensv <= 15 And (qc > 4 And qc <= 7) Then
