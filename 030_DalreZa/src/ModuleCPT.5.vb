@@ -63,6 +63,8 @@ Partial Module ModuleCPT
                 g.DrawString((i + 1).ToString(), font, Brushes.Red, startpu, sf)
             End If
         Next
+        font.Dispose()
+        sf.Dispose()
     End Sub
 
     ' Disegna il punto selezionato sull'immagine Begemann nuova
@@ -92,6 +94,8 @@ Partial Module ModuleCPT
             g.DrawString((i1 + 1).ToString(), font, Brushes.Red, startpu, sf)
 
         End If
+        font.Dispose()
+        sf.Dispose()
     End Sub
 
     ' Salva l'immagine Begemann
@@ -167,12 +171,16 @@ Partial Module ModuleCPT
                 y = CInt(286.0 + 160.0 * Math.Log10(2.0) - 160.0 * Math.Log10(q5 / 10.0))
             ElseIf q5 > 100 And q5 <= 1000 Then
                 y = CInt(126.0 + 160.0 * Math.Log10(2.0) - 160.0 * Math.Log10(q5 / 100.0))
+            Else
+                Continue For
             End If
 
             g.FillEllipse(Brushes.Red, x - 2, y - 2, 4, 4)
             startpu = New PointF(x, y)
             g.DrawString((i + 1).ToString(), font, Brushes.Red, startpu, sf)
         Next
+        font.Dispose()
+        sf.Dispose()
     End Sub
 
     ' Disegna il punto selezionato sull'immagine Schmertmann nuova
@@ -210,10 +218,13 @@ Partial Module ModuleCPT
             y = CInt(126.0 + 160.0 * Math.Log10(2.0) - 160.0 * Math.Log10(qc / 100.0))
         End If
 
-        g.FillEllipse(Brushes.Red, x - 2, y - 2, 4, 4)
-        startpu = New PointF(x, y)
-        g.DrawString((i1 + 1).ToString(), font, Brushes.Red, startpu, sf)
-
+        If qc >= 2 And qc <= 1000 Then
+            g.FillEllipse(Brushes.Red, x - 2, y - 2, 4, 4)
+            startpu = New PointF(x, y)
+            g.DrawString((i1 + 1).ToString(), font, Brushes.Red, startpu, sf)
+        End If
+        font.Dispose()
+        sf.Dispose()
     End Sub
 
     ' Salva l'immagine Schmertmann
@@ -296,6 +307,8 @@ Partial Module ModuleCPT
 
             End If
         Next
+        font.Dispose()
+        sf.Dispose()
     End Sub
 
     ' Disegna il punto selezionato sull'immagine Douglas nuova
@@ -337,6 +350,8 @@ Partial Module ModuleCPT
             startpu = New PointF(x, y)
             g.DrawString((i1 + 1).ToString(), font, Brushes.Red, startpu, sf)
         End If
+        font.Dispose()
+        sf.Dispose()
     End Sub
 
     ' Salva l'immagine Douglas
@@ -361,16 +376,21 @@ Partial Module ModuleCPT
         ' same sca for its anchors to match.
         immo = New Bitmap(CInt(sca * immg.Width), CInt(sca * immg.Height))
         gr = Graphics.FromImage(immo)
-        gr.DrawImage(immg, 0, 0, immo.Width, immo.Height)
+        Try
+            gr.DrawImage(immg, 0, 0, immo.Width, immo.Height)
 
-        ' gs_pun_rober86 = 0 plots every layer; any other value plots only reading gs_ind_rober86.
-        If gs_pun_rober86 = 0 Then
-            DisegnaPuntiRob86(gr, sca)
-        Else
-            DisegnaPuntiRob86Nuovo(gr, gs_ind_rober86, sca)
-        End If
-
-        gr.Dispose()
+            ' gs_pun_rober86 = 0 plots every layer; any other value plots only reading gs_ind_rober86.
+            If gs_pun_rober86 = 0 Then
+                DisegnaPuntiRob86(gr, sca)
+            Else
+                DisegnaPuntiRob86Nuovo(gr, gs_ind_rober86, sca)
+            End If
+        Catch
+            immo.Dispose()
+            Throw
+        Finally
+            gr.Dispose()
+        End Try
 
         Return immo
     End Function
@@ -453,9 +473,11 @@ Partial Module ModuleCPT
                 y = CInt(y0 - 2 * aux - aux * Math.Log10(Qt / 10.0))
             End If
 
-            g.FillEllipse(Brushes.Red, x - 2, y - 2, 4, 4)
-            startpu = New PointF(x, y)
-            g.DrawString((i + 1).ToString(), font, Brushes.Red, startpu, sf)
+            If Qt >= 0.1 And Qt <= 100 Then
+                g.FillEllipse(Brushes.Red, x - 2, y - 2, 4, 4)
+                startpu = New PointF(x, y)
+                g.DrawString((i + 1).ToString(), font, Brushes.Red, startpu, sf)
+            End If
 
             'CALCOLO Qt e Fr
             x5 = CInt(u5 + Ie5 * fr)
@@ -470,13 +492,16 @@ Partial Module ModuleCPT
                 y5 = CInt(yo5 - 2 * aux5 - aux5 * Math.Log10(Qt / 10.0))
             End If
 
-            g.FillEllipse(Brushes.Red, x5 - 2, y5 - 2, 4, 4)
-            startpu = New PointF(x5, y5)
-            g.DrawString((i + 1).ToString(), font, Brushes.Red, startpu, sf)
+            If Qt >= 1 And Qt <= 1000 Then
+                g.FillEllipse(Brushes.Red, x5 - 2, y5 - 2, 4, 4)
+                startpu = New PointF(x5, y5)
+                g.DrawString((i + 1).ToString(), font, Brushes.Red, startpu, sf)
+            End If
 
 
         Next
-
+        font.Dispose()
+        sf.Dispose()
     End Sub
 
     ' Disegna il punto selezionato sull'immagine Robertson
@@ -518,6 +543,9 @@ Partial Module ModuleCPT
                 i = 0
             ElseIf gs_zcpt(ind) < gs_quosup(i1) And gs_zcpt(ind) >= gs_quosup(i1 + 1) Then
                 i = i1
+                Exit For
+            ElseIf i1 = gs_nrostr - 2 And gs_zcpt(ind) < gs_quosup(i1 + 1) Then
+                i = i1 + 1
                 Exit For
             End If
         Next
@@ -564,9 +592,11 @@ Partial Module ModuleCPT
             y = CInt(y0 - 2 * aux - aux * Math.Log10(Qt / 10.0))
         End If
 
-        g.FillEllipse(Brushes.Red, x - 2, y - 2, 4, 4)
-        startpu = New PointF(x, y)
-        g.DrawString((ind + 1).ToString(), font, Brushes.Red, startpu, sf)
+        If Qt >= 0.1 And Qt <= 100 Then
+            g.FillEllipse(Brushes.Red, x - 2, y - 2, 4, 4)
+            startpu = New PointF(x, y)
+            g.DrawString((ind + 1).ToString(), font, Brushes.Red, startpu, sf)
+        End If
 
         'CALCOLO Qt e Fr
         x5 = CInt(u5 + Ie5 * Qt5)
@@ -578,10 +608,13 @@ Partial Module ModuleCPT
             y5 = CInt(yo5 - 2 * aux5 - aux5 * Math.Log10(Qt / 10.0))
         End If
 
-        g.FillEllipse(Brushes.Red, x5 - 2, y5 - 2, 4, 4)
-        startpu = New PointF(x5, y5)
-        g.DrawString((ind + 1).ToString(), font, Brushes.Red, startpu, sf)
-
+        If Qt >= 1 And Qt <= 1000 Then
+            g.FillEllipse(Brushes.Red, x5 - 2, y5 - 2, 4, 4)
+            startpu = New PointF(x5, y5)
+            g.DrawString((ind + 1).ToString(), font, Brushes.Red, startpu, sf)
+        End If
+        font.Dispose()
+        sf.Dispose()
     End Sub
 
     ' Salva L'immagine di Robertson
@@ -604,10 +637,16 @@ Partial Module ModuleCPT
         immg = CPT5immagine()
         immo = New Bitmap(CInt(sca * immg.Width), CInt(sca * immg.Height))
         gr = Graphics.FromImage(immo)
-        gr.DrawImage(immg, 0, 0, immo.Width, immo.Height)
-        ' There is no selection switch here: every layer is always plotted.
-        DisegnaPuntiRob90(gr, sca)
-        gr.Dispose()
+        Try
+            gr.DrawImage(immg, 0, 0, immo.Width, immo.Height)
+            ' There is no selection switch here: every layer is always plotted.
+            DisegnaPuntiRob90(gr, sca)
+        Catch
+            immo.Dispose()
+            Throw
+        Finally
+            gr.Dispose()
+        End Try
         Return immo
     End Function
 
@@ -695,9 +734,11 @@ Partial Module ModuleCPT
                 y = CInt(y0 - 2 * aux - aux * Math.Log10(Ic / 100.0))
             End If
 
-            g.FillEllipse(Brushes.Red, x - 2, y - 2, 4, 4)
-            startpu = New PointF(x, y)
-            g.DrawString((i + 1).ToString(), font, Brushes.Red, startpu, sf)
+            If Qt5 >= 0.1 And Qt5 <= 10 And Ic >= 1 And Ic <= 1000 Then
+                g.FillEllipse(Brushes.Red, x - 2, y - 2, 4, 4)
+                startpu = New PointF(x, y)
+                g.DrawString((i + 1).ToString(), font, Brushes.Red, startpu, sf)
+            End If
 
             'CALCOLO Bq e Ic
             x5 = CInt(u5 + Ic5 * Bq)
@@ -710,10 +751,14 @@ Partial Module ModuleCPT
                 y5 = CInt(yo5 - 2 * aux5 - aux5 * Math.Log10(Ic / 100.0))
             End If
 
-            g.FillEllipse(Brushes.Red, x5 - 2, y5 - 2, 4, 4)
-            startpu = New PointF(x5, y5)
-            g.DrawString((i + 1).ToString(), font, Brushes.Red, startpu, sf)
+            If Ic >= 1 And Ic <= 1000 Then
+                g.FillEllipse(Brushes.Red, x5 - 2, y5 - 2, 4, 4)
+                startpu = New PointF(x5, y5)
+                g.DrawString((i + 1).ToString(), font, Brushes.Red, startpu, sf)
+            End If
         Next
+        font.Dispose()
+        sf.Dispose()
     End Sub
 
     ' Disegna il punto selezionato sull'immagine Robertson
@@ -754,6 +799,9 @@ Partial Module ModuleCPT
                 i = 0
             ElseIf gs_zcpt(ind) < gs_quosup(i1) And gs_zcpt(ind) >= gs_quosup(i1 + 1) Then
                 i = i1
+                Exit For
+            ElseIf i1 = gs_nrostr - 2 And gs_zcpt(ind) < gs_quosup(i1 + 1) Then
+                i = i1 + 1
                 Exit For
             End If
         Next
@@ -805,9 +853,11 @@ Partial Module ModuleCPT
             y = CInt(y0 - 2 * aux - aux * Math.Log10(Ic / 100.0))
         End If
 
-        g.FillEllipse(Brushes.Red, x - 2, y - 2, 4, 4)
-        startpu = New PointF(x, y)
-        g.DrawString((ind + 1).ToString(), font, Brushes.Red, startpu, sf)
+        If Qt5 >= 0.1 And Qt5 <= 10 And Ic >= 1 And Ic <= 1000 Then
+            g.FillEllipse(Brushes.Red, x - 2, y - 2, 4, 4)
+            startpu = New PointF(x, y)
+            g.DrawString((ind + 1).ToString(), font, Brushes.Red, startpu, sf)
+        End If
 
         'CALCOLO Bq e Ic
         x5 = CInt(u5 + Ic5 * Bq)
@@ -820,10 +870,13 @@ Partial Module ModuleCPT
             y5 = CInt(yo5 - 2 * aux5 - aux5 * Math.Log10(Ic / 100.0))
         End If
 
-        g.FillEllipse(Brushes.Red, x5 - 2, y5 - 2, 4, 4)
-        startpu = New PointF(x5, y5)
-        g.DrawString((ind + 1).ToString(), font, Brushes.Red, startpu, sf)
-
+        If Ic >= 1 And Ic <= 1000 Then
+            g.FillEllipse(Brushes.Red, x5 - 2, y5 - 2, 4, 4)
+            startpu = New PointF(x5, y5)
+            g.DrawString((ind + 1).ToString(), font, Brushes.Red, startpu, sf)
+        End If
+        font.Dispose()
+        sf.Dispose()
     End Sub
 
     ' Salva l'immagine di Robertson
