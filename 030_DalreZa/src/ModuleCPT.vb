@@ -254,7 +254,7 @@ Partial Module ModuleCPT
             ElseIf (seff > 40 And seff <= 60 And qc > 7 And qc <= 8) Then : gs_cpt_drbaldi_sigraf = True : ret = 70
             ElseIf (seff > 30 And seff <= 40 And qc > 5 And qc <= 7) Then : gs_cpt_drbaldi_sigraf = True : ret = 70
 
-            ElseIf (seff > 340 And seff < 500 And qc > 17 And qc < 20) Then : gs_cpt_drbaldi_sigraf = True : ret = 60
+            ElseIf (seff > 340 And seff <= 500 And qc > 17 And qc <= 20) Then : gs_cpt_drbaldi_sigraf = True : ret = 60
             ElseIf (seff > 210 And seff <= 340 And qc > 12 And qc <= 17) Then : gs_cpt_drbaldi_sigraf = True : ret = 60
             ElseIf (seff > 140 And seff <= 210 And qc > 10 And qc <= 12) Then : gs_cpt_drbaldi_sigraf = True : ret = 60
             ElseIf (seff > 90 And seff <= 140 And qc > 8 And qc <= 10) Then : gs_cpt_drbaldi_sigraf = True : ret = 60
@@ -375,7 +375,7 @@ Partial Module ModuleCPT
         ' CInt rounds to the nearest integer, with halves going to even. Example: qc 5 and seff 1
         ' give 5 × 101.97 = 509.85, and log10 of that is 2.707. Then -98 + 66 × 2.707 ≈ 80.7,
         ' returned as 81.
-        ret = CInt(-98.0 + 66.0 * Math.Log10(qc * 101.97 / Math.Sqrt(seff)))
+        ret = CInt(Math.Max(-1.0, -98.0 + 66.0 * Math.Log10(qc * 101.97 / Math.Sqrt(seff))))
         ' The result is clamped to the range 0 to 100. This method checks neither lithology nor
         ' OCR.
         If (ret > 100) Then
@@ -417,7 +417,7 @@ Partial Module ModuleCPT
         ' Math.Log is the natural logarithm. Example: rescaled qc 100 and seff 1 give ln(100 /
         ' 12.3) = ln(8.13) ≈ 2.096, and 34.36 × 2.096 ≈ 72.0, returned as 72. A qc below 12.3 ×
         ' seff^0.7 gives a negative value, which is clamped to 0 below.
-        ret = CInt(34.36 * Math.Log(qc / (12.3 * Math.Pow(seff, 0.7))))
+        ret = CInt(Math.Max(-1.0, 34.36 * Math.Log(qc / (12.3 * Math.Pow(seff, 0.7)))))
         If (ret > 100) Then
             Return 100
         ElseIf (ret < 0) Then
