@@ -371,8 +371,8 @@ Module ModuleDP
             stile.Stile = IScrittore.StileTesto.Grassetto
             scr.InserisciTesto("Pressione neutra " & umis_tens_scritta, stile)
             scr.TabellaChiudiCella()
-            scr.TabellaChiudiRiga()
         End If
+        scr.TabellaChiudiRiga()
         For i As Integer = 0 To gs_numris - 1
             scr.TabellaApriRiga()
             scr.TabellaApriCella(IScrittore.Allineamento.Centrato)
@@ -393,8 +393,8 @@ Module ModuleDP
                 val = CalcPressNeutra(gs_risz(i)) * umis_tens_moltkPa
                 scr.InserisciTesto(String.Format("{0:N2}", val))
                 scr.TabellaChiudiCella()
-                scr.TabellaChiudiRiga()
             End If
+            scr.TabellaChiudiRiga()
         Next
         scr.TabellaChiudi()
         scr.ParagrafoApri(IScrittore.Allineamento.Centrato)
