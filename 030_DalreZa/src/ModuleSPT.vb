@@ -136,7 +136,7 @@ Module ModuleSPT
         ' gs_zspt(i+1) <= z is the bracketing pair.
         For i = 0 To gs_numspt - 1
             If gs_zspt(i) >= z Then 'il punto delta z è compreso tra il sondaggio i-esimo e l'(i+1)-esimo
-                If gs_zspt(i) + 0.45 <= z Then    'la quota z è dentro l'i-esima prova
+                If gs_zspt(i) - 0.45 <= z Then    'la quota z è dentro l'i-esima prova
                     CalcNSptQuota = CalcNSptInd(i)
                     Exit Function
                 ElseIf i < gs_numspt - 1 Then
@@ -789,7 +789,7 @@ Module ModuleSPT
                     ' contributes. Without a bracketing pair it stays 0.
                     d50 = 0
                     If gs_zspt(i) >= z Then 'il punto delta z è compreso tra il sondaggio i-esimo e l'(i+1)-esimo
-                        If gs_zspt(i) + 0.45 <= z Then    'la quota z è dentro l'i-esima prova
+                        If gs_zspt(i) - 0.45 <= z Then    'la quota z è dentro l'i-esima prova
                             d50 = gs_d50(i)
                             Exit For
                         ElseIf i < gs_numspt - 1 Then
@@ -867,7 +867,7 @@ Module ModuleSPT
             Dr = 100 * (lgNspta * (0.23 + 0.06 / d50) / 9 * (98 / ten) ^ 0.5) ^ 0.5
         End If
 
-        If Dr < 0 Then : Dr = 0
+        If Dr < 0 Or Double.IsNaN(Dr) Then : Dr = 0
         ElseIf Dr > 100 Then : Dr = 100
         End If
 
@@ -2132,7 +2132,7 @@ Module ModuleSPT
                 If Vs < 0 Then : Vs = 0
                 End If
                 SptGOhsakiIwasaki = CInt(Vs * umis_tens_moltkPa)
-            Case Litologia.ArgillaSabbiosa
+            Case Litologia.SabbiaConFinePlastico, Litologia.SabbiaArgillosa, Litologia.SabbiaLimosa
                 gs_spt_gohsaiw_sisab = True
                 Vs = 1182 * Nspt ^ 0.76
                 Vs = Vs * 10.197162     'conversione unita' di misura
@@ -2707,12 +2707,12 @@ Module ModuleSPT
         End If
 
         'tensione efficace
-        ten = CalcTensEff(z) / 10   'in Kg/cm2
+        ten = CalcTensEff(z) * 0.010197   'in Kg/cm2
         If ten <= 0 Then
             gs_liq_fi_sid(ind) = 0
         Else
             'tensione totale
-            ten2 = CalcTensTot(z) / 10    'in Kg/cm2
+            ten2 = CalcTensTot(z) * 0.010197    'in Kg/cm2
             If ten2 <= 0 Then
                 gs_liq_fi_sid(ind) = 0
             Else
@@ -2724,7 +2724,7 @@ Module ModuleSPT
                 CRR = 0.26 * (0.16 * (denom) ^ 0.5 + (0.21 * (denom) ^ 0.5) ^ 14)
 
                 'cyclic stress ratio
-                CSR = 0.65 * gs_liq_ag * ten2 / ten * (1 - 0.01 * z)
+                CSR = 0.65 * gs_liq_ag * ten2 / ten * (1 - 0.01 * (-z))
 
                 'Fattore di sicurezza
                 gs_liq_fi_sid(ind) = CRR / CSR
@@ -2759,15 +2759,15 @@ Module ModuleSPT
             Else
 
                 'calcolo del coefficiente a partire dalla quota
-                If (z <= 9.15) Then
-                    ' The depth bands compare z with positive values. The first two bands meet
+                If (-z <= 9.15) Then
+                    ' The depth bands compare the depth -z with positive values. The first two bands meet
                     ' at 9.15: 1 - 0.070 and 1.174 - 0.244 both give 0.930.
-                    rd = 1.0 - 0.00765 * z
-                ElseIf (z > 9.15 And z <= 23.0) Then
-                    rd = 1.174 - 0.0267 * z
-                ElseIf (z > 23.0 And z <= 30.0) Then
-                    rd = 0.774 - 0.008 * z
-                ElseIf (z > 30) Then
+                    rd = 1.0 - 0.00765 * (-z)
+                ElseIf (-z > 9.15 And -z <= 23.0) Then
+                    rd = 1.174 - 0.0267 * (-z)
+                ElseIf (-z > 23.0 And -z <= 30.0) Then
+                    rd = 0.774 - 0.008 * (-z)
+                ElseIf (-z > 30) Then
                     ' Below 30 the factor is fixed at 0.5.
                     rd = 0.5
                 End If
@@ -2854,7 +2854,7 @@ Module ModuleSPT
                 If gs_zspt(0) >= z Then
                     For i = 0 To gs_numspt - 1
                         If gs_zspt(i) >= z Then 'il punto delta z è compreso tra il sondaggio i-esimo e l'(i+1)-esimo
-                            If gs_zspt(i) + 0.45 <= z Then    'la quota z è dentro l'i-esima prova
+                            If gs_zspt(i) - 0.45 <= z Then    'la quota z è dentro l'i-esima prova
                                 d50 = gs_d50(i)
                                 Exit For
                             ElseIf i < gs_numspt - 1 Then
@@ -2945,7 +2945,7 @@ Module ModuleSPT
                 If gs_zspt(0) >= z Then
                     For i = 0 To gs_numspt - 1
                         If gs_zspt(i) >= z Then 'il punto delta z è compreso tra il sondaggio i-esimo e l'(i+1)-esimo
-                            If gs_zspt(i) + 0.45 <= z Then    'la quota z è dentro l'i-esima prova
+                            If gs_zspt(i) - 0.45 <= z Then    'la quota z è dentro l'i-esima prova
                                 d50 = gs_d50(i)
                                 Exit For
                             ElseIf i < gs_numspt - 1 Then
@@ -2971,9 +2971,9 @@ Module ModuleSPT
             If d50 < 0.6 Then
                 ' At d50 = 0.6 the two forms nearly meet: 0.225 × log10(0.35/0.6) = -0.053
                 ' against -0.05.
-                CRR = 0.0882 * Nspt * (Math.Sqrt(ten + 0.7)) + 0.225 * Math.Log10(0.35 / d50)
+                CRR = 0.0882 * Math.Sqrt(Nspt / (ten + 0.7)) + 0.225 * Math.Log10(0.35 / d50)
             ElseIf d50 >= 0.6 Then
-                CRR = 0.0882 * Nspt * (Math.Sqrt(ten + 0.7)) - 0.05
+                CRR = 0.0882 * Math.Sqrt(Nspt / (ten + 0.7)) - 0.05
             End If
 
             'ritorno il fattore di sicurezza: rapporto tra resistenza e sollecitazione    
@@ -3052,7 +3052,7 @@ Module ModuleSPT
                 If gs_zspt(0) >= z Then
                     For i = 0 To gs_numspt - 1
                         If gs_zspt(i) >= z Then 'il punto delta z è compreso tra il sondaggio i-esimo e l'(i+1)-esimo
-                            If gs_zspt(i) + 0.45 <= z Then    'la quota z è dentro l'i-esima prova
+                            If gs_zspt(i) - 0.45 <= z Then    'la quota z è dentro l'i-esima prova
                                 fcanca = fcanca
                                 Exit For
                             ElseIf i < gs_numspt - 1 Then
@@ -3158,7 +3158,7 @@ Module ModuleSPT
                 If gs_zspt(0) >= z Then
                     For i = 0 To gs_numspt - 1
                         If gs_zspt(i) >= z Then 'il punto delta z è compreso tra il sondaggio i-esimo e l'(i+1)-esimo
-                            If gs_zspt(i) + 0.45 <= z Then    'la quota z è dentro l'i-esima prova
+                            If gs_zspt(i) - 0.45 <= z Then    'la quota z è dentro l'i-esima prova
                                 fcanca = fcanca
                                 Exit For
                             ElseIf i < gs_numspt - 1 Then
@@ -5462,30 +5462,30 @@ Module ModuleSPT
 
                 If gs_spt_liq_sid Then
                     scr.TabellaApriCella(IScrittore.Allineamento.Centrato)
-                    scr.InserisciTesto(String.Format("{0:N0}", gs_liq_fi_sid(i)))
+                    scr.InserisciTesto(String.Format("{0:N2}", gs_liq_fi_sid(i)))
                     scr.TabellaChiudiCella()
                 End If
 
                 If gs_spt_liq_iwa Then
                     scr.TabellaApriCella(IScrittore.Allineamento.Centrato)
-                    scr.InserisciTesto(String.Format("{0:N0}", gs_liq_fi_iwa(i)))
+                    scr.InserisciTesto(String.Format("{0:N2}", gs_liq_fi_iwa(i)))
                     scr.TabellaChiudiCella()
                 End If
 
                 If gs_spt_liq_see Then
                     scr.TabellaApriCella(IScrittore.Allineamento.Centrato)
-                    scr.InserisciTesto(String.Format("{0:N0}", gs_liq_fi_see(i)))
+                    scr.InserisciTesto(String.Format("{0:N2}", gs_liq_fi_see(i)))
                     scr.TabellaChiudiCella()
                 End If
 
                 If gs_spt_liq_tok Then
                     scr.TabellaApriCella(IScrittore.Allineamento.Centrato)
-                    scr.InserisciTesto(String.Format("{0:N0}", gs_liq_fi_tok(i)))
+                    scr.InserisciTesto(String.Format("{0:N2}", gs_liq_fi_tok(i)))
                     scr.TabellaChiudiCella()
                 End If
 
                 scr.TabellaApriCella(IScrittore.Allineamento.Centrato)
-                scr.InserisciTesto(String.Format("{0:N0}", gs_liq_fi_med(i)))
+                scr.InserisciTesto(String.Format("{0:N2}", gs_liq_fi_med(i)))
                 scr.TabellaChiudiCella()
 
 
