@@ -156,6 +156,11 @@ Partial Public Module ModuloDisegna
             rectstring = New RectangleF(rect_quote.X, rect_quote.Bottom, rect_titolo.Width, 200)
             g.DrawString("Calcoli non eseguiti", font_scritta, Brushes.Red, rectstring, sf)
             g.DrawRectangle(pen, Rectangle.Round(rectstring))
+            font_scritta.Dispose()
+            pen.Dispose()
+            brush_scritta.Dispose()
+            pen_linee_separa.Dispose()
+            sf.Dispose()
             Return
         End If
         font_scritta.Dispose()
@@ -207,7 +212,7 @@ Partial Public Module ModuloDisegna
                 For i = 0 To gs_numris - 1
                     If i Mod 4 = 0 Then
                         If i = 0 Then
-                            rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * dep_s_ran_ver_cors, rect_quote_finale.Width, (gs_risz(i) - gs_risz(i + 4)) * dep_s_ran_ver_cors)
+                            rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * dep_s_ran_ver_cors, rect_quote_finale.Width, If(gs_numris > 4, (gs_risz(i) - gs_risz(i + 4)) * dep_s_ran_ver_cors, rect_quote_finale.Height))
                         ElseIf i <> gs_numris - 1 Then
                             ' For later labels the top still comes from row i. The height runs
                             ' from i-3 to i+1, which is four steps when the spacing is even.
@@ -225,7 +230,7 @@ Partial Public Module ModuloDisegna
                 For i = 0 To gs_numris - 1
                     If i Mod 5 = 0 Then
                         If i = 0 Then
-                            rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * dep_s_ran_ver_cors, rect_quote_finale.Width, (gs_risz(i) - gs_risz(i + 5)) * dep_s_ran_ver_cors)
+                            rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * dep_s_ran_ver_cors, rect_quote_finale.Width, If(gs_numris > 5, (gs_risz(i) - gs_risz(i + 5)) * dep_s_ran_ver_cors, rect_quote_finale.Height))
                         ElseIf i <> gs_numris - 1 Then
                             rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * dep_s_ran_ver_cors, rect_quote_finale.Width, (gs_risz(i - 4) - gs_risz(i + 1)) * dep_s_ran_ver_cors)
                         Else
@@ -316,18 +321,20 @@ Partial Public Module ModuloDisegna
         brush_scritta.Dispose()
         pen_linee_separa.Dispose()
         pen.Dispose()
+        sf.Dispose()
     End Sub
     ''' <summary>
     ''' Renders the liquefaction chart onto an lar by alt bitmap and saves it as JPEG to nf. The
     ''' white clear matters because a new bitmap starts transparent and JPEG has no alpha channel.
     ''' </summary>
     Public Sub SalvaDisegnoSptLiq(ByVal nf As String, ByVal lar As Integer, ByVal alt As Integer)
-        Dim bitmap_appoggio As Bitmap = New Bitmap(lar, alt)
-        Dim graphi_appoggio As Graphics = Graphics.FromImage(bitmap_appoggio)
-        graphi_appoggio.Clear(Color.White)
-        DisegnaSptLiq(graphi_appoggio, New Rectangle(0, 0, bitmap_appoggio.Width, bitmap_appoggio.Height))
-        bitmap_appoggio.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
-        bitmap_appoggio.Dispose()
+        Using bitmap_appoggio As Bitmap = New Bitmap(lar, alt)
+            Using graphi_appoggio As Graphics = Graphics.FromImage(bitmap_appoggio)
+                graphi_appoggio.Clear(Color.White)
+                DisegnaSptLiq(graphi_appoggio, New Rectangle(0, 0, bitmap_appoggio.Width, bitmap_appoggio.Height))
+            End Using
+            bitmap_appoggio.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
+        End Using
     End Sub
 #End Region
 #Region "Cpt Dr"
@@ -492,6 +499,11 @@ Partial Public Module ModuloDisegna
             rectstring = New RectangleF(rect_quote.X, rect_quote.Bottom, rect_titolo.Width, 200)
             g.DrawString("Calcoli non eseguiti", font_scritta, Brushes.Red, rectstring, sf)
             g.DrawRectangle(pen, Rectangle.Round(rectstring))
+            font_scritta.Dispose()
+            pen.Dispose()
+            brush_scritta.Dispose()
+            pen_linee_separa.Dispose()
+            sf.Dispose()
             Return
         End If
         font_scritta.Dispose()
@@ -529,7 +541,7 @@ Partial Public Module ModuloDisegna
                 For i = 0 To gs_numris - 1
                     If i Mod 4 = 0 Then
                         If i = 0 Then
-                            rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * dep_s_ran_ver_cors, rect_quote_finale.Width, (gs_risz(i) - gs_risz(i + 4)) * dep_s_ran_ver_cors)
+                            rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * dep_s_ran_ver_cors, rect_quote_finale.Width, If(gs_numris > 4, (gs_risz(i) - gs_risz(i + 4)) * dep_s_ran_ver_cors, rect_quote_finale.Height))
                         ElseIf i <> gs_numris - 1 Then
                             rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * dep_s_ran_ver_cors, rect_quote_finale.Width, (gs_risz(i - 3) - gs_risz(i + 1)) * dep_s_ran_ver_cors)
                         Else
@@ -545,7 +557,7 @@ Partial Public Module ModuloDisegna
                 For i = 0 To gs_numris - 1
                     If i Mod 5 = 0 Then
                         If i = 0 Then
-                            rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * dep_s_ran_ver_cors, rect_quote_finale.Width, (gs_risz(i) - gs_risz(i + 5)) * dep_s_ran_ver_cors)
+                            rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * dep_s_ran_ver_cors, rect_quote_finale.Width, If(gs_numris > 5, (gs_risz(i) - gs_risz(i + 5)) * dep_s_ran_ver_cors, rect_quote_finale.Height))
                         ElseIf i <> gs_numris - 1 Then
                             rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * dep_s_ran_ver_cors, rect_quote_finale.Width, (gs_risz(i - 4) - gs_risz(i + 1)) * dep_s_ran_ver_cors)
                         Else
@@ -638,18 +650,20 @@ Partial Public Module ModuloDisegna
         brush_scritta.Dispose()
         pen_linee_separa.Dispose()
         pen.Dispose()
+        sf.Dispose()
     End Sub
     ''' <summary>
     ''' Renders the relative density chart onto an lar by alt bitmap with a white background, since
     ''' JPEG has no alpha channel, and saves it to nf.
     ''' </summary>
     Public Sub SalvaDisegnoCptDr(ByVal nf As String, ByVal lar As Integer, ByVal alt As Integer)
-        Dim bitmap_appoggio As Bitmap = New Bitmap(lar, alt)
-        Dim graphi_appoggio As Graphics = Graphics.FromImage(bitmap_appoggio)
-        graphi_appoggio.Clear(Color.White)
-        DisegnaCptDr(graphi_appoggio, New Rectangle(0, 0, bitmap_appoggio.Width, bitmap_appoggio.Height))
-        bitmap_appoggio.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
-        bitmap_appoggio.Dispose()
+        Using bitmap_appoggio As Bitmap = New Bitmap(lar, alt)
+            Using graphi_appoggio As Graphics = Graphics.FromImage(bitmap_appoggio)
+                graphi_appoggio.Clear(Color.White)
+                DisegnaCptDr(graphi_appoggio, New Rectangle(0, 0, bitmap_appoggio.Width, bitmap_appoggio.Height))
+            End Using
+            bitmap_appoggio.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
+        End Using
     End Sub
 #End Region
 
