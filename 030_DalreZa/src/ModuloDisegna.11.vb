@@ -110,6 +110,11 @@ Partial Public Module ModuloDisegna
             rf2 = New RectangleF(rcy.X, rcy.Bottom, rcbase.Width, 200)
             g.DrawString("Calcoli non eseguiti", font, Brushes.Red, rf2, sf)
             g.DrawRectangle(pen, Rectangle.Round(rf2))
+            font.Dispose()
+            pen.Dispose()
+            bb.Dispose()
+            p.Dispose()
+            sf.Dispose()
             Exit Sub
         End If
         font.Dispose()
@@ -162,10 +167,10 @@ Partial Public Module ModuloDisegna
                 For i = 0 To gs_numris - 1
                     If (i Mod 4) = 0 Then
                         If i = 0 Then
-                            ' The first label spans rows 0 to 4. This reads gs_risz(4), so this
-                            ' mode needs at least five rows.
+                            ' The first label spans rows 0 to 4, or the whole column when there
+                            ' are fewer than five rows.
                             rf2 = New RectangleF(rcqY.Left, rcqY.Top + (gs_risz(0) - gs_risz(i)) * dA, _
-                                                 rcqY.Width, (gs_risz(i) - gs_risz(i + 4)) * dA)
+                                                 rcqY.Width, If(gs_numris > 4, (gs_risz(i) - gs_risz(i + 4)) * dA, rcqY.Height))
                         ElseIf i <> gs_numris - 1 Then
                             ' Later labels are also four steps high. The height is measured from
                             ' i-3 to i+1 so that no index beyond i+1 is read; i+1 exists because
@@ -187,10 +192,10 @@ Partial Public Module ModuloDisegna
                 For i = 0 To gs_numris - 1
                     If (i Mod 5) = 0 Then
                         If i = 0 Then
-                            ' The first label spans rows 0 to 5. This reads gs_risz(5), so this
-                            ' mode needs at least six rows.
+                            ' The first label spans rows 0 to 5, or the whole column when there
+                            ' are fewer than six rows.
                             rf2 = New RectangleF(rcqY.Left, rcqY.Top + (gs_risz(0) - gs_risz(i)) * dA, _
-                                                 rcqY.Width, (gs_risz(i) - gs_risz(i + 5)) * dA)
+                                                 rcqY.Width, If(gs_numris > 5, (gs_risz(i) - gs_risz(i + 5)) * dA, rcqY.Height))
                         ElseIf i <> gs_numris - 1 Then
                             ' Five steps high, measured from i-4 to i+1 so that nothing beyond i+1
                             ' is read.
@@ -294,6 +299,7 @@ Partial Public Module ModuloDisegna
         bb.Dispose()
         p.Dispose()
         pen.Dispose()
+        sf.Dispose()
     End Sub
 
     ''' <summary>
@@ -305,13 +311,17 @@ Partial Public Module ModuloDisegna
         Dim bmpx As New Bitmap(lar, alt)
         Dim g As Graphics = Graphics.FromImage(bmpx)
         Dim r As Rectangle
-        ' A new Bitmap starts transparent and JPEG stores no alpha, so this fill is what gives the
-        ' image a white background.
-        g.Clear(Color.White)
-        r = New Rectangle(0, 0, bmpx.Width, bmpx.Height)
-        DisegnaCptFi(g, r)
-        bmpx.Save(nf, ImageFormat.Jpeg)
-        bmpx.Dispose()
+        Try
+            ' A new Bitmap starts transparent and JPEG stores no alpha, so this fill is what gives the
+            ' image a white background.
+            g.Clear(Color.White)
+            r = New Rectangle(0, 0, bmpx.Width, bmpx.Height)
+            DisegnaCptFi(g, r)
+            bmpx.Save(nf, ImageFormat.Jpeg)
+        Finally
+            g.Dispose()
+            bmpx.Dispose()
+        End Try
     End Sub
 
 
@@ -395,6 +405,11 @@ Partial Public Module ModuloDisegna
             rf2 = New RectangleF(rcy.X, rcy.Bottom, rcbase.Width, 200)
             g.DrawString("Calcoli non eseguiti", font, Brushes.Red, rf2, sf)
             g.DrawRectangle(pen, Rectangle.Round(rf2))
+            font.Dispose()
+            pen.Dispose()
+            bb.Dispose()
+            p.Dispose()
+            sf.Dispose()
             Exit Sub
         End If
         font.Dispose()
@@ -434,7 +449,7 @@ Partial Public Module ModuloDisegna
                     If (i Mod 4) = 0 Then
                         If i = 0 Then
                             rf2 = New RectangleF(rcqY.Left, rcqY.Top + (gs_risz(0) - gs_risz(i)) * dA, _
-                                                 rcqY.Width, (gs_risz(i) - gs_risz(i + 4)) * dA)
+                                                 rcqY.Width, If(gs_numris > 4, (gs_risz(i) - gs_risz(i + 4)) * dA, rcqY.Height))
                         ElseIf i <> gs_numris - 1 Then
                             rf2 = New RectangleF(rcqY.Left, rcqY.Top + (gs_risz(0) - gs_risz(i)) * dA, _
                                                  rcqY.Width, (gs_risz(i - 3) - gs_risz(i + 1)) * dA)
@@ -452,7 +467,7 @@ Partial Public Module ModuloDisegna
                     If (i Mod 5) = 0 Then
                         If i = 0 Then
                             rf2 = New RectangleF(rcqY.Left, rcqY.Top + (gs_risz(0) - gs_risz(i)) * dA, _
-                                                 rcqY.Width, (gs_risz(i) - gs_risz(i + 5)) * dA)
+                                                 rcqY.Width, If(gs_numris > 5, (gs_risz(i) - gs_risz(i + 5)) * dA, rcqY.Height))
                         ElseIf i <> gs_numris - 1 Then
                             rf2 = New RectangleF(rcqY.Left, rcqY.Top + (gs_risz(0) - gs_risz(i)) * dA, _
                                                  rcqY.Width, (gs_risz(i - 4) - gs_risz(i + 1)) * dA)
@@ -525,6 +540,7 @@ Partial Public Module ModuloDisegna
         bb.Dispose()
         p.Dispose()
         pen.Dispose()
+        sf.Dispose()
     End Sub
 
     ''' <summary>
@@ -535,11 +551,15 @@ Partial Public Module ModuloDisegna
         Dim bmpx As New Bitmap(lar, alt)
         Dim g As Graphics = Graphics.FromImage(bmpx)
         Dim r As Rectangle
-        g.Clear(Color.White)
-        r = New Rectangle(0, 0, bmpx.Width, bmpx.Height)
-        DisegnaCptE(g, r)
-        bmpx.Save(nf, ImageFormat.Jpeg)
-        bmpx.Dispose()
+        Try
+            g.Clear(Color.White)
+            r = New Rectangle(0, 0, bmpx.Width, bmpx.Height)
+            DisegnaCptE(g, r)
+            bmpx.Save(nf, ImageFormat.Jpeg)
+        Finally
+            g.Dispose()
+            bmpx.Dispose()
+        End Try
     End Sub
 
 End Module
