@@ -113,6 +113,11 @@ Partial Public Module ModuloDisegna
             rectF1 = New RectangleF(rctQuote.X, rctQuote.Bottom, rctRif.Width, 200)
             g.DrawString("Calcoli non eseguiti", font1, Brushes.Red, rectF1, formatTest)
             g.DrawRectangle(pen1, Rectangle.Round(rectF1))
+            font1.Dispose()
+            pen1.Dispose()
+            pen2.Dispose()
+            brushScritte.Dispose()
+            formatTest.Dispose()
             Exit Sub
         End If
 
@@ -160,8 +165,8 @@ Partial Public Module ModuloDisegna
                     If i Mod 4 = 0 Then
                         If i = 0 Then
                             ' The label row for i = 0 spans four steps, so the labelled rows do
-                            ' not overlap.
-                            rectF1 = New RectangleF(rctTitolo.Left, rctTitolo.Top + (gs_risz(0) - gs_risz(i)) * ipc, rctTitolo.Width, (gs_risz(i) - gs_risz(i + 4)) * ipc)
+                            ' not overlap. With fewer than five levels it spans the whole column.
+                            rectF1 = New RectangleF(rctTitolo.Left, rctTitolo.Top + (gs_risz(0) - gs_risz(i)) * ipc, rctTitolo.Width, If(gs_numris > 4, (gs_risz(i) - gs_risz(i + 4)) * ipc, rctTitolo.Height))
                         ElseIf i <> gs_numris - 1 Then
                             rectF1 = New RectangleF(rctTitolo.Left, rctTitolo.Top + (gs_risz(0) - gs_risz(i)) * ipc, rctTitolo.Width, (gs_risz(i - 3) - gs_risz(i + 1)) * ipc)
                         Else
@@ -173,11 +178,11 @@ Partial Public Module ModuloDisegna
                 Next
             ElseIf gs_pascal = 0.1 Then
                 For i = 0 To gs_numris - 1
-                    ' Every fifth level is labelled. The row for i = 0 reads gs_risz(5), so at
-                    ' least six levels are needed.
+                    ' Every fifth level is labelled. The row for i = 0 spans five steps, or the
+                    ' whole column when there are fewer than six levels.
                     If i Mod 5 = 0 Then
                         If i = 0 Then
-                            rectF1 = New RectangleF(rctTitolo.Left, rctTitolo.Top + (gs_risz(0) - gs_risz(i)) * ipc, rctTitolo.Width, (gs_risz(i) - gs_risz(i + 5)) * ipc)
+                            rectF1 = New RectangleF(rctTitolo.Left, rctTitolo.Top + (gs_risz(0) - gs_risz(i)) * ipc, rctTitolo.Width, If(gs_numris > 5, (gs_risz(i) - gs_risz(i + 5)) * ipc, rctTitolo.Height))
                         ElseIf i <> gs_numris - 1 Then
                             rectF1 = New RectangleF(rctTitolo.Left, rctTitolo.Top + (gs_risz(0) - gs_risz(i)) * ipc, rctTitolo.Width, (gs_risz(i - 4) - gs_risz(i + 1)) * ipc)
                         Else
@@ -224,6 +229,7 @@ Partial Public Module ModuloDisegna
         brushScritte.Dispose()
         pen2.Dispose()
         pen1.Dispose()
+        formatTest.Dispose()
 
     End Sub
 
@@ -235,13 +241,17 @@ Partial Public Module ModuloDisegna
         Dim testImage As Image
 
         testImage = New Bitmap(lar, alt)
-        Dim g As Graphics = Graphics.FromImage(testImage)
-        ' A new Bitmap starts fully transparent and JPEG keeps no alpha, so without this fill the
-        ' background would save as black.
-        g.Clear(Color.White)
-        DisegnaCptG(g, New Rectangle(0, 0, testImage.Width, testImage.Height))
-        testImage.Save(nf, ImageFormat.Jpeg)
-        testImage.Dispose()
+        Try
+            Using g As Graphics = Graphics.FromImage(testImage)
+                ' A new Bitmap starts fully transparent and JPEG keeps no alpha, so without this fill the
+                ' background would save as black.
+                g.Clear(Color.White)
+                DisegnaCptG(g, New Rectangle(0, 0, testImage.Width, testImage.Height))
+            End Using
+            testImage.Save(nf, ImageFormat.Jpeg)
+        Finally
+            testImage.Dispose()
+        End Try
 
     End Sub
 
@@ -345,6 +355,11 @@ Partial Public Module ModuloDisegna
             rectF1 = New RectangleF(rctQuote.X, rctQuote.Bottom, rctRif.Width, 200)
             g.DrawString("Calcoli non eseguiti", font1, Brushes.Red, rectF1, formatTest)
             g.DrawRectangle(pen1, Rectangle.Round(rectF1))
+            font1.Dispose()
+            pen1.Dispose()
+            pen2.Dispose()
+            brushScritte.Dispose()
+            formatTest.Dispose()
             Exit Sub
         End If
 
@@ -382,7 +397,7 @@ Partial Public Module ModuloDisegna
                 For i = 0 To gs_numris - 1
                     If i Mod 4 = 0 Then
                         If i = 0 Then
-                            rectF1 = New RectangleF(rctTitolo.Left, rctTitolo.Top + (gs_risz(0) - gs_risz(i)) * ipc, rctTitolo.Width, (gs_risz(i) - gs_risz(i + 4)) * ipc)
+                            rectF1 = New RectangleF(rctTitolo.Left, rctTitolo.Top + (gs_risz(0) - gs_risz(i)) * ipc, rctTitolo.Width, If(gs_numris > 4, (gs_risz(i) - gs_risz(i + 4)) * ipc, rctTitolo.Height))
                         ElseIf i <> gs_numris - 1 Then
                             rectF1 = New RectangleF(rctTitolo.Left, rctTitolo.Top + (gs_risz(0) - gs_risz(i)) * ipc, rctTitolo.Width, (gs_risz(i - 3) - gs_risz(i + 1)) * ipc)
                         Else
@@ -396,7 +411,7 @@ Partial Public Module ModuloDisegna
                 For i = 0 To gs_numris - 1
                     If i Mod 5 = 0 Then
                         If i = 0 Then
-                            rectF1 = New RectangleF(rctTitolo.Left, rctTitolo.Top + (gs_risz(0) - gs_risz(i)) * ipc, rctTitolo.Width, (gs_risz(i) - gs_risz(i + 5)) * ipc)
+                            rectF1 = New RectangleF(rctTitolo.Left, rctTitolo.Top + (gs_risz(0) - gs_risz(i)) * ipc, rctTitolo.Width, If(gs_numris > 5, (gs_risz(i) - gs_risz(i + 5)) * ipc, rctTitolo.Height))
                         ElseIf i <> gs_numris - 1 Then
                             rectF1 = New RectangleF(rctTitolo.Left, rctTitolo.Top + (gs_risz(0) - gs_risz(i)) * ipc, rctTitolo.Width, (gs_risz(i - 4) - gs_risz(i + 1)) * ipc)
                         Else
@@ -469,6 +484,7 @@ Partial Public Module ModuloDisegna
         brushScritte.Dispose()
         pen2.Dispose()
         pen1.Dispose()
+        formatTest.Dispose()
 
     End Sub
 
@@ -479,11 +495,15 @@ Partial Public Module ModuloDisegna
         Dim testImage As Image
 
         testImage = New Bitmap(lar, alt)
-        Dim g As Graphics = Graphics.FromImage(testImage)
-        g.Clear(Color.White)
-        DisegnaCptCu(g, New Rectangle(0, 0, testImage.Width, testImage.Height))
-        testImage.Save(nf, ImageFormat.Jpeg)
-        testImage.Dispose()
+        Try
+            Using g As Graphics = Graphics.FromImage(testImage)
+                g.Clear(Color.White)
+                DisegnaCptCu(g, New Rectangle(0, 0, testImage.Width, testImage.Height))
+            End Using
+            testImage.Save(nf, ImageFormat.Jpeg)
+        Finally
+            testImage.Dispose()
+        End Try
 
     End Sub
 #End Region
