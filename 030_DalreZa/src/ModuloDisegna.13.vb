@@ -80,6 +80,11 @@ Partial Public Module ModuloDisegna
          rft = New RectangleF(r_quo.X, r_quo.Bottom, riqu.Width, 200)
          g.DrawString("Calcoli non eseguiti", myFont, Brushes.Red, rft, frm)
          g.DrawRectangle(p_bordo, Rectangle.Round(rft))
+         myFont.Dispose()
+         p_bordo.Dispose()
+         t_testo.Dispose()
+         p_lineepar.Dispose()
+         frm.Dispose()
          Exit Sub
       End If
       myFont.Dispose()
@@ -201,6 +206,7 @@ Partial Public Module ModuloDisegna
 
       g.DrawRectangle(p_bordo, r_raz)
       t_testo.Dispose()
+      frm.Dispose()
       p_lineepar.Dispose()
       p_bordo.Dispose()
    End Sub
@@ -213,6 +219,7 @@ Partial Public Module ModuloDisegna
       Dim g As Graphics = Graphics.FromImage(bm)
       g.Clear(Color.White)
       DisegnaCptM(g, New Rectangle(0, 0, bm.Width, bm.Height))
+      g.Dispose()
       bm.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
       bm.Dispose()
    End Sub
@@ -288,6 +295,11 @@ Partial Public Module ModuloDisegna
          rft = New RectangleF(r_quo.X, r_quo.Bottom, riqu.Width, 200)
          g.DrawString("Calcoli non eseguiti", myFont, Brushes.Red, rft, frm)
          g.DrawRectangle(p_bordo, Rectangle.Round(rft))
+         myFont.Dispose()
+         p_bordo.Dispose()
+         t_testo.Dispose()
+         p_lineepar.Dispose()
+         frm.Dispose()
          Exit Sub
       End If
       myFont.Dispose()
@@ -401,6 +413,7 @@ Partial Public Module ModuloDisegna
       g.DrawRectangle(p_bordo, r_raz)
 
       t_testo.Dispose()
+      frm.Dispose()
       p_lineepar.Dispose()
       p_bordo.Dispose()
    End Sub
@@ -411,6 +424,7 @@ Partial Public Module ModuloDisegna
       Dim g As Graphics = Graphics.FromImage(bm)
       g.Clear(Color.White)
       DisegnaCptOcr(g, New Rectangle(0, 0, bm.Width, bm.Height))
+      g.Dispose()
       bm.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
       bm.Dispose()
    End Sub
