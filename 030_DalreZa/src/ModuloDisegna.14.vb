@@ -62,6 +62,11 @@ Partial Public Module ModuloDisegna
             r = New System.Drawing.RectangleF(rqui.X, rqui.Bottom, rit.Width, 200)
             g.DrawString("Calcoli non eseguiti", fo, System.Drawing.Brushes.Red, r, sf)
             g.DrawRectangle(pe, System.Drawing.Rectangle.Round(r))
+            fo.Dispose()
+            pe.Dispose()
+            br.Dispose()
+            p.Dispose()
+            sf.Dispose()
             Exit Sub
         End If
         fo.Dispose()
@@ -169,6 +174,7 @@ Partial Public Module ModuloDisegna
         br.Dispose()
         p.Dispose()
         pe.Dispose()
+        sf.Dispose()
     End Sub
 
     ''' <summary>
@@ -179,12 +185,16 @@ Partial Public Module ModuloDisegna
         'salva il risultato in formato Jpeg presso il nome file assegnato
         Dim bmp As New Bitmap(lar, alt)
         Dim g As Graphics = Graphics.FromImage(bmp)
-        ' A new Bitmap starts transparent, and JPEG keeps no alpha channel. Without this fill the
-        ' background would not come out white.
-        g.Clear(System.Drawing.Color.White)
-        DisegnaCptk0(g, New Rectangle(0, 0, bmp.Width, bmp.Height))
-        bmp.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
-        bmp.Dispose()
+        Try
+            ' A new Bitmap starts transparent, and JPEG keeps no alpha channel. Without this fill the
+            ' background would not come out white.
+            g.Clear(System.Drawing.Color.White)
+            DisegnaCptk0(g, New Rectangle(0, 0, bmp.Width, bmp.Height))
+            bmp.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
+        Finally
+            g.Dispose()
+            bmp.Dispose()
+        End Try
     End Sub
 
 
