@@ -122,6 +122,11 @@ Partial Public Module ModuloDisegna
             rectf = New RectangleF(intest.X, intest.Bottom, titolo.Width, 200.0F)
             g.DrawString("Calcoli non eseguiti", f, Brushes.Red, rectf, formato)
             g.DrawRectangle(matitagriglia, Rectangle.Round(rectf))
+            f.Dispose()
+            matitagriglia.Dispose()
+            matita.Dispose()
+            textbrush.Dispose()
+            formato.Dispose()
             Exit Sub
         End If
 
@@ -173,10 +178,10 @@ Partial Public Module ModuloDisegna
                 ' solo quote 0.3 0.4 0.5
                 For i = 0 To gs_numris - 1
                     ' Only every fourth row gets a label and a line. The first box spans rows 0 to
-                    ' 4, so gs_risz(4) is read.
+                    ' 4, or to the last row when there are fewer.
                     If i Mod 4 = 0 Then
                         If i = 0 Then
-                            rectf = New RectangleF(quote.Left, quote.Top + (gs_risz(0) - gs_risz(i)) * scalaconv, quote.Width, (gs_risz(i) - gs_risz(i + 4)) * scalaconv)
+                            rectf = New RectangleF(quote.Left, quote.Top + (gs_risz(0) - gs_risz(i)) * scalaconv, quote.Width, (gs_risz(i) - gs_risz(Math.Min(i + 4, gs_numris - 1))) * scalaconv)
                         ElseIf i <> gs_numris - 1 Then
                             ' The box starts at row i but its height covers the four steps from
                             ' row i - 3 to row i + 1.
@@ -192,11 +197,11 @@ Partial Public Module ModuloDisegna
                 ' solo quote 0.5 1 1.5
                 For i = 0 To gs_numris - 1
                     ' With a 0.1 step, every fifth row is labelled, one label per 0.5 of depth.
-                    ' The first box reads gs_risz(5). A step below 0.1 matches no branch, so no
+                    ' The first box reads at most gs_risz(5). A step below 0.1 matches no branch, so no
                     ' labels or row lines are drawn.
                     If i Mod 5 = 0 Then
                         If i = 0 Then
-                            rectf = New RectangleF(quote.Left, quote.Top + (gs_risz(0) - gs_risz(i)) * scalaconv, quote.Width, (gs_risz(i) - gs_risz(i + 5)) * scalaconv)
+                            rectf = New RectangleF(quote.Left, quote.Top + (gs_risz(0) - gs_risz(i)) * scalaconv, quote.Width, (gs_risz(i) - gs_risz(Math.Min(i + 5, gs_numris - 1))) * scalaconv)
                         ElseIf i <> gs_numris - 1 Then
                             rectf = New RectangleF(quote.Left, quote.Top + (gs_risz(0) - gs_risz(i)) * scalaconv, quote.Width, (gs_risz(i - 4) - gs_risz(i + 1)) * scalaconv)
                         Else
@@ -284,6 +289,7 @@ Partial Public Module ModuloDisegna
         textbrush.Dispose()
         matita.Dispose()
         matitagriglia.Dispose()
+        formato.Dispose()
 
     End Sub
 
@@ -294,15 +300,15 @@ Partial Public Module ModuloDisegna
     Public Sub DisegnaGraficoNdp2(ndp() As Integer, rd As Rectangle, g As Graphics, col As Color)
 
         Dim dpmax As Integer = 0
-        Dim dpmin As Integer = 1
+        Dim dpmin As Integer = 0
         Dim i, j, numdiv As Integer
 
-        ' The scan starts at index 1, so ndp(0) does not set the horizontal scale.
+        ' The scan starts at index 0, so ndp(0) also sets the horizontal scale.
         For i = dpmin To gs_numdp - 1
             If ndp(i) > dpmax Then dpmax = ndp(i)
         Next i
 
-        ' Nothing is drawn when every scanned value is zero or negative, or when gs_numdp is 1 or
+        ' Nothing is drawn when every scanned value is zero or negative, or when gs_numdp is 0 or
         ' less.
         If dpmax <= 0 Then Exit Sub
 
@@ -369,6 +375,9 @@ Partial Public Module ModuloDisegna
                 g.DrawString((j * passo).ToString, f, Brushes.DarkBlue, PuntoLabel, formato)
             End If
         Next j
+        matita.Dispose()
+        formato.Dispose()
+        f.Dispose()
 
     End Sub
 
@@ -381,19 +390,23 @@ Partial Public Module ModuloDisegna
         Dim buffer As Graphics, g As Graphics
 
         buffer = Graphics.FromImage(bmpout)
-        ' The new bitmap starts transparent and JPEG has no alpha, so it is cleared to white first
-        ' to keep unpainted areas white.
-        buffer.Clear(Color.White)
-        g = buffer
-        ' The whole bitmap is passed in; DisegnaDpDr applies its own 10 px inset.
-        Dim RettGrafica As New Rectangle(0, 0, bmpout.Width, bmpout.Height)
+        Try
+            ' The new bitmap starts transparent and JPEG has no alpha, so it is cleared to white first
+            ' to keep unpainted areas white.
+            buffer.Clear(Color.White)
+            g = buffer
+            ' The whole bitmap is passed in; DisegnaDpDr applies its own 10 px inset.
+            Dim RettGrafica As New Rectangle(0, 0, bmpout.Width, bmpout.Height)
 
-        ' griglia principale
-        DisegnaDpDr(g, RettGrafica)
+            ' griglia principale
+            DisegnaDpDr(g, RettGrafica)
 
-        ' Writes to the path nf as JPEG. Failures surface as exceptions from Save.
-        bmpout.Save(nf, ImageFormat.Jpeg)
-        bmpout.Dispose()
+            ' Writes to the path nf as JPEG. Failures surface as exceptions from Save.
+            bmpout.Save(nf, ImageFormat.Jpeg)
+        Finally
+            buffer.Dispose()
+            bmpout.Dispose()
+        End Try
 
     End Sub
 
@@ -473,6 +486,11 @@ Partial Public Module ModuloDisegna
             rectf = New RectangleF(intest.X, intest.Bottom, titolo.Width, 200.0F)
             g.DrawString("Calcoli non eseguiti", f, Brushes.Red, rectf, formato)
             g.DrawRectangle(matitagriglia, Rectangle.Round(rectf))
+            f.Dispose()
+            matitagriglia.Dispose()
+            matita.Dispose()
+            textbrush.Dispose()
+            formato.Dispose()
             Exit Sub
         End If
 
@@ -518,7 +536,7 @@ Partial Public Module ModuloDisegna
                 For i = 0 To gs_numris - 1
                     If i Mod 4 = 0 Then
                         If i = 0 Then
-                            rectf = New RectangleF(quote.Left, quote.Top + (gs_risz(0) - gs_risz(i)) * scalaconv, quote.Width, (gs_risz(i) - gs_risz(i + 4)) * scalaconv)
+                            rectf = New RectangleF(quote.Left, quote.Top + (gs_risz(0) - gs_risz(i)) * scalaconv, quote.Width, (gs_risz(i) - gs_risz(Math.Min(i + 4, gs_numris - 1))) * scalaconv)
                         ElseIf i <> gs_numris - 1 Then
                             rectf = New RectangleF(quote.Left, quote.Top + (gs_risz(0) - gs_risz(i)) * scalaconv, quote.Width, (gs_risz(i - 3) - gs_risz(i + 1)) * scalaconv)
                         Else
@@ -533,7 +551,7 @@ Partial Public Module ModuloDisegna
                 For i = 0 To gs_numris - 1
                     If i Mod 5 = 0 Then
                         If i = 0 Then
-                            rectf = New RectangleF(quote.Left, quote.Top + (gs_risz(0) - gs_risz(i)) * scalaconv, quote.Width, (gs_risz(i) - gs_risz(i + 5)) * scalaconv)
+                            rectf = New RectangleF(quote.Left, quote.Top + (gs_risz(0) - gs_risz(i)) * scalaconv, quote.Width, (gs_risz(i) - gs_risz(Math.Min(i + 5, gs_numris - 1))) * scalaconv)
                         ElseIf i <> gs_numris - 1 Then
                             rectf = New RectangleF(quote.Left, quote.Top + (gs_risz(0) - gs_risz(i)) * scalaconv, quote.Width, (gs_risz(i - 4) - gs_risz(i + 1)) * scalaconv)
                         Else
@@ -560,6 +578,7 @@ Partial Public Module ModuloDisegna
         textbrush.Dispose()
         matita.Dispose()
         matitagriglia.Dispose()
+        formato.Dispose()
 
     End Sub
 
