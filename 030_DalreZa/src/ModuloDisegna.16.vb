@@ -66,6 +66,11 @@ Partial Public Module ModuloDisegna
             g.DrawString("Calcoli non eseguiti", fo, Brushes.Red, rst, sf)
             g.DrawRectangle(pen, Rectangle.Round(rst))
             ' With no results only the message is drawn and the chart is skipped.
+            fo.Dispose()
+            pen.Dispose()
+            br.Dispose()
+            lp.Dispose()
+            sf.Dispose()
             Exit Sub
         End If
 
@@ -111,6 +116,7 @@ Partial Public Module ModuloDisegna
         br.Dispose()
         lp.Dispose()
         pen.Dispose()
+        sf.Dispose()
 
     End Sub
 
@@ -188,6 +194,7 @@ Partial Public Module ModuloDisegna
         g.DrawString(line & line1, font, Brushes.Black, ri, sf)
         'scrittura "Versione DEMO"
         If g_dp.DemoAttiva Then
+            sf.Dispose()
             sf = New StringFormat()
             sf.Alignment = StringAlignment.Far
             sf.LineAlignment = StringAlignment.Near
@@ -200,6 +207,7 @@ Partial Public Module ModuloDisegna
         g.DrawLine(pen, ri.Left, ri.Bottom, ri.Left + ri.Width, ri.Bottom)
 
         'Committente
+        sf.Dispose()
         sf = New StringFormat()
         sf.Alignment = StringAlignment.Near
         sf.LineAlignment = StringAlignment.Near
@@ -289,6 +297,7 @@ Partial Public Module ModuloDisegna
 
         'Scrittura con i vari elementi
         font = New Font("Times new roman", Rope.Height / 3, FontStyle.Regular, GraphicsUnit.World)
+        sf.Dispose()
         sf = New StringFormat
         sf.Alignment = StringAlignment.Near
         sf.LineAlignment = StringAlignment.Center
@@ -297,6 +306,7 @@ Partial Public Module ModuloDisegna
 
         g.DrawString("  Software: IS GeoStrati" & ControlChars.NewLine & "  di Studio Esempio srl, Via Esempio 1, 00000 Città - 000.0000000 - www.studio-esempio.example", font, Brushes.DarkGreen, Rope, sf)
         font.Dispose()
+        sf.Dispose()
 
     End Sub
 
@@ -310,15 +320,19 @@ Partial Public Module ModuloDisegna
         Dim alt As Integer = CInt(lar / 4)
         Dim b As New System.Drawing.Bitmap(lar, alt)
         Dim g As Graphics = Graphics.FromImage(b)
-        g.Clear(System.Drawing.Color.White)
-        ' DisegnaIntestazione works in millimetres, so the bitmap width in pixels is turned into
-        ' millimetres. For example, 1000 px at 96 dpi gives 25.4 * 1000 / 96 = 264.6 mm. The
-        ' height is a quarter of the width (250 px, about 66 mm), which leaves room for the 30 mm
-        ' band plus the 10 mm strip below it.
-        DisegnaIntestazione(g, 25.4! * lar / g.DpiX)
-        ' The image is always written as JPEG, whatever the extension of nf.
-        b.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
-        b.Dispose()
+        Try
+            g.Clear(System.Drawing.Color.White)
+            ' DisegnaIntestazione works in millimetres, so the bitmap width in pixels is turned into
+            ' millimetres. For example, 1000 px at 96 dpi gives 25.4 * 1000 / 96 = 264.6 mm. The
+            ' height is a quarter of the width (250 px, about 66 mm), which leaves room for the 30 mm
+            ' band plus the 10 mm strip below it.
+            DisegnaIntestazione(g, 25.4! * lar / g.DpiX)
+            ' The image is always written as JPEG, whatever the extension of nf.
+            b.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
+        Finally
+            g.Dispose()
+            b.Dispose()
+        End Try
     End Sub
 
     '------------------------------------------------------------
@@ -376,6 +390,11 @@ Partial Public Module ModuloDisegna
             rs = New RectangleF(rt1.X, rt1.Bottom, rf.Width - marg * 2, 200)
             g.DrawString("Dati non inseriti", fo, Brushes.Red, rs, sf)
             g.DrawRectangle(pen, Rectangle.Round(rs))
+            fo.Dispose()
+            pen.Dispose()
+            br.Dispose()
+            lp.Dispose()
+            sf.Dispose()
             Exit Sub
         End If
 
@@ -437,6 +456,10 @@ Partial Public Module ModuloDisegna
         br2.Dispose()
         DisegnaGraficoU3(gs_u3, System.Drawing.Rectangle.Round(rd), g)
         g.DrawRectangle(pen, rd.Left, rd.Top, rd.Width, rd.Height)
+        pen.Dispose()
+        br.Dispose()
+        lp.Dispose()
+        sf.Dispose()
 
     End Sub
 
@@ -494,6 +517,8 @@ Partial Public Module ModuloDisegna
             g.DrawLine(p, rd.Left + CSng(u(i) * umis_tens_moltMPa) * pascal, rd.Top - CSng(gs_zcpt(i)) * metpas, rd.Left + CSng(u(i + 1) * umis_tens_moltMPa) * pascal, rd.Top - CSng(gs_zcpt(i + 1)) * metpas)
         Next
         p.Dispose()
+        fm.Dispose()
+        sf.Dispose()
     End Sub
 
     ''' <summary>
@@ -539,6 +564,8 @@ Partial Public Module ModuloDisegna
             g.DrawLine(p, rd.Left + CSng(u(i) * umis_tens_moltMPa) * pascal, rd.Top - CSng(gs_zcpt(i)) * metpas, rd.Left + CSng(u(i + 1) * umis_tens_moltMPa) * pascal, rd.Top - CSng(gs_zcpt(i + 1)) * metpas)
         Next
         p.Dispose()
+        fm.Dispose()
+        sf.Dispose()
     End Sub
 
     ''' <summary>
@@ -584,6 +611,8 @@ Partial Public Module ModuloDisegna
             g.DrawLine(p, rd.Left + CSng(u(i) * umis_tens_moltMPa) * pascal, rd.Top - CSng(gs_zcpt(i)) * metpas, rd.Left + CSng(u(i + 1) * umis_tens_moltMPa) * pascal, rd.Top - CSng(gs_zcpt(i + 1)) * metpas)
         Next
         p.Dispose()
+        fm.Dispose()
+        sf.Dispose()
     End Sub
 
     '------------------------------------------------------------
@@ -593,11 +622,15 @@ Partial Public Module ModuloDisegna
         'disegno la tabella e le pressioni interstiziali in un'immagine
         Dim b As New System.Drawing.Bitmap(lar, alt)
         Dim g As System.Drawing.Graphics = Graphics.FromImage(b)
-        g.Clear(System.Drawing.Color.White)
-        ' The whole bitmap is passed; DisegnaU applies its own 10 px margin.
-        DisegnaU(g, New Rectangle(0, 0, lar, alt))
-        b.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
-        b.Dispose()
+        Try
+            g.Clear(System.Drawing.Color.White)
+            ' The whole bitmap is passed; DisegnaU applies its own 10 px margin.
+            DisegnaU(g, New Rectangle(0, 0, lar, alt))
+            b.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
+        Finally
+            g.Dispose()
+            b.Dispose()
+        End Try
     End Sub
 
 End Module
