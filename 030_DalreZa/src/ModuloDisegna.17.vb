@@ -41,6 +41,9 @@ Partial Public Module ModuloDisegna
             rn = New RectangleF(rt.X, rt.Bottom, rf.Width - 20, 200)
             g.DrawString("Dati non inseriti", fo, Brushes.Red, rn, sf)
             g.DrawRectangle(pn, Rectangle.Round(rn))
+            fo.Dispose()
+            pn.Dispose()
+            sf.Dispose()
             Exit Sub
         End If
         fo.Dispose()
@@ -60,6 +63,7 @@ Partial Public Module ModuloDisegna
             g.DrawLine(pn, rn.Left, rn.Top, rn.Right, rn.Top)
         Next
         fo.Dispose()
+        pn.Dispose()
         pn = New Pen(Color.Black, 1)
         ' struttura del grafico
         g.DrawRectangle(pn, rd)
@@ -78,6 +82,8 @@ Partial Public Module ModuloDisegna
         br.Dispose()
         DisegnaGraficoFs(gs_fs, Rectangle.Round(rn2), g)
         g.DrawRectangle(pn, rn2.Left, rn2.Top, rn2.Width, rn2.Height)
+        pn.Dispose()
+        sf.Dispose()
     End Sub
 
     ''' <summary>
@@ -106,6 +112,9 @@ Partial Public Module ModuloDisegna
             rn = New RectangleF(rt.X, rt.Bottom, rf.Width - 20, 200)
             g.DrawString("Dati non inseriti", fo, Brushes.Red, rn, sf)
             g.DrawRectangle(pn, Rectangle.Round(rn))
+            fo.Dispose()
+            pn.Dispose()
+            sf.Dispose()
             Exit Sub
         End If
         fo.Dispose()
@@ -123,6 +132,7 @@ Partial Public Module ModuloDisegna
             g.DrawLine(pn, rn.Left, rn.Top, rn.Right, rn.Top)
         Next
         fo.Dispose()
+        pn.Dispose()
         pn = New Pen(Color.Black, 1)
         ' struttura del grafico
         g.DrawRectangle(pn, rd)
@@ -133,6 +143,8 @@ Partial Public Module ModuloDisegna
         br.Dispose()
         DisegnaGraficoQc(gs_qc, Rectangle.Round(rn1), g)
         g.DrawRectangle(pn, rn1.Left, rn1.Top, rn1.Width, rn1.Height)
+        pn.Dispose()
+        sf.Dispose()
     End Sub
     ''' <summary>
     ''' The horizontal scale makes the largest scaled Qc reading span the full width. The vertical
@@ -176,6 +188,8 @@ Partial Public Module ModuloDisegna
                 g.DrawString((i * tx).ToString, fo, Brushes.DarkBlue, pf, sf)
             End If
         Next
+        fo.Dispose()
+        sf.Dispose()
         pn.Dispose()
         pn = New Pen(Color.Black, 2)
         ' Each segment joins two consecutive readings, so n readings give n - 1 segments and a
@@ -218,6 +232,8 @@ Partial Public Module ModuloDisegna
                 g.DrawString((i * tx).ToString, fo, Brushes.DarkBlue, pf, sf)
             End If
         Next
+        fo.Dispose()
+        sf.Dispose()
         pn.Dispose()
         pn = New Pen(Color.Black, 2)
         For i = 0 To gs_numcpt - 2
@@ -232,16 +248,20 @@ Partial Public Module ModuloDisegna
     Public Sub SalvaDisegnoQcFs(ByVal nf As String, ByVal lar As Integer, ByVal alt As Integer)
         Dim bm As Bitmap = New Bitmap(lar, alt)
         Dim g1 As Graphics = Graphics.FromImage(bm)
-        g1.Clear(Color.White)
-        ' gs_cpt_attfs chooses between the two-column chart and the Qc-only chart.
-        If gs_cpt_attfs Then
-            DisegnaQcFs(g1, New Rectangle(0, 0, lar, alt))
-        Else
-            DisegnaQc(g1, New Rectangle(0, 0, lar, alt))
-        End If
-        ' The file is always written as JPEG, whatever extension nf has.
-        bm.Save(nf, ImageFormat.Jpeg)
-        bm.Dispose()
+        Try
+            g1.Clear(Color.White)
+            ' gs_cpt_attfs chooses between the two-column chart and the Qc-only chart.
+            If gs_cpt_attfs Then
+                DisegnaQcFs(g1, New Rectangle(0, 0, lar, alt))
+            Else
+                DisegnaQc(g1, New Rectangle(0, 0, lar, alt))
+            End If
+            ' The file is always written as JPEG, whatever extension nf has.
+            bm.Save(nf, ImageFormat.Jpeg)
+        Finally
+            g1.Dispose()
+            bm.Dispose()
+        End Try
     End Sub
 
     Public Sub SalvaDisegnoDP(ByVal nf As String, ByVal lar As Integer, ByVal alt As Integer)
@@ -249,6 +269,7 @@ Partial Public Module ModuloDisegna
         Dim g1 As Graphics = Graphics.FromImage(bm)
         g1.Clear(Color.White)
         DisegnaDP(g1, New Rectangle(0, 0, lar, alt))
+        g1.Dispose()
         bm.Save(nf, ImageFormat.Jpeg)
         bm.Dispose()
     End Sub
