@@ -615,7 +615,11 @@ Partial Public Module ModuloDisegna
         DisegnaTutto(dis, True)
         Dim bmp As Image
         bmp = MideVan.Cad.ImmagineBitmap(dis, 600)
-        bmp.Save(nf, ImageFormat.Jpeg)
+        Try
+            bmp.Save(nf, ImageFormat.Jpeg)
+        Finally
+            bmp.Dispose()
+        End Try
     End Sub
 
 End Module
