@@ -128,6 +128,11 @@ Partial Public Module ModuloDisegna
             rectf = New RectangleF(rd00.X, rd00.Bottom, r.Width, 200)
             g.DrawString("Calcoli non eseguiti", fff, Brushes.Red, rectf, sf)
             g.DrawRectangle(penspes, Rectangle.Round(rectf))
+            fff.Dispose()
+            penspes.Dispose()
+            b.Dispose()
+            p_ci.Dispose()
+            sf.Dispose()
             Exit Sub
         End If
 
@@ -299,6 +304,7 @@ Partial Public Module ModuloDisegna
         b.Dispose()
         p_ci.Dispose()
         penspes.Dispose()
+        sf.Dispose()
 
     End Sub
 
