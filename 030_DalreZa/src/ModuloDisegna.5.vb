@@ -212,6 +212,11 @@ Partial Public Module ModuloDisegna
             rtesto = New RectangleF(rprofondita.X, rprofondita.Bottom, rtitolo.Width, 200)
             g.DrawString("Calcoli non eseguiti", f, Brushes.Red, rtesto, srf)
             g.DrawRectangle(pq, Rectangle.Round(rtesto))
+            f.Dispose()
+            pq.Dispose()
+            bsfon.Dispose()
+            pc.Dispose()
+            srf.Dispose()
             Exit Sub
         End If
 
@@ -266,7 +271,7 @@ Partial Public Module ModuloDisegna
                         If i = 0 Then
                             ' The first box runs from gs_risz(0) to gs_risz(4), four intervals.
                             ' For example, with a step of 0.25 that is 1.0 depth unit.
-                            rtesto = New RectangleF(cprofondita.Left, cprofondita.Top + ((gs_risz(0) - gs_risz(i)) * SpessFasc), cprofondita.Width, ((gs_risz(i) - gs_risz(i + 4)) * SpessFasc))
+                            rtesto = New RectangleF(cprofondita.Left, cprofondita.Top + ((gs_risz(0) - gs_risz(i)) * SpessFasc), cprofondita.Width, ((gs_risz(i) - If(i + 4 < gs_numris, gs_risz(i + 4), gs_risz(gs_numris - 1) - gs_pascal)) * SpessFasc))
                         ElseIf i <> gs_numris - 1 Then 'nel caso le coordinate non siano l'ultimo strato 
                             ' The height is taken from gs_risz(i - 3) to gs_risz(i + 1), which is
                             ' also four intervals when the spacing is uniform.
@@ -283,7 +288,7 @@ Partial Public Module ModuloDisegna
                     'scrivo su carta i numeri relativi alle quote
                     If i Mod 5 = 0 Then
                         If i = 0 Then
-                            rtesto = New RectangleF(cprofondita.Left, cprofondita.Top + ((gs_risz(0) - gs_risz(i)) * SpessFasc), cprofondita.Width, ((gs_risz(i) - gs_risz(i + 5)) * SpessFasc))
+                            rtesto = New RectangleF(cprofondita.Left, cprofondita.Top + ((gs_risz(0) - gs_risz(i)) * SpessFasc), cprofondita.Width, ((gs_risz(i) - If(i + 5 < gs_numris, gs_risz(i + 5), gs_risz(gs_numris - 1) - gs_pascal)) * SpessFasc))
                         ElseIf i <> gs_numris - 1 Then 'nel caso le coordinate non siano l'ultimo strato 
                             rtesto = New RectangleF(cprofondita.Left, cprofondita.Top + ((gs_risz(0) - gs_risz(i)) * SpessFasc), cprofondita.Width, ((gs_risz(i - 4) - gs_risz(i + 1)) * SpessFasc))
                         Else
@@ -375,7 +380,7 @@ Partial Public Module ModuloDisegna
         'disegna rectangle angolo di attrito meyerhoef con piu del 5%
         If gs_spt_fi_meyer2 Then
             If gs_spt_fimeyer2_sisab Then
-                DisegnaGrafico(gs_risspt_fi_meyer1, cmeyelimo, g, Col.Arcobaleno15(7, gs_spt_fi_scuro, False))
+                DisegnaGrafico(gs_risspt_fi_meyer2, cmeyelimo, g, Col.Arcobaleno15(7, gs_spt_fi_scuro, False))
             Else
                 DisegnaGraficoNoSabbia(cmeyelimo, g)
             End If
@@ -461,6 +466,7 @@ Partial Public Module ModuloDisegna
         Dim bm As New Bitmap(lar, alt)
         Dim g As Graphics = Graphics.FromImage(bm)
         Dim rettangolo As Rectangle
+        Try
         ' Clearing to white gives the table a solid background. JPEG stores no transparency.
         g.Clear(Color.White)
         rettangolo = New Rectangle(0, 0, bm.Width, bm.Height)
@@ -469,7 +475,10 @@ Partial Public Module ModuloDisegna
 
         ' The file is always written as JPEG, whatever extension nf has.
         bm.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
-        bm.Dispose()
+        Finally
+            g.Dispose()
+            bm.Dispose()
+        End Try
     End Sub
 
     ''' <summary>
@@ -483,6 +492,7 @@ Partial Public Module ModuloDisegna
         rettangolo = New Rectangle(0, 0, bm.Width, bm.Height)
 
         DisegnaSptFi_2(g, rettangolo)
+        g.Dispose()
 
         bm.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
         bm.Dispose()
@@ -499,6 +509,7 @@ Partial Public Module ModuloDisegna
         rettangolo = New Rectangle(0, 0, bm.Width, bm.Height)
 
         DisegnaSptFi_1e2(g, rettangolo)
+        g.Dispose()
 
         bm.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
         bm.Dispose()
