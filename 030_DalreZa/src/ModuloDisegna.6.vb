@@ -119,6 +119,8 @@ Partial Public Module ModuloDisegna
             fnt3 = New RectangleF(rett.X, rett.Bottom, Rect.Width, 200)
             g.DrawString("Calcoli non eseguiti", ff, Brushes.Red, fnt3, strF)
             g.DrawRectangle(pn, Rectangle.Round(fnt3))
+            ff.Dispose() : pn.Dispose()
+            brBlu.Dispose() : pnLinea.Dispose() : strF.Dispose()
             Exit Sub
         End If
 
@@ -162,11 +164,11 @@ Partial Public Module ModuloDisegna
                 Next i
             ElseIf gs_pascal > 0.1 And gs_pascal <= 0.5 Then
                 ' Only every fourth row gets a label. For i = 0 the band reaches down to
-                ' gs_risz(4), so this branch needs at least five rows.
+                ' gs_risz(4), or to the bottom of the last row when there are fewer.
                 For i = 0 To gs_numris - 1
                     If i Mod 4 = 0 Then
                         If i = 0 Then
-                            fnt3 = New RectangleF(rettPn.Left, rettPn.Top + (gs_risz(0) - gs_risz(i)) * FattoreScalaQ, rettPn.Width, (gs_risz(i) - gs_risz(i + 4)) * FattoreScalaQ)
+                            fnt3 = New RectangleF(rettPn.Left, rettPn.Top + (gs_risz(0) - gs_risz(i)) * FattoreScalaQ, rettPn.Width, (gs_risz(i) - If(i + 4 < gs_numris, gs_risz(i + 4), gs_risz(gs_numris - 1) - gs_pascal)) * FattoreScalaQ)
                         Else
                             If i <> gs_numris - 1 Then
                                 ' A later labelled row is centred in a band running from three
@@ -183,11 +185,11 @@ Partial Public Module ModuloDisegna
                 Next i
             ElseIf gs_pascal = 0.1 Then
                 ' Only every fifth row gets a label. For i = 0 the band reaches down to
-                ' gs_risz(5), so at least six rows are read.
+                ' gs_risz(5), or to the bottom of the last row when there are fewer.
                 For i = 0 To gs_numris - 1
                     If i Mod 5 = 0 Then
                         If i = 0 Then
-                            fnt3 = New RectangleF(rettPn.Left, rettPn.Top + (gs_risz(0) - gs_risz(i)) * FattoreScalaQ, rettPn.Width, (gs_risz(i) - gs_risz(i + 5)) * FattoreScalaQ)
+                            fnt3 = New RectangleF(rettPn.Left, rettPn.Top + (gs_risz(0) - gs_risz(i)) * FattoreScalaQ, rettPn.Width, (gs_risz(i) - If(i + 5 < gs_numris, gs_risz(i + 5), gs_risz(gs_numris - 1) - gs_pascal)) * FattoreScalaQ)
                         Else
                             If i <> gs_numris - 1 Then
                                 fnt3 = New RectangleF(rettPn.Left, rettPn.Top + (gs_risz(0) - gs_risz(i)) * FattoreScalaQ, rettPn.Width, (gs_risz(i - 4) - gs_risz(i + 1)) * FattoreScalaQ)
@@ -303,6 +305,7 @@ Partial Public Module ModuloDisegna
         g.DrawRectangle(pn, RectMedia_M)
 
         brBlu.Dispose() : pnLinea.Dispose() : pn.Dispose()
+        strF.Dispose()
 
     End Sub
 
@@ -312,6 +315,7 @@ Partial Public Module ModuloDisegna
         Dim ret As Rectangle
         bmm = New Bitmap(lar, alt)
         gc = Graphics.FromImage(bmm)
+        Try
         ' A new Bitmap starts fully transparent, and JPEG has no alpha channel. Without this
         ' clear, the 10 px margins and any undrawn areas would come out black.
         gc.Clear(Color.White)
@@ -320,7 +324,10 @@ Partial Public Module ModuloDisegna
         ret = New Rectangle(0, 0, bmm.Width, bmm.Height)
         DisegnaSptE(gc, ret)
         bmm.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
-        bmm.Dispose()
+        Finally
+            gc.Dispose()
+            bmm.Dispose()
+        End Try
     End Sub
 
 End Module
