@@ -136,6 +136,10 @@ Partial Public Module ModuloDisegna
             rtgrafico = New RectangleF(rtitolo.X, rtitolo.Bottom, rx.Width, 200)
             g.DrawString("Calcoli non eseguiti", font, Brushes.Red, rtgrafico, stringform)
             g.DrawRectangle(pen, Rectangle.Round(rtgrafico))
+            font.Dispose()
+            pen.Dispose()
+            bf.Dispose()
+            pendis.Dispose()
 
         Else
 
@@ -219,7 +223,7 @@ Partial Public Module ModuloDisegna
                                 rtgrafico = New RectangleF(rquote.Left, _
                                                            rquote.Top + ((gs_risz(0) - gs_risz(i)) * hpix_spat), _
                                                            rquote.Width, _
-                                                           ((gs_risz(i) - gs_risz(i + 4)) * hpix_spat))
+                                                           ((gs_risz(i) - If(i + 4 < gs_numris, gs_risz(i + 4), gs_risz(gs_numris - 1) - gs_pascal)) * hpix_spat))
                             Else
                                 If (i <> gs_numris - 1) Then
                                     rtgrafico = New RectangleF(rquote.Left, _
@@ -253,7 +257,7 @@ Partial Public Module ModuloDisegna
                                 rtgrafico = New RectangleF(rquote.Left, _
                                                            rquote.Top + ((gs_risz(0) - gs_risz(i)) * hpix_spat), _
                                                            rquote.Width, _
-                                                           ((gs_risz(i) - gs_risz(i + 5)) * hpix_spat))
+                                                           ((gs_risz(i) - If(i + 5 < gs_numris, gs_risz(i + 5), gs_risz(gs_numris - 1) - gs_pascal)) * hpix_spat))
                             Else
                                 If (i <> gs_numris - 1) Then
                                     rtgrafico = New RectangleF(rquote.Left, _
@@ -363,13 +367,17 @@ Partial Public Module ModuloDisegna
 
         bm = New Bitmap(lar, alt)
         g = Graphics.FromImage(bm)
-        ' A new Bitmap starts fully transparent, and JPEG has no alpha channel. Without this white
-        ' fill, every area the sheet does not paint would come out black.
-        g.Clear(Color.White)
-        r = New Rectangle(0, 0, bm.Width, bm.Height)
-        DisegnaSptG(g, r)
-        bm.Save(nf, ImageFormat.Jpeg)
-        bm.Dispose()
+        Try
+            ' A new Bitmap starts fully transparent, and JPEG has no alpha channel. Without this white
+            ' fill, every area the sheet does not paint would come out black.
+            g.Clear(Color.White)
+            r = New Rectangle(0, 0, bm.Width, bm.Height)
+            DisegnaSptG(g, r)
+            bm.Save(nf, ImageFormat.Jpeg)
+        Finally
+            g.Dispose()
+            bm.Dispose()
+        End Try
 
     End Sub
 
@@ -493,6 +501,10 @@ Partial Public Module ModuloDisegna
             rtgrafico = New RectangleF(rtitolo.X, rtitolo.Bottom, rx.Width, 200)
             g.DrawString("Calcoli non eseguiti", font, Brushes.Red, rtgrafico, stringform)
             g.DrawRectangle(pen, Rectangle.Round(rtgrafico))
+            font.Dispose()
+            pen.Dispose()
+            bf.Dispose()
+            pendis.Dispose()
 
         Else
 
@@ -563,7 +575,7 @@ Partial Public Module ModuloDisegna
                                 rtgrafico = New RectangleF(rquote.Left, _
                                                            rquote.Top + ((gs_risz(0) - gs_risz(i)) * hpix_spat), _
                                                            rquote.Width, _
-                                                           ((gs_risz(i) - gs_risz(i + 4)) * hpix_spat))
+                                                           ((gs_risz(i) - If(i + 4 < gs_numris, gs_risz(i + 4), gs_risz(gs_numris - 1) - gs_pascal)) * hpix_spat))
                             Else
                                 If (i <> gs_numris - 1) Then
                                     rtgrafico = New RectangleF(rquote.Left, _
@@ -596,7 +608,7 @@ Partial Public Module ModuloDisegna
                                 rtgrafico = New RectangleF(rquote.Left, _
                                                            rquote.Top + ((gs_risz(0) - gs_risz(i)) * hpix_spat), _
                                                            rquote.Width, _
-                                                           ((gs_risz(i) - gs_risz(i + 5)) * hpix_spat))
+                                                           ((gs_risz(i) - If(i + 5 < gs_numris, gs_risz(i + 5), gs_risz(gs_numris - 1) - gs_pascal)) * hpix_spat))
                             Else
                                 If (i <> gs_numris - 1) Then
                                     rtgrafico = New RectangleF(rquote.Left, _
@@ -699,8 +711,8 @@ Partial Public Module ModuloDisegna
 
                 End If
 
-                g.DrawRectangle(pen, rtxtg5)
             End If
+            g.DrawRectangle(pen, rtxtg5)
 
             bf.Dispose()
             pendis.Dispose()
@@ -721,11 +733,15 @@ Partial Public Module ModuloDisegna
 
         bm = New Bitmap(lar, alt)
         g = Graphics.FromImage(bm)
-        g.Clear(Color.White)
-        r = New Rectangle(0, 0, bm.Width, bm.Height)
-        DisegnaSptCu(g, r)
-        bm.Save(nf, ImageFormat.Jpeg)
-        bm.Dispose()
+        Try
+            g.Clear(Color.White)
+            r = New Rectangle(0, 0, bm.Width, bm.Height)
+            DisegnaSptCu(g, r)
+            bm.Save(nf, ImageFormat.Jpeg)
+        Finally
+            g.Dispose()
+            bm.Dispose()
+        End Try
 
     End Sub
 
