@@ -85,17 +85,17 @@ Partial Public Module ModuloDisegna
         g.DrawString("Quote", fontScritta, brushScritta, rfTesto, sf)
         g.DrawRectangle(penLinea, rfDisQuote)
 
-        rfTesto = New RectangleF(rfFarra.X, rfFarra.Y, rfFarra.Width, rfFarra.Height)
+        rfTesto = New RectangleF(rfFarra.X, rfDisQuote.Y, rfFarra.Width, rfDisQuote.Height)
         g.DrawString("Farrent", fontScritta, brushScritta, rfTesto, sf)
-        g.DrawRectangle(penLinea, rfFarra)
+        g.DrawRectangle(penLinea, Rectangle.Round(rfTesto))
 
-        rfTesto = New RectangleF(rfMenMal.X, rfMenMal.Y, rfMenMal.Width, rfMenMal.Height)
+        rfTesto = New RectangleF(rfMenMal.X, rfDisQuote.Y, rfMenMal.Width, rfDisQuote.Height)
         g.DrawString("Menzebach & Malcev", fontScritta, brushScritta, rfTesto, sf)
-        g.DrawRectangle(penLinea, rfMenMal)
+        g.DrawRectangle(penLinea, Rectangle.Round(rfTesto))
 
-        rfTesto = New RectangleF(rfMedia.X, rfMedia.Y, rfMedia.Width, rfMedia.Height)
+        rfTesto = New RectangleF(rfMedia.X, rfDisQuote.Y, rfMedia.Width, rfDisQuote.Height)
         g.DrawString("Medio", fontScritta, brushScritta, rfTesto, sf)
-        g.DrawRectangle(penLinea, rfMedia)
+        g.DrawRectangle(penLinea, Rectangle.Round(rfTesto))
 
         ' The early return keeps gs_risz(0) and gs_risz(gs_numris - 1) from being read with no
         ' results.
@@ -103,6 +103,11 @@ Partial Public Module ModuloDisegna
             rfTesto = New RectangleF(rfDisQuote.X, rfDisQuote.Bottom, rfDisTitolo.Width, 200)
             g.DrawString("Calcoli non eseguiti", fontScritta, Brushes.Red, rfTesto, sf)
             g.DrawRectangle(penLinea, Rectangle.Round(rfTesto))
+            fontScritta.Dispose()
+            brushScritta.Dispose()
+            penLineaPiccola.Dispose()
+            penLinea.Dispose()
+            sf.Dispose()
             Return
         Else
             fontScritta.Dispose()
@@ -238,6 +243,7 @@ Partial Public Module ModuloDisegna
         brushScritta.Dispose()
         penLineaPiccola.Dispose()
         penLinea.Dispose()
+        sf.Dispose()
         Return
     End Sub
 
@@ -250,13 +256,17 @@ Partial Public Module ModuloDisegna
         Dim rf As Rectangle
         bmp = New Bitmap(lar, alt)
         bg = Graphics.FromImage(bmp)
-        ' A new Bitmap starts fully transparent, and JPEG has no alpha channel. Without the clear,
-        ' the background would save as black.
-        bg.Clear(Color.White)
-        rf = New Rectangle(0, 0, bmp.Width, bmp.Height)
-        DisegnaSptM(bg, rf)
-        bmp.Save(nf, ImageFormat.Jpeg)
-        bmp.Dispose()
+        Try
+            ' A new Bitmap starts fully transparent, and JPEG has no alpha channel. Without the clear,
+            ' the background would save as black.
+            bg.Clear(Color.White)
+            rf = New Rectangle(0, 0, bmp.Width, bmp.Height)
+            DisegnaSptM(bg, rf)
+            bmp.Save(nf, ImageFormat.Jpeg)
+        Finally
+            bg.Dispose()
+            bmp.Dispose()
+        End Try
     End Sub
 
     ''' <summary>
@@ -328,9 +338,9 @@ Partial Public Module ModuloDisegna
         g.DrawString("Quote", fontScritta, brushScritta, rfTesto, sf)
         g.DrawRectangle(penLinea, rfDisQuote)
 
-        rfTesto = New RectangleF(rfMinMax.X, rfMinMax.Y, rfMinMax.Width, rfMinMax.Height)
+        rfTesto = New RectangleF(rfMinMax.X, rfDisQuote.Y, rfMinMax.Width, rfDisQuote.Height)
         g.DrawString("Stroud", fontScritta, brushScritta, rfTesto, sf)
-        g.DrawRectangle(penLinea, rfMinMax)
+        g.DrawRectangle(penLinea, Rectangle.Round(rfTesto))
 
 
         ' The early return keeps gs_risz from being indexed when there are no results.
@@ -338,6 +348,11 @@ Partial Public Module ModuloDisegna
             rfTesto = New RectangleF(rfDisQuote.X, rfDisQuote.Bottom, rfDisTitolo.Width, 200)
             g.DrawString("Calcoli non eseguiti", fontScritta, Brushes.Red, rfTesto, sf)
             g.DrawRectangle(penLinea, Rectangle.Round(rfTesto))
+            fontScritta.Dispose()
+            brushScritta.Dispose()
+            penLineaPiccola.Dispose()
+            penLinea.Dispose()
+            sf.Dispose()
             Return
         Else
             fontScritta.Dispose()
@@ -432,6 +447,7 @@ Partial Public Module ModuloDisegna
         brushScritta.Dispose()
         penLineaPiccola.Dispose()
         penLinea.Dispose()
+        sf.Dispose()
         Return
     End Sub
 
@@ -450,6 +466,7 @@ Partial Public Module ModuloDisegna
         rf = New Rectangle(0, 0, bmp.Width, bmp.Height)
         DisegnaSptEu(bg, rf)
         bmp.Save(nf, ImageFormat.Jpeg)
+        bg.Dispose()
         bmp.Dispose()
     End Sub
 
