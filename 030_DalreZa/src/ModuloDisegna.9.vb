@@ -82,6 +82,11 @@ Partial Public Module ModuloDisegna
             ' bodies are drawn.
             g.DrawString("Calcoli non eseguiti", legendfont, Brushes.Red, rettangolo, sf)
             g.DrawRectangle(pen_rec, Rectangle.Round(rettangolo))
+            legendfont.Dispose()
+            pen_rec.Dispose()
+            b.Dispose()
+            p.Dispose()
+            sf.Dispose()
             Exit Sub
         End If
 
@@ -139,11 +144,11 @@ Partial Public Module ModuloDisegna
                 For index_onda = 0 To gs_numris - 1
                     ' Only every fourth depth is labelled. Each labelled row covers four steps:
                     ' index 0 reads gs_risz(4), index 8 spans gs_risz(5) to gs_risz(9). This holds
-                    ' only with even spacing and needs gs_numris of at least 5. A last index that
-                    ' is not a multiple of 4 gets no label.
+                    ' only with even spacing; with fewer than 5 results index 0 covers the whole
+                    ' column. A last index that is not a multiple of 4 gets no label.
                     If index_onda Mod 4 = 0 Then
                         If index_onda = 0 Then
-                            rettangolo = New RectangleF(rec_quote_1.Left, rec_quote_1.Top + (gs_risz(0) - gs_risz(index_onda)) * scala_grafico, rec_quote_1.Width, (gs_risz(index_onda) - gs_risz(index_onda + 4)) * scala_grafico)
+                            rettangolo = New RectangleF(rec_quote_1.Left, rec_quote_1.Top + (gs_risz(0) - gs_risz(index_onda)) * scala_grafico, rec_quote_1.Width, If(gs_numris > 4, (gs_risz(index_onda) - gs_risz(index_onda + 4)) * scala_grafico, rec_quote_1.Height))
                         ElseIf index_onda <> gs_numris - 1 Then
                             rettangolo = New RectangleF(rec_quote_1.Left, rec_quote_1.Top + (gs_risz(0) - gs_risz(index_onda)) * scala_grafico, rec_quote_1.Width, (gs_risz(index_onda - 3) - gs_risz(index_onda + 1)) * scala_grafico)
                         Else
@@ -157,11 +162,11 @@ Partial Public Module ModuloDisegna
                 '  scrivo solo i mutipli di 5
                 For index_onda = 0 To gs_numris - 1
                     ' Same as the step-of-four case, but every fifth depth. Index 0 reads
-                    ' gs_risz(5), so at least 6 results are needed. A step at or below 0.1 other
-                    ' than 0.1 itself draws no depth labels.
+                    ' gs_risz(5), or covers the whole column with fewer than 6 results. A step at
+                    ' or below 0.1 other than 0.1 itself draws no depth labels.
                     If index_onda Mod 5 = 0 Then
                         If index_onda = 0 Then
-                            rettangolo = New RectangleF(rec_quote_1.Left, rec_quote_1.Top + (gs_risz(0) - gs_risz(index_onda)) * scala_grafico, rec_quote_1.Width, (gs_risz(index_onda) - gs_risz(index_onda + 5)) * scala_grafico)
+                            rettangolo = New RectangleF(rec_quote_1.Left, rec_quote_1.Top + (gs_risz(0) - gs_risz(index_onda)) * scala_grafico, rec_quote_1.Width, If(gs_numris > 5, (gs_risz(index_onda) - gs_risz(index_onda + 5)) * scala_grafico, rec_quote_1.Height))
                         ElseIf index_onda <> gs_numris - 1 Then
                             rettangolo = New RectangleF(rec_quote_1.Left, rec_quote_1.Top + (gs_risz(0) - gs_risz(index_onda)) * scala_grafico, rec_quote_1.Width, (gs_risz(index_onda - 4) - gs_risz(index_onda + 1)) * scala_grafico)
                         Else
@@ -196,6 +201,7 @@ Partial Public Module ModuloDisegna
         b.Dispose()
         p.Dispose()
         pen_rec.Dispose()
+        sf.Dispose()
 
     End Sub
 
@@ -287,6 +293,11 @@ Partial Public Module ModuloDisegna
             rettangolo = New RectangleF(rec_quote.X, rec_quote.Bottom, rec_titolo.Width, 200)
             g.DrawString("Calcoli non eseguiti", legendfont, Brushes.Red, rettangolo, sf)
             g.DrawRectangle(pen_rec, Rectangle.Round(rettangolo))
+            legendfont.Dispose()
+            pen_rec.Dispose()
+            b.Dispose()
+            p.Dispose()
+            sf.Dispose()
             Exit Sub
         End If
 
@@ -332,7 +343,7 @@ Partial Public Module ModuloDisegna
                 For index_onda = 0 To gs_numris - 1
                     If index_onda Mod 4 = 0 Then
                         If index_onda = 0 Then
-                            rettangolo = New RectangleF(rec_quote_1.Left, rec_quote_1.Top + (gs_risz(0) - gs_risz(index_onda)) * scala_grafico, rec_quote_1.Width, (gs_risz(index_onda) - gs_risz(index_onda + 4)) * scala_grafico)
+                            rettangolo = New RectangleF(rec_quote_1.Left, rec_quote_1.Top + (gs_risz(0) - gs_risz(index_onda)) * scala_grafico, rec_quote_1.Width, If(gs_numris > 4, (gs_risz(index_onda) - gs_risz(index_onda + 4)) * scala_grafico, rec_quote_1.Height))
                         ElseIf index_onda <> gs_numris - 1 Then
                             rettangolo = New RectangleF(rec_quote_1.Left, rec_quote_1.Top + (gs_risz(0) - gs_risz(index_onda)) * scala_grafico, rec_quote_1.Width, (gs_risz(index_onda - 3) - gs_risz(index_onda + 1)) * scala_grafico)
                         Else
@@ -347,7 +358,7 @@ Partial Public Module ModuloDisegna
                 For index_onda = 0 To gs_numris - 1
                     If index_onda Mod 5 = 0 Then
                         If index_onda = 0 Then
-                            rettangolo = New RectangleF(rec_quote_1.Left, rec_quote_1.Top + (gs_risz(0) - gs_risz(index_onda)) * scala_grafico, rec_quote_1.Width, (gs_risz(index_onda) - gs_risz(index_onda + 5)) * scala_grafico)
+                            rettangolo = New RectangleF(rec_quote_1.Left, rec_quote_1.Top + (gs_risz(0) - gs_risz(index_onda)) * scala_grafico, rec_quote_1.Width, If(gs_numris > 5, (gs_risz(index_onda) - gs_risz(index_onda + 5)) * scala_grafico, rec_quote_1.Height))
                         ElseIf index_onda <> gs_numris - 1 Then
                             rettangolo = New RectangleF(rec_quote_1.Left, rec_quote_1.Top + (gs_risz(0) - gs_risz(index_onda)) * scala_grafico, rec_quote_1.Width, (gs_risz(index_onda - 4) - gs_risz(index_onda + 1)) * scala_grafico)
                         Else
@@ -400,6 +411,7 @@ Partial Public Module ModuloDisegna
         b.Dispose()
         p.Dispose()
         pen_rec.Dispose()
+        sf.Dispose()
 
     End Sub
 
@@ -418,12 +430,18 @@ Partial Public Module ModuloDisegna
         ' painted white first.
         g.Clear(Color.White)
 
-        DisegnaSptVs2(g, New Rectangle(0, 0, bm.Width, bm.Height))
+        Try
+            DisegnaSptVs2(g, New Rectangle(0, 0, bm.Width, bm.Height))
+        Finally
+            g.Dispose()
+        End Try
 
         ' The file is written as JPEG regardless of the extension in nf.
-        bm.Save(nf, ImageFormat.Jpeg)
-
-        bm.Dispose()
+        Try
+            bm.Save(nf, ImageFormat.Jpeg)
+        Finally
+            bm.Dispose()
+        End Try
 
     End Sub
 
@@ -437,6 +455,7 @@ Partial Public Module ModuloDisegna
         g.Clear(Color.White)
 
         DisegnaSptVs2(g, New Rectangle(0, 0, bm.Width, bm.Height))
+        g.Dispose()
 
         bm.Save(nf, ImageFormat.Jpeg)
 
