@@ -371,19 +371,19 @@ Partial Public Module ModuloDisegna
             ' The frame ends at whichever is lower: the profile bottom or the depth of the last
             ' reading, which is taken as the end of the test.
             If gs_punpro = TipoProva.cpt Then
-                If gs_zcpt(gs_numcpt - 1) > -StratiAltezzaTotale() Then
+                If gs_numcpt = 0 OrElse gs_zcpt(gs_numcpt - 1) > -StratiAltezzaTotale() Then
                     pds2.Vertice(2) = New G2dPunto(xmax, -StratiAltezzaTotale())
                 Else
                     pds2.Vertice(2) = New G2dPunto(xmax, gs_zcpt(gs_numcpt - 1))
                 End If
             ElseIf gs_punpro = TipoProva.dp Then
-                If gs_zdp(gs_numdp - 1) > -StratiAltezzaTotale() Then
+                If gs_numdp = 0 OrElse gs_zdp(gs_numdp - 1) > -StratiAltezzaTotale() Then
                     pds2.Vertice(2) = New G2dPunto(xmax, -StratiAltezzaTotale())
                 Else
                     pds2.Vertice(2) = New G2dPunto(xmax, gs_zdp(gs_numdp - 1))
                 End If
             ElseIf gs_punpro = TipoProva.spt Then
-                If gs_zspt(gs_numspt - 1) > -StratiAltezzaTotale() Then
+                If gs_numspt = 0 OrElse gs_zspt(gs_numspt - 1) > -StratiAltezzaTotale() Then
                     pds2.Vertice(2) = New G2dPunto(xmax, -StratiAltezzaTotale())
                 Else
                     pds2.Vertice(2) = New G2dPunto(xmax, gs_zspt(gs_numspt - 1))
