@@ -112,6 +112,11 @@ Partial Public Class RiepilogoCpt
             rectF = New RectangleF(r1.X, r1.Bottom, r0.Width, 200)
             g.DrawString("Calcoli non eseguiti", f, System.Drawing.Brushes.Red, rectF, sf)
             g.DrawRectangle(lpn, Rectangle.Round(rectF))
+            sb.Dispose()
+            pn.Dispose()
+            lpn.Dispose()
+            f.Dispose()
+            sf.Dispose()
             Exit Sub
         End If
 
@@ -138,6 +143,7 @@ Partial Public Class RiepilogoCpt
         ReDim qc(gs_numris)
         ReDim quote(gs_numris)
 
+        fb.Dispose()
         fb = New SolidBrush(Color.FromArgb(255, 255, 186, 166))
         For i = 0 To gs_numris - 1
             rectF = New RectangleF(r6.Left, r6.Top + i * druzciz, r6.Width, druzciz)
@@ -154,6 +160,7 @@ Partial Public Class RiepilogoCpt
         If gs_cpt_k0_kulmay Then
 
 
+            fb.Dispose()
             fb = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
             For i = 0 To gs_numris - 1
                 rectF = New RectangleF(r7.Left, r7.Top + i * druzciz, r7.Width, druzciz)
@@ -182,18 +189,19 @@ Partial Public Class RiepilogoCpt
             conta = 0
         Next
 
+        fb.Dispose()
         fb = New SolidBrush(Color.FromArgb(255, 255, 220, 210))
 
         For i = 0 To gs_numris - 1
             rapq(i) = StratoQuota(gs_risz(i))
             If i = 0 Then
-                ks = 0
+                ks = rapq(i)
 
                 If gs_riscpt_k0_kulmay(i) > 0 Then
-                    dr1(0) = dr1(0) + gs_riscpt_k0_kulmay(i)
-                    strati(0) = strati(0) + 1
+                    dr1(ks) = dr1(ks) + gs_riscpt_k0_kulmay(i)
+                    strati(ks) = strati(ks) + 1
                 End If
-                jstr(0) = jstr(0) + 1
+                jstr(ks) = jstr(ks) + 1
             Else
                 ' A new layer index closes the previous layer. Its merged cell spans jstr(ks) rows
                 ' and ends at row conta. Rows must arrive grouped by layer and in depth order, or
@@ -228,26 +236,28 @@ Partial Public Class RiepilogoCpt
                 End If
 
                 jstr(ks) = jstr(ks) + 1
-                ' No later layer change exists to close the last layer, so its cell is drawn here.
-                If i = gs_numris - 1 Then
-                    conta = conta + jstr(ks)
-                    rectF = New RectangleF(r8.Left, r8.Top + (conta - jstr(ks)) * druzciz, r8.Width, druzciz * jstr(ks))
-                    If Not (ks Mod 2 = 0) Then
-                        g.FillRectangle(fb, rectF)
-                    End If
-                    If (dr1(ks) <> 0) Then
-                        g.DrawString(String.Format("{0:N2}", dr1(ks) / strati(ks)), f, sb, rectF, sf)
-                    Else
-                        g.DrawString(0, f, sb, rectF, sf)
-                    End If
-
-                    g.DrawRectangle(lpn, Rectangle.Round(rectF))
+            End If
+            ' No later layer change exists to close the last layer, so its cell is drawn here.
+            If i = gs_numris - 1 Then
+                conta = conta + jstr(ks)
+                rectF = New RectangleF(r8.Left, r8.Top + (conta - jstr(ks)) * druzciz, r8.Width, druzciz * jstr(ks))
+                If Not (ks Mod 2 = 0) Then
+                    g.FillRectangle(fb, rectF)
+                End If
+                If (dr1(ks) <> 0) Then
+                    g.DrawString(String.Format("{0:N2}", dr1(ks) / strati(ks)), f, sb, rectF, sf)
+                Else
+                    g.DrawString(0, f, sb, rectF, sf)
                 End If
 
-
+                g.DrawRectangle(lpn, Rectangle.Round(rectF))
             End If
+
+
         Next
 
+        fb.Dispose()
+        sf.Dispose()
         sb.Dispose()
         pn.Dispose()
         lpn.Dispose()
@@ -441,14 +451,18 @@ Partial Public Class RiepilogoCpt
         forisz = fogliodr.AutoScrollMinSize
         foglio = New Bitmap(forisz.Width, fogliodr.AutoScrollMinSize.Height)
         grafico = Graphics.FromImage(foglio)
-        ' A new bitmap is transparent, and clearing it to white keeps the JPEG background from
-        ' coming out black.
-        grafico.Clear(Color.White)
-        DisegnaDr(grafico, New Rectangle(0, 0, foglio.Width, foglio.Height))
+        Try
+            ' A new bitmap is transparent, and clearing it to white keeps the JPEG background from
+            ' coming out black.
+            grafico.Clear(Color.White)
+            DisegnaDr(grafico, New Rectangle(0, 0, foglio.Width, foglio.Height))
 
-        foglio.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
-        'liberzza risorse
-        foglio.Dispose()
+            foglio.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
+        Finally
+            'liberzza risorse
+            grafico.Dispose()
+            foglio.Dispose()
+        End Try
     End Sub
 
 
@@ -634,12 +648,16 @@ Partial Public Class RiepilogoCpt
         forisz = fogliofi.AutoScrollMinSize
         foglio = New Bitmap(forisz.Width, fogliofi.AutoScrollMinSize.Height)
         grafico = Graphics.FromImage(foglio)
-        grafico.Clear(Color.White)
-        DisegnaFi(grafico, New Rectangle(0, 0, foglio.Width, foglio.Height))
+        Try
+            grafico.Clear(Color.White)
+            DisegnaFi(grafico, New Rectangle(0, 0, foglio.Width, foglio.Height))
 
-        foglio.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
-        'liberzza risorse
-        foglio.Dispose()
+            foglio.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
+        Finally
+            'liberzza risorse
+            grafico.Dispose()
+            foglio.Dispose()
+        End Try
     End Sub
 
 
