@@ -137,6 +137,11 @@ Partial Public Class RiepilogoCpt
             rctF = New RectangleF(riquadro1.X, riquadro1.Bottom, riquadro.Width, 200)
             g.DrawString("Calcoli non eseguiti", font, Brushes.Red, rctF, sf)
             g.DrawRectangle(pen, Rectangle.Round(rctF))
+            BrushPenDisegna.Dispose()
+            penL.Dispose()
+            pen.Dispose()
+            font.Dispose()
+            sf.Dispose()
             Exit Sub
         End If
 
@@ -160,6 +165,7 @@ Partial Public Class RiepilogoCpt
 
         ReDim quota(0 To gs_numris)
         ReDim dblq(0 To gs_numris)
+        sb.Dispose()
         sb = New SolidBrush(Color.FromArgb(255, 255, 186, 166))
         For j = 0 To gs_numris - 1
             rctF = New RectangleF(rect5.Left, rect5.Top + (j * increm), rect5.Width, increm)
@@ -176,6 +182,7 @@ Partial Public Class RiepilogoCpt
 
 
         If gs_cpt_E_schmert = True Then
+            sb.Dispose()
             sb = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
             For j = 0 To gs_numris - 1
                 rctF = New RectangleF(rect6.Left, rect6.Top + (j * increm), rect6.Width, increm)
@@ -196,6 +203,7 @@ Partial Public Class RiepilogoCpt
 
 
         If gs_cpt_E_jamiol = True Then
+            sb.Dispose()
             sb = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
             For j = 0 To gs_numris - 1
                 rctF = New RectangleF(rect3.Left, rect3.Top + (j * increm), rect3.Width, increm)
@@ -220,6 +228,7 @@ Partial Public Class RiepilogoCpt
 
 
         If gs_cpt_E_bowles = True Then
+            sb.Dispose()
             sb = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
             For j = 0 To gs_numris - 1
                 rctF = New RectangleF(rect2.Left, rect2.Top + (j * increm), rect2.Width, increm)
@@ -242,6 +251,7 @@ Partial Public Class RiepilogoCpt
 
 
         If gs_cpt_E_debeer = True Then
+            sb.Dispose()
             sb = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
             For j = 0 To gs_numris - 1
                 rctF = New RectangleF(rect1.Left, rect1.Top + (j * increm), rect1.Width, increm)
@@ -258,6 +268,7 @@ Partial Public Class RiepilogoCpt
             DisegnaGraficoNonDisponibile(Rectangle.Round(rctF), g)
         End If
 
+        sb.Dispose()
         sb = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
 
         For j = 0 To gs_numris - 1
@@ -284,6 +295,7 @@ Partial Public Class RiepilogoCpt
             yypp = 0
         Next
 
+        sb.Dispose()
         sb = New SolidBrush(Color.FromArgb(255, 255, 220, 210))
 
         ' Each layer's depths must be consecutive, because a layer cell is drawn only when the
@@ -293,17 +305,17 @@ Partial Public Class RiepilogoCpt
 
             spess(j) = StratoQuota(gs_risz(j))
 
-            ' The first depth always counts toward layer 0, whatever StratoQuota returned for it.
+            ' The first depth starts the layer that StratoQuota returned for it.
             If j = 0 Then
-                yy = 0
+                yy = spess(j)
                 ' Only positive means go into the layer average, while cont counts every row so
                 ' the cell height stays right. For example, means of 10, 0 and 20 give an average
                 ' of 15 over a cell three rows high.
                 If gs_riscpt_E_medio(j) > 0 Then
-                    somma(0) = somma(0) + gs_riscpt_E_medio(j)
-                    valnetto(0) = valnetto(0) + 1
+                    somma(yy) = somma(yy) + gs_riscpt_E_medio(j)
+                    valnetto(yy) = valnetto(yy) + 1
                 End If
-                cont(0) = cont(0) + 1
+                cont(yy) = cont(yy) + 1
             Else
                 If spess(j) <> yy Then
 
@@ -333,31 +345,33 @@ Partial Public Class RiepilogoCpt
                     valnetto(yy) = valnetto(yy) + 1
                 End If
                 cont(yy) = cont(yy) + 1
+            End If
 
-                ' The last depth never triggers a layer change, so the final layer's cell is drawn
-                ' here.
-                If j = gs_numris - 1 Then
-                    yypp = yypp + cont(yy)
+            ' The last depth never triggers a layer change, so the final layer's cell is drawn
+            ' here.
+            If j = gs_numris - 1 Then
+                yypp = yypp + cont(yy)
 
-                    rctF = New RectangleF(rect8.Left, rect8.Top + (yypp - cont(yy)) * increm, rect8.Width, increm * cont(yy))
-                    If yy Mod 2 <> 0 Then
-                        g.FillRectangle(sb, rctF)
-                    End If
-
-                    If somma(yy) <> 0 Then
-                        g.DrawString(String.Format("{0:N2}", (somma(yy) / valnetto(yy))), font, BrushPenDisegna, rctF, sf)
-                    Else
-                        g.DrawString(0, font, BrushPenDisegna, rctF, sf)
-                    End If
-                    g.DrawRectangle(pen, Rectangle.Round(rctF))
-
+                rctF = New RectangleF(rect8.Left, rect8.Top + (yypp - cont(yy)) * increm, rect8.Width, increm * cont(yy))
+                If yy Mod 2 <> 0 Then
+                    g.FillRectangle(sb, rctF)
                 End If
+
+                If somma(yy) <> 0 Then
+                    g.DrawString(String.Format("{0:N2}", (somma(yy) / valnetto(yy))), font, BrushPenDisegna, rctF, sf)
+                Else
+                    g.DrawString(0, font, BrushPenDisegna, rctF, sf)
+                End If
+                g.DrawRectangle(pen, Rectangle.Round(rctF))
+
             End If
         Next
+        sb.Dispose()
         BrushPenDisegna.Dispose()
         penL.Dispose()
         pen.Dispose()
         font.Dispose()
+        sf.Dispose()
 
     End Sub
 
