@@ -264,6 +264,11 @@ Partial Public Class RiepilogoCpt
          rectsi = New RectangleF(r1.X, r1.Bottom, testata.Width, 200)
          g.DrawString("Calcoli non eseguiti", font, Brushes.Red, rectsi, strformat)
          g.DrawRectangle(penvuo, Rectangle.Round(rectsi))
+         scrbrush.Dispose()
+         pencor.Dispose()
+         penvuo.Dispose()
+         font.Dispose()
+         strformat.Dispose()
          Exit Sub
       End If
 
@@ -291,6 +296,7 @@ Partial Public Class RiepilogoCpt
       ' indices 0..gs_numris - 1 are used.
       Dim qc(gs_numris) As Double
       Dim qu(gs_numris) As Double
+      brush.Dispose()
       brush = New SolidBrush(Color.FromArgb(255, 255, 186, 166))
       For idr = 0 To gs_numris - 1
          rectsi = New RectangleF(
@@ -314,6 +320,7 @@ Partial Public Class RiepilogoCpt
       If gs_cpt_fi_schmert Then
          ' Each correlation column is filled only when its flag is set. Otherwise one bordered box
          ' covering all rows is passed to DisegnaGraficoNonDisponibile.
+         brush.Dispose()
          brush = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
          For idr = 0 To gs_numris - 1
             rectsi = New RectangleF(
@@ -343,6 +350,7 @@ Partial Public Class RiepilogoCpt
 
       ' Kleven
       If gs_cpt_fi_kleven Then
+         brush.Dispose()
          brush = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
          For idr = 0 To gs_numris - 1
             rectsi = New RectangleF(
@@ -370,6 +378,7 @@ Partial Public Class RiepilogoCpt
 
       ' Robertson-Campanella
       If gs_cpt_fi_robcam Then
+         brush.Dispose()
          brush = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
          For idr = 0 To gs_numris - 1
             rectsi = New RectangleF(
@@ -396,6 +405,7 @@ Partial Public Class RiepilogoCpt
 
       ' Durgunoglu & Mitchell
       If gs_cpt_fi_durmit Then
+         brush.Dispose()
          brush = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
          For idr = 0 To gs_numris - 1
             rectsi = New RectangleF(
@@ -421,6 +431,7 @@ Partial Public Class RiepilogoCpt
 
       ' Caquot
       If gs_cpt_fi_caquot Then
+         brush.Dispose()
          brush = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
          For idr = 0 To gs_numris - 1
             rectsi = New RectangleF(
@@ -446,6 +457,7 @@ Partial Public Class RiepilogoCpt
 
       ' Koppejan
       If gs_cpt_fi_koppej Then
+         brush.Dispose()
          brush = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
          For idr = 0 To gs_numris - 1
             rectsi = New RectangleF(
@@ -471,6 +483,7 @@ Partial Public Class RiepilogoCpt
 
       ' De Beer
       If gs_cpt_fi_debeer Then
+         brush.Dispose()
          brush = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
          For idr = 0 To gs_numris - 1
             rectsi = New RectangleF(
@@ -495,6 +508,7 @@ Partial Public Class RiepilogoCpt
       End If
 
       ' Media
+      brush.Dispose()
       brush = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
       ' The average column has no flag and is always drawn.
       For idr = 0 To gs_numris - 1
@@ -522,6 +536,7 @@ Partial Public Class RiepilogoCpt
          NumRigaStr(idr) = 0
          NumRigSt = 0
       Next
+      brush.Dispose()
       brush = New SolidBrush(Color.FromArgb(255, 255, 220, 210))
       Dim NumStrPrec As Integer
       ' Layer averages: each row's layer number comes from StratoQuota on its depth. A layer's
@@ -530,16 +545,16 @@ Partial Public Class RiepilogoCpt
       ' must lie within 0..gs_nrostr because they index the per-layer arrays.
       For idr = 0 To gs_numris - 1
          qustr(idr) = StratoQuota(gs_risz(idr))
-         ' The first row always goes into slot 0, whatever StratoQuota returns for it.
+         ' The first row opens the layer that StratoQuota returns for it.
          If idr = 0 Then
-            NumStrPrec = 0
+            NumStrPrec = CInt(qustr(idr))
             ' Only positive averages enter the layer mean. Every row still counts toward the cell
             ' height through NumRigaStr, but only positive ones count in NumDatiStr.
             If gs_riscpt_fi_medio(idr) > 0 Then
-               AngoStr(0) = AngoStr(0) + gs_riscpt_fi_medio(idr)
-               NumDatiStr(0) = NumDatiStr(0) + 1
+               AngoStr(NumStrPrec) = AngoStr(NumStrPrec) + gs_riscpt_fi_medio(idr)
+               NumDatiStr(NumStrPrec) = NumDatiStr(NumStrPrec) + 1
             End If
-            NumRigaStr(0) = NumRigaStr(0) + 1
+            NumRigaStr(NumStrPrec) = NumRigaStr(NumStrPrec) + 1
          Else
             If qustr(idr) <> NumStrPrec Then
                ' NumRigSt is the running row count up to and including the layer just closed, so
@@ -583,33 +598,33 @@ Partial Public Class RiepilogoCpt
                NumDatiStr(NumStrPrec) = NumDatiStr(NumStrPrec) + 1
             End If
             NumRigaStr(NumStrPrec) = NumRigaStr(NumStrPrec) + 1
-            ' The last row has to close the layer still open, since no later row will trigger the
-            ' change test above.
-            If idr = gs_numris - 1 Then
-               NumRigSt = NumRigSt + NumRigaStr(NumStrPrec)
-               rectsi = New RectangleF(
-                  rmes.Left,
-                  rmes.Top + (NumRigSt - NumRigaStr(NumStrPrec)) * altrig,
-                  rmes.Width,
-                  altrig * NumRigaStr(NumStrPrec))
-               If NumStrPrec Mod 2 Then g.FillRectangle(brush, rectsi)
-               If AngoStr(NumStrPrec) <> 0 Then
-                  g.DrawString(
-                     String.Format("{0:N0}", AngoStr(NumStrPrec) / NumDatiStr(NumStrPrec)),
-                     font,
-                     scrbrush,
-                     rectsi,
-                     strformat)
-               Else
-                  g.DrawString(
-                     0,
-                     font,
-                     scrbrush,
-                     rectsi,
-                     strformat)
-               End If
-               g.DrawRectangle(penvuo, Rectangle.Round(rectsi))
+         End If
+         ' The last row has to close the layer still open, since no later row will trigger the
+         ' change test above.
+         If idr = gs_numris - 1 Then
+            NumRigSt = NumRigSt + NumRigaStr(NumStrPrec)
+            rectsi = New RectangleF(
+               rmes.Left,
+               rmes.Top + (NumRigSt - NumRigaStr(NumStrPrec)) * altrig,
+               rmes.Width,
+               altrig * NumRigaStr(NumStrPrec))
+            If NumStrPrec Mod 2 Then g.FillRectangle(brush, rectsi)
+            If AngoStr(NumStrPrec) <> 0 Then
+               g.DrawString(
+                  String.Format("{0:N0}", AngoStr(NumStrPrec) / NumDatiStr(NumStrPrec)),
+                  font,
+                  scrbrush,
+                  rectsi,
+                  strformat)
+            Else
+               g.DrawString(
+                  0,
+                  font,
+                  scrbrush,
+                  rectsi,
+                  strformat)
             End If
+            g.DrawRectangle(penvuo, Rectangle.Round(rectsi))
          End If
       Next
 
@@ -617,6 +632,8 @@ Partial Public Class RiepilogoCpt
       pencor.Dispose()
       penvuo.Dispose()
       font.Dispose()
+      brush.Dispose()
+      strformat.Dispose()
    End Sub
 
 
