@@ -136,6 +136,11 @@ Partial Public Class RiepilogoCpt
             rtFer = New RectangleF(rcTes.X, rcTes.Bottom, rcTit.Width, 200.0F)
             g.DrawString("Calcoli non eseguiti", ft, Brushes.Red, rtFer, stFor)
             g.DrawRectangle(pnGri1, Rectangle.Round(rtFer))
+            br2.Dispose()
+            pnGri2.Dispose()
+            pnGri1.Dispose()
+            ft.Dispose()
+            stFor.Dispose()
             Return
         End If
         ' The header font gives way to a fixed 15 px font for the data rows.
@@ -155,6 +160,7 @@ Partial Public Class RiepilogoCpt
             g.DrawRectangle(pnGri1, Rectangle.Round(rtFer))
         Next
         ReDim qst(gs_numris), qp(gs_numris)
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 255, 186, 166))
         For m = 0 To gs_numris - 1
             rtFer = New RectangleF(rcDt3.Left, rcDt3.Top + m * grND, rcDt3.Width, grND)
@@ -171,6 +177,7 @@ Partial Public Class RiepilogoCpt
         ' When a method is switched off, its column becomes one box spanning every row, with the
         ' not-available drawing instead of per-row values.
         If gs_cpt_G_mayrix Then
+            br.Dispose()
             br = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
             For m = 0 To gs_numris - 1
                 rtFer = New RectangleF(rcDt4.Left, rcDt4.Top + m * grND, rcDt4.Width, grND)
@@ -187,6 +194,7 @@ Partial Public Class RiepilogoCpt
             Call DisegnaGraficoNonDisponibile(Rectangle.Round(rtFer), g)
         End If
         If gs_cpt_G_imatom Then
+            br.Dispose()
             br = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
             For m = 0 To gs_numris - 1
                 rtFer = New RectangleF(rcDt5.Left, rcDt5.Top + m * grND, rcDt5.Width, grND)
@@ -203,6 +211,7 @@ Partial Public Class RiepilogoCpt
             Call DisegnaGraficoNonDisponibile(Rectangle.Round(rtFer), g)
         End If
         ' The mean column is always drawn, whatever the method flags say.
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
         For m = 0 To gs_numris - 1
             rtFer = New RectangleF(rcDt6.Left, rcDt6.Top + m * grND, rcDt6.Width, grND)
@@ -225,6 +234,7 @@ Partial Public Class RiepilogoCpt
             tot = 0
         Next
 
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 255, 220, 210))
         ' A layer cell is drawn only when its layer closes: either the layer of row m differs from
         ' mxz, or m is the last row. tot counts the rows already closed, so the cell starts at row
@@ -269,6 +279,7 @@ Partial Public Class RiepilogoCpt
                     lstr(mxz) = lstr(mxz) + 1
                 End If
                 cntr(mxz) = cntr(mxz) + 1
+            End If
                 ' The last row has to close the layer still open, since no later layer change will
                 ' do it.
                 If m = gs_numris - 1 Then
@@ -288,14 +299,14 @@ Partial Public Class RiepilogoCpt
                     g.DrawRectangle(pnGri1, Rectangle.Round(rtFer))
                 End If
 
-            End If
-
         Next
 
+        br.Dispose()
         br2.Dispose()
         pnGri2.Dispose()
         pnGri1.Dispose()
         ft.Dispose()
+        stFor.Dispose()
     End Sub
 
     ''' <summary>
@@ -420,6 +431,11 @@ Partial Public Class RiepilogoCpt
             rtFer = New RectangleF(rcTes.X, rcTes.Bottom, rcTit.Width, 200.0F)
             g.DrawString("Calcoli non eseguiti", ft, Brushes.Red, rtFer, stFor)
             g.DrawRectangle(pnGri1, Rectangle.Round(rtFer))
+            br2.Dispose()
+            pnGri2.Dispose()
+            pnGri1.Dispose()
+            ft.Dispose()
+            stFor.Dispose()
             Return
         End If
         ft.Dispose()
@@ -437,6 +453,7 @@ Partial Public Class RiepilogoCpt
             g.DrawRectangle(pnGri1, Rectangle.Round(rtFer))
         Next
         ReDim qst(gs_numris), qp(gs_numris)
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 255, 186, 166))
         For m = 0 To gs_numris - 1
             rtFer = New RectangleF(rcDt3.Left, rcDt3.Top + m * grND, rcDt3.Width, grND)
@@ -450,6 +467,7 @@ Partial Public Class RiepilogoCpt
 
         ' A switched-off method gets a single not-available box over all rows instead of values.
         If gs_cpt_M_mitgard Then
+            br.Dispose()
             br = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
             For m = 0 To gs_numris - 1
                 rtFer = New RectangleF(rcDt4.Left, rcDt4.Top + m * grND, rcDt4.Width, grND)
@@ -466,6 +484,7 @@ Partial Public Class RiepilogoCpt
             Call DisegnaGraficoNonDisponibile(Rectangle.Round(rtFer), g)
         End If
         If gs_cpt_M_lumnchri Then
+            br.Dispose()
             br = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
             For m = 0 To gs_numris - 1
                 rtFer = New RectangleF(rcDt5.Left, rcDt5.Top + m * grND, rcDt5.Width, grND)
@@ -481,6 +500,7 @@ Partial Public Class RiepilogoCpt
             g.DrawRectangle(pnGri1, Rectangle.Round(rtFer))
             Call DisegnaGraficoNonDisponibile(Rectangle.Round(rtFer), g)
         End If
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
         For m = 0 To gs_numris - 1
             rtFer = New RectangleF(rcDt6.Left, rcDt6.Top + m * grND, rcDt6.Width, grND)
@@ -501,6 +521,7 @@ Partial Public Class RiepilogoCpt
             tot = 0
         Next
 
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 255, 220, 210))
         ' This layer pass matches the one in DisegnaG. Positive gs_riscpt_M_medio values feed the
         ' mean, and every row adds to the cell height. A cell is drawn only when its layer closes.
@@ -536,6 +557,7 @@ Partial Public Class RiepilogoCpt
                     lstr(mxz) = lstr(mxz) + 1
                 End If
                 cntr(mxz) = cntr(mxz) + 1
+            End If
                 If m = gs_numris - 1 Then
                     tot = tot + cntr(mxz)
                     rtFer = New RectangleF(rcDtMdd.Left, rcDtMdd.Top + (tot - cntr(mxz)) * grND, rcDtMdd.Width, grND * cntr(mxz))
@@ -553,14 +575,14 @@ Partial Public Class RiepilogoCpt
                     g.DrawRectangle(pnGri1, Rectangle.Round(rtFer))
                 End If
 
-            End If
-
         Next
 
+        br.Dispose()
         br2.Dispose()
         pnGri2.Dispose()
         pnGri1.Dispose()
         ft.Dispose()
+        stFor.Dispose()
     End Sub
 
 
