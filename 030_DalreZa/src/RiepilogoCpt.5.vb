@@ -123,6 +123,11 @@ Partial Public Class RiepilogoCpt
 
             g.DrawString("Calcoli non eseguiti", f, Brushes.Red, rrect, formato)
             g.DrawRectangle(pc, Rectangle.Round(rrect))
+            db.Dispose()
+            pd.Dispose()
+            pc.Dispose()
+            f.Dispose()
+            formato.Dispose()
             Exit Sub
         Else
             f.Dispose()
@@ -151,6 +156,7 @@ Partial Public Class RiepilogoCpt
             Dim qcmpa(gs_numris) As Double
             Dim qcquota(gs_numris) As Double
 
+            sb.Dispose()
             sb = New SolidBrush(Color.FromArgb(255, 255, 186, 166))
 
             'controllo 2
@@ -171,6 +177,7 @@ Partial Public Class RiepilogoCpt
             Dim nsomma As Integer
 
             If gs_cpt_Su_levbal Then 'lev bal
+                sb.Dispose()
                 sb = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
                 For i = 0 To gs_numris - 1
                     Dim rrect As RectangleF = New RectangleF(rLB.Left, rLB.Top + (i * deltay), rLB.Width, deltay)
@@ -195,6 +202,7 @@ Partial Public Class RiepilogoCpt
             If gs_cpt_su_agi77 Then 'raccomandazioni agi
 
 
+                sb.Dispose()
                 sb = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
                 For i = 0 To gs_numris - 1
                     Dim rrect As RectangleF = New RectangleF(rAGI77.Left, rAGI77.Top + (i * deltay), rAGI77.Width, deltay)
@@ -216,6 +224,7 @@ Partial Public Class RiepilogoCpt
 
             'lume eide
             If gs_cpt_su_lumeid Then 'con lume e eide
+                sb.Dispose()
                 sb = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
                 For i = 0 To gs_numris - 1
                     Dim rrect As RectangleF = New RectangleF(rlumeid.Left, rlumeid.Top + (i * deltay), rlumeid.Width, deltay)
@@ -236,6 +245,7 @@ Partial Public Class RiepilogoCpt
 
 
             'media
+            sb.Dispose()
             sb = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
 
             ' The mean column is drawn whether or not any correlation was computed.
@@ -264,20 +274,21 @@ Partial Public Class RiepilogoCpt
                 nsomma = 0
             Next
 
+            sb.Dispose()
             sb = New SolidBrush(Color.FromArgb(255, 255, 220, 210))
             'metto lo strato della quota inzio
             For i = 0 To gs_numris - 1
                 stratoz(i) = StratoQuota(gs_risz(i))
 
-                ' The first reading is always booked under layer index 0, whatever StratoQuota
-                ' returns for it. The first layer change is then detected against 0.
+                ' The first reading is booked under the layer index StratoQuota returns for it.
+                ' The first layer change is then detected against that index.
                 If i = 0 Then
-                    colore = 0
+                    colore = stratoz(i)
                     If gs_riscpt_Su_medio(i) > 0 Then
-                        mediastra(0) = mediastra(0) + gs_riscpt_Su_medio(i)
-                        nvstr(0) = nvstr(0) + 1
+                        mediastra(colore) = mediastra(colore) + gs_riscpt_Su_medio(i)
+                        nvstr(colore) = nvstr(colore) + 1
                     End If
-                    nstr(0) = nstr(0) + 1
+                    nstr(colore) = nstr(colore) + 1
                 Else
 
                     ' stratoz holds Doubles and colore an Integer, and the assignment below
@@ -320,9 +331,10 @@ Partial Public Class RiepilogoCpt
                     ' Counts are kept per layer index, not per run, so block positions depend on
                     ' the rows of one layer being consecutive.
                     nstr(colore) = nstr(colore) + 1
-                    ' The block for the last layer is drawn only here, inside the i > 0 branch, so
-                    ' with a single reading the layer column stays empty. In the example above, at
-                    ' i = 4 nsomma becomes 5 and the block covers rows 3 and 4.
+                End If
+                    ' The block for the last layer is drawn after the row is counted, for the first
+                    ' row too, so a single reading also gets its layer cell. In the example above,
+                    ' at i = 4 nsomma becomes 5 and the block covers rows 3 and 4.
                     If i = gs_numris - 1 Then
 
                         'ultimo
@@ -342,16 +354,17 @@ Partial Public Class RiepilogoCpt
                         End If
                         g.DrawRectangle(pc, Rectangle.Round(rrect2))
                     End If
-                End If
 
 
             Next
+            sb.Dispose()
         End If
 
         db.Dispose()
         pd.Dispose()
         pc.Dispose()
         f.Dispose()
+        formato.Dispose()
 
     End Sub
     ''' <summary>
@@ -460,6 +473,11 @@ Partial Public Class RiepilogoCpt
 
             g.DrawString("Calcoli non eseguiti", f, Brushes.Red, rrect, formato)
             g.DrawRectangle(pc, Rectangle.Round(rrect))
+            db.Dispose()
+            pd.Dispose()
+            pc.Dispose()
+            f.Dispose()
+            formato.Dispose()
             Exit Sub
         Else
 
@@ -487,6 +505,7 @@ Partial Public Class RiepilogoCpt
             Dim qcmpa(gs_numris) As Double
             Dim qcquota(gs_numris) As Double
 
+            sb.Dispose()
             sb = New SolidBrush(Color.FromArgb(255, 255, 186, 166))
 
             'controllo 2
@@ -507,6 +526,7 @@ Partial Public Class RiepilogoCpt
             ' Each OCR method column is filled only when that method was computed; otherwise it is
             ' marked not available.
             If gs_cpt_ocr_sully Then 'sully
+                sb.Dispose()
                 sb = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
                 For i = 0 To gs_numris - 1
                     Dim rrect As RectangleF = New RectangleF(rsully.Left, rsully.Top + (i * deltay), rsully.Width, deltay) 'rettangolo per ocr
@@ -522,6 +542,7 @@ Partial Public Class RiepilogoCpt
                 DisegnaGraficoNonDisponibile(Rectangle.Round(rrect), g)
             End If
             If gs_cpt_ocr_mayhol Then 'mayne e holts
+                sb.Dispose()
                 sb = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
                 For i = 0 To gs_numris - 1
                     Dim rrect As RectangleF = New RectangleF(rMay.Left, rMay.Top + (i * deltay), rMay.Width, deltay) 'rettangolo per ocr
@@ -541,6 +562,7 @@ Partial Public Class RiepilogoCpt
             ' computed. Otherwise both are marked not available.
             If gs_cpt_ocr_sully Or gs_cpt_ocr_mayhol Then 'almeno uno e' in grafico
                 'media
+                sb.Dispose()
                 sb = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
 
                 For i = 0 To gs_numris - 1
@@ -565,21 +587,22 @@ Partial Public Class RiepilogoCpt
                     nsomma = 0
                 Next
 
+                sb.Dispose()
                 sb = New SolidBrush(Color.FromArgb(255, 255, 220, 210))
                 'metto lo strato della quota inzio
                 For i = 0 To gs_numris - 1
                     ' Layer grouping follows the same rules as in DisegnaSu. The first reading
-                    ' goes under index 0, only positive means are averaged, and a block is drawn
-                    ' on each layer change and at the last row.
+                    ' goes under its own layer index, only positive means are averaged, and a
+                    ' block is drawn on each layer change and at the last row.
                     stratoz(i) = StratoQuota(gs_risz(i))
 
                     If i = 0 Then
-                        colore = 0
+                        colore = stratoz(i)
                         If gs_riscpt_ocr_medio(i) > 0 Then
-                            mediastra(0) = mediastra(0) + gs_riscpt_ocr_medio(i)
-                            nvstr(0) = nvstr(0) + 1
+                            mediastra(colore) = mediastra(colore) + gs_riscpt_ocr_medio(i)
+                            nvstr(colore) = nvstr(colore) + 1
                         End If
-                        nstr(0) = nstr(0) + 1
+                        nstr(colore) = nstr(colore) + 1
                     Else
 
                         If stratoz(i) <> colore Then
@@ -612,8 +635,9 @@ Partial Public Class RiepilogoCpt
                             nvstr(colore) = nvstr(colore) + 1
                         End If
                         nstr(colore) = nstr(colore) + 1
-                        ' This closing block sits in the i > 0 branch, so a single reading leaves
-                        ' the layer column empty.
+                    End If
+                        ' This closing block runs after the row is counted, for the first row too,
+                        ' so a single reading also gets its layer cell.
                         If i = gs_numris - 1 Then
 
                             'ultimo
@@ -633,7 +657,6 @@ Partial Public Class RiepilogoCpt
                             End If
                             g.DrawRectangle(pc, Rectangle.Round(rrect2))
                         End If
-                    End If
 
 
                 Next
@@ -649,12 +672,14 @@ Partial Public Class RiepilogoCpt
                 DisegnaGraficoNonDisponibile(Rectangle.Round(rrect), g)
 
             End If
+            sb.Dispose()
         End If
 
         db.Dispose()
         pd.Dispose()
         pc.Dispose()
         f.Dispose()
+        formato.Dispose()
 
     End Sub
 End Class
