@@ -137,16 +137,20 @@ Partial Public Class RiepilogoCpt
         Dim ImageDisegno As New Bitmap(dimensione.Width, foglioe.AutoScrollMinSize.Height)
         Dim gDisegno As Graphics
         gDisegno = Graphics.FromImage(ImageDisegno)
-        ' A new Bitmap starts transparent and JPEG has no alpha channel. Without this white fill,
-        ' the background would save as black.
-        gDisegno.Clear(Color.White)
-        ' The rectangle covers the whole bitmap, so the drawing scales to the scroll size and not
-        ' to the panel's client area.
-        Me.DisegnaE2(gDisegno, New Rectangle(0, 0, ImageDisegno.Width, ImageDisegno.Height))
+        Try
+            ' A new Bitmap starts transparent and JPEG has no alpha channel. Without this white fill,
+            ' the background would save as black.
+            gDisegno.Clear(Color.White)
+            ' The rectangle covers the whole bitmap, so the drawing scales to the scroll size and not
+            ' to the panel's client area.
+            Me.DisegnaE2(gDisegno, New Rectangle(0, 0, ImageDisegno.Width, ImageDisegno.Height))
 
-        ImageDisegno.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
-        ' Released right after saving. An exception from Save skips this line.
-        ImageDisegno.Dispose()
+            ImageDisegno.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
+        Finally
+            ' Released after saving, even when Save throws.
+            gDisegno.Dispose()
+            ImageDisegno.Dispose()
+        End Try
     End Sub
 #End Region
 
@@ -270,11 +274,15 @@ Partial Public Class RiepilogoCpt
         Dim ImageDisegno As New Bitmap(dimensione.Width, fogliog.AutoScrollMinSize.Height)
         Dim gDisegno As Graphics
         gDisegno = Graphics.FromImage(ImageDisegno)
-        gDisegno.Clear(Color.White)
-        Me.DisegnaG(gDisegno, New Rectangle(0, 0, ImageDisegno.Width, ImageDisegno.Height))
+        Try
+            gDisegno.Clear(Color.White)
+            Me.DisegnaG(gDisegno, New Rectangle(0, 0, ImageDisegno.Width, ImageDisegno.Height))
 
-        ImageDisegno.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
-        ImageDisegno.Dispose()
+            ImageDisegno.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
+        Finally
+            gDisegno.Dispose()
+            ImageDisegno.Dispose()
+        End Try
     End Sub
 #End Region
 
@@ -391,11 +399,15 @@ Partial Public Class RiepilogoCpt
         Dim ImageDisegno As New Bitmap(dimensione.Width, fogliom.AutoScrollMinSize.Height)
         Dim gDisegno As Graphics
         gDisegno = Graphics.FromImage(ImageDisegno)
-        gDisegno.Clear(Color.White)
-        Me.DisegnaM(gDisegno, New Rectangle(0, 0, ImageDisegno.Width, ImageDisegno.Height))
+        Try
+            gDisegno.Clear(Color.White)
+            Me.DisegnaM(gDisegno, New Rectangle(0, 0, ImageDisegno.Width, ImageDisegno.Height))
 
-        ImageDisegno.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
-        ImageDisegno.Dispose()
+            ImageDisegno.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
+        Finally
+            gDisegno.Dispose()
+            ImageDisegno.Dispose()
+        End Try
     End Sub
 #End Region
 
@@ -529,11 +541,15 @@ Partial Public Class RiepilogoCpt
         Dim ImageDisegno As New Bitmap(dimensione.Width, fogliosu.AutoScrollMinSize.Height)
         Dim gDisegno As Graphics
         gDisegno = Graphics.FromImage(ImageDisegno)
-        gDisegno.Clear(Color.White)
-        Me.DisegnaSu(gDisegno, New Rectangle(0, 0, ImageDisegno.Width, ImageDisegno.Height))
+        Try
+            gDisegno.Clear(Color.White)
+            Me.DisegnaSu(gDisegno, New Rectangle(0, 0, ImageDisegno.Width, ImageDisegno.Height))
 
-        ImageDisegno.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
-        ImageDisegno.Dispose()
+            ImageDisegno.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
+        Finally
+            gDisegno.Dispose()
+            ImageDisegno.Dispose()
+        End Try
     End Sub
 #End Region
 
@@ -671,11 +687,15 @@ Partial Public Class RiepilogoCpt
         Dim ImageDisegno As New Bitmap(dimensione.Width, foglioocr.AutoScrollMinSize.Height)
         Dim gDisegno As Graphics
         gDisegno = Graphics.FromImage(ImageDisegno)
-        gDisegno.Clear(Color.White)
-        Me.Disegnaocr(gDisegno, New Rectangle(0, 0, ImageDisegno.Width, ImageDisegno.Height))
+        Try
+            gDisegno.Clear(Color.White)
+            Me.Disegnaocr(gDisegno, New Rectangle(0, 0, ImageDisegno.Width, ImageDisegno.Height))
 
-        ImageDisegno.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
-        ImageDisegno.Dispose()
+            ImageDisegno.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
+        Finally
+            gDisegno.Dispose()
+            ImageDisegno.Dispose()
+        End Try
     End Sub
 #End Region
 
@@ -777,11 +797,15 @@ Partial Public Class RiepilogoCpt
         Dim ImageDisegno As New Bitmap(dimensione.Width, fogliok0.AutoScrollMinSize.Height)
         Dim gDisegno As Graphics
         gDisegno = Graphics.FromImage(ImageDisegno)
-        gDisegno.Clear(Color.White)
-        Me.Disegnak0(gDisegno, New Rectangle(0, 0, ImageDisegno.Width, ImageDisegno.Height))
+        Try
+            gDisegno.Clear(Color.White)
+            Me.Disegnak0(gDisegno, New Rectangle(0, 0, ImageDisegno.Width, ImageDisegno.Height))
 
-        ImageDisegno.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
-        ImageDisegno.Dispose()
+            ImageDisegno.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
+        Finally
+            gDisegno.Dispose()
+            ImageDisegno.Dispose()
+        End Try
     End Sub
 #End Region
 
