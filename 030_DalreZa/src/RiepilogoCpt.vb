@@ -214,6 +214,11 @@ Partial Public Class RiepilogoCpt
             rfs = New RectangleF(rz.X, rz.Bottom, r.Width, 200)
             g.DrawString("Calcoli non eseguiti", f, Brushes.Red, rfs, fo)
             g.DrawRectangle(p, Rectangle.Round(rfs))
+            bb.Dispose()
+            pp.Dispose()
+            p.Dispose()
+            f.Dispose()
+            fo.Dispose()
             Exit Sub
         Else
             Dim i As Integer
@@ -239,6 +244,7 @@ Partial Public Class RiepilogoCpt
             ' gs_numris - 1 are used.
             ReDim Qz(gs_numris) : ReDim Qc(gs_numris)
 
+            b.Dispose()
             b = New SolidBrush(Color.FromArgb(255, 255, 186, 166))
             For i = 0 To gs_numris - 1
                 rfs = New RectangleF(rrqc.Left, rrqc.Top + i * diffy, rrqc.Width, diffy)
@@ -253,6 +259,7 @@ Partial Public Class RiepilogoCpt
             ' A method not calculated gets a single cell spanning all reading rows instead of
             ' per-row values.
             If gs_cpt_dr_baldi Then
+                b.Dispose()
                 b = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
                 For i = 0 To gs_numris - 1
                     rfs = New RectangleF(riscpt_dr_baldi.Left, riscpt_dr_baldi.Top + i * diffy, riscpt_dr_baldi.Width, diffy)
@@ -267,6 +274,7 @@ Partial Public Class RiepilogoCpt
             End If
 
             If gs_cpt_dr_jamiol Then
+                b.Dispose()
                 b = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
                 For i = 0 To gs_numris - 1
                     rfs = New RectangleF(riscpt_dr_jamiol.Left, riscpt_dr_jamiol.Top + i * diffy, riscpt_dr_jamiol.Width, diffy)
@@ -281,6 +289,7 @@ Partial Public Class RiepilogoCpt
             End If
 
             If gs_cpt_dr_harman Then
+                b.Dispose()
                 b = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
                 For i = 0 To gs_numris - 1
                     rfs = New RectangleF(riscpt_dr_harman.Left, riscpt_dr_harman.Top + i * diffy, riscpt_dr_harman.Width, diffy)
@@ -295,6 +304,7 @@ Partial Public Class RiepilogoCpt
             End If
 
             If gs_cpt_dr_schmer Then
+                b.Dispose()
                 b = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
                 For i = 0 To gs_numris - 1
                     rfs = New RectangleF(riscpt_dr_schmer.Left, riscpt_dr_schmer.Top + i * diffy, riscpt_dr_schmer.Width, diffy)
@@ -309,6 +319,7 @@ Partial Public Class RiepilogoCpt
             End If
 
             If gs_cpt_dr_lancel Then
+                b.Dispose()
                 b = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
                 For i = 0 To gs_numris - 1
                     rfs = New RectangleF(riscpt_dr_lancel.Left, riscpt_dr_lancel.Top + i * diffy, riscpt_dr_lancel.Width, diffy)
@@ -324,6 +335,7 @@ Partial Public Class RiepilogoCpt
 
 
             ' The mean column is drawn whatever the method flags are.
+            b.Dispose()
             b = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
             For i = 0 To gs_numris - 1
                 rfs = New RectangleF(rmedio.Left, rmedio.Top + i * diffy, rmedio.Width, diffy)
@@ -346,6 +358,7 @@ Partial Public Class RiepilogoCpt
                 Med(i) = 0 : nrostrato(i) = 0 : j(i) = 0 : numcampioni = 0
             Next
 
+            b.Dispose()
             b = New SolidBrush(Color.FromArgb(255, 255, 220, 210))
 
             For i = 0 To gs_numris - 1
@@ -388,26 +401,28 @@ Partial Public Class RiepilogoCpt
                         nrostrato(s_prec) += 1
                     End If
                     j(s_prec) += 1
-                    ' No later change of layer closes the last one, so its cell is drawn on the
-                    ' final reading.
-                    If i = gs_numris - 1 Then
-                        numcampioni += j(s_prec)
-                        rfs = New RectangleF(rstrato.Left, rstrato.Top + (numcampioni - j(s_prec)) * diffy, rstrato.Width, diffy * j(s_prec))
-                        If s_prec Mod 2 Then g.FillRectangle(b, rfs)
-                        If Med(s_prec) <> 0 Then
-                            g.DrawString(String.Format("{0:N0}", Med(s_prec) / nrostrato(s_prec)), f, bb, rfs, fo)
-                        Else
-                            g.DrawString(0, f, bb, rfs, fo)
-                        End If
-                        g.DrawRectangle(p, Rectangle.Round(rfs))
+                End If
+                ' No later change of layer closes the last one, so its cell is drawn on the
+                ' final reading.
+                If i = gs_numris - 1 Then
+                    numcampioni += j(s_prec)
+                    rfs = New RectangleF(rstrato.Left, rstrato.Top + (numcampioni - j(s_prec)) * diffy, rstrato.Width, diffy * j(s_prec))
+                    If s_prec Mod 2 Then g.FillRectangle(b, rfs)
+                    If Med(s_prec) <> 0 Then
+                        g.DrawString(String.Format("{0:N0}", Med(s_prec) / nrostrato(s_prec)), f, bb, rfs, fo)
+                    Else
+                        g.DrawString(0, f, bb, rfs, fo)
                     End If
+                    g.DrawRectangle(p, Rectangle.Round(rfs))
                 End If
             Next
         End If
+        b.Dispose()
         bb.Dispose()
         pp.Dispose()
         p.Dispose()
         f.Dispose()
+        fo.Dispose()
     End Sub
 
 
