@@ -173,6 +173,11 @@ Public Class RiepilogoDP
             g.DrawString("Calcoli non eseguiti", fo, Brushes.Red, cf, strFormat2)
             g.DrawRectangle(myPenRect, Rectangle.Round(cf))
 
+            fo.Dispose()
+            mybrushDse.Dispose()
+            mypenDse.Dispose()
+            myPenRect.Dispose()
+            strFormat2.Dispose()
             Exit Sub
         End If
 
@@ -198,6 +203,7 @@ Public Class RiepilogoDP
         ReDim appoggioNdp(gs_numris)
         ReDim appoggioUc(gs_numris)
 
+        brushP1.Dispose()
         brushP1 = New SolidBrush(Color.FromArgb(255, 255, 186, 166))
         ' The Uc column below reads appoggioUc as filled by this loop, so the two loops must stay
         ' in this order.
@@ -213,6 +219,7 @@ Public Class RiepilogoDP
             g.DrawRectangle(myPenRect, Rectangle.Round(cf))
         Next
 
+        brushP1.Dispose()
         brushP1 = New SolidBrush(Color.FromArgb(255, 255, 186, 166))
         For lg = 0 To gs_numris - 1
             cf = New RectangleF(rectridp.Left, rectridp.Top + lg * bucati, rectridp.Width, bucati)
@@ -224,6 +231,7 @@ Public Class RiepilogoDP
             g.DrawRectangle(myPenRect, Rectangle.Round(cf))
         Next
 
+        brushP1.Dispose()
         brushP1 = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
         For lg = 0 To gs_numris - 1
             cf = New RectangleF(rectgfid.Left, rectgfid.Top + lg * bucati, rectgfid.Width, bucati)
@@ -248,10 +256,11 @@ Public Class RiepilogoDP
         For lg = 0 To gs_nrostr - 1
             appoggioNMQ(lg) = 0
             strato(lg) = 0
-            appoggioNdp(lg) = 0
+            If lg <= UBound(appoggioNdp) Then appoggioNdp(lg) = 0
             appoggioNMQ1 = 0
         Next
 
+        brushP1.Dispose()
         brushP1 = New SolidBrush(Color.FromArgb(255, 255, 220, 210))
 
         ' Rows of one layer must be consecutive. A layer's average cell is drawn only when the
@@ -294,30 +303,31 @@ Public Class RiepilogoDP
                 End If
 
                 nris(appoggioP1) = nris(appoggioP1) + 1
-
-
-                If lg = gs_numris - 1 Then
-                    appoggioNMQ1 = appoggioNMQ1 + nris(appoggioP1)
-                    cf = New RectangleF(rectgFiI.Left, rectgFiI.Top + (appoggioNMQ1 - nris(appoggioP1)) * bucati, rectgFiI.Width, bucati * nris(appoggioP1))
-                    If appoggioP1 Mod 2 <> 0 Then
-                        g.FillRectangle(brushP1, cf)
-                    End If
-                    If appoggioNMQ(appoggioP1) <> 0 Then
-                        g.DrawString(String.Format("{0:N0}", appoggioNMQ(appoggioP1) / strato(appoggioP1)), fo, mybrushDse, cf, strFormat2)
-                    Else
-                        g.DrawString(CStr(0), fo, mybrushDse, cf, strFormat2)
-                    End If
-                    g.DrawRectangle(myPenRect, Rectangle.Round(cf))
-                End If
-
             End If
+
+            If lg = gs_numris - 1 Then
+                appoggioNMQ1 = appoggioNMQ1 + nris(appoggioP1)
+                cf = New RectangleF(rectgFiI.Left, rectgFiI.Top + (appoggioNMQ1 - nris(appoggioP1)) * bucati, rectgFiI.Width, bucati * nris(appoggioP1))
+                If appoggioP1 Mod 2 <> 0 Then
+                    g.FillRectangle(brushP1, cf)
+                End If
+                If appoggioNMQ(appoggioP1) <> 0 Then
+                    g.DrawString(String.Format("{0:N0}", appoggioNMQ(appoggioP1) / strato(appoggioP1)), fo, mybrushDse, cf, strFormat2)
+                Else
+                    g.DrawString(CStr(0), fo, mybrushDse, cf, strFormat2)
+                End If
+                g.DrawRectangle(myPenRect, Rectangle.Round(cf))
+            End If
+
         Next
 
 
+        brushP1.Dispose()
         mybrushDse.Dispose()
         mypenDse.Dispose()
         myPenRect.Dispose()
         fo.Dispose()
+        strFormat2.Dispose()
     End Sub
 
     Private Sub tsb_copia_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles tsb_copia.Click
@@ -414,14 +424,16 @@ Public Class RiepilogoDP
              foglio.AutoScrollMinSize.Width, foglio.AutoScrollMinSize.Height)
         bitmap1 = New System.Drawing.Bitmap(foglio.AutoScrollMinSize.Width, foglio.AutoScrollMinSize.Height)
         graphics1 = System.Drawing.Graphics.FromImage(bitmap1)
-
-        ' A new bitmap starts transparent and JPEG keeps no alpha, so the background is painted
-        ' white first.
-        graphics1.Clear(Color.White)
-        Me.Disegna(graphics1, rfoglio)
-        bitmap1.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
-
-        bitmap1.Dispose()
+        Try
+            ' A new bitmap starts transparent and JPEG keeps no alpha, so the background is painted
+            ' white first.
+            graphics1.Clear(Color.White)
+            Me.Disegna(graphics1, rfoglio)
+            bitmap1.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
+        Finally
+            graphics1.Dispose()
+            bitmap1.Dispose()
+        End Try
     End Sub
     ''' <summary>
     ''' The table is fitted to the page margins, so it always prints on one page with rows scaled to
