@@ -154,7 +154,7 @@ Partial Public Class RiepilogoSpt
         If gs_spt_fi_malcev Then
             appo(1, cont) = "Malcev"
             For j = 2 To riga - 1
-                appo(j, cont) = CStr(gs_risspt_fi_schmer78(j - 2))
+                appo(j, cont) = CStr(gs_risspt_fi_malcev(j - 2))
             Next
             cont = cont + 1
         End If
