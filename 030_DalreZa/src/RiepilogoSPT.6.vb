@@ -130,6 +130,11 @@ Partial Public Class RiepilogoSpt
             rt = New RectangleF(r.X, r.Bottom, rAA.Width, 200)
             g.DrawString("Calcoli non eseguiti", font, Brushes.Red, rt, sf)
             g.DrawRectangle(pt, Rectangle.Round(rt))
+            bforte.Dispose()
+            pc.Dispose()
+            pt.Dispose()
+            font.Dispose()
+            sf.Dispose()
             Exit Sub
         End If
 
@@ -149,6 +154,7 @@ Partial Public Class RiepilogoSpt
         ' readings.
         ReDim nspt(gs_numris)
         'ciclo a sola quota strato
+        bsfondo.Dispose()
         bsfondo = New SolidBrush(Color.FromArgb(255, 255, 186, 166))
         For i = 0 To gs_numris - 1
             rt = New RectangleF(rE2.Left, rE2.Top + (i * dh), rE2.Width, dh)
@@ -165,6 +171,7 @@ Partial Public Class RiepilogoSpt
         ' A correlation without results gets one framed block spanning all rows instead of
         ' per-reading cells.
         If gs_spt_g_othagoto Then
+            bsfondo.Dispose()
             bsfondo = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
             For i = 0 To gs_numris - 1
                 rt = New RectangleF(rAD2.Left, rAD2.Top + (i * dh), rAD2.Width, dh)
@@ -178,6 +185,7 @@ Partial Public Class RiepilogoSpt
             DisegnaGraficoNonDisponibile(Rectangle.Round(rt), g)
         End If
         If gs_spt_g_ohsaiwas Then
+            bsfondo.Dispose()
             bsfondo = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
             For i = 0 To gs_numris - 1
                 rt = New RectangleF(rAA2.Left, rAA2.Top + (i * dh), rAA2.Width, dh)
@@ -191,6 +199,7 @@ Partial Public Class RiepilogoSpt
             DisegnaGraficoNonDisponibile(Rectangle.Round(rt), g)
         End If
         If gs_spt_g_crespvan Then
+            bsfondo.Dispose()
             bsfondo = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
             For i = 0 To gs_numris - 1
                 rt = New RectangleF(rAB2.Left, rAB2.Top + (i * dh), rAB2.Width, dh)
@@ -203,6 +212,7 @@ Partial Public Class RiepilogoSpt
             g.DrawRectangle(pt, Rectangle.Round(rt))
             DisegnaGraficoNonDisponibile(Rectangle.Round(rt), g)
         End If
+        bsfondo.Dispose()
         bsfondo = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
         For i = 0 To gs_numris - 1
             rt = New RectangleF(rAC2.Left, rAC2.Top + (i * dh), rAC2.Width, dh)
@@ -219,25 +229,26 @@ Partial Public Class RiepilogoSpt
         For i = 0 To gs_nrostr - 1
             somma(i) = 0
             numero(i) = 0
-            nspt(i) = 0
+            If i <= UBound(nspt) Then nspt(i) = 0
             isc = 0
         Next
+        bsfondo.Dispose()
         bsfondo = New SolidBrush(Color.FromArgb(255, 255, 220, 210))
         ' Consecutive readings in the same layer are merged into one tall cell in the
         ' layer-average column. For layers 0,0,0,1,1, the first cell covers rows 0 to 2 (3 * dh
         ' high), and the second, drawn at the last reading, covers rows 3 to 4.
         For i = 0 To gs_numris - 1
             a(i) = StratoQuota(gs_risz(i))
-            ' np starts at 0 whatever layer the first reading falls in.
+            ' np starts at the layer the first reading falls in.
             If i = 0 Then
-                np = 0
+                np = a(i)
                 ' Only positive averages enter the layer mean, but every reading adds to numerotot
                 ' and so to the cell height.
                 If gs_risspt_g_medio(i) > 0 Then
-                    somma(0) = somma(0) + gs_risspt_g_medio(i)
-                    numero(0) = numero(0) + 1
+                    somma(np) = somma(np) + gs_risspt_g_medio(i)
+                    numero(np) = numero(np) + 1
                 End If
-                numerotot(0) = numerotot(0) + 1
+                numerotot(np) = numerotot(np) + 1
             Else
                 ' A layer change closes the previous run. isc is the running row count, so isc -
                 ' numerotot(np) is the run's first row.
@@ -261,25 +272,27 @@ Partial Public Class RiepilogoSpt
                     numero(np) = numero(np) + 1
                 End If
                 numerotot(np) = numerotot(np) + 1
-                ' The final run has no following layer change, so it is closed here at the last
-                ' reading.
-                If i = gs_numris - 1 Then
-                    isc = isc + numerotot(np)
-                    rt = New RectangleF(rAE2.Left, rAE2.Top + ((isc - numerotot(np)) * dh), rAE2.Width, dh * numerotot(np))
-                    If np Mod 2 Then g.FillRectangle(bsfondo, rt)
-                    If somma(np) Then
-                        g.DrawString(String.Format("{0:N0}", somma(np) / numero(np)), font, bforte, rt, sf)
-                    Else
-                        g.DrawString(0, font, bforte, rt, sf)
-                    End If
-                    g.DrawRectangle(pt, Rectangle.Round(rt))
+            End If
+            ' The final run has no following layer change, so it is closed here at the last
+            ' reading.
+            If i = gs_numris - 1 Then
+                isc = isc + numerotot(np)
+                rt = New RectangleF(rAE2.Left, rAE2.Top + ((isc - numerotot(np)) * dh), rAE2.Width, dh * numerotot(np))
+                If np Mod 2 Then g.FillRectangle(bsfondo, rt)
+                If somma(np) Then
+                    g.DrawString(String.Format("{0:N0}", somma(np) / numero(np)), font, bforte, rt, sf)
+                Else
+                    g.DrawString(0, font, bforte, rt, sf)
                 End If
+                g.DrawRectangle(pt, Rectangle.Round(rt))
             End If
         Next
         bforte.Dispose()
         pc.Dispose()
         pt.Dispose()
         font.Dispose()
+        sf.Dispose()
+        bsfondo.Dispose()
     End Sub
 
 #End Region
