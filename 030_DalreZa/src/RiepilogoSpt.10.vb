@@ -342,15 +342,19 @@ Partial Public Class RiepilogoSpt
         ' example before the chart has been laid out.
         bm = New Bitmap(sz.Width, fogliodr.AutoScrollMinSize.Height)
         tmpgraph = Graphics.FromImage(bm)
-        ' A new Bitmap starts fully transparent, and JPEG has no alpha channel, so without this
-        ' clear the background would come out black.
-        tmpgraph.Clear(Color.White)
+        Try
+            ' A new Bitmap starts fully transparent, and JPEG has no alpha channel, so without this
+            ' clear the background would come out black.
+            tmpgraph.Clear(Color.White)
 
-        ' The origin is 0,0 here rather than the print margins, so the drawing fills the bitmap
-        ' edge to edge.
-        DisegnaDr(tmpgraph, New Rectangle(0, 0, bm.Width, bm.Height))
-        bm.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
-        bm.Dispose()
+            ' The origin is 0,0 here rather than the print margins, so the drawing fills the bitmap
+            ' edge to edge.
+            DisegnaDr(tmpgraph, New Rectangle(0, 0, bm.Width, bm.Height))
+            bm.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
+        Finally
+            tmpgraph.Dispose()
+            bm.Dispose()
+        End Try
 
     End Sub
 
@@ -363,11 +367,15 @@ Partial Public Class RiepilogoSpt
         sz = fogliofi.AutoScrollMinSize
         bm = New Bitmap(sz.Width, fogliofi.AutoScrollMinSize.Height)
         tmpgraph = Graphics.FromImage(bm)
-        tmpgraph.Clear(Color.White)
+        Try
+            tmpgraph.Clear(Color.White)
 
-        DisegnaFi(tmpgraph, New Rectangle(0, 0, bm.Width, bm.Height))
-        bm.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
-        bm.Dispose()
+            DisegnaFi(tmpgraph, New Rectangle(0, 0, bm.Width, bm.Height))
+            bm.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
+        Finally
+            tmpgraph.Dispose()
+            bm.Dispose()
+        End Try
 
     End Sub
     Private Sub SalvaDisegnoE(ByVal nf As String)
@@ -379,11 +387,15 @@ Partial Public Class RiepilogoSpt
         sz = foglioe.AutoScrollMinSize
         bm = New Bitmap(sz.Width, foglioe.AutoScrollMinSize.Height)
         tmpgraph = Graphics.FromImage(bm)
-        tmpgraph.Clear(Color.White)
+        Try
+            tmpgraph.Clear(Color.White)
 
-        DisegnaE(tmpgraph, New Rectangle(0, 0, bm.Width, bm.Height))
-        bm.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
-        bm.Dispose()
+            DisegnaE(tmpgraph, New Rectangle(0, 0, bm.Width, bm.Height))
+            bm.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
+        Finally
+            tmpgraph.Dispose()
+            bm.Dispose()
+        End Try
 
     End Sub
 
@@ -396,11 +408,15 @@ Partial Public Class RiepilogoSpt
         sz = foglioeu.AutoScrollMinSize
         bm = New Bitmap(sz.Width, foglioeu.AutoScrollMinSize.Height)
         tmpgraph = Graphics.FromImage(bm)
-        tmpgraph.Clear(Color.White)
+        Try
+            tmpgraph.Clear(Color.White)
 
-        DisegnaEu(tmpgraph, New Rectangle(0, 0, bm.Width, bm.Height))
-        bm.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
-        bm.Dispose()
+            DisegnaEu(tmpgraph, New Rectangle(0, 0, bm.Width, bm.Height))
+            bm.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
+        Finally
+            tmpgraph.Dispose()
+            bm.Dispose()
+        End Try
 
     End Sub
 
@@ -413,11 +429,15 @@ Partial Public Class RiepilogoSpt
         sz = fogliog.AutoScrollMinSize
         bm = New Bitmap(sz.Width, fogliog.AutoScrollMinSize.Height)
         tmpgraph = Graphics.FromImage(bm)
-        tmpgraph.Clear(Color.White)
+        Try
+            tmpgraph.Clear(Color.White)
 
-        DisegnaG(tmpgraph, New Rectangle(0, 0, bm.Width, bm.Height))
-        bm.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
-        bm.Dispose()
+            DisegnaG(tmpgraph, New Rectangle(0, 0, bm.Width, bm.Height))
+            bm.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
+        Finally
+            tmpgraph.Dispose()
+            bm.Dispose()
+        End Try
 
     End Sub
 
@@ -430,11 +450,15 @@ Partial Public Class RiepilogoSpt
         sz = fogliocu.AutoScrollMinSize
         bm = New Bitmap(sz.Width, fogliocu.AutoScrollMinSize.Height)
         tmpgraph = Graphics.FromImage(bm)
-        tmpgraph.Clear(Color.White)
+        Try
+            tmpgraph.Clear(Color.White)
 
-        DisegnaCu(tmpgraph, New Rectangle(0, 0, bm.Width, bm.Height))
-        bm.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
-        bm.Dispose()
+            DisegnaCu(tmpgraph, New Rectangle(0, 0, bm.Width, bm.Height))
+            bm.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
+        Finally
+            tmpgraph.Dispose()
+            bm.Dispose()
+        End Try
 
     End Sub
     Private Sub SalvaDisegnoM(ByVal nf As String)
@@ -446,11 +470,15 @@ Partial Public Class RiepilogoSpt
         sz = fogliom.AutoScrollMinSize
         bm = New Bitmap(sz.Width, fogliom.AutoScrollMinSize.Height)
         tmpgraph = Graphics.FromImage(bm)
-        tmpgraph.Clear(Color.White)
+        Try
+            tmpgraph.Clear(Color.White)
 
-        DisegnaM(tmpgraph, New Rectangle(0, 0, bm.Width, bm.Height))
-        bm.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
-        bm.Dispose()
+            DisegnaM(tmpgraph, New Rectangle(0, 0, bm.Width, bm.Height))
+            bm.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
+        Finally
+            tmpgraph.Dispose()
+            bm.Dispose()
+        End Try
 
     End Sub
     Private Sub SalvaDisegnoLiq(ByVal nf As String)
@@ -462,11 +490,15 @@ Partial Public Class RiepilogoSpt
         sz = foglioliq.AutoScrollMinSize
         bm = New Bitmap(sz.Width, foglioliq.AutoScrollMinSize.Height)
         tmpgraph = Graphics.FromImage(bm)
-        tmpgraph.Clear(Color.White)
+        Try
+            tmpgraph.Clear(Color.White)
 
-        DisegnaLiq(tmpgraph, New Rectangle(0, 0, bm.Width, bm.Height))
-        bm.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
-        bm.Dispose()
+            DisegnaLiq(tmpgraph, New Rectangle(0, 0, bm.Width, bm.Height))
+            bm.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
+        Finally
+            tmpgraph.Dispose()
+            bm.Dispose()
+        End Try
 
     End Sub
 
@@ -479,11 +511,15 @@ Partial Public Class RiepilogoSpt
         sz = fogliovs.AutoScrollMinSize
         bm = New Bitmap(sz.Width, fogliovs.AutoScrollMinSize.Height)
         tmpgraph = Graphics.FromImage(bm)
-        tmpgraph.Clear(Color.White)
+        Try
+            tmpgraph.Clear(Color.White)
 
-        DisegnaVs2(tmpgraph, New Rectangle(0, 0, bm.Width, bm.Height))
-        bm.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
-        bm.Dispose()
+            DisegnaVs2(tmpgraph, New Rectangle(0, 0, bm.Width, bm.Height))
+            bm.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
+        Finally
+            tmpgraph.Dispose()
+            bm.Dispose()
+        End Try
 
     End Sub
 
@@ -496,11 +532,15 @@ Partial Public Class RiepilogoSpt
         sz = foglioaddens.AutoScrollMinSize
         bm = New Bitmap(sz.Width, foglioaddens.AutoScrollMinSize.Height)
         tmpgraph = Graphics.FromImage(bm)
-        tmpgraph.Clear(Color.White)
+        Try
+            tmpgraph.Clear(Color.White)
 
-        DisegnaAddens(tmpgraph, New Rectangle(0, 0, bm.Width, bm.Height))
-        bm.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
-        bm.Dispose()
+            DisegnaAddens(tmpgraph, New Rectangle(0, 0, bm.Width, bm.Height))
+            bm.Save(nf, System.Drawing.Imaging.ImageFormat.Jpeg)
+        Finally
+            tmpgraph.Dispose()
+            bm.Dispose()
+        End Try
 
     End Sub
 
