@@ -348,7 +348,7 @@ Partial Public Class RiepilogoSpt
         End If
 
         totRow = gs_numris + 2
-        totCol = 2
+        totCol = 1
         totCol = totCol + 1             ' colonna 1: dense con Nspt
         totCol = totCol + 1             ' colonna 1: dense con raccomandazioni
 
