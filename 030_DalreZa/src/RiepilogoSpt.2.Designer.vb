@@ -153,6 +153,11 @@ Partial Public Class RiepilogoSpt
             R = New RectangleF(rQuote.X, rQuote.Bottom, rTitolo.Width, 200)
             g.DrawString("Calcoli non eseguiti", F, Brushes.Red, R, sf)
             g.DrawRectangle(PenLine, Rectangle.Round(R))
+            TitleBrush.Dispose()
+            PenContour.Dispose()
+            PenLine.Dispose()
+            F.Dispose()
+            sf.Dispose()
             Exit Sub
         End If
 
@@ -191,6 +196,7 @@ Partial Public Class RiepilogoSpt
         '---------------------------------------------------------------------------------
 
         ReDim ValeurZ(gs_numris)
+        ABrush.Dispose()
         ABrush = New SolidBrush(Color.FromArgb(255, 255, 186, 166))
         For IJspt = 0 To gs_numris - 1
             R = New RectangleF(rHora.Left, rHora.Top + (IJspt * AlturaLine), rHora.Width, AlturaLine)
@@ -215,6 +221,7 @@ Partial Public Class RiepilogoSpt
         ReDim Somma(IJspt)
 
         If (gs_spt_eu_stroud = True) Then
+            ABrush.Dispose()
             ABrush = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
             For IJspt = 0 To gs_numris - 1
                 R = New RectangleF(rstra.Left, rstra.Top + (IJspt * AlturaLine), rstra.Width, AlturaLine)
@@ -249,11 +256,12 @@ Partial Public Class RiepilogoSpt
         For IJspt = 0 To gs_nrostr - 1
             ValeurZstr(IJspt) = 0
             StrNSpt(IJspt) = 0
-            ValeurZ(IJspt) = 0
+            If IJspt <= UBound(ValeurZ) Then ValeurZ(IJspt) = 0
             Nfld = 0
         Next IJspt
 
 
+        ABrush.Dispose()
         ABrush = New SolidBrush(Color.FromArgb(255, 255, 220, 210))
         For IJspt = 0 To gs_numris - 1
 
@@ -293,23 +301,23 @@ Partial Public Class RiepilogoSpt
                 End If
 
                 MediaSpt(VZstr) = MediaSpt(VZstr) + 1
+            End If
 
-                If (IJspt = gs_numris - 1) Then
+            If (IJspt = gs_numris - 1) Then
 
-                    Nfld = Nfld + MediaSpt(VZstr)
+                Nfld = Nfld + MediaSpt(VZstr)
 
-                    R = New RectangleF(rgrafico.Left, rgrafico.Top + ((Nfld - MediaSpt(VZstr)) * AlturaLine), rgrafico.Width, AlturaLine * MediaSpt(VZstr))
-                    If (VZstr Mod 2) <> 0 Then g.FillRectangle(ABrush, R)
+                R = New RectangleF(rgrafico.Left, rgrafico.Top + ((Nfld - MediaSpt(VZstr)) * AlturaLine), rgrafico.Width, AlturaLine * MediaSpt(VZstr))
+                If (VZstr Mod 2) <> 0 Then g.FillRectangle(ABrush, R)
 
-                    If (ValeurZstr(VZstr) <> 0) Then
-                        g.DrawString(String.Format("{0:N0}", ValeurZstr(VZstr) / StrNSpt(VZstr)), F, TitleBrush, R, sf)
-                    Else
-                        g.DrawString(0, F, TitleBrush, R, sf)
-                    End If
-
-                    g.DrawRectangle(PenLine, Rectangle.Round(R))
-
+                If (ValeurZstr(VZstr) <> 0) Then
+                    g.DrawString(String.Format("{0:N0}", ValeurZstr(VZstr) / StrNSpt(VZstr)), F, TitleBrush, R, sf)
+                Else
+                    g.DrawString(0, F, TitleBrush, R, sf)
                 End If
+
+                g.DrawRectangle(PenLine, Rectangle.Round(R))
+
             End If
 
         Next IJspt
@@ -322,6 +330,8 @@ Partial Public Class RiepilogoSpt
         PenContour.Dispose()
         PenLine.Dispose()
         F.Dispose()
+        ABrush.Dispose()
+        sf.Dispose()
     End Sub
 
     Private Sub DisegnaVs2(ByVal g As Graphics, ByVal rf As Rectangle)
@@ -457,7 +467,11 @@ Partial Public Class RiepilogoSpt
         g.DrawRectangle(PenLine, rQuote)
 
         R = New RectangleF(rAlpha.X, rAlpha.Y, rAlpha.Width, rAlpha.Height)
-        g.DrawString("Nspt", F, TitleBrush, R, sf)
+        If (gs_punpro = TipoProva.spt) Then
+            g.DrawString("Nspt", F, TitleBrush, R, sf)
+        ElseIf (gs_punpro = TipoProva.dp) Then
+            g.DrawString("Ndp", F, TitleBrush, R, sf)
+        End If
         g.DrawRectangle(PenLine, rAlpha)
 
         R = New RectangleF(rSubTitle.X, rSubTitle.Y, rSubTitle.Width, rSubTitle.Height)
@@ -480,6 +494,11 @@ Partial Public Class RiepilogoSpt
             R = New RectangleF(rQuote.X, rQuote.Bottom, rTitolo.Width, 200)
             g.DrawString("Calcoli non eseguiti", F, Brushes.Red, R, sf)
             g.DrawRectangle(PenLine, Rectangle.Round(R))
+            TitleBrush.Dispose()
+            PenContour.Dispose()
+            PenLine.Dispose()
+            F.Dispose()
+            sf.Dispose()
             Exit Sub
         End If
 
@@ -519,6 +538,7 @@ Partial Public Class RiepilogoSpt
         '---------------------------------------------------------------------------------
 
         ReDim ValeurZ(gs_numris)
+        ABrush.Dispose()
         ABrush = New SolidBrush(Color.FromArgb(255, 255, 186, 166))
         For IJspt = 0 To gs_numris - 1
             R = New RectangleF(rHora.Left, rHora.Top + (IJspt * AlturaLine), rHora.Width, AlturaLine)
@@ -540,6 +560,7 @@ Partial Public Class RiepilogoSpt
         '---------------------------------------------------------------------------------
 
         If (gs_spt_vs_ohtgot = True) Then
+            ABrush.Dispose()
             ABrush = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
             For IJspt = 0 To gs_numris - 1
                 R = New RectangleF(rdes.Left, rdes.Top + (IJspt * AlturaLine), rdes.Width, AlturaLine)
@@ -565,6 +586,7 @@ Partial Public Class RiepilogoSpt
         '---------------------------------------------------------------------------------
 
         If (gs_spt_vs_yosmot = True) Then
+            ABrush.Dispose()
             ABrush = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
             For IJspt = 0 To gs_numris - 1
                 R = New RectangleF(rtxt.Left, rtxt.Top + (IJspt * AlturaLine), rtxt.Width, AlturaLine)
@@ -588,6 +610,7 @@ Partial Public Class RiepilogoSpt
         'Media
         '---------------------------------------------------------------------------------
 
+        ABrush.Dispose()
         ABrush = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
         For IJspt = 0 To gs_numris - 1
             R = New RectangleF(rgrafico.Left, rgrafico.Top + (IJspt * AlturaLine), rgrafico.Width, AlturaLine)
@@ -617,11 +640,12 @@ Partial Public Class RiepilogoSpt
         For IJspt = 0 To gs_nrostr - 1
             ValeurZstr(IJspt) = 0
             StrNSpt(IJspt) = 0
-            ValeurZ(IJspt) = 0
+            If IJspt <= UBound(ValeurZ) Then ValeurZ(IJspt) = 0
             Nfld = 0
         Next IJspt
 
 
+        ABrush.Dispose()
         ABrush = New SolidBrush(Color.FromArgb(255, 255, 220, 210))
         For IJspt = 0 To gs_numris - 1
 
@@ -660,24 +684,24 @@ Partial Public Class RiepilogoSpt
                     StrNSpt(NN) = StrNSpt(NN) + 1
                 End If
                 MediaSpt(NN) = MediaSpt(NN) + 1
+            End If
 
 
-                If (IJspt = gs_numris - 1) Then
+            If (IJspt = gs_numris - 1) Then
 
-                    Nfld = Nfld + MediaSpt(NN)
+                Nfld = Nfld + MediaSpt(NN)
 
-                    R = New RectangleF(rMediaStr.Left, rMediaStr.Top + ((Nfld - MediaSpt(NN)) * AlturaLine), rMediaStr.Width, AlturaLine * MediaSpt(NN))
-                    If (NN Mod 2) <> 0 Then g.FillRectangle(ABrush, R)
+                R = New RectangleF(rMediaStr.Left, rMediaStr.Top + ((Nfld - MediaSpt(NN)) * AlturaLine), rMediaStr.Width, AlturaLine * MediaSpt(NN))
+                If (NN Mod 2) <> 0 Then g.FillRectangle(ABrush, R)
 
-                    If (ValeurZstr(NN) <> 0) Then
-                        g.DrawString(String.Format("{0:N2}", ValeurZstr(NN) / StrNSpt(NN)), F, TitleBrush, R, sf)
-                    Else
-                        g.DrawString(0, F, TitleBrush, R, sf)
-                    End If
-
-                    g.DrawRectangle(PenLine, Rectangle.Round(R))
-
+                If (ValeurZstr(NN) <> 0) Then
+                    g.DrawString(String.Format("{0:N2}", ValeurZstr(NN) / StrNSpt(NN)), F, TitleBrush, R, sf)
+                Else
+                    g.DrawString(0, F, TitleBrush, R, sf)
                 End If
+
+                g.DrawRectangle(PenLine, Rectangle.Round(R))
+
             End If
         Next IJspt
 
@@ -691,6 +715,8 @@ Partial Public Class RiepilogoSpt
         PenContour.Dispose()
         PenLine.Dispose()
         F.Dispose()
+        ABrush.Dispose()
+        sf.Dispose()
 
     End Sub
 
