@@ -278,7 +278,11 @@ Partial Public Class RiepilogoSpt
         g.DrawRectangle(hpenstr, rstr)
 
         rretit = New RectangleF(rnom.X, rnom.Y, rnom.Width, rnom.Height)
-        g.DrawString("Nspt", hfont, hbr, rretit, sf)
+        If gs_punpro = TipoProva.spt Then
+            g.DrawString("Nspt", hfont, hbr, rretit, sf)
+        ElseIf gs_punpro = TipoProva.dp Then
+            g.DrawString("Ndp", hfont, hbr, rretit, sf)
+        End If
         g.DrawRectangle(hpenstr, rnom)
 
         rretit = New RectangleF(rcsc.X, rcsc.Y, rcsc.Width, rcsc.Height)
@@ -319,6 +323,11 @@ Partial Public Class RiepilogoSpt
             rretit = New RectangleF(rstr.X, rstr.Bottom, rtitolo.Width, 200)
             g.DrawString("Calcoli non eseguiti", hfont, Brushes.Red, rretit, sf)
             g.DrawRectangle(hpenstr, Rectangle.Round(rretit))
+            hbr.Dispose()
+            hpen.Dispose()
+            hpenstr.Dispose()
+            hfont.Dispose()
+            sf.Dispose()
             Exit Sub
         End If
 
@@ -345,6 +354,7 @@ Partial Public Class RiepilogoSpt
         ' ReDim gives an upper bound of gs_numris, so there are gs_numris + 1 slots; only the
         ' first gs_numris are filled here.
         ReDim nomedia(gs_numris)
+        bg.Dispose()
         bg = New SolidBrush(Color.FromArgb(255, 255, 186, 166))
         'Ciclo Sui numeri delle prove
         For i = 0 To gs_numris - 1
@@ -363,6 +373,7 @@ Partial Public Class RiepilogoSpt
         Next i
 
         If gs_spt_dr_skempt = True Then
+            bg.Dispose()
             bg = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
             For i = 0 To gs_numris - 1
                 'definisco il rettangolo della correzione di Skempt
@@ -377,6 +388,7 @@ Partial Public Class RiepilogoSpt
         End If
 
         If gs_spt_dr_gibhol = True Then
+            bg.Dispose()
             bg = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
             For i = 0 To gs_numris - 1
                 'definisco il rettangolo della correzione di Gibbs & Holts
@@ -391,6 +403,7 @@ Partial Public Class RiepilogoSpt
         End If
 
         If gs_spt_dr_meyerh = True Then
+            bg.Dispose()
             bg = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
             For i = 0 To gs_numris - 1
                 'definisco il rettangolo della correzione di Meyerhof
@@ -405,6 +418,7 @@ Partial Public Class RiepilogoSpt
         End If
 
         If gs_spt_dr_bazara = True Then
+            bg.Dispose()
             bg = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
             For i = 0 To gs_numris - 1
                 'definisco il rettangolo della correzione di Bazaraa
@@ -419,6 +433,7 @@ Partial Public Class RiepilogoSpt
         End If
 
         If gs_spt_dr_cubish = True Then
+            bg.Dispose()
             bg = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
             For i = 0 To gs_numris - 1
                 'definisco il rettangolo della correzione di Cubrinowski & Ichiara
@@ -433,6 +448,7 @@ Partial Public Class RiepilogoSpt
         End If
 
         If gs_spt_dr_scmeze = True Then
+            bg.Dispose()
             bg = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
             For i = 0 To gs_numris - 1
                 'definisco il rettangolo della correzione di Schultze & Mezembach
@@ -447,6 +463,7 @@ Partial Public Class RiepilogoSpt
         End If
 
         ' The mean column has no on/off flag and is always drawn.
+        bg.Dispose()
         bg = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
         For i = 0 To gs_numris - 1
             'definisco il rettangolo del MEDIO
@@ -460,10 +477,11 @@ Partial Public Class RiepilogoSpt
         For i = 0 To gs_nrostr - 1
             str(i) = 0
             c(i) = 0
-            nomedia(i) = 0
+            If i <= UBound(nomedia) Then nomedia(i) = 0
             ss1 = 0
         Next i
 
+        bg.Dispose()
         bg = New SolidBrush(Color.FromArgb(255, 255, 220, 210))
         For i = 0 To gs_numris - 1
 
@@ -507,25 +525,27 @@ Partial Public Class RiepilogoSpt
                     c(big) = c(big) + 1
                 End If
                 c1(big) = c1(big) + 1
-                ' Nothing follows the last layer to close it, so it is drawn on the last row.
-                If i = gs_numris - 1 Then
-                    ss1 = ss1 + c1(big)
-                    'definisco il rettangolo della MEDIA STRATO
-                    rs = New RectangleF(rgmedst.Left, rgmedst.Top + ((ss1 - c1(big)) * rh), rgmedst.Width, rh * c1(big))
-                    If big Mod 2 <> 0 Then g.FillRectangle(bg, rs)
-                    If str(big) <> 0 Then
-                        g.DrawString((String.Format("{0:N0}", (str(big) / c(big)))), hfont, hbr, rs, sf)
-                    Else : g.DrawString(0, hfont, hbr, rs, sf)
-                    End If
-                    g.DrawRectangle(hpenstr, Rectangle.Round(rs))
+            End If
+            ' Nothing follows the last layer to close it, so it is drawn on the last row.
+            If i = gs_numris - 1 Then
+                ss1 = ss1 + c1(big)
+                'definisco il rettangolo della MEDIA STRATO
+                rs = New RectangleF(rgmedst.Left, rgmedst.Top + ((ss1 - c1(big)) * rh), rgmedst.Width, rh * c1(big))
+                If big Mod 2 <> 0 Then g.FillRectangle(bg, rs)
+                If str(big) <> 0 Then
+                    g.DrawString((String.Format("{0:N0}", (str(big) / c(big)))), hfont, hbr, rs, sf)
+                Else : g.DrawString(0, hfont, hbr, rs, sf)
                 End If
+                g.DrawRectangle(hpenstr, Rectangle.Round(rs))
             End If
         Next i
 
+        bg.Dispose()
         hbr.Dispose()
         hpen.Dispose()
         hpenstr.Dispose()
         hfont.Dispose()
+        sf.Dispose()
 
     End Sub
 
