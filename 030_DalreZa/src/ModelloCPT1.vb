@@ -277,9 +277,9 @@ Partial Public Class ModelloCPT1
     End Sub
 
     Private Sub SalvaDisegno(ByVal nf As String)
-        ' Unlike the clipboard copy, only the panel's current size is saved, starting from the top
-        ' of the drawing.
-        Dim immagine As New Bitmap(Me.foglio.Width, Me.foglio.Height)
+        ' Like the clipboard copy, the whole scroll area is saved, starting from the top of the
+        ' drawing.
+        Dim immagine As New Bitmap(Me.foglio.AutoScrollMinSize.Width, Me.foglio.AutoScrollMinSize.Height)
         Dim imgGrafica As Graphics
 
         imgGrafica = Graphics.FromImage(immagine)

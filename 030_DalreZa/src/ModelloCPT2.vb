@@ -224,8 +224,8 @@ Public Class ModelloCPT2
         Dim bmp As Bitmap
         Dim gdi As Graphics
 
-        ' This image has the panel's current size, unlike the clipboard copy.
-        bmp = New Bitmap(foglio.Width, foglio.Height)
+        ' This image has the full scroll size, like the clipboard copy.
+        bmp = New Bitmap(foglio.AutoScrollMinSize.Width, foglio.AutoScrollMinSize.Height)
         gdi = Graphics.FromImage(bmp)
         gdi.Clear(Color.White)
 

@@ -133,8 +133,8 @@ Public Class ModelloDP1
     Private Sub SalvaDisegno(ByVal nf As String)
         Dim img As Bitmap
         Dim grafico As Graphics
-        ' The image has the panel size, not AutoScrollMinSize, so anything beyond it is not saved.
-        img = New Bitmap(foglio.Width, foglio.Height)
+        ' The image has AutoScrollMinSize, like the clipboard copy, so the whole drawing is saved.
+        img = New Bitmap(foglio.AutoScrollMinSize.Width, foglio.AutoScrollMinSize.Height)
         grafico = Graphics.FromImage(img)
         Try
             grafico.Clear(Color.White)

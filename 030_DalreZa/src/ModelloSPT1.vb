@@ -99,7 +99,7 @@ Public Class ModelloSPT1
     End Sub
     Private Sub SalvaDisegno(ByVal nf As String)
         Dim bm As Bitmap, g As Graphics
-        bm = New Bitmap(foglio.Width, foglio.Height)
+        bm = New Bitmap(foglio.AutoScrollMinSize.Width, foglio.AutoScrollMinSize.Height)
         g = Graphics.FromImage(bm)
         Try
             g.Clear(Color.White)
