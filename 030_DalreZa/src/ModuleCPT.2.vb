@@ -33,7 +33,7 @@ Partial Module ModuleCPT
         ' or NaN instead of failing.
         If tensv <= 0 Then Throw New Exception("Tensione verticale efficace negativa!")
         tensv = tensv * 0.0101971
-        CptDrSchmertmann = -97.8 + 36.6 * Math.Log(qc) - 26.9 * Math.Log(tensv)
+        CptDrSchmertmann = Math.Max(-1.0, -97.8 + 36.6 * Math.Log(qc) - 26.9 * Math.Log(tensv))
         ' Assigning to the Integer function name rounds, and without these early returns that
         ' rounded value is what leaves the function.
         If CptDrSchmertmann > 100 Then Return 100
@@ -54,7 +54,7 @@ Partial Module ModuleCPT
         ' The check must come before the square root and log, which would otherwise give NaN or
         ' Infinity.
         If tensv <= 0 Then Throw New Exception("Tensione verticale efficace negativa!")
-        CptDrLancellotta = 68 * (Math.Log10(qc * 1000 / (Math.Sqrt(100 * tensv))) - 1)
+        CptDrLancellotta = Math.Max(-1.0, 68 * (Math.Log10(qc * 1000 / (Math.Sqrt(100 * tensv))) - 1))
         If CptDrLancellotta > 100 Then Return 100
         If CptDrLancellotta < 0 Then Return 0
     End Function
@@ -472,11 +472,11 @@ Partial Module ModuleCPT
                 If gs_OCR(coworsif) = 1 Then
                     ' Example: qc 10 and stress 100 give 14.4 + 4.8*4.625 - 4.5*0.0195 = 36.5,
                     ' returned as 37. With OCR not equal to 1 the result is 38.
-                    CptFiDurMitc = 14.4 + 4.8 * Math.Log(qc) - 4.5 * Math.Log(tensv)
+                    CptFiDurMitc = Math.Max(-1.0, 14.4 + 4.8 * Math.Log(qc) - 4.5 * Math.Log(tensv))
                     If CptFiDurMitc < 0 Then CptFiDurMitc = 0
                     Return CptFiDurMitc
                 Else
-                    CptFiDurMitc = 14.4 + 4.8 * Math.Log(qc) - 4.5 * Math.Log(tensv) + 1.5
+                    CptFiDurMitc = Math.Max(-1.0, 14.4 + 4.8 * Math.Log(qc) - 4.5 * Math.Log(tensv) + 1.5)
                     If CptFiDurMitc < 0 Then CptFiDurMitc = 0
                     Return CptFiDurMitc
                 End If
@@ -513,11 +513,11 @@ Partial Module ModuleCPT
                 If gs_OCR(coworsif) = 1 Then
                     ' Example: qc 10 and stress 100 give a ratio of 100, and 9.8 + 4.96*4.605 =
                     ' 32.6, returned as 33.
-                    CptFiCaquot = 9.8 + 4.96 * Math.Log(qc / tensv)
+                    CptFiCaquot = Math.Max(-1.0, 9.8 + 4.96 * Math.Log(qc / tensv))
                     If CptFiCaquot < 0 Then CptFiCaquot = 0
                     Return CptFiCaquot
                 Else
-                    CptFiCaquot = 9.8 + 4.96 * Math.Log(qc / tensv) + 1.5
+                    CptFiCaquot = Math.Max(-1.0, 9.8 + 4.96 * Math.Log(qc / tensv) + 1.5)
                     If CptFiCaquot < 0 Then CptFiCaquot = 0
                     Return CptFiCaquot
                 End If
@@ -556,11 +556,11 @@ Partial Module ModuleCPT
                 gs_cpt_fikoppej_sisab = True
                 If gs_OCR(coworsif) = 1 Then
                     ' Example: ratio 100 gives 5.8 + 5.21*4.605 = 29.8, returned as 30.
-                    CptFiKoppejan = 5.8 + 5.21 * Math.Log(qc / tensv)
+                    CptFiKoppejan = Math.Max(-1.0, 5.8 + 5.21 * Math.Log(qc / tensv))
                     If CptFiKoppejan < 0 Then CptFiKoppejan = 0
                     Return CptFiKoppejan
                 Else
-                    CptFiKoppejan = 5.8 + 5.21 * Math.Log(qc / tensv) + 1.5
+                    CptFiKoppejan = Math.Max(-1.0, 5.8 + 5.21 * Math.Log(qc / tensv) + 1.5)
                     If CptFiKoppejan < 0 Then CptFiKoppejan = 0
                     Return CptFiKoppejan
                 End If
@@ -596,11 +596,11 @@ Partial Module ModuleCPT
                 gs_cpt_fidebeer_sisab = True
                 If gs_OCR(coworsif) = 1 Then
                     ' Example: ratio 100 gives 5.9 + 4.76*4.605 = 27.8, returned as 28.
-                    CptFiDeBeer = 5.9 + 4.76 * Math.Log(qc / tensv)
+                    CptFiDeBeer = Math.Max(-1.0, 5.9 + 4.76 * Math.Log(qc / tensv))
                     If CptFiDeBeer < 0 Then CptFiDeBeer = 0
                     Return CptFiDeBeer
                 Else
-                    CptFiDeBeer = 5.9 + 4.76 * Math.Log(qc / tensv) + 1.5
+                    CptFiDeBeer = Math.Max(-1.0, 5.9 + 4.76 * Math.Log(qc / tensv) + 1.5)
                     If CptFiDeBeer < 0 Then CptFiDeBeer = 0
                     Return CptFiDeBeer
                 End If
