@@ -3490,9 +3490,8 @@ Module ModuleSPT
             tipo.Stile = IScrittore.StileTesto.Grassetto
             scr.InserisciTesto("Pressione neutra " & umis_tens_scritta, tipo)
             scr.TabellaChiudiCella()
-
-            scr.TabellaChiudiRiga()
         End If
+        scr.TabellaChiudiRiga()
 
         For i = 0 To gs_numris - 1
             scr.TabellaApriRiga()
@@ -3517,9 +3516,8 @@ Module ModuleSPT
                 strf = CalcPressNeutra(gs_risz(i)) * umis_tens_moltkPa
                 scr.InserisciTesto(String.Format("{0:N2}", strf))
                 scr.TabellaChiudiCella()
-
-                scr.TabellaChiudiRiga()
             End If
+            scr.TabellaChiudiRiga()
         Next i
 
         scr.TabellaChiudi()
