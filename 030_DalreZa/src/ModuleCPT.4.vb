@@ -289,9 +289,8 @@ Public Sub CreaRelazioneCpt(ByVal scr As IScrittore)
         scr.InserisciTesto("Pressione neutra " & umis_tens_scritta, Testo)
         scr.TabellaChiudiCella()
 
-        scr.TabellaChiudiRiga()
-
     End If
+    scr.TabellaChiudiRiga()
 
     'inserisce la tabella con l'andamento delle pressioni
     For i = 0 To gs_numris - 1
@@ -328,9 +327,8 @@ Public Sub CreaRelazioneCpt(ByVal scr As IScrittore)
             scr.InserisciTesto(String.Format("{0:N3}", stampa))
             scr.TabellaChiudiCella()
 
-            scr.TabellaChiudiRiga()
-
         End If
+        scr.TabellaChiudiRiga()
 
     Next
 
