@@ -158,8 +158,8 @@ Partial Public Module ModuloDisegna
                 For ii = 0 To gs_numris - 1
                     If ii Mod 4 = 0 Then
                         If ii = 0 Then
-                            ' This reads gs_risz(4), so this branch assumes at least five depths.
-                            r = New Drawing.RectangleF(rquotegr.Left, rquotegr.Top + (gs_risz(0) - gs_risz(ii)) * scalax, rquotegr.Width, (gs_risz(ii) - gs_risz(ii + 4)) * scalax)
+                            ' Down to gs_risz(4), or under the last row when there are fewer depths.
+                            r = New Drawing.RectangleF(rquotegr.Left, rquotegr.Top + (gs_risz(0) - gs_risz(ii)) * scalax, rquotegr.Width, (gs_risz(ii) - If(ii + 4 < gs_numris, gs_risz(ii + 4), gs_risz(gs_numris - 1) - gs_pascal)) * scalax)
                         ElseIf ii <> gs_numris - 1 Then
                             ' The band spans four steps, from row ii-3 to row ii+1, placed from
                             ' row ii, so its bottom line falls on the next labelled depth.
@@ -176,8 +176,8 @@ Partial Public Module ModuloDisegna
                 For ii = 0 To gs_numris - 1
                     If ii Mod 5 = 0 Then
                         If ii = 0 Then
-                            ' This reads gs_risz(5), so this branch assumes at least six depths.
-                            r = New Drawing.RectangleF(rquotegr.Left, rquotegr.Top + (gs_risz(0) - gs_risz(ii)) * scalax, rquotegr.Width, (gs_risz(ii) - gs_risz(ii + 5)) * scalax)
+                            ' Down to gs_risz(5), or under the last row when there are fewer depths.
+                            r = New Drawing.RectangleF(rquotegr.Left, rquotegr.Top + (gs_risz(0) - gs_risz(ii)) * scalax, rquotegr.Width, (gs_risz(ii) - If(ii + 5 < gs_numris, gs_risz(ii + 5), gs_risz(gs_numris - 1) - gs_pascal)) * scalax)
                         ElseIf ii <> gs_numris - 1 Then
                             ' Five steps, from row ii-4 to row ii+1, so each labelled band reaches
                             ' the next labelled depth.
@@ -420,7 +420,7 @@ Partial Public Module ModuloDisegna
                 For ii = 0 To gs_numris - 1
                     If ii Mod 4 = 0 Then
                         If ii = 0 Then
-                            r = New Drawing.RectangleF(rquotegr.Left, rquotegr.Top + (gs_risz(0) - gs_risz(ii)) * scalax, rquotegr.Width, (gs_risz(ii) - gs_risz(ii + 4)) * scalax)
+                            r = New Drawing.RectangleF(rquotegr.Left, rquotegr.Top + (gs_risz(0) - gs_risz(ii)) * scalax, rquotegr.Width, (gs_risz(ii) - If(ii + 4 < gs_numris, gs_risz(ii + 4), gs_risz(gs_numris - 1) - gs_pascal)) * scalax)
                         ElseIf ii <> gs_numris - 1 Then
                             r = New Drawing.RectangleF(rquotegr.Left, rquotegr.Top + (gs_risz(0) - gs_risz(ii)) * scalax, rquotegr.Width, (gs_risz(ii - 3) - gs_risz(ii + 1)) * scalax)
                         Else
@@ -434,7 +434,7 @@ Partial Public Module ModuloDisegna
                 For ii = 0 To gs_numris - 1
                     If ii Mod 5 = 0 Then
                         If ii = 0 Then
-                            r = New Drawing.RectangleF(rquotegr.Left, rquotegr.Top + (gs_risz(0) - gs_risz(ii)) * scalax, rquotegr.Width, (gs_risz(ii) - gs_risz(ii + 5)) * scalax)
+                            r = New Drawing.RectangleF(rquotegr.Left, rquotegr.Top + (gs_risz(0) - gs_risz(ii)) * scalax, rquotegr.Width, (gs_risz(ii) - If(ii + 5 < gs_numris, gs_risz(ii + 5), gs_risz(gs_numris - 1) - gs_pascal)) * scalax)
                         ElseIf ii <> gs_numris - 1 Then
                             r = New Drawing.RectangleF(rquotegr.Left, rquotegr.Top + (gs_risz(0) - gs_risz(ii)) * scalax, rquotegr.Width, (gs_risz(ii - 4) - gs_risz(ii + 1)) * scalax)
                         Else

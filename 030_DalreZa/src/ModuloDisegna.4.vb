@@ -187,7 +187,7 @@ Partial Public Module ModuloDisegna
                     ' 1.00 apart.
                     If k Mod 4 = 0 Then
                         If k = 0 Then
-                            rectf = New RectangleF(rb.Left, rb.Top + (gs_risz(0) - gs_risz(k)) * scalav, rb.Width, (gs_risz(k) - gs_risz(k + 4)) * scalav)
+                            rectf = New RectangleF(rb.Left, rb.Top + (gs_risz(0) - gs_risz(k)) * scalav, rb.Width, (gs_risz(k) - If(k + 4 < gs_numris, gs_risz(k + 4), gs_risz(gs_numris - 1) - gs_pascal)) * scalav)
                         ElseIf k <> gs_numris - 1 Then
                             rectf = New RectangleF(rb.Left, rb.Top + (gs_risz(0) - gs_risz(k)) * scalav, rb.Width, (gs_risz(k - 3) - gs_risz(k + 1)) * scalav)
                         Else
@@ -203,7 +203,7 @@ Partial Public Module ModuloDisegna
                     ' Every fifth level is labelled, so a 0.1 step puts labels 0.5 apart.
                     If k Mod 5 = 0 Then
                         If k = 0 Then
-                            rectf = New RectangleF(rb.Left, rb.Top + (gs_risz(0) - gs_risz(k)) * scalav, rb.Width, (gs_risz(k) - gs_risz(k + 5)) * scalav)
+                            rectf = New RectangleF(rb.Left, rb.Top + (gs_risz(0) - gs_risz(k)) * scalav, rb.Width, (gs_risz(k) - If(k + 5 < gs_numris, gs_risz(k + 5), gs_risz(gs_numris - 1) - gs_pascal)) * scalav)
                         ElseIf k <> gs_numris - 1 Then
                             rectf = New RectangleF(rb.Left, rb.Top + (gs_risz(0) - gs_risz(k)) * scalav, rb.Width, (gs_risz(k - 4) - gs_risz(k + 1)) * scalav)
                         Else

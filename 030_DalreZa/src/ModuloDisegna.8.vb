@@ -156,7 +156,7 @@ Partial Public Module ModuloDisegna
                     For i = 0 To gs_numris - 1
                         If i Mod 4 = 0 Then
                             If i = 0 Then
-                                rfTesto = New RectangleF(rfLegenda.Left, rfLegenda.Top + ((gs_risz(0) - gs_risz(i)) * ris), rfLegenda.Width, (gs_risz(i) - gs_risz(i + 4)) * ris)
+                                rfTesto = New RectangleF(rfLegenda.Left, rfLegenda.Top + ((gs_risz(0) - gs_risz(i)) * ris), rfLegenda.Width, (gs_risz(i) - If(i + 4 < gs_numris, gs_risz(i + 4), gs_risz(gs_numris - 1) - gs_pascal)) * ris)
                             ElseIf i <> gs_numris - 1 Then
                                 ' The height from i-3 to i+1 equals four steps when spacing is
                                 ' uniform, like the i = 0 case. It only reads index i+1, which
@@ -177,7 +177,7 @@ Partial Public Module ModuloDisegna
                     For i = 0 To gs_numris - 1
                         If i Mod 5 = 0 Then
                             If i = 0 Then
-                                rfTesto = New RectangleF(rfLegenda.Left, rfLegenda.Top + ((gs_risz(0) - gs_risz(i)) * ris), rfLegenda.Width, (gs_risz(i) - gs_risz(i + 5)) * ris)
+                                rfTesto = New RectangleF(rfLegenda.Left, rfLegenda.Top + ((gs_risz(0) - gs_risz(i)) * ris), rfLegenda.Width, (gs_risz(i) - If(i + 5 < gs_numris, gs_risz(i + 5), gs_risz(gs_numris - 1) - gs_pascal)) * ris)
                             ElseIf i <> gs_numris - 1 Then
                                 rfTesto = New RectangleF(rfLegenda.Left, rfLegenda.Top + ((gs_risz(0) - gs_risz(i)) * ris), rfLegenda.Width, (gs_risz(i - 4) - gs_risz(i + 1)) * ris)
                             Else
@@ -396,7 +396,7 @@ Partial Public Module ModuloDisegna
                     For i = 0 To gs_numris - 1
                         If i Mod 4 = 0 Then
                             If i = 0 Then
-                                rfTesto = New RectangleF(rfMed.Left, rfMed.Top + ((gs_risz(0) - gs_risz(i)) * ris), rfMed.Width, (gs_risz(i) - gs_risz(i + 4)) * ris)
+                                rfTesto = New RectangleF(rfMed.Left, rfMed.Top + ((gs_risz(0) - gs_risz(i)) * ris), rfMed.Width, (gs_risz(i) - If(i + 4 < gs_numris, gs_risz(i + 4), gs_risz(gs_numris - 1) - gs_pascal)) * ris)
                             ElseIf i <> gs_numris - 1 Then
                                 rfTesto = New RectangleF(rfMed.Left, rfMed.Top + ((gs_risz(0) - gs_risz(i)) * ris), rfMed.Width, (gs_risz(i - 3) - gs_risz(i + 1)) * ris)
                             Else
@@ -414,7 +414,7 @@ Partial Public Module ModuloDisegna
                     For i = 0 To gs_numris - 1
                         If i Mod 5 = 0 Then
                             If i = 0 Then
-                                rfTesto = New RectangleF(rfMed.Left, rfMed.Top + ((gs_risz(0) - gs_risz(i)) * ris), rfMed.Width, (gs_risz(i) - gs_risz(i + 5)) * ris)
+                                rfTesto = New RectangleF(rfMed.Left, rfMed.Top + ((gs_risz(0) - gs_risz(i)) * ris), rfMed.Width, (gs_risz(i) - If(i + 5 < gs_numris, gs_risz(i + 5), gs_risz(gs_numris - 1) - gs_pascal)) * ris)
                             ElseIf i <> gs_numris - 1 Then
                                 rfTesto = New RectangleF(rfMed.Left, rfMed.Top + ((gs_risz(0) - gs_risz(i)) * ris), rfMed.Width, (gs_risz(i - 4) - gs_risz(i + 1)) * ris)
                             Else
