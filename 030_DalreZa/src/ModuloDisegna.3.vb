@@ -111,6 +111,7 @@ Partial Public Module ModuloDisegna
             r = New Drawing.RectangleF(rquote.X, rquote.Bottom, rtitolo.Width, 200)
             g.DrawString("Calcoli non eseguiti", fontetesti, Drawing.Brushes.Red, r, stringa)
             g.DrawRectangle(penna, Drawing.Rectangle.Round(r))
+            fontetesti.Dispose() : penna.Dispose() : pennatesti.Dispose() : pennafondo.Dispose() : stringa.Dispose()
             Exit Sub
         End If
 
@@ -258,6 +259,7 @@ Partial Public Module ModuloDisegna
         pennatesti.Dispose()
         pennafondo.Dispose()
         penna.Dispose()
+        stringa.Dispose()
     End Sub
 
     ''' <summary>
@@ -278,6 +280,7 @@ Partial Public Module ModuloDisegna
         rf = New Drawing.Rectangle(0, 0, im.Width, im.Height)
 
         Call DisegnaSptDr(g, rf)
+        g.Dispose()
 
         ' The file is always saved as JPEG, whatever extension nf carries.
         im.Save(nf, Drawing.Imaging.ImageFormat.Jpeg)
@@ -383,6 +386,7 @@ Partial Public Module ModuloDisegna
             r = New Drawing.RectangleF(rquote.X, rquote.Bottom, rtitolo.Width, 200)
             g.DrawString("Calcoli non eseguiti", fontetesti, Drawing.Brushes.Red, r, stringa)
             g.DrawRectangle(penna, Drawing.Rectangle.Round(r))
+            fontetesti.Dispose() : penna.Dispose() : pennatesti.Dispose() : pennafondo.Dispose() : stringa.Dispose()
             Exit Sub
         End If
 
@@ -516,6 +520,7 @@ Partial Public Module ModuloDisegna
         pennatesti.Dispose()
         pennafondo.Dispose()
         penna.Dispose()
+        stringa.Dispose()
     End Sub
 
 End Module

@@ -455,6 +455,7 @@ Partial Public Module ModuloDisegna
         bsfon.Dispose()
         pc.Dispose()
         pq.Dispose()
+        srf.Dispose()
     End Sub
 
 

@@ -353,6 +353,7 @@ Partial Public Module ModuloDisegna
             pen.Dispose()
 
         End If
+        stringform.Dispose()
 
     End Sub
 
@@ -719,6 +720,7 @@ Partial Public Module ModuloDisegna
             pen.Dispose()
 
         End If
+        stringform.Dispose()
 
     End Sub
 
