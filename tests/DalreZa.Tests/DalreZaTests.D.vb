@@ -11,6 +11,7 @@ Partial Public Class DalreZaTests
     ''' and width of its depth column.
     ''' </summary>
     <Theory>
+    <InlineData("SptDr", 185, 38)>
     <InlineData("SptVs", 207, 76)>
     <InlineData("SptLiq", 207, 54)>
     <InlineData("CptDr", 185, 47)>
@@ -36,6 +37,7 @@ Partial Public Class DalreZaTests
             Assert.InRange(gs_numris, 1, If(passo = 0.5, 4, 5))
             Dim nf As String = IO.Path.Combine(m_dir, nome & ".jpg")
             Select Case nome
+                Case "SptDr" : SalvaDisegnoSptDr(nf, 400, 900)
                 Case "SptVs" : SalvaDisegnoSptVs(nf, 400, 900)
                 Case "SptLiq" : SalvaDisegnoSptLiq(nf, 400, 900)
                 Case "CptDr" : SalvaDisegnoCptDr(nf, 400, 900)
