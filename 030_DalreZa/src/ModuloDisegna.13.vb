@@ -132,12 +132,12 @@ Partial Public Module ModuloDisegna
          ElseIf gs_pascal > 0.1 And gs_pascal <= 0.5 Then
             For i = 0 To gs_numris - 1
                ' Only every fourth depth gets a label. With even spacing each band is four steps
-               ' tall, so a step of 0.2 at 50 px per unit gives 40 px. Row 0 reads gs_risz(4), so
-               ' this branch needs at least five depths.
+               ' tall, so a step of 0.2 at 50 px per unit gives 40 px. With fewer than five depths
+               ' the band of row 0 ends at the last depth.
                If i Mod 4 = 0 Then
                   If i = 0 Then
                      rft = New RectangleF(rs.Left, rs.Top + (gs_risz(0) - gs_risz(i)) * f_dis,
-                                          rs.Width, (gs_risz(i) - gs_risz(i + 4)) * f_dis)
+                                          rs.Width, (gs_risz(i) - gs_risz(Math.Min(i + 4, gs_numris - 1))) * f_dis)
                   ElseIf i <> gs_numris - 1 Then
                      rft = New RectangleF(rs.Left, rs.Top + (gs_risz(0) - gs_risz(i)) * f_dis,
                                           rs.Width, (gs_risz(i - 3) - gs_risz(i + 1)) * f_dis)
@@ -154,7 +154,7 @@ Partial Public Module ModuloDisegna
                If i Mod 5 = 0 Then
                   If i = 0 Then
                      rft = New RectangleF(rs.Left, rs.Top + (gs_risz(0) - gs_risz(i)) * f_dis,
-                                          rs.Width, (gs_risz(i) - gs_risz(i + 5)) * f_dis)
+                                          rs.Width, (gs_risz(i) - gs_risz(Math.Min(i + 5, gs_numris - 1))) * f_dis)
                   ElseIf i <> gs_numris - 1 Then
                      rft = New RectangleF(rs.Left, rs.Top + (gs_risz(0) - gs_risz(i)) * f_dis,
                                           rs.Width, (gs_risz(i - 4) - gs_risz(i + 1)) * f_dis)
@@ -340,7 +340,7 @@ Partial Public Module ModuloDisegna
                If i Mod 4 = 0 Then
                   If i = 0 Then
                      rft = New RectangleF(rs.Left, rs.Top + (gs_risz(0) - gs_risz(i)) * f_dis,
-                                          rs.Width, (gs_risz(i) - gs_risz(i + 4)) * f_dis)
+                                          rs.Width, (gs_risz(i) - gs_risz(Math.Min(i + 4, gs_numris - 1))) * f_dis)
                   ElseIf i <> gs_numris - 1 Then
                      rft = New RectangleF(rs.Left, rs.Top + (gs_risz(0) - gs_risz(i)) * f_dis,
                                           rs.Width, (gs_risz(i - 3) - gs_risz(i + 1)) * f_dis)
@@ -357,7 +357,7 @@ Partial Public Module ModuloDisegna
                If i Mod 5 = 0 Then
                   If i = 0 Then
                      rft = New RectangleF(rs.Left, rs.Top + (gs_risz(0) - gs_risz(i)) * f_dis,
-                                          rs.Width, (gs_risz(i) - gs_risz(i + 5)) * f_dis)
+                                          rs.Width, (gs_risz(i) - gs_risz(Math.Min(i + 5, gs_numris - 1))) * f_dis)
                   ElseIf i <> gs_numris - 1 Then
                      rft = New RectangleF(rs.Left, rs.Top + (gs_risz(0) - gs_risz(i)) * f_dis,
                                           rs.Width, (gs_risz(i - 4) - gs_risz(i + 1)) * f_dis)
