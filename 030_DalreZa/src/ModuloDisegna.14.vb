@@ -121,9 +121,9 @@ Partial Public Module ModuloDisegna
                     If ((i Mod 4) = 0) Then
                         'scala verticale 
                         If i = 0 Then
-                            ' The first label's band runs down to row i + 4, so this branch needs
-                            ' at least five results.
-                            r = New System.Drawing.RectangleF(rdati.Left, rdati.Top + (gs_risz(0) - gs_risz(i)) * spk, rdati.Width, (gs_risz(i) - gs_risz(i + 4)) * spk)
+                            ' The first label's band runs down to row i + 4, or to the last row
+                            ' when there are fewer than five results.
+                            r = New System.Drawing.RectangleF(rdati.Left, rdati.Top + (gs_risz(0) - gs_risz(i)) * spk, rdati.Width, (gs_risz(i) - gs_risz(Math.Min(i + 4, gs_numris - 1))) * spk)
                         ElseIf i <> gs_numris - 1 Then
                             ' The band height covers four steps, from row i - 3 to row i + 1,
                             ' while its top stays at row i's depth.
@@ -143,9 +143,9 @@ Partial Public Module ModuloDisegna
                     If ((i Mod 5) = 0) Then
                         'scala verticale 
                         If i = 0 Then
-                            ' The first label's band runs down to row i + 5, so this branch needs
-                            ' at least six results.
-                            r = New System.Drawing.RectangleF(rdati.Left, rdati.Top + (gs_risz(0) - gs_risz(i)) * spk, rdati.Width, (gs_risz(i) - gs_risz(i + 5)) * spk)
+                            ' The first label's band runs down to row i + 5, or to the last row
+                            ' when there are fewer than six results.
+                            r = New System.Drawing.RectangleF(rdati.Left, rdati.Top + (gs_risz(0) - gs_risz(i)) * spk, rdati.Width, (gs_risz(i) - gs_risz(Math.Min(i + 5, gs_numris - 1))) * spk)
                         ElseIf i <> gs_numris - 1 Then
                             r = New System.Drawing.RectangleF(rdati.Left, rdati.Top + (gs_risz(0) - gs_risz(i)) * spk, rdati.Width, (gs_risz(i - 4) - gs_risz(i + 1)) * spk)
                         Else
