@@ -367,12 +367,12 @@ Partial Public Class RiepilogoCpt
                 ' rows.
                 strato(i) = StratoQuota(gs_risz(i))
                 If i = 0 Then
-                    s_prec = 0
+                    s_prec = strato(i)
                     If gs_riscpt_dr_medio(i) > 0 Then
-                        Med(0) += gs_riscpt_dr_medio(i)
-                        nrostrato(0) += 1
+                        Med(s_prec) += gs_riscpt_dr_medio(i)
+                        nrostrato(s_prec) += 1
                     End If
-                    j(0) += 1
+                    j(s_prec) += 1
                 Else
                     ' The layer changed, so the previous layer's cell is closed here before the
                     ' current reading is booked to the new one.
