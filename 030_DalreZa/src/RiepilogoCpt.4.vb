@@ -243,12 +243,12 @@ Partial Public Class RiepilogoCpt
         For m = 0 To gs_numris - 1
             strat(m) = StratoQuota(gs_risz(m))
             If m = 0 Then
-                mxz = 0
+                mxz = CInt(strat(m))
                 If gs_riscpt_G_medio(m) > 0 Then
-                    mcnt(0) = mcnt(0) + gs_riscpt_G_medio(m)
-                    lstr(0) = lstr(0) + 1
+                    mcnt(mxz) = mcnt(mxz) + gs_riscpt_G_medio(m)
+                    lstr(mxz) = lstr(mxz) + 1
                 End If
-                cntr(0) = cntr(0) + 1
+                cntr(mxz) = cntr(mxz) + 1
             Else
                 If strat(m) <> mxz Then
                     tot = tot + cntr(mxz)
@@ -528,12 +528,12 @@ Partial Public Class RiepilogoCpt
         For m = 0 To gs_numris - 1
             strat(m) = StratoQuota(gs_risz(m))
             If m = 0 Then
-                mxz = 0
+                mxz = CInt(strat(m))
                 If gs_riscpt_M_medio(m) > 0 Then
-                    mcnt(0) = mcnt(0) + gs_riscpt_M_medio(m)
-                    lstr(0) = lstr(0) + 1
+                    mcnt(mxz) = mcnt(mxz) + gs_riscpt_M_medio(m)
+                    lstr(mxz) = lstr(mxz) + 1
                 End If
-                cntr(0) = cntr(0) + 1
+                cntr(mxz) = cntr(mxz) + 1
             Else
                 If strat(m) <> mxz Then
                     tot = tot + cntr(mxz)
