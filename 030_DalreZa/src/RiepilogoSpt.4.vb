@@ -279,7 +279,7 @@ Partial Public Class RiepilogoSpt
         For i = 0 To gs_nrostr - 1
             media_str(i) = 0
             num_str(i) = 0
-            qt(i) = 0
+            If i <= UBound(qt) Then qt(i) = 0
             tot_str = 0
         Next
 
@@ -330,22 +330,20 @@ Partial Public Class RiepilogoSpt
                 End If
                 media(hd) = media(hd) + 1
 
-                ' The last layer has no following change to trigger its cell, so it is drawn here.
-                ' With a single result the loop never gets past the i = 0 branch, and no layer
-                ' cell is drawn.
-                If i = gs_numris - 1 Then
-                    tot_str = tot_str + media(hd)
-                    recf = New RectangleF(rmediastrato.Left, rmediastrato.Top + (tot_str - media(hd)) * h, rmediastrato.Width, h * media(hd))
-                    If hd Mod 2 <> 0 Then
-                        g.FillRectangle(oldbrush, recf)
-                    End If
-                    If media_str(hd) <> 0 Then
-                        g.DrawString(String.Format("{0:N0}", media_str(hd) / num_str(hd)), font, brush, recf, drawformat)
-                    Else
-                        g.DrawString(0, font, brush, recf, drawformat)
-                    End If
-                    g.DrawRectangle(pnx, Rectangle.Round(recf))
+            End If
+            ' The last layer has no following change to trigger its cell, so it is drawn here.
+            If i = gs_numris - 1 Then
+                tot_str = tot_str + media(hd)
+                recf = New RectangleF(rmediastrato.Left, rmediastrato.Top + (tot_str - media(hd)) * h, rmediastrato.Width, h * media(hd))
+                If hd Mod 2 <> 0 Then
+                    g.FillRectangle(oldbrush, recf)
                 End If
+                If media_str(hd) <> 0 Then
+                    g.DrawString(String.Format("{0:N0}", media_str(hd) / num_str(hd)), font, brush, recf, drawformat)
+                Else
+                    g.DrawString(0, font, brush, recf, drawformat)
+                End If
+                g.DrawRectangle(pnx, Rectangle.Round(recf))
             End If
         Next
 

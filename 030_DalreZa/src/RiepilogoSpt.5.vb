@@ -347,7 +347,7 @@ Partial Public Class RiepilogoSpt
         For j = 0 To gs_nrostr - 1
             medst(j) = 0
             nvloccolbis(j) = 0
-            spt(j) = 0
+            If j <= UBound(spt) Then spt(j) = 0
             kbis = 0
         Next
         fb = New System.Drawing.SolidBrush(Color.FromArgb(255, 255, 220, 210))
@@ -356,8 +356,7 @@ Partial Public Class RiepilogoSpt
         ' again later would add to its earlier totals and span.
         For j = 0 To gs_numris - 1
             v(j) = StratoQuota(gs_risz(j))
-            ' Row 0 is always booked to layer 0, whatever StratoQuota returns for it. With a
-            ' single row only this branch runs and no layer cell is drawn.
+            ' Row 0 is always booked to layer 0, whatever StratoQuota returns for it.
             If j = 0 Then
                 ikbis = 0
                 ' Only positive averages enter the layer mean, but every row still counts toward
@@ -392,18 +391,18 @@ Partial Public Class RiepilogoSpt
                     nvloccolbis(ikbis) = nvloccolbis(ikbis) + 1
                 End If
                 dst(ikbis) = dst(ikbis) + 1
-                ' The last row closes the layer still open, since no later change of layer will.
-                If j = gs_numris - 1 Then
-                    kbis = kbis + dst(ikbis)
-                    rf1 = New RectangleF(cMediaStr.Left, cMediaStr.Top + (kbis - dst(ikbis)) * dz, cMediaStr.Width, dz * dst(ikbis))
-                    If ikbis Mod 2 Then g.FillRectangle(fb, rf1)
-                    If medst(ikbis) <> 0 Then
-                        g.DrawString(String.Format("{0:N0}", medst(ikbis) / nvloccolbis(ikbis)), fn, fnb, rf1, fr)
-                    Else
-                        g.DrawString(0, fn, fnb, rf1, fr)
-                    End If
-                    g.DrawRectangle(pn, Rectangle.Round(rf1))
+            End If
+            ' The last row closes the layer still open, since no later change of layer will.
+            If j = gs_numris - 1 Then
+                kbis = kbis + dst(ikbis)
+                rf1 = New RectangleF(cMediaStr.Left, cMediaStr.Top + (kbis - dst(ikbis)) * dz, cMediaStr.Width, dz * dst(ikbis))
+                If ikbis Mod 2 Then g.FillRectangle(fb, rf1)
+                If medst(ikbis) <> 0 Then
+                    g.DrawString(String.Format("{0:N0}", medst(ikbis) / nvloccolbis(ikbis)), fn, fnb, rf1, fr)
+                Else
+                    g.DrawString(0, fn, fnb, rf1, fr)
                 End If
+                g.DrawRectangle(pn, Rectangle.Round(rf1))
             End If
         Next
 

@@ -287,7 +287,7 @@ Partial Public Class RiepilogoSpt
         For i = 0 To gs_nrostr - 1
             medio(i) = 0
             conta(i) = 0
-            dbl(i) = 0
+            If i <= UBound(dbl) Then dbl(i) = 0
             cont2 = 0
         Next
 
@@ -351,27 +351,26 @@ Partial Public Class RiepilogoSpt
                 End If
                 conq(prec) = conq(prec) + 1
 
-                ' The last run never meets a layer change, so it is closed here.
-                If i = gs_numris - 1 Then
+            End If
+            ' The last run never meets a layer change, so it is closed here.
+            If i = gs_numris - 1 Then
 
-                    cont2 = cont2 + conq(prec)
+                cont2 = cont2 + conq(prec)
 
-                    drw = New RectangleF(rterzaghi.Left, rterzaghi.Top + ((cont2 - conq(prec)) * hrig), rterzaghi.Width, hrig * conq(prec))
+                drw = New RectangleF(rterzaghi.Left, rterzaghi.Top + ((cont2 - conq(prec)) * hrig), rterzaghi.Width, hrig * conq(prec))
 
-                    If prec Mod 2 <> 0 Then
-                        g.FillRectangle(brushligth, drw)
-                    End If
-
-                    If medio(prec) <> 0 Then
-                        g.DrawString(String.Format("{0:N3}", medio(prec) / conta(prec)), font, brush, drw, sf)
-                    Else
-                        g.DrawString(0, font, brush, drw, sf)
-                    End If
-
-
-                    g.DrawRectangle(penNero, Rectangle.Round(drw))
-
+                If prec Mod 2 <> 0 Then
+                    g.FillRectangle(brushligth, drw)
                 End If
+
+                If medio(prec) <> 0 Then
+                    g.DrawString(String.Format("{0:N3}", medio(prec) / conta(prec)), font, brush, drw, sf)
+                Else
+                    g.DrawString(0, font, brush, drw, sf)
+                End If
+
+
+                g.DrawRectangle(penNero, Rectangle.Round(drw))
 
             End If
 

@@ -255,7 +255,7 @@ Partial Public Class RiepilogoSpt
         For jk = 0 To gs_nrostr - 1
             baa(jk) = 0
             nn(jk) = 0
-            rivv(jk) = 0
+            If jk <= UBound(rivv) Then rivv(jk) = 0
             nrstr = 0
         Next jk
 
@@ -303,21 +303,21 @@ Partial Public Class RiepilogoSpt
 
                 nns(nstr) += 1
 
-                If jk = gs_numris - 1 Then
+            End If
+            If jk = gs_numris - 1 Then
 
-                    nrstr += nns(nstr)
-                    rec = New RectangleF(ir9.Left, ir9.Top + ((nrstr - nns(nstr)) * d), ir9.Width, d * nns(nstr))
+                nrstr += nns(nstr)
+                rec = New RectangleF(ir9.Left, ir9.Top + ((nrstr - nns(nstr)) * d), ir9.Width, d * nns(nstr))
 
-                    If Not (nstr Mod 2) = 0 Then
-                        g.FillRectangle(br, rec)
-                    End If
-                    If baa(nstr) <> 0 Then
-                        g.DrawString(String.Format("{0:N0}", baa(nstr) / nn(nstr)), font, seleniob, rec, ns)
-                    Else
-                        g.DrawString(0, font, seleniob, rec, ns)
-                    End If
-                    g.DrawRectangle(rt, Rectangle.Round(rec))
+                If Not (nstr Mod 2) = 0 Then
+                    g.FillRectangle(br, rec)
                 End If
+                If baa(nstr) <> 0 Then
+                    g.DrawString(String.Format("{0:N0}", baa(nstr) / nn(nstr)), font, seleniob, rec, ns)
+                Else
+                    g.DrawString(0, font, seleniob, rec, ns)
+                End If
+                g.DrawRectangle(rt, Rectangle.Round(rec))
             End If
         Next jk
 

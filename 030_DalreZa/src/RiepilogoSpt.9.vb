@@ -269,7 +269,7 @@ Partial Public Class RiepilogoSpt
             For h = 0 To gs_nrostr - 1
                 ValStr(h) = 0
                 MediaStr(h) = 0
-                ValoreNspt(h) = 0
+                If h <= UBound(ValoreNspt) Then ValoreNspt(h) = 0
                 ss = 0
             Next h
             brushSfondo = New SolidBrush(Color.FromArgb(255, 255, 220, 210))
@@ -318,21 +318,21 @@ Partial Public Class RiepilogoSpt
                     End If
                     ContStr(sp) = ContStr(sp) + 1
 
-                    ' No later layer change will come to close the last open group, so it is drawn
-                    ' here on the final row.
-                    If h = gs_numris - 1 Then
-                        ss = ss + ContStr(sp)
-                        rftmp = New RectangleF(rfValMediaS.Left, rfValMediaS.Top + ((ss - ContStr(sp)) * deltaX), rfValMediaS.Width, deltaX * ContStr(sp))
-                        If sp Mod 2 <> 0 Then g.FillRectangle(brushSfondo, rftmp)
-                        If ValStr(sp) <> 0 Then
-                            g.DrawString(String.Format("{0:N2}", ValStr(sp) / MediaStr(sp)), fnt, brush, rftmp, stringformat)
-                        Else
-                            g.DrawString(CStr(0), fnt, brush, rftmp, stringformat)
-                        End If
-                        g.DrawRectangle(pn, Rectangle.Round(rftmp))
-                    End If
-
                 End If
+                ' No later layer change will come to close the last open group, so it is drawn
+                ' here on the final row.
+                If h = gs_numris - 1 Then
+                    ss = ss + ContStr(sp)
+                    rftmp = New RectangleF(rfValMediaS.Left, rfValMediaS.Top + ((ss - ContStr(sp)) * deltaX), rfValMediaS.Width, deltaX * ContStr(sp))
+                    If sp Mod 2 <> 0 Then g.FillRectangle(brushSfondo, rftmp)
+                    If ValStr(sp) <> 0 Then
+                        g.DrawString(String.Format("{0:N2}", ValStr(sp) / MediaStr(sp)), fnt, brush, rftmp, stringformat)
+                    Else
+                        g.DrawString(CStr(0), fnt, brush, rftmp, stringformat)
+                    End If
+                    g.DrawRectangle(pn, Rectangle.Round(rftmp))
+                End If
+
             Next h
 
             brush.Dispose()
