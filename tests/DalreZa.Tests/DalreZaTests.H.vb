@@ -1,0 +1,100 @@
+Imports DalreZa
+Imports Xunit
+
+Partial Public Class DalreZaTests
+
+    ''' <summary>
+    ''' DarkBlue text pixels in the data row of the last column ("Media strato") of a summary
+    ''' sheet with one result row: the column is found from the black frame of the title box
+    ''' and of the header row (100 px bands with 10 px gaps).
+    ''' </summary>
+    Private Shared Function TestoMediaStrato(ByVal pn As Panel) As Integer
+        Using b As New Bitmap(pn.Width, pn.Height)
+            pn.DrawToBitmap(b, New Rectangle(0, 0, b.Width, b.Height))
+            Dim nero As Func(Of Integer, Integer, Boolean) = Function(x, y) b.GetPixel(x, y).GetBrightness() < 0.2 And b.GetPixel(x, y).B < 60
+            Dim xr As Integer = b.Width - 1
+            While xr > 0 AndAlso Not nero(xr, 60)
+                xr -= 1
+            End While
+            Dim xl As Integer = xr - 3
+            While xl > 0 AndAlso Not nero(xl, 170)
+                xl -= 1
+            End While
+            Dim n As Integer = 0
+            For x As Integer = xl + 3 To xr - 3
+                For y As Integer = 225 To 315
+                    Dim c As Color = b.GetPixel(x, y)
+                    If c.B > 100 And c.R < 80 And c.G < 80 Then n += 1
+                Next
+            Next
+            Return n
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' Four layers of 1 m and a 5 m step give a single result row, fewer rows than layers: every
+    ''' summary sheet must still paint and show the layer average of that row.
+    ''' </summary>
+    <Fact>
+    Public Sub Riepiloghi_UnaSolaQuota_DisegnanoLaMediaStrato()
+        ProfiloSpt()
+        gs_nrostr = 4
+        For i As Integer = 1 To 3
+            gs_quosup(i) = -i
+            gs_litolo(i) = gs_litolo(0)
+            gs_punret(i) = gs_punret(0)
+            gs_gamma(i) = gs_gamma(0)
+            gs_OCR(i) = 1
+        Next
+        gs_hultst = 1
+        gs_pascal = 5
+        Elabora()
+        Assert.Equal(1, gs_numris)
+        Using f As New RiepilogoSpt
+            f.Show()
+            f.Size = New Size(1400, 900)
+            ' The Cu sheet draws its header labels inside the body, so it has no header row to
+            ' find the column by.
+            For Each pn As Panel In {f.fogliodr, f.foglioe, f.foglioeu, f.fogliog, f.fogliom, f.foglioliq, f.fogliovs}
+                f.tabcontrol.SelectedTab = CType(pn.Parent, TabPage)
+                Application.DoEvents()
+                Assert.True(TestoMediaStrato(pn) > 5, "media strato non disegnata in " & pn.Name)
+            Next
+        End Using
+        gs_punpro = TipoProva.dp
+        gs_pundp = TipoDP.dpl
+        gs_numdp = 3
+        For i As Integer = 0 To 2
+            gs_zdp(i) = -(i + 1)
+            gs_ndp(i) = 10
+        Next
+        Elabora()
+        Using f As New RiepilogoDP
+            f.Show()
+            f.Size = New Size(1400, 900)
+            Application.DoEvents()
+            Assert.True(TestoMediaStrato(f.foglio) > 5, "media strato non disegnata nel riepilogo D.P.")
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The friction angle table copied for a spreadsheet: the Malcev column holds Malcev's
+    ''' values (29, 27, 26 at -1, -2, -3 m), not Schmertmann 1978's (42, 40, 38).
+    ''' </summary>
+    <Fact>
+    Public Sub RiepilogoSpt_CopiaAngoloDiAttrito_ColonnaMalcev()
+        ProfiloSpt()
+        Elabora()
+        Using f As New RiepilogoSpt
+            f.Show()
+            f.tsb_copiafi.PerformClick()
+        End Using
+        Dim righe() As String = Clipboard.GetText().Replace(vbCr, "").Split(CChar(vbLf))
+        Dim col As Integer = Array.IndexOf(righe(1).Split(CChar(vbTab)), "Malcev")
+        Assert.True(col > 0)
+        For i As Integer = 0 To gs_numris - 1
+            Assert.Equal(CStr(gs_risspt_fi_malcev(i)), righe(i + 2).Split(CChar(vbTab))(col))
+        Next
+    End Sub
+
+End Class
