@@ -16,6 +16,10 @@ Public Class stratigrafia_new
     Dim bk_punret(100) As Integer
     Dim bk_OCR(100) As Double
     Dim bk_hultst As Double
+    ''' <summary>
+    ''' Copies of the per-layer choices, which EliminaStrato and AggiungiStrato move with the layers.
+    ''' </summary>
+    Dim bk_scelte() As Array
     Dim m_pri As Principale
 #End Region
 
@@ -108,7 +112,14 @@ Public Class stratigrafia_new
             bk_OCR(i) = gs_OCR(i)
         Next i
         bk_hultst = gs_hultst
+        bk_scelte = Array.ConvertAll(ScelteStrato(), Function(a) CType(a.Clone, Array))
     End Sub
+
+    Private Function ScelteStrato() As Array()
+        Return New Array() {gs_straip, gs_spt_vs_etageo, gs_spt_dr, gs_spt_fi, gs_spt_e, gs_spt_eu, gs_spt_g, gs_spt_cu, gs_spt_m,
+                            gs_spt_vs, gs_spt_liq, gs_cpt_dr, gs_cpt_fi, gs_cpt_e, gs_cpt_su, gs_cpt_g, gs_cpt_m, gs_cpt_ocr,
+                            gs_cpt_k0, gs_dp_dr, gs_dp_fi, gs_dp_e, gs_dp_cu, gs_dp_m, gs_dp_g, gs_dp_eu, gs_dp_vs}
+    End Function
 
     Private Sub backup_ripristina()
         Dim i As Integer
@@ -122,6 +133,9 @@ Public Class stratigrafia_new
             gs_OCR(i) = bk_OCR(i)
         Next i
         gs_hultst = bk_hultst
+        For i = 0 To bk_scelte.Length - 1
+            Array.Copy(bk_scelte(i), ScelteStrato()(i), bk_scelte(i).Length)
+        Next i
     End Sub
 
     Private Sub AggiornaTabella()
