@@ -128,4 +128,145 @@ Partial Public Class DalreZaTests
         Next
     End Sub
 
+    ''' <summary>
+    ''' A test type chosen before any reading is entered: the main drawing still shows the
+    ''' profile with the empty test data frame.
+    ''' </summary>
+    <Fact>
+    Public Sub DisegnoPrincipale_ProvaSenzaLetture()
+        ProfiloSpt()
+        gs_dati_vis = True
+        Using f As New Principale
+            f.Show()
+            For Each tipo As TipoProva In {TipoProva.cpt, TipoProva.dp, TipoProva.spt}
+                gs_punpro = tipo
+                gs_numcpt = 0
+                gs_numdp = 0
+                gs_numspt = 0
+                f.CadDisegnaTutto(True)
+                Assert.False(f.m_minicad.CadVuoto)
+            Next
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' The Meyerhof column for more than 5% silt plots its own results, also when the method for
+    ''' less than 5% silt is switched off.
+    ''' </summary>
+    <Fact>
+    Public Sub GraficoAngoloAttrito_ColonnaMeyerhofOltre5Limo()
+        ProfiloSpt()
+        gs_spt_fi_meyer1 = False
+        gs_spt_fi_meyer2 = True
+        Elabora()
+        Assert.Equal(33, gs_risspt_fi_meyer2(1))
+        Dim nf As String = IO.Path.Combine(m_dir, "fi.jpg")
+        SalvaDisegnoSptFi_1e2(nf, 1600, 1000)
+        Dim col As Color = MideVan.Col.Arcobaleno15(7, gs_spt_fi_scuro, False)
+        Using b As New Bitmap(nf)
+            Dim trovati As Integer = 0
+            For x As Integer = 0 To b.Width - 1 Step 2
+                For y As Integer = 0 To b.Height - 1 Step 2
+                    Dim c As Color = b.GetPixel(x, y)
+                    If Math.Abs(CInt(c.R) - col.R) < 20 And Math.Abs(CInt(c.G) - col.G) < 20 And Math.Abs(CInt(c.B) - col.B) < 20 Then trovati += 1
+                Next
+            Next
+            Assert.True(trovati > 200, "barre Meyerhof (>5% limo) non disegnate: " & trovati)
+        End Using
+    End Sub
+
+    ''' <summary>
+    ''' A short test computed at a 5 cm step, then again at 50 cm (one label every 4 rows) or 10 cm
+    ''' (every 5 rows), which give fewer depths than one label spans. The first label then covers
+    ''' the whole depth column: no separator may be drawn inside it, as the depths of the 5 cm run
+    ''' would place. The chart is saved at 400 x 900, as in the report; top and larg are the top
+    ''' and width of its depth column.
+    ''' </summary>
+    <Theory>
+    <InlineData("SptDr", 185, 38)>
+    <InlineData("SptVs", 207, 76)>
+    <InlineData("SptLiq", 207, 54)>
+    <InlineData("CptDr", 185, 47)>
+    <InlineData("CptFi", 185, 38)>
+    <InlineData("CptE", 185, 54)>
+    <InlineData("CptG", 185, 48)>
+    <InlineData("CptSu", 185, 63)>
+    Public Sub GraficoConPocheQuote_NessunaLineaNellaColonnaQuote(ByVal nome As String, ByVal top As Integer, ByVal larg As Integer)
+        For Each passo As Double In {0.5, 0.1}
+            ProfiloSpt()
+            gs_hultst = 0.4
+            If nome.StartsWith("Cpt") Then
+                ProfiloCpt()
+                gs_numcpt = 3
+            Else
+                gs_numspt = 1
+                gs_zspt(0) = -0.05
+            End If
+            gs_pascal = 0.05
+            Elabora()
+            gs_pascal = passo
+            Elabora()
+            Assert.InRange(gs_numris, 1, If(passo = 0.5, 4, 5))
+            Dim nf As String = IO.Path.Combine(m_dir, nome & ".jpg")
+            Select Case nome
+                Case "SptDr" : SalvaDisegnoSptDr(nf, 400, 900)
+                Case "SptVs" : SalvaDisegnoSptVs(nf, 400, 900)
+                Case "SptLiq" : SalvaDisegnoSptLiq(nf, 400, 900)
+                Case "CptDr" : SalvaDisegnoCptDr(nf, 400, 900)
+                Case "CptFi" : SalvaDisegnoCptFi(nf, 400, 900)
+                Case "CptE" : SalvaDisegnoCptE(nf, 400, 900)
+                Case "CptG" : SalvaDisegnoCptG(nf, 400, 900)
+                Case "CptSu" : SalvaDisegnoCptSu(nf, 400, 900)
+            End Select
+            ' A separator is a dark line across the column; below the first label it stays blank.
+            Using b As New Bitmap(nf)
+                Dim linee As Integer = 0
+                For x As Integer = 13 To 10 + larg - 3
+                    For y As Integer = top + 25 To 880
+                        Dim c As Color = b.GetPixel(x, y)
+                        If c.R < 150 And c.G < 150 Then linee += 1
+                    Next
+                Next
+                Assert.True(linee < 5, nome & " passo " & passo & ": separatore dentro la colonna (" & linee & ")")
+            End Using
+        Next
+    End Sub
+
+    <Fact>
+    Public Sub ModelloDp_PrimaLetturaMassimaDentroLaColonna()
+        ProfiloSpt()
+        gs_punpro = TipoProva.dp
+        gs_pundp = TipoDP.dpsh
+        ' The first blow count is the largest: the Ndp line must start at the right edge of its
+        ' column, not past it.
+        gs_numdp = 3
+        gs_zdp(0) = -1 : gs_ndp(0) = 30
+        gs_zdp(1) = -2 : gs_ndp(1) = 10
+        gs_zdp(2) = -3 : gs_ndp(2) = 20
+        Using f As New ModelloDP1
+            f.ClientSize = New Size(1200, 900)
+            f.Show()
+            Application.DoEvents()
+            Using b As New Bitmap(f.foglio.Width, f.foglio.Height)
+                f.foglio.DrawToBitmap(b, New Rectangle(0, 0, b.Width, b.Height))
+                ' The Ndp line is drawn in (113, 255, 113). Below the header, the rightmost black
+                ' pixel is the right side of the Ndp column frame.
+                Dim y0 As Integer
+                Using gr As Graphics = f.foglio.CreateGraphics()
+                    y0 = CInt(80 * gr.DpiY / 25.4)
+                End Using
+                Dim linea As Integer = -1, cornice As Integer = -1
+                For x As Integer = 0 To b.Width - 1
+                    For y As Integer = y0 To b.Height - 1
+                        Dim c As Color = b.GetPixel(x, y)
+                        If Math.Abs(c.R - 113) < 30 And c.G > 200 And Math.Abs(c.B - 113) < 30 Then linea = x
+                        If c.R < 60 And c.G < 60 And c.B < 60 Then cornice = x
+                    Next
+                Next
+                Assert.True(linea > 0, "linea Ndp non disegnata")
+                Assert.True(linea <= cornice + 1, "linea Ndp oltre la colonna: " & linea & " > " & cornice)
+            End Using
+        End Using
+    End Sub
+
 End Class
