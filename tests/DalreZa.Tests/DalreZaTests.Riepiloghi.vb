@@ -20,8 +20,9 @@ Partial Public Class DalreZaTests
     End Sub
 
     ''' <summary>
-    ''' Saves the Dr, Fi, E, K0, G, M, Su and OCR sheets of the C.P.T. summary as their toolbar buttons do and
-    ''' returns the pictures. Each sheet ends 10 px from the right with its "Media strato" column.
+    ''' Saves the Dr, Fi, E, K0, G, M, Su and OCR sheets of the C.P.T. summary as their toolbar
+    ''' buttons do and returns the pictures. Each sheet ends 10 px from the right with its "Media
+    ''' strato" column.
     ''' </summary>
     Private Function SalvaRiepiloghiCpt() As List(Of String)
         Dim nomi As New List(Of String)
