@@ -266,18 +266,21 @@ Public Class Risultati_utente
         g.DrawString("Nspt", font, crb, rfs, formatoTestoCentrato)
         g.DrawRectangle(penna, brcc)
         'Intestazione densità relativa
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 133, 213, 170))
         rfs = New RectangleF(rq.X, rq.Y, rq.Width, rq.Height)
         g.FillRectangle(br, rfs)
         g.DrawString("Densità relativa [%]", font, crb, rfs, formatoTestoCentrato)
         g.DrawRectangle(penna, rq)
         'Intestazione angolo di attrito
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 187, 232, 140))
         rfs = New RectangleF(rh.X, rh.Y, rh.Width, rh.Height)
         g.FillRectangle(br, rfs)
         g.DrawString("Angolo d'attrito [gradi]", font, crb, rfs, formatoTestoCentrato)
         g.DrawRectangle(penna, rh)
         'Intestazione modulo elastico
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 220, 243, 122))
         rfs = New RectangleF([me].X, [me].Y, [me].Width, [me].Height)
         g.FillRectangle(br, rfs)
@@ -286,36 +289,42 @@ Public Class Risultati_utente
         g.DrawString("Modulo elastico " & umis_tens_scritta, font, crb, rfs, formatoTestoCentrato)
         g.DrawRectangle(penna, [me])
         'Intestazione modulo di taglio
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 255, 255, 102))
         rfs = New RectangleF(mos.X, mos.Y, mos.Width, mos.Height)
         g.FillRectangle(br, rfs)
         g.DrawString("Modulo di taglio " & umis_tens_scritta, font, crb, rfs, formatoTestoCentrato)
         g.DrawRectangle(penna, mos)
         'Intestazione coesione non drenata
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 255, 231, 110))
         rfs = New RectangleF(ru.X, ru.Y, ru.Width, ru.Height)
         g.FillRectangle(br, rfs)
         g.DrawString("Coesione non drenata " & umis_tens_scritta, font, crb, rfs, formatoTestoCentrato)
         g.DrawRectangle(penna, ru)
         'Intestazione modulo edometrico
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 255, 200, 120))
         rfs = New RectangleF(mel.X, mel.Y, mel.Width, mel.Height)
         g.FillRectangle(br, rfs)
         g.DrawString("Modulo edometrico " & umis_tens_scritta, font, crb, rfs, formatoTestoCentrato)
         g.DrawRectangle(penna, mel)
         'Intestazione grado di liquefazione
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 255, 162, 135))
         rfs = New RectangleF(liq.X, liq.Y, liq.Width, liq.Height)
         g.FillRectangle(br, rfs)
         g.DrawString("Potenziale di liquefazione [-]", font, crb, rfs, formatoTestoCentrato)
         g.DrawRectangle(penna, liq)
         'Intestazione modulo elastico non drenato
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 255, 145, 169))
         rfs = New RectangleF(ssk.X, ssk.Y, ssk.Width, ssk.Height)
         g.FillRectangle(br, rfs)
         g.DrawString("Mod. elas non dren. " & umis_tens_scritta, font, crb, rfs, formatoTestoCentrato)
         g.DrawRectangle(penna, ssk)
         'intestazione velocità onde di taglio
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 255, 133, 193))
         rfs = New RectangleF(vs.X, vs.Y, vs.Width, vs.Height)
         g.FillRectangle(br, rfs)
@@ -329,6 +338,11 @@ Public Class Risultati_utente
             rfs = New RectangleF(brs.X, brs.Bottom, bgr.Width, 200)
             g.DrawString("Calcoli non eseguiti", font, Brushes.Red, rfs, formatoTestoCentrato)
             g.DrawRectangle(penna, Rectangle.Round(rfs))
+            br.Dispose()
+            crb.Dispose()
+            pen1.Dispose()
+            penna.Dispose()
+            font.Dispose()
             Exit Sub
         End If
 
@@ -338,6 +352,7 @@ Public Class Risultati_utente
         font = New Font("Times new roman", 15, FontStyle.Regular, GraphicsUnit.Pixel)
         ' The header blue is used again, so the depth, stratum and Nspt columns shade their odd
         ' strata in the heading colour.
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 137, 172, 228))
         formatoTestoCentrato.Alignment = StringAlignment.Center
         formatoTestoCentrato.LineAlignment = StringAlignment.Center
@@ -395,6 +410,7 @@ Public Class Risultati_utente
             g.DrawRectangle(penna, Rectangle.Round(rfs))
         Next ns
         'Colonna Dr
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 133, 213, 170))
         For ns = 0 To gs_numris - 1
             rfs = New RectangleF(col_dr.Left, col_dr.Top + (ns * ri), col_dr.Width, ri)
@@ -451,6 +467,7 @@ Public Class Risultati_utente
             g.DrawRectangle(penna, Rectangle.Round(rfs))
         Next ns
         'Colonna FI
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 187, 232, 140))
         For ns = 0 To gs_numris - 1
             rfs = New RectangleF(col_fi.Left, col_fi.Top + (ns * ri), col_fi.Width, ri)
@@ -546,6 +563,7 @@ Public Class Risultati_utente
             g.DrawRectangle(penna, Rectangle.Round(rfs))
         Next ns
         'Colonna modulo elastico
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 220, 243, 122))
         For ns = 0 To gs_numris - 1
             rfs = New RectangleF(col_e.Left, col_e.Top + (ns * ri), col_e.Width, ri)
@@ -623,6 +641,7 @@ Public Class Risultati_utente
             g.DrawRectangle(penna, Rectangle.Round(rfs))
         Next ns
         'Colonna modulo di taglio
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 255, 255, 102))
         For ns = 0 To gs_numris - 1
             rfs = New RectangleF(col_g.Left, col_g.Top + (ns * ri), col_g.Width, ri)
@@ -657,6 +676,7 @@ Public Class Risultati_utente
             g.DrawRectangle(penna, Rectangle.Round(rfs))
         Next ns
         'Colonna resistenza non drenata Cu
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 255, 231, 110))
         For ns = 0 To gs_numris - 1
             rfs = New RectangleF(col_cu.Left, col_cu.Top + (ns * ri), col_cu.Width, ri)
@@ -696,6 +716,7 @@ Public Class Risultati_utente
             g.DrawRectangle(penna, Rectangle.Round(rfs))
         Next ns
         'Colonna modulo edometrico
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 255, 200, 120))
         For ns = 0 To gs_numris - 1
             rfs = New RectangleF(col_m.Left, col_m.Top + (ns * ri), col_m.Width, ri)
@@ -725,6 +746,7 @@ Public Class Risultati_utente
         Next ns
         'Colonna liquefazione
         ReDim liqr(gs_numris)
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 255, 162, 135))
         For ns = 0 To gs_numris - 1
             rfs = New RectangleF(col_liq.Left, col_liq.Top + (ns * ri), col_liq.Width, ri)
@@ -769,6 +791,7 @@ Public Class Risultati_utente
             g.DrawRectangle(penna, Rectangle.Round(rfs))
         Next ns
         'Colonna modulo elastico non drenato
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 255, 145, 169))
         For ns = 0 To gs_numris - 1
             rfs = New RectangleF(col_eu.Left, col_eu.Top + (ns * ri), col_eu.Width, ri)
@@ -797,6 +820,7 @@ Public Class Risultati_utente
 
         'Colonna vs
         ReDim vsr(gs_numris)
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 255, 133, 193))
 
         ' Vs is drawn with two decimals, and vsr keeps the number of each row that has one.
@@ -826,6 +850,7 @@ Public Class Risultati_utente
             g.DrawRectangle(penna, Rectangle.Round(rfs))
         Next ns
 
+        Call br.Dispose()
         Call crb.Dispose()
         Call pen1.Dispose()
         Call penna.Dispose()
@@ -2014,7 +2039,7 @@ Public Class Risultati_utente
 
         'Colonna vs
         ReDim vsr(gs_numris)
-        br = New SolidBrush(Color.FromArgb(255, 255, 133, 193))
+        br = New SolidBrush(Color.FromArgb(255, 255, 145, 169))
         For i = 0 To gs_numris - 1
             rfs = New RectangleF(col_vs.Left, col_vs.Top + (i * ri), col_vs.Width, ri)
             If qstr(i) Mod 2 <> 0 Then
@@ -3294,11 +3319,14 @@ Public Class Risultati_utente
         ' Drawing at origin (0,0) instead of the scroll position puts the table's top-left corner
         ' at the image's top-left corner.
         Call Me.DisegnaSptUtente(gr, New System.Drawing.Rectangle(0, 0, bmp.Width, bmp.Height))
+        gr.Dispose()
         ' Save raises an exception if the file cannot be written, and nothing in this method
         ' catches it.
-        bmp.Save(nf, ImageFormat.Jpeg)
-
-        bmp.Dispose()
+        Try
+            bmp.Save(nf, ImageFormat.Jpeg)
+        Finally
+            bmp.Dispose()
+        End Try
 
     End Sub
 
