@@ -59,11 +59,10 @@ Partial Class Risultati_utente_media
             ' between the bands.
             hhead = CInt(hdatistrato / 10)
             ' Row height divides the space left after the title band, the header band and three
-            ' hhead gaps by the number of readings, not layers. Example: rf.Height 1000, gs_numris
-            ' 20 gives (1000 - 200 - 30) / 20 = 38.5, floored to 38. Rows are drawn per layer, so
-            ' they fit inside the body while gs_nrostr is at most gs_numris. A height under 230
-            ' pixels gives a row height of zero or less.
-            hriga = CInt(Math.Floor(CDbl(rf.Height - 2 * hdatistrato - 3 * hhead) / gs_numris))
+            ' hhead gaps by the number of layers, since rows are drawn per layer. Example:
+            ' rf.Height 1000, gs_nrostr 20 gives (1000 - 200 - 30) / 20 = 38.5, floored to 38.
+            ' A height under 230 pixels gives a row height of zero or less.
+            hriga = CInt(Math.Floor(CDbl(rf.Height - 2 * hdatistrato - 3 * hhead) / Math.Max(gs_nrostr, 1)))
         End If
         brTesto = New Drawing.SolidBrush(Drawing.Color.DarkBlue)
         lp = New Drawing.Pen(Drawing.Color.DarkBlue)
@@ -148,18 +147,21 @@ Partial Class Risultati_utente_media
         g.DrawString("Nspt", fnt, brTesto, rq, stringformat)
         g.DrawRectangle(penna, rHNspt)
         '
+        brSfondo.Dispose()
         brSfondo = New Drawing.SolidBrush(Drawing.Color.FromArgb(255, 133, 213, 170))
         rq = New Drawing.RectangleF(rHDr.X, rHDr.Y, rHDr.Width, rHDr.Height)
         g.FillRectangle(brSfondo, rq)
         g.DrawString("Densità relativa [%]", fnt, brTesto, rq, stringformat)
         g.DrawRectangle(penna, rHDr)
         '
+        brSfondo.Dispose()
         brSfondo = New Drawing.SolidBrush(Drawing.Color.FromArgb(255, 187, 232, 140))
         rq = New Drawing.RectangleF(rHFi.X, rHFi.Y, rHFi.Width, rHFi.Height)
         g.FillRectangle(brSfondo, rq)
         g.DrawString("Angolo d'attrito [gradi]", fnt, brTesto, rq, stringformat)
         g.DrawRectangle(penna, rHFi)
         '
+        brSfondo.Dispose()
         brSfondo = New Drawing.SolidBrush(Drawing.Color.FromArgb(255, 220, 243, 122))
         rq = New Drawing.RectangleF(rHE.X, rHE.Y, rHE.Width, rHE.Height)
         g.FillRectangle(brSfondo, rq)
@@ -168,36 +170,42 @@ Partial Class Risultati_utente_media
         g.DrawString("Modulo elastico " & umis_tens_scritta, fnt, brTesto, rq, stringformat)
         g.DrawRectangle(penna, rHE)
         '
+        brSfondo.Dispose()
         brSfondo = New Drawing.SolidBrush(Drawing.Color.FromArgb(255, 255, 255, 102))
         rq = New Drawing.RectangleF(rHG.X, rHG.Y, rHG.Width, rHG.Height)
         g.FillRectangle(brSfondo, rq)
         g.DrawString("Modulo di taglio " & umis_tens_scritta, fnt, brTesto, rq, stringformat)
         g.DrawRectangle(penna, rHG)
         '
+        brSfondo.Dispose()
         brSfondo = New Drawing.SolidBrush(Drawing.Color.FromArgb(255, 255, 231, 110))
         rq = New Drawing.RectangleF(rHCu.X, rHCu.Y, rHCu.Width, rHCu.Height)
         g.FillRectangle(brSfondo, rq)
         g.DrawString("Coesione non drenata " & umis_tens_scritta, fnt, brTesto, rq, stringformat)
         g.DrawRectangle(penna, rHCu)
         '
+        brSfondo.Dispose()
         brSfondo = New Drawing.SolidBrush(Drawing.Color.FromArgb(255, 255, 200, 120))
         rq = New Drawing.RectangleF(rHM.X, rHM.Y, rHM.Width, rHM.Height)
         g.FillRectangle(brSfondo, rq)
         g.DrawString("Modulo edometrico " & umis_tens_scritta, fnt, brTesto, rq, stringformat)
         g.DrawRectangle(penna, rHM)
         '
+        brSfondo.Dispose()
         brSfondo = New Drawing.SolidBrush(Drawing.Color.FromArgb(255, 255, 162, 135))
         rq = New Drawing.RectangleF(rHLiq.X, rHLiq.Y, rHLiq.Width, rHLiq.Height)
         g.FillRectangle(brSfondo, rq)
         g.DrawString("Potenziale di liquefazione [-]", fnt, brTesto, rq, stringformat)
         g.DrawRectangle(penna, rHLiq)
         '
+        brSfondo.Dispose()
         brSfondo = New Drawing.SolidBrush(Drawing.Color.FromArgb(255, 255, 145, 169))
         rq = New Drawing.RectangleF(rHEu.X, rHEu.Y, rHEu.Width, rHEu.Height)
         g.FillRectangle(brSfondo, rq)
         g.DrawString("Mod. elas non dren. " & umis_tens_scritta, fnt, brTesto, rq, stringformat)
         g.DrawRectangle(penna, rHEu)
         '
+        brSfondo.Dispose()
         brSfondo = New Drawing.SolidBrush(Drawing.Color.FromArgb(255, 255, 133, 193))
         rq = New Drawing.RectangleF(rHVs.X, rHVs.Y, rHVs.Width, rHVs.Height)
         g.FillRectangle(brSfondo, rq)
@@ -211,6 +219,12 @@ Partial Class Risultati_utente_media
             g.DrawString("Calcoli non eseguiti", fnt, Drawing.Brushes.Red, rq, stringformat)
             ' DrawRectangle needs an integer rectangle here, so the float rectangle is rounded.
             g.DrawRectangle(penna, Drawing.Rectangle.Round(rq))
+            fnt.Dispose()
+            penna.Dispose()
+            lp.Dispose()
+            brTesto.Dispose()
+            brSfondo.Dispose()
+            stringformat.Dispose()
             Exit Sub
         End If
         '
@@ -218,6 +232,7 @@ Partial Class Risultati_utente_media
         ' Body text uses a fixed 15-pixel font, independent of the row height hriga.
         fnt = New Drawing.Font("Times new roman", 15, Drawing.FontStyle.Regular, Drawing.GraphicsUnit.Pixel)
         'scrive valori strato per strato'
+        brSfondo.Dispose()
         brSfondo = New Drawing.SolidBrush(Drawing.Color.FromArgb(255, 137, 172, 228))
         stringformat.Alignment = Drawing.StringAlignment.Center
         stringformat.LineAlignment = Drawing.StringAlignment.Center
@@ -269,6 +284,7 @@ Partial Class Risultati_utente_media
         'per la singola formula'
         'NON DI QUELLI CALCOLATI !!!!!
         '
+        brSfondo.Dispose()
         brSfondo = New Drawing.SolidBrush(Drawing.Color.FromArgb(255, 133, 213, 170))
         For n = 0 To gs_numris - 1
             ' The correlation is picked per layer, so different layers may average different
@@ -340,6 +356,7 @@ Partial Class Risultati_utente_media
             tot(i) = 0 : numvalstrato(i) = 0
         Next
         '
+        brSfondo.Dispose()
         brSfondo = New Drawing.SolidBrush(Drawing.Color.FromArgb(255, 187, 232, 140))
         For n = 0 To gs_numris - 1
             ' Enum member names and flag/array names differ in spelling for some correlations;
@@ -453,6 +470,7 @@ Partial Class Risultati_utente_media
             tot(i) = 0 : numvalstrato(i) = 0
         Next
         '
+        brSfondo.Dispose()
         brSfondo = New Drawing.SolidBrush(Drawing.Color.FromArgb(255, 220, 243, 122))
         For n = 0 To gs_numris - 1
             ' Same per-layer selection and above-zero rule as the relative density column.
@@ -544,6 +562,7 @@ Partial Class Risultati_utente_media
             tot(i) = 0 : numvalstrato(i) = 0
         Next
         '
+        brSfondo.Dispose()
         brSfondo = New Drawing.SolidBrush(Drawing.Color.FromArgb(255, 255, 255, 102))
         For n = 0 To gs_numris - 1
             Select Case gs_spt_g(CInt(istr(n)))
@@ -585,6 +604,7 @@ Partial Class Risultati_utente_media
             tot(i) = 0 : numvalstrato(i) = 0
         Next
         '
+        brSfondo.Dispose()
         brSfondo = New Drawing.SolidBrush(Drawing.Color.FromArgb(255, 255, 231, 110))
         For n = 0 To gs_numris - 1
             Select Case gs_spt_cu(CInt(istr(n)))
@@ -635,6 +655,7 @@ Partial Class Risultati_utente_media
             tot(i) = 0 : numvalstrato(i) = 0
         Next
         '
+        brSfondo.Dispose()
         brSfondo = New Drawing.SolidBrush(Drawing.Color.FromArgb(255, 255, 200, 120))
         For n = 0 To gs_numris - 1
             Select Case gs_spt_m(CInt(istr(n)))
@@ -669,6 +690,7 @@ Partial Class Risultati_utente_media
             tot(i) = 0 : numvalstrato(i) = 0
         Next
         '
+        brSfondo.Dispose()
         brSfondo = New Drawing.SolidBrush(Drawing.Color.FromArgb(255, 255, 162, 135))
         For n = 0 To gs_numris - 1
             Select Case gs_spt_liq(CInt(istr(n)))
@@ -720,6 +742,7 @@ Partial Class Risultati_utente_media
             tot(i) = 0 : numvalstrato(i) = 0
         Next
         '
+        brSfondo.Dispose()
         brSfondo = New Drawing.SolidBrush(Drawing.Color.FromArgb(255, 255, 145, 169))
         For n = 0 To gs_numris - 1
             Select Case gs_spt_eu(CInt(istr(n)))
@@ -754,6 +777,7 @@ Partial Class Risultati_utente_media
             tot(i) = 0 : numvalstrato(i) = 0
         Next
         '
+        brSfondo.Dispose()
         brSfondo = New Drawing.SolidBrush(Drawing.Color.FromArgb(255, 255, 133, 193))
         For n = 0 To gs_numris - 1
             Select Case gs_spt_vs(CInt(istr(n)))
@@ -793,6 +817,8 @@ Partial Class Risultati_utente_media
         lp.Dispose()
         penna.Dispose()
         fnt.Dispose()
+        brSfondo.Dispose()
+        stringformat.Dispose()
         '
     End Sub
 End Class
