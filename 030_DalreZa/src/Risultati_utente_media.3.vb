@@ -44,10 +44,10 @@ Partial Public Class Risultati_utente_media
             altezzasezione = 100
             intercolonnestrato = CInt(altezzasezione / 10)
             ' Row height is the space left after the two 100 px header bands and three 10 px gaps,
-            ' divided by gs_numris and floored. Example: rf.Height 830 and gs_numris 20 give (830
-            ' - 200 - 30) / 20 = 30 px per row. The stratum loops then step by this height for
-            ' gs_nrostr rows.
-            interstrato = CInt(Math.Floor((rf.Height - (2 * altezzasezione) - (3 * intercolonnestrato)) / gs_numris))
+            ' divided by gs_nrostr (at least 1) and floored. Example: rf.Height 830 and gs_nrostr 20
+            ' give (830 - 200 - 30) / 20 = 30 px per row. The stratum loops then step by this
+            ' height for gs_nrostr rows.
+            interstrato = CInt(Math.Floor((rf.Height - (2 * altezzasezione) - (3 * intercolonnestrato)) / Math.Max(1, gs_nrostr)))
         End If
         'Setta penne
         brushntesto = New SolidBrush(Color.DarkBlue)
@@ -172,6 +172,7 @@ Partial Public Class Risultati_utente_media
         g.DrawRectangle(penrighe, recmodimpdrent)
 
         'Inserisce la scrittura della colonna densità relativa
+        bk.Dispose()
         bk = New SolidBrush(Color.FromArgb(255, 133, 213, 170))
         rectestotesr = New RectangleF(recdrelativaaltr.X, recdrelativaaltr.Y, recdrelativaaltr.Width, recdrelativaaltr.Height)
         g.FillRectangle(bk, rectestotesr)
@@ -181,6 +182,7 @@ Partial Public Class Risultati_utente_media
         g.DrawRectangle(penrighe, recdrelativaaltr)
 
         'Inserisce la scrittura della colonna angolo d'attrito
+        bk.Dispose()
         bk = New SolidBrush(Color.FromArgb(255, 187, 232, 140))
 
         rectestotesr = New RectangleF(recMeduvertoaltre.X, recMeduvertoaltre.Y, recMeduvertoaltre.Width, recMeduvertoaltre.Height)
@@ -190,6 +192,7 @@ Partial Public Class Risultati_utente_media
         g.DrawRectangle(penrighe, recMeduvertoaltre)
 
         'Inserisce la scrittura della colonna modulo elastico
+        bk.Dispose()
         bk = New SolidBrush(Color.FromArgb(255, 220, 243, 122))
 
         rectestotesr = New RectangleF(recfialtr.X, recfialtr.Y, recfialtr.Width, recfialtr.Height)
@@ -202,6 +205,7 @@ Partial Public Class Risultati_utente_media
         g.DrawRectangle(penrighe, recfialtr)
 
         'Inserisce la scrittura della colonna modulo di taglio
+        bk.Dispose()
         bk = New SolidBrush(Color.FromArgb(255, 255, 255, 102))
 
         rectestotesr = New RectangleF(recMedulletto.X, recMedulletto.Y, recMedulletto.Width, recMedulletto.Height)
@@ -212,6 +216,7 @@ Partial Public Class Risultati_utente_media
         g.DrawRectangle(penrighe, recMedulletto)
 
         'Inserisce la scrittura della colonna coesione
+        bk.Dispose()
         bk = New SolidBrush(Color.FromArgb(255, 255, 231, 110))
 
         rectestotesr = New RectangleF(recmedcubimove.X, recmedcubimove.Y, recmedcubimove.Width, recmedcubimove.Height)
@@ -222,6 +227,7 @@ Partial Public Class Risultati_utente_media
         g.DrawRectangle(penrighe, recmedcubimove)
 
         'Inserisce la scrittura della colonna modulo edometrico
+        bk.Dispose()
         bk = New SolidBrush(Color.FromArgb(255, 255, 200, 120))
 
         rectestotesr = New RectangleF(recmodedotcostcost.X, recmodedotcostcost.Y, recmodedotcostcost.Width, recmodedotcostcost.Height)
@@ -231,6 +237,7 @@ Partial Public Class Risultati_utente_media
         g.DrawRectangle(penrighe, recmodedotcostcost)
 
         'Inserisce la scrittura della colonna modulo elastico non drenato
+        bk.Dispose()
         bk = New SolidBrush(Color.FromArgb(255, 255, 162, 135))
 
         rectestotesr = New RectangleF(recedo.X, recedo.Y, recedo.Width, recedo.Height)
@@ -240,6 +247,7 @@ Partial Public Class Risultati_utente_media
         g.DrawRectangle(penrighe, recedo)
 
         'Inserisce la scrittura della colonna velocità onde di taglio
+        bk.Dispose()
         bk = New SolidBrush(Color.FromArgb(255, 255, 145, 169))
 
         rectestotesr = New RectangleF(recVsg.X, recVsg.Y, recVsg.Width, recVsg.Height)
@@ -260,11 +268,18 @@ Partial Public Class Risultati_utente_media
             g.DrawRectangle(penrighe, Rectangle.Round(rectestotesr))
             ' Nothing below runs without results, so the accumulators and quota_ndp are only read
             ' when gs_numris is positive.
+            brushntesto.Dispose()
+            penrigheintestazione.Dispose()
+            penrighe.Dispose()
+            fontrigatestata.Dispose()
+            bk.Dispose()
+            strfCella.Dispose()
             Exit Sub
         End If
         fontrigatestata.Dispose()
         ' The data cell font is fixed at 15 px, independent of the computed row height.
         fontrigatestata = New System.Drawing.Font("Times new roman", 15, FontStyle.Regular, GraphicsUnit.Pixel)
+        bk.Dispose()
         bk = New SolidBrush(Color.FromArgb(255, 137, 172, 228))
         strfCella.Alignment = StringAlignment.Center
         strfCella.LineAlignment = StringAlignment.Center
@@ -345,6 +360,7 @@ Partial Public Class Risultati_utente_media
         '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
 
         'definizione dei dati di drelativo
+        bk.Dispose()
         bk = New SolidBrush(Color.FromArgb(255, 133, 213, 170))
         ' Only the method chosen for the reading's stratum in gs_spt_dr counts, and only when that
         ' method's flag is set and its result is greater than zero. cubish, nessun and unlisted
@@ -418,6 +434,7 @@ Partial Public Class Risultati_utente_media
         Next
 
         'definizione dei dati di fi 
+        bk.Dispose()
         bk = New SolidBrush(Color.FromArgb(255, 187, 232, 140))
 
         ' Same selection rule as for relative density, with the method taken per stratum from
@@ -553,6 +570,7 @@ Partial Public Class Risultati_utente_media
         Next
 
         'definizione dei dati di e 
+        bk.Dispose()
         bk = New SolidBrush(Color.FromArgb(255, 220, 243, 122))
         ' Same selection rule, with the method from gs_spt_e. Burbur and Stroud give a min/max
         ' range, handled below.
@@ -663,6 +681,7 @@ Partial Public Class Risultati_utente_media
         Next
 
         'definizione dei dati di g 
+        bk.Dispose()
         bk = New SolidBrush(Color.FromArgb(255, 255, 255, 102))
 
         ' Same selection rule, with the method from gs_spt_g.
@@ -715,6 +734,7 @@ Partial Public Class Risultati_utente_media
         Next
 
         'definizione dei dati di CU
+        bk.Dispose()
         bk = New SolidBrush(Color.FromArgb(255, 255, 231, 110))
 
         ' Same selection rule, with the method from gs_spt_cu.
@@ -779,6 +799,7 @@ Partial Public Class Risultati_utente_media
         Next
 
         'definizione dei dati di EM 
+        bk.Dispose()
         bk = New SolidBrush(Color.FromArgb(255, 255, 200, 120))
 
         ' Same selection rule, with the method from gs_spt_m.
@@ -825,6 +846,7 @@ Partial Public Class Risultati_utente_media
         Next
 
         'definizione dei dati di EU 
+        bk.Dispose()
         bk = New SolidBrush(Color.FromArgb(255, 255, 145, 169))
 
         ' Same selection rule, with the method from gs_spt_eu; only Stroud adds values here.
@@ -871,6 +893,7 @@ Partial Public Class Risultati_utente_media
         Next
 
         'definizione dei dati di VSG 
+        bk.Dispose()
         bk = New SolidBrush(Color.FromArgb(255, 255, 133, 193))
 
         ' Same selection rule, with the method from gs_spt_vs.
@@ -921,6 +944,8 @@ Partial Public Class Risultati_utente_media
         penrigheintestazione.Dispose()
         penrighe.Dispose()
         fontrigatestata.Dispose()
+        bk.Dispose()
+        strfCella.Dispose()
 
     End Sub
 
