@@ -34,9 +34,9 @@ Partial Class Risultati_utente_media
             y_off = 100
             row = y_off / 10
             ' Row height is the space left after two header bands and three margins, split over
-            ' gs_numris. Example: Height 1000, y_off 100, row 10 gives 1000 - 200 - 30 = 770; with
-            ' 77 readings dy is 10.
-            dy = Math.Floor((rf.Height - 2 * y_off - 3 * row) / gs_numris)
+            ' gs_nrostr. Example: Height 1000, y_off 100, row 10 gives 1000 - 200 - 30 = 770; with
+            ' 77 layers dy is 10.
+            dy = Math.Floor((rf.Height - 2 * y_off - 3 * row) / Math.Max(gs_nrostr, 1))
         End If
 
         db = New SolidBrush(Color.DarkBlue)
@@ -113,48 +113,56 @@ Partial Class Risultati_utente_media
 
         ' Each heading colour is reused further down as the band colour for alternate rows of the
         ' same column.
+        b.Dispose()
         b = New SolidBrush(Color.FromArgb(255, 133, 213, 170))
         rp1 = New RectangleF(rdp.X, rdp.Y, rdp.Width, rdp.Height)
         g.FillRectangle(b, rp1)
         g.DrawString("Densità relativa [%]", f, db, rp1, sf)
         g.DrawRectangle(p, rdp)
 
+        b.Dispose()
         b = New SolidBrush(Color.FromArgb(255, 187, 232, 140))
         rp1 = New RectangleF(rfi.X, rfi.Y, rfi.Width, rfi.Height)
         g.FillRectangle(b, rp1)
         g.DrawString("Angolo d'attrito [gradi]", f, db, rp1, sf)
         g.DrawRectangle(p, rfi)
 
+        b.Dispose()
         b = New SolidBrush(Color.FromArgb(255, 220, 243, 122))
         rp1 = New RectangleF(re.X, re.Y, re.Width, re.Height)
         g.FillRectangle(b, rp1)
         g.DrawString("Modulo elastico " & umis_tens_scritta, f, db, rp1, sf)
         g.DrawRectangle(p, re)
 
+        b.Dispose()
         b = New SolidBrush(Color.FromArgb(255, 255, 255, 102))
         rp1 = New RectangleF(rg.X, rg.Y, rg.Width, rg.Height)
         g.FillRectangle(b, rp1)
         g.DrawString("Modulo di taglio " & umis_tens_scritta, f, db, rp1, sf)
         g.DrawRectangle(p, rg)
 
+        b.Dispose()
         b = New SolidBrush(Color.FromArgb(255, 255, 231, 110))
         rp1 = New RectangleF(rsu.X, rsu.Y, rsu.Width, rsu.Height)
         g.FillRectangle(b, rp1)
         g.DrawString("Resistenza non drenata " & umis_tens_scritta, f, db, rp1, sf)
         g.DrawRectangle(p, rsu)
 
+        b.Dispose()
         b = New SolidBrush(Color.FromArgb(255, 255, 200, 120))
         rp1 = New RectangleF(rm.X, rm.Y, rm.Width, rm.Height)
         g.FillRectangle(b, rp1)
         g.DrawString("Modulo confinato " & umis_tens_scritta, f, db, rp1, sf)
         g.DrawRectangle(p, rm)
 
+        b.Dispose()
         b = New SolidBrush(Color.FromArgb(255, 255, 162, 135))
         rp1 = New RectangleF(rs0.X, rs0.Y, rs0.Width, rs0.Height)
         g.FillRectangle(b, rp1)
         g.DrawString("Grado di sovraconsolidazione [-]", f, db, rp1, sf)
         g.DrawRectangle(p, rs0)
 
+        b.Dispose()
         b = New SolidBrush(Color.FromArgb(255, 255, 145, 169))
         rp1 = New RectangleF(rko.X, rko.Y, rko.Width, rko.Height)
         g.FillRectangle(b, rp1)
@@ -167,12 +175,19 @@ Partial Class Risultati_utente_media
             g.DrawString("Calcoli non eseguiti", f, Brushes.Red, rp1, sf)
             g.DrawRectangle(p, Rectangle.Round(rp1))
 
+            b.Dispose()
+            db.Dispose()
+            n.Dispose()
+            p.Dispose()
+            f.Dispose()
+            sf.Dispose()
             Exit Sub
         End If
 
         f.Dispose()
         f = New Font("Times new roman", 15, FontStyle.Regular, GraphicsUnit.Pixel)
         ' The blue heading colour bands odd rows in the layer and qc columns.
+        b.Dispose()
         b = New SolidBrush(Color.FromArgb(255, 137, 172, 228))
 
         sf.Alignment = StringAlignment.Center
@@ -226,6 +241,7 @@ Partial Class Risultati_utente_media
             denom(i) = 0
         Next
 
+        b.Dispose()
         b = New SolidBrush(Color.FromArgb(255, 133, 213, 170))
 
         ' For each reading, the correlation chosen for its layer decides which result array feeds
@@ -295,6 +311,7 @@ Partial Class Risultati_utente_media
             denom(i) = 0
         Next
 
+        b.Dispose()
         b = New SolidBrush(Color.FromArgb(255, 187, 232, 140))
 
         For i = 0 To gs_numris - 1
@@ -378,6 +395,7 @@ Partial Class Risultati_utente_media
             denom(i) = 0
         Next
 
+        b.Dispose()
         b = New SolidBrush(Color.FromArgb(255, 220, 243, 122))
 
         For i = 0 To gs_numris - 1
@@ -441,6 +459,7 @@ Partial Class Risultati_utente_media
             denom(i) = 0
         Next
 
+        b.Dispose()
         b = New SolidBrush(Color.FromArgb(255, 255, 255, 102))
 
         For i = 0 To gs_numris - 1
@@ -483,6 +502,7 @@ Partial Class Risultati_utente_media
             denom(i) = 0
         Next
 
+        b.Dispose()
         b = New SolidBrush(Color.FromArgb(255, 255, 231, 110))
 
         For i = 0 To gs_numris - 1
@@ -535,6 +555,7 @@ Partial Class Risultati_utente_media
             denom(i) = 0
         Next
 
+        b.Dispose()
         b = New SolidBrush(Color.FromArgb(255, 255, 200, 120))
 
         For i = 0 To gs_numris - 1
@@ -577,6 +598,7 @@ Partial Class Risultati_utente_media
             denom(i) = 0
         Next
         ReDim dmux(gs_numris)
+        b.Dispose()
         b = New SolidBrush(Color.FromArgb(255, 255, 162, 135))
 
         For i = 0 To gs_numris - 1
@@ -620,6 +642,7 @@ Partial Class Risultati_utente_media
             denom(i) = 0
         Next
         ReDim dsux(gs_numris)
+        b.Dispose()
         b = New SolidBrush(Color.FromArgb(255, 255, 145, 169))
         For i = 0 To gs_numris - 1
             ' K0 has a single correlation; layers set to "nessun" show 0.
@@ -659,5 +682,7 @@ Partial Class Risultati_utente_media
         n.Dispose()
         p.Dispose()
         f.Dispose()
+        b.Dispose()
+        sf.Dispose()
     End Sub
 End Class
