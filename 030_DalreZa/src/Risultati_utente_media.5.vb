@@ -97,16 +97,23 @@ Partial Public Class Risultati_utente_media
         ' Sized from AutoScrollMinSize so the whole drawing is captured, not just the visible part
         ' of the panel. A zero width or height makes the Bitmap constructor throw.
         bm = New Bitmap(foglio.AutoScrollMinSize.Width, foglio.AutoScrollMinSize.Height)
-        gr = Graphics.FromImage(bm)
+        Try
+            gr = Graphics.FromImage(bm)
+            Try
 
-        ' A new bitmap starts transparent and JPEG has no alpha channel, so the background is
-        ' filled white first.
-        gr.Clear(Color.White)
+                ' A new bitmap starts transparent and JPEG has no alpha channel, so the background is
+                ' filled white first.
+                gr.Clear(Color.White)
 
-        DisegnaSptUtenteMediaStrato(gr, New Rectangle(0, 0, bm.Width, bm.Height))
+                DisegnaSptUtenteMediaStrato(gr, New Rectangle(0, 0, bm.Width, bm.Height))
 
-        bm.Save(nf, Imaging.ImageFormat.Jpeg)
-        bm.Dispose()
+                bm.Save(nf, Imaging.ImageFormat.Jpeg)
+            Finally
+                gr.Dispose()
+            End Try
+        Finally
+            bm.Dispose()
+        End Try
 
     End Sub
     Private Sub SalvaDisegnoDp(ByVal nf As String)
@@ -116,14 +123,21 @@ Partial Public Class Risultati_utente_media
         Dim gr As Graphics
 
         bm = New Bitmap(foglio.AutoScrollMinSize.Width, foglio.AutoScrollMinSize.Height)
-        gr = Graphics.FromImage(bm)
+        Try
+            gr = Graphics.FromImage(bm)
+            Try
 
-        gr.Clear(Color.White)
+                gr.Clear(Color.White)
 
-        DisegnaDpUtenteMediaStrato(gr, New Rectangle(0, 0, bm.Width, bm.Height))
+                DisegnaDpUtenteMediaStrato(gr, New Rectangle(0, 0, bm.Width, bm.Height))
 
-        bm.Save(nf, Imaging.ImageFormat.Jpeg)
-        bm.Dispose()
+                bm.Save(nf, Imaging.ImageFormat.Jpeg)
+            Finally
+                gr.Dispose()
+            End Try
+        Finally
+            bm.Dispose()
+        End Try
 
     End Sub
     Private Sub SalvaDisegnoCpt(ByVal nf As String)
@@ -133,14 +147,21 @@ Partial Public Class Risultati_utente_media
         Dim gr As Graphics
 
         bm = New Bitmap(foglio.AutoScrollMinSize.Width, foglio.AutoScrollMinSize.Height)
-        gr = Graphics.FromImage(bm)
+        Try
+            gr = Graphics.FromImage(bm)
+            Try
 
-        gr.Clear(Color.White)
+                gr.Clear(Color.White)
 
-        DisegnaCptUtenteMediaStrato(gr, New Rectangle(0, 0, bm.Width, bm.Height))
+                DisegnaCptUtenteMediaStrato(gr, New Rectangle(0, 0, bm.Width, bm.Height))
 
-        bm.Save(nf, Imaging.ImageFormat.Jpeg)
-        bm.Dispose()
+                bm.Save(nf, Imaging.ImageFormat.Jpeg)
+            Finally
+                gr.Dispose()
+            End Try
+        Finally
+            bm.Dispose()
+        End Try
 
     End Sub
 
