@@ -51,9 +51,9 @@ Partial Public Class Risultati_utente_media
             Exit Sub
         End If
 
-        ' The row count comes from the number of readings, not the number of layers. The layer
+        ' The row count comes from the number of layers, not the number of readings. The layer
         ' rows occupy indices 2 to gs_nrostr + 1.
-        NRIG = gs_numris + 2
+        NRIG = gs_nrostr + 2
         ' Column 0 holds the labels, and columns 1 to 9 hold qc, Dr, Fi, E, G, Su, M, OCR and k0.
         NCOLO = 6 + 4
         ReDim mris(NRIG - 1, NCOLO - 1)
@@ -442,7 +442,7 @@ Partial Public Class Risultati_utente_media
             sz(i) = 0 : nstz(i) = 0
         Next i
 
-        ' The whole matrix is copied, including any rows past the last layer.
+        ' The whole matrix is copied.
         MideVan.AppAppunti.CSVCopia2(mris)
 
     End Sub
