@@ -153,7 +153,7 @@ Partial Public Class Risultati_utente_media
     End Sub
 
     Private Sub foglio_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles foglio.Resize
-        Me.Invalidate()
+        foglio.Invalidate()
     End Sub
 
 End Class
