@@ -478,6 +478,7 @@ Partial Public Class SPTparametri
         ' Modal and owned by this form, so this dialog is blocked until the helper closes. Its
         ' result is not read.
         ff.ShowDialog(Me)
+        ff.Dispose()
     End Sub
 
     ''' <summary>
@@ -592,6 +593,7 @@ Partial Public Class SPTparametri
         Dim ff As DalreZa.Suggerimenti_liq
         ff = New Suggerimenti_liq
         ff.ShowDialog(Me)
+        ff.Dispose()
     End Sub
 
     ''' <summary>
@@ -604,6 +606,7 @@ Partial Public Class SPTparametri
 
         Dim ris As Windows.Forms.DialogResult
         ris = ff.ShowDialog(Me)
+        ff.Dispose()
         ' gs_spt_eta is set only on OK and only ever to True here. Closing the dialog any other
         ' way leaves it unchanged, so an earlier True is not reset by a cancel.
         If ris = Windows.Forms.DialogResult.OK Then
