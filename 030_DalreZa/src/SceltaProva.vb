@@ -190,6 +190,7 @@ Public Class SceltaProva
             f.Location = loc
             If Not esito Then
                 If f.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
+                    AzzeraRisultati()
                     Me.Close()
                 End If
             End If
