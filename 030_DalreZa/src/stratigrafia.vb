@@ -79,6 +79,7 @@ Partial Public Class stratigrafia
     End Sub
 
     Private Sub scorri_Scroll(ByVal sender As Object, ByVal e As System.Windows.Forms.ScrollEventArgs) Handles scorri.Scroll
+        scorri.Value = e.NewValue
         TabRiempi()
     End Sub
 
