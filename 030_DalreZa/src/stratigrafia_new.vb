@@ -490,7 +490,7 @@ Public Class stratigrafia_new
         ' ****** Cerco di ottenere le righe selezionate ******
         If gri_stratigrafia.GriSelRighe(i_rigda, i_rigsel) = gs_nrostr Then
             MessageBox.Show("Impossibile eliminare tutti gli strati.", "Errore", MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
-            For i = 2 To gs_nrostr
+            For i = gs_nrostr - 1 To 1 Step -1
                 EliminaStrato(i)
             Next i
             i_rigda = 0
