@@ -238,7 +238,7 @@ Partial Public Class CtrCtlStratigrafia
                 dis.Stili.AttivaStileQuota(q0.Indice)
                 ' The water table's thickness is dimensioned at 0.4 × larst to the left, outside
                 ' the layer dimensions at 0.2.
-                dis.AggiungiQuota(pf1, pf4, pp1.Traslato(-0.4 * larst, 0), Cad.TipoQuota.Lineare, G2d.Allineamento.SopraCentro, _
+                dis.AggiungiQuota(pf1, pf4, pf1.Traslato(-0.4 * larst, 0), Cad.TipoQuota.Lineare, G2d.Allineamento.SopraCentro, _
                                   String.Empty, Drawing.Color.Black)
                 'Testo
                 dis.Stili.AttivaStileTesto(s0.Indice)
