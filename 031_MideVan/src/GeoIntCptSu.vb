@@ -623,12 +623,12 @@ Public NotInheritable Class GeoIntCptSu
 			Dim qc As Double = GeoInterpretazione.CalcolaQc(str, cpt, ip, opz)
 			Dim qt As Double = GeoInterpretazione.CalcolaQt(str, cpt, ip, opz)
 			' With correction, the row shows the value from QcInd first and the value returned
-			' by CalcolaQc second, filling the two columns opened in the header.
+			' by CalcolaQt second, filling the two columns opened in the header.
 			If (cpt.DatiStrumento.TipoPunta = Geo.CptTipoPunta.Piezocono) AndAlso (opz.MetCorrezioneQc <> Geo.CptuCorrezioneQc.Nessuno) Then
 				tc = New RelTabCella(tr)
 				tc.Inserisci(Geo.QcInd(cpt, ip), UMisConvenzioni.Tipologia.Pressione, orel.UMConvenzioni, ustr.OpzioniNumero)
 				tc = New RelTabCella(tr)
-				tc.Inserisci(qc, UMisConvenzioni.Tipologia.Pressione, orel.UMConvenzioni, ustr.OpzioniNumero)
+				tc.Inserisci(qt, UMisConvenzioni.Tipologia.Pressione, orel.UMConvenzioni, ustr.OpzioniNumero)
 			Else
 				tc = New RelTabCella(tr)
 				tc.Inserisci(qc, UMisConvenzioni.Tipologia.Pressione, orel.UMConvenzioni, ustr.OpzioniNumero)
