@@ -446,7 +446,7 @@ Partial Public NotInheritable Class GeoIntCptVs
         c0 = New RelTabCella(r0)
         c0.Inserisci(r.Caratteristico05(GeoInterpretazione.MetodoSceltaValore.Medio), UMisGrandezza.Velocita, orel.UMSistema, umopz.OpzioniNumero, New RelStileTes(False, True))
         c0 = New RelTabCella(r0)
-        c0.Inserisci(r.Caratteristico05(GeoInterpretazione.MetodoSceltaValore.Medio), UMisGrandezza.Velocita, orel.UMSistema, umopz.OpzioniNumero, New RelStileTes(False, True))
+        c0.Inserisci(r.Caratteristico95(GeoInterpretazione.MetodoSceltaValore.Medio), UMisGrandezza.Velocita, orel.UMSistema, umopz.OpzioniNumero, New RelStileTes(False, True))
       Else
         c0 = New RelTabCella(r0)
         c0.Inserisci(r.MediaAritmetica(GeoInterpretazione.MetodoSceltaValore.Medio), UMisGrandezza.Velocita, orel.UMSistema, umopz.OpzioniNumero, New RelStileTes(False, True))
