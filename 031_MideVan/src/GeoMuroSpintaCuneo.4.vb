@@ -251,8 +251,8 @@ Partial Public NotInheritable Class GeoMuroSpintaCuneo
                     fs_tr(jlp)(jlq).SismaX = 0.0#
                     fs_tr(jlp)(jlq).SismaY = 0.0#
                     If daz.SismaAttivo Then
-                        fs_tr(jlp)(jlq).SismaX = -area * (gd * daz.CoefficienteTerrenoCuneoSismico + ga * daz.CoefficienteTerrenoCuneoSismico) * prof * daz.SismaKh
-                        fs_tr(jlp)(jlq).SismaY = area * (gd * daz.CoefficienteTerrenoCuneoSismico + ga * daz.CoefficienteTerrenoCuneoSismico) * prof * daz.SismaKv
+                        fs_tr(jlp)(jlq).SismaX = -area * (gd * daz.CoefficienteTerrenoCuneoSismico + ga * daz.CoefficienteFaldaCuneoSismico) * prof * daz.SismaKh
+                        fs_tr(jlp)(jlq).SismaY = area * (gd * daz.CoefficienteTerrenoCuneoSismico + ga * daz.CoefficienteFaldaCuneoSismico) * prof * daz.SismaKv
                     End If
                 Next
             Next

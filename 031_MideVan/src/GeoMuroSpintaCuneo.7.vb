@@ -924,6 +924,7 @@ Partial Public NotInheritable Class GeoMuroSpintaCuneo
     Public Property CoefficienteTerrenoCuneoStatico As Double = 1.0
     Public Property CoefficienteTerrenoCuneoSismico As Double = 1.0
     Public Property CoefficienteFaldaCuneoStatico As Double = 1.0
+    Public Property CoefficienteFaldaCuneoSismico As Double = 1.0
     Public Property CoefficienteTerrenoMensolaStatico As Double = 1.0
     Public Property CoefficienteFaldaMensolaStatico As Double = 1.0
   End Class
