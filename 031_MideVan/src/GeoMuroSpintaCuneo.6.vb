@@ -628,8 +628,10 @@ Public NotInheritable Class GeoMuroSpintaKaKp
                     dsm += mom.Modulo
                     Me.m_d_vsat += Me.m_d_vsa(j)
                 Next
-                dsa = dsm / Me.m_d_vsat.Modulo
-                Me.m_d_psat = pbas + Me.m_vtalt * dsa
+                If Me.m_d_vsat.Modulo > 0 Then
+                    dsa = dsm / Me.m_d_vsat.Modulo
+                    Me.m_d_psat = pbas + Me.m_vtalt * dsa
+                End If
             End If
             'distante passivo
             If Me.m_d_psp.Length > 0 Then
@@ -660,8 +662,10 @@ Public NotInheritable Class GeoMuroSpintaKaKp
                     dsm += mom.Modulo
                     Me.m_nd_vsat += Me.m_nd_vsa(j)
                 Next
-                dsa = dsm / Me.m_nd_vsat.Modulo
-                Me.m_nd_psat = pbas + Me.m_vtalt * dsa
+                If Me.m_nd_vsat.Modulo > 0 Then
+                    dsa = dsm / Me.m_nd_vsat.Modulo
+                    Me.m_nd_psat = pbas + Me.m_vtalt * dsa
+                End If
             End If
             'non distante passivo
             If Me.m_nd_psp.Length > 0 Then
@@ -707,7 +711,7 @@ Public NotInheritable Class GeoMuroSpintaKaKp
                 'triangolo superiore
                 Dim altr As Double
                 altr = dist * pr_inf / (pr_inf - pr_sup)
-                pris = pt_inf + vt_alt * (dist - altr / 3)
+                pris = pt_inf + vt_alt * (dist - (dist - altr) / 3)
                 ' Only the positive part above the zero point is kept: pr_inf = −10 and pr_sup =
                 ' 30 over dist = 2 give altr = 0.5 and a force of 0.5·30·1.5 = 22.5 times basr.
                 ris = vt_spi * (0.5 * pr_sup * (dist - altr) * basr)
