@@ -178,7 +178,7 @@ Partial Public NotInheritable Class GeoMuroSpintaCuneo
           m_prmco_pol.Inserisci(m_prmor_pol(iv), 0)
           m_prmco_mat.Insert(0, MaterialeContatto.Muro)
           iv = iv - 1
-          If iv = 0 Then
+          If iv < 0 Then
             ipt = 0
           End If
         End If
@@ -299,7 +299,7 @@ Partial Public NotInheritable Class GeoMuroSpintaCuneo
       For iv = 0 To prm_pol.NumVertici - 2
         If prm_mat(iv) <> MaterialeContatto.Terreno Then
           vct = New G2dVettore(prm_pol(iv + 1), prm_pol(iv))
-          If vct.Modulo2 <= prec Then
+          If vct.Modulo2 <= prec * prec Then
             prm_mat(iv) = MaterialeContatto.MuroDistacco
           ElseIf vct.u < 0.0 Then
             ang = vct.Angolo(New G2dVettore(-1.0, 0.0))
@@ -698,7 +698,7 @@ Partial Public NotInheritable Class GeoMuroSpintaCuneo
             Do While m_ssc_pol.NumVertici > ivm + 1
               m_ssc_pol.Rimuovi()
             Loop
-            Do While m_ssc_ist.Count > ivm + 2
+            Do While m_ssc_ist.Count > ivm + 1
               Call m_ssc_ist.RemoveAt(m_ssc_ist.Count - 1)
             Loop
             m_ssc_pol.Aggiungi(pin)
