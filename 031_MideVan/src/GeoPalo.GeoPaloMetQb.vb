@@ -794,6 +794,13 @@ Protected Function CalcolaQaacConAreaBase1(ByVal dp As GeoDatiPalo, ByVal iaac A
       GeoPalo.SegnalaErroreRelMsg(Me.Nome(True), "terreno non presente alla quota dell'allargamento anulare", orel, eer)
       Return -1
     End If
+    For k As Integer = qcZIK0 To qcZIK1
+      If dp.QcStrato(k) Is Nothing _
+      Then
+        GeoPalo.SegnalaErroreRelMsg(Me.Nome(True), "terreno non presente nella zona di influenza dell'allargamento anulare", orel, eer)
+        Return -1
+      End If
+    Next
     Dim numc As Integer
     numc = 0
     Select Case mnc
