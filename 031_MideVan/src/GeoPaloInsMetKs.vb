@@ -588,7 +588,7 @@ Public NotInheritable Class GeoPaloInsMetKs
             mt = DatiMetodoKs(mc(k))
             ' Each method runs without a report option, so it writes no text of its own. This
             ' method writes the "name = value" list instead.
-            rb = mt.CalcolaKsMed(dp, ist, osic, Nothing, eer)
+            Dim rk As Boolean = mt.CalcolaKsMed(dp, ist, osic, Nothing, eer)
             ' A negative index means no result was stored for this method. The value is then
             ' reported as "errore" in red.
             i = dp.Portate.KsIndice(ist, mc(k))
@@ -597,13 +597,13 @@ Public NotInheritable Class GeoPaloInsMetKs
                     rel.Inserisci(", ")
                 End If
                 rel.Inserisci(String.Format(" {0} = ", mt.Nome(True)))
-                If rb AndAlso i >= 0 Then
+                If rk AndAlso i >= 0 Then
                     rel.Inserisci(dp.Portate.KsDati(ist, i).KsoMed, UMisConvenzioni.Tipologia.Lunghezza, orel.UMConvenzioni, opttes)
                 Else
                     rel.Inserisci("errore", New RelStileTes(System.Drawing.Color.Red))
                 End If
             End If
-            If Not rb OrElse i < 0 Then
+            If Not rk OrElse i < 0 Then
                 rb = False
             End If
         Next
