@@ -2644,7 +2644,7 @@ Option Explicit On
                          For k = dp.Portate.QsDati(ist, j).QcIndice0 To dp.Portate.QsDati(ist, j).QcIndice1
                               dp.Portate.QcFsc(k) = dp.Portate.QsDati(ist, j).QcFsc(k) / dp.Portate.QsDati(ist, j).CoeffCuC
                          Next
-                         dp.Portate.QsSDcParz(ist) = dp.Portate.QsDati(ist, j).SDc
+                         dp.Portate.QsSDcParz(ist) = dp.Portate.QsDati(ist, j).SDc / dp.Portate.QsDati(ist, j).CoeffCuCPalo
                          im = j
                     End If
                     If dp.Portate.QstParz(ist) > dp.Portate.QsDati(ist, j).Qst / dp.Portate.QsDati(ist, j).CoeffCuT Then
@@ -2652,7 +2652,7 @@ Option Explicit On
                          For k = dp.Portate.QsDati(ist, j).QcIndice0 To dp.Portate.QsDati(ist, j).QcIndice1
                               dp.Portate.QcFst(k) = dp.Portate.QsDati(ist, j).QcFst(k) / dp.Portate.QsDati(ist, j).CoeffCuT
                          Next
-                         dp.Portate.QsSDtParz(ist) = dp.Portate.QsDati(ist, j).SDt
+                         dp.Portate.QsSDtParz(ist) = dp.Portate.QsDati(ist, j).SDt / dp.Portate.QsDati(ist, j).CoeffCuTPalo
                          it = j
                     End If
                Next
@@ -2739,7 +2739,7 @@ Option Explicit On
                          For k = dp.Portate.QsDati(ist, j).QcIndice0 To dp.Portate.QsDati(ist, j).QcIndice1
                               dp.Portate.QcFsc(k) = dp.Portate.QsDati(ist, j).QcFsc(k) / dp.Portate.QsDati(ist, j).CoeffCuC
                          Next
-                         dp.Portate.QsSDcParz(ist) = dp.Portate.QsDati(ist, j).SDc
+                         dp.Portate.QsSDcParz(ist) = dp.Portate.QsDati(ist, j).SDc / dp.Portate.QsDati(ist, j).CoeffCuCPalo
                          im = j
                     End If
                     If dp.Portate.QstParz(ist) < dp.Portate.QsDati(ist, j).Qst / dp.Portate.QsDati(ist, j).CoeffCuT Then
@@ -2747,7 +2747,7 @@ Option Explicit On
                          For k = dp.Portate.QsDati(ist, j).QcIndice0 To dp.Portate.QsDati(ist, j).QcIndice1
                               dp.Portate.QcFst(k) = dp.Portate.QsDati(ist, j).QcFst(k) / dp.Portate.QsDati(ist, j).CoeffCuT
                          Next
-                         dp.Portate.QsSDtParz(ist) = dp.Portate.QsDati(ist, j).SDt
+                         dp.Portate.QsSDtParz(ist) = dp.Portate.QsDati(ist, j).SDt / dp.Portate.QsDati(ist, j).CoeffCuTPalo
                          it = j
                     End If
                Next
