@@ -926,9 +926,9 @@ Public NotInheritable Class GeoPaloMetQsAvvitato
                     ct = New RelTabCella(rg)
                     ct.Inserisci(deltac * phi(i), UMisGrandezza.AngoloPiano, rel.UMSistema, op.OpzioniNumero)
                     ct = New RelTabCella(rg)
-                    ct.Inserisci(String.Format("{0:N3}", k0(i)))
-                    ct = New RelTabCella(rg)
                     ct.Inserisci(String.Format("{0:N3}", k0c * k0(i)))
+                    ct = New RelTabCella(rg)
+                    ct.Inserisci(String.Format("{0:N3}", k0(i)))
                     ct = New RelTabCella(rg)
                     ct.Inserisci(s1v(i), UMisConvenzioni.Tipologia.Pressione, rel.UMConvenzioni, op.OpzioniNumero)
                 Next i
