@@ -202,7 +202,7 @@ Public NotInheritable Class GeoPaloMetQsDisattivo
   ''' <returns></returns>
   ''' <remarks></remarks>
   Public Overrides Function Descrizione(ByVal ino As Boolean) As String
-    If ino Then Return Descrizione() & ". " & Descrizione()
+    If ino Then Return Nome(False) & " " & Descrizione()
     Return Descrizione()
   End Function
 
