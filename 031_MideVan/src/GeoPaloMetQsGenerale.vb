@@ -945,7 +945,7 @@ Public NotInheritable Class GeoPaloMetQsGenerale
         End If
 
         ' Both bounds are exclusive: the tangent is zero at 0 and unbounded at 90.
-        If m_d <= 0.0 OrElse m_d >= 90.0 Then
+        If m_md = TipoDelta.Assegnato AndAlso (m_d <= 0.0 OrElse m_d >= 90.0) Then
             GeoPalo.SegnalaErroreRelMsg(Nome(True),
                                        "angolo d'attrito palo-terreno non valido",
                                        Nothing, aee)
@@ -1031,8 +1031,8 @@ Public NotInheritable Class GeoPaloMetQsGenerale
         End If
 
         ' Unlike the ratios, K, delta and the depth ratio must be strictly positive. They are
-        ' checked whatever mode is selected.
-        If m_k <= 0.0 Then
+        ' checked only when their mode is Assegnato; the depth ratio is always checked.
+        If m_mk = TipoK.Assegnato AndAlso m_k <= 0.0 Then
             GeoPalo.SegnalaErroreRelMsg(Nome(True),
                                        "coefficiente di spinta nullo",
                                        Nothing, aee)
