@@ -204,7 +204,7 @@ Imports System.Xml
           Return (0.75 + 0.5 * k_0_1)
         End If
       Case Else ' Generico, Battuto
-        Return (0.66 + 0.34 * k_0_1)
+        Return (0.75 + 0.5 * k_0_1)
     End Select
   End Function ' CalcolaK
 
