@@ -624,14 +624,13 @@ Public MustInherit Class GeoPaloMetRa
                                            ByVal eer As IErrAscoltatoreEsteso) As Boolean
 
 
-        ' Errors from the concrete calculation and the mobilisation step are not forwarded to
-        ' eer; only their Boolean reaches the caller.
-        If Not CalcolaRaat(dp, ida, iaat, fsic, orel, Err.PattumieraErroriEsteso) Then
+        ' Errors from the concrete calculation and the mobilisation step go to eer.
+        If Not CalcolaRaat(dp, ida, iaat, fsic, orel, eer) Then
             Return False
         End If
 
         ' Runs after CalcolaRaat, so the curves it covers are the ones just computed.
-        If Not CalcolaSDaatMobil(dp, ida, iaat, fsic, Err.PattumieraErroriEsteso) Then
+        If Not CalcolaSDaatMobil(dp, ida, iaat, fsic, eer) Then
             Return False
         End If
 
