@@ -576,11 +576,11 @@ Partial Public Class GeoStrPiana2d
         ' 设置Z方向界限
         Dim gs As GeoStrato
         For Each gs In m_strati
-            ' Tops are assigned in list order, each dz0 from the previous one, and m_aus
-            ' becomes dz0. With z0 = 0, the default dz0 and three layers, the tops are 0, 300
-            ' and 600.
+            ' Tops are assigned in list order, each dz0 below the previous one, and m_aus
+            ' becomes dz0. With z0 = 0, the default dz0 and three layers, the tops are 0, -300
+            ' and -600.
             gs.z0 = z0
-            z0 += dz0
+            z0 -= dz0
         Next
         m_aus = dz0
     End Sub
@@ -1749,6 +1749,7 @@ Partial Public Class GeoStrPiana2d
             ' to -1300. The copy shares its GeoFluido with the original.
             m_falde(j).z0 -= dalt
             m_falde(j).z1 -= dalt
+            m_falde(j).zp -= dalt
         Next
     End Sub
 
