@@ -1231,7 +1231,7 @@ Imports System.Xml
 		If m_emax_def AndAlso m_emax < 0.0# Then aee.ErroreNumeroOltreLimiteInf("Indice dei vuoti massimo non valido.", m_emax, 0.0#, UMisGrandezza.Nessuna, Err.LivelloErrore.Errore)
 		If m_dr_def Then
 			' Dr and FC are percentages, 0..100 inclusive.
-			If m_dr < 0.0# OrElse m_dr > 100.0# Then aee.ErroreNumeroOltreLimiti("Densità relativa non valida.", m_dr, 0.0#, 100.0#, UMisGrandezza.Lunghezza, Err.LivelloErrore.Errore)
+			If m_dr < 0.0# OrElse m_dr > 100.0# Then aee.ErroreNumeroOltreLimiti("Densità relativa non valida.", m_dr, 0.0#, 100.0#, UMisGrandezza.Nessuna, Err.LivelloErrore.Errore)
 		End If
 		If m_d50_def AndAlso m_d50 < 0.0# Then aee.ErroreNumeroOltreLimiteInf("Diametro al 50% di passante non valido.", m_d50, 0.0#, UMisGrandezza.Lunghezza, Err.LivelloErrore.Errore)
 		If m_fc_def Then
