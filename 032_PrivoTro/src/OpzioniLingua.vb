@@ -10,6 +10,7 @@ Module OpzioniLingua
     Private Declare Function SetLocaleInfo Lib "kernel32" Alias "SetLocaleInfoA" (ByVal Locale As Int32, ByVal LCType As Int32, ByVal lpLCData As String) As Boolean
     Private Declare Function GetLocaleInfo Lib "kernel32" Alias "GetLocaleInfoA" (ByVal Locale As Int32, ByVal LCType As Int32, ByVal lpLCData As StringBuilder, ByVal cchData As Int32) As Int32
     Private Declare Function GetSystemDefaultLCID Lib "kernel32" () As Int32
+    Private Declare Function GetUserDefaultLCID Lib "kernel32" () As Int32
 
     Private Const LOCALE_SDECIMAL = &HE
     Private Const LOCALE_STHOUSAND = &HF
@@ -58,7 +59,7 @@ Module OpzioniLingua
     ''' </summary>
     Friend Function RecuperaFormatoNumeri(ByRef num_sde As String, ByRef num_src As String, ByRef val_sde As String, ByRef val_src As String) As String
         Dim ret_len As Int32
-        Dim Locale As Int32 = GetSystemDefaultLCID()
+        Dim Locale As Int32 = GetUserDefaultLCID()
         Dim ret_str As New StringBuilder(256)
 
         ret_len = GetLocaleInfo(Locale, LOCALE_SDECIMAL, ret_str, ret_str.Capacity)
