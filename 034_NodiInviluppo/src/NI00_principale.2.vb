@@ -49,6 +49,7 @@ Partial Public Class NI00_principale
         Call ni10_impostazioni_iniziali(whe)
         If whe = 0 Then
             Call Me.Close()
+            Exit Sub
         End If
 
         Call ni10_riempiStiliTesto(whe)
@@ -84,7 +85,7 @@ Partial Public Class NI00_principale
         Dim val_ As Integer
 
         '----------------------------------------------------------
-        val_ = c_Vscroll1.Value
+        val_ = e.NewValue
 
         Call NI10_pnn2_aggiorna_pannello_sollecitazioni(val_)
     End Sub
