@@ -582,19 +582,19 @@ Partial Public Class NI00_principale
     Public Sub ni10_impostazioni_iniziali(ByRef ritorno As Integer)
         'Lettura file stucture
         ni32_str3d.legstr(ge2_dir.dirlav, "struttur.str", ritorno, 1, 0)
-        If ritorno = 0 Then Me.Close()
+        If ritorno = 0 Then Me.Close() : Exit Sub
         'lettura files orientamenti e descrizioni aste
         ni32_oriem.legori(ge2_dir.dirlav, ritorno)
-        If ritorno = 0 Then Me.Close()
+        If ritorno = 0 Then Me.Close() : Exit Sub
         'lettura descrizioni aste
         ni32_desast3d.legdesast(ge2_dir.dirlav, ritorno)
-        If ritorno = 0 Then Me.Close()
+        If ritorno = 0 Then Me.Close() : Exit Sub
         'lettura descrizioni nodi
         ni32_desnod3d.legdesnod(ge2_dir.dirlav, ritorno)
-        If ritorno = 0 Then Me.Close()
+        If ritorno = 0 Then Me.Close() : Exit Sub
         'lettura file casi
         ni32_casi3d.legcas(ge2_dir.dirlav, "", ritorno) '1 solo file di messaggi nell'intero programma
-        If ritorno = 0 Then Me.Close()
+        If ritorno = 0 Then Me.Close() : Exit Sub
         '
         'imposta tutti su slu
         Call ni10_inizzializza_dati()
