@@ -120,7 +120,7 @@ Partial Public Class NI00_principale
         End If
 
         '-------------------------------------------------  versori del 3d-ast
-        punori = ni32_str3d.m3d_punori(pun3dax)
+        punori = ni32_str3d.m3d_punori(pun3dNodoBase)
         Call ni32_str3d.VersoriSistemaLocaleAsta(pun3dNodoBase, _
                                                  ni32_oriem.angolo_ori(punori), _
                                                  vort, vorm, vori)
