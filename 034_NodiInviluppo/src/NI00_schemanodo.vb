@@ -167,8 +167,8 @@ Public Class NI00_schemanodo
         ' degree; dragging 40 px down adds 2 to the first box. Each value is wrapped only once
         ' into 0..360, so a single step larger than 360 would leave it out of range.
         If (ni61_funattVisualizzaPr = 5) Then
-            xasso = CDbl(c_assoX.Text)
-            yasso = CDbl(c_assoZ.Text)
+            Double.TryParse(c_assoX.Text, xasso)
+            Double.TryParse(c_assoZ.Text, yasso)
             deltaX = (e.Y - ni61_mouseDownY) / 20
             deltaY = -(e.X - ni61_mouseDownX) / 20
             xasso += deltaX
@@ -444,12 +444,12 @@ Public Class NI00_schemanodo
                 ' skipped. If no bar is counted, the limits keep their earlier values (zero on the
                 ' first call), so the view centres on the origin.
                 If (prietima = 0) Then
-                    xmin_3d = xi
-                    xmax_3d = xi
-                    ymin_3d = yi
-                    ymax_3d = yi
-                    zmin_3d = zi
-                    zmax_3d = zi
+                    xmin_3d = Math.Min(xi, xf)
+                    xmax_3d = Math.Max(xi, xf)
+                    ymin_3d = Math.Min(yi, yf)
+                    ymax_3d = Math.Max(yi, yf)
+                    zmin_3d = Math.Min(zi, zf)
+                    zmax_3d = Math.Max(zi, zf)
                 Else
                     xmin_3d = Math.Min(xmin_3d, xi)
                     xmin_3d = Math.Min(xmin_3d, xf)
