@@ -226,7 +226,7 @@ Public Class LegStr
         Dim riga As String
 
         Try
-            Using fileStr As New System.IO.StreamReader(dirlav & "\struttur.str")
+            Using fileStr As New System.IO.StreamReader(dirlav & "\" & nomfil)
                 riga = fileStr.ReadLine()
                 ' The release text is whatever stands before "release", minus the separating
                 ' character. For "4.01 release", InStr gives 6 and Left(riga, 4) gives "4.01". If
@@ -481,6 +481,7 @@ Public Class LegStr
                 m3d_pilnro = 0
                 m3d_connas = 0
                 m3d_gumnro = 0
+                m3d_mgunro = 0
                 riga = fileStr.ReadLine()
                 ' Tagged blocks may appear in any order, and lines that carry no known tag are
                 ' skipped. The read ends only at end of file. Each branch leaves riga on the
