@@ -239,6 +239,7 @@ Module sezioni_varie
         Else
             MsgBox("Sezione non riconosciuta.", MsgBoxStyle.Exclamation, "INSERISCI SEZIONE STANDARD")
             ritorno = 0
+            Exit Sub
         End If
 
         ' The section is moved before the limits are worked out, so the stored limits refer to the
@@ -1029,7 +1030,7 @@ Module sezioni_varie
     End Sub
 
     Public Sub se3_vertice_interno_arco_arco(ByVal zvp As Double, ByVal yvp As Double, ByVal rvp As Double, ByVal zve As Double, ByVal yve As Double, ByVal zvs As Double, ByVal yvs As Double, ByVal rvs As Double, _
-                                                 ByVal distanza As Double, ByRef zint As Double, ByRef yint As Double, Optional ByVal dove As Integer = 0, Optional ByVal ritorno As Integer = 1)
+                                                 ByVal distanza As Double, ByRef zint As Double, ByRef yint As Double, Optional ByVal dove As Integer = 0, Optional ByRef ritorno As Integer = 1)
         ' trova intersezione due archi con gestione del verso (dove)
 
         Dim cri As Double
@@ -1074,6 +1075,8 @@ Module sezioni_varie
                 Call puntopiuvettore(zcp, ycp, zint, yint, da)
             Else
                 ritorno = 0
+                zint = zve
+                yint = yve
             End If
         Else
             Call intersezioni_cerchi(zcp, ycp, Abs(rvp), zcs, ycs, Abs(rvs), db, da, dimen)
