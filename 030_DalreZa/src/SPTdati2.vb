@@ -18,6 +18,9 @@ Public Class SPTdati2
     Private bk_zultim As Double
     Private bk_spt_attd50 As Boolean
     Private bk_spt_attfc As Boolean
+    Private bk_spt_dr_cubish As Boolean
+    Private bk_spt_liq_see As Boolean
+    Private bk_spt_liq_tok As Boolean
     ''' <summary>
     ''' The backup is taken before anything can change the gs_ values, so Annulla restores the
     ''' values as they were when the window opened.
@@ -85,6 +88,9 @@ Public Class SPTdati2
 
         bk_spt_attd50 = gs_spt_attd50
         bk_spt_attfc = gs_spt_attfc
+        bk_spt_dr_cubish = gs_spt_dr_cubish
+        bk_spt_liq_see = gs_spt_liq_see
+        bk_spt_liq_tok = gs_spt_liq_tok
     End Sub
 
     Private Sub backup_ripristina()
@@ -101,6 +107,9 @@ Public Class SPTdati2
 
         gs_spt_attd50 = bk_spt_attd50
         gs_spt_attfc = bk_spt_attfc
+        gs_spt_dr_cubish = bk_spt_dr_cubish
+        gs_spt_liq_see = bk_spt_liq_see
+        gs_spt_liq_tok = bk_spt_liq_tok
     End Sub
 
     Private Sub cb_attivad50_CheckedChanged(sender As Object, e As EventArgs) Handles cb_attivad50.CheckedChanged
