@@ -13,6 +13,16 @@ Partial Public Class SPTparametri
     Private Sub Conferma_Click(ByVal sender As System.Object, _
         ByVal e As System.EventArgs) Handles Conferma.Click
 
+        ' A D.P. test cannot use the Cubrinowski correlation. The dialog stays open and this check
+        ' runs before any setting is stored.
+        If gs_punpro = TipoProva.dp And (CType(dr_correlaz.SelectedIndex, DrCorrelSPT) = DrCorrelSPT.cubish _
+           Or CType(dr_correlaz2.SelectedIndex, DrCorrelSPT) = DrCorrelSPT.cubish) Then
+            MessageBox.Show("Correlazione per il calcolo della densità" + vbCrLf _
+                          + "relativa non disponibile per la prova D.P.", _
+                          "IS GeoStrati", MessageBoxButtons.OK, MessageBoxIcon.Information)
+            Exit Sub
+        End If
+
         gs_spt_dr_skempt = Dr_Skempton.Checked
         gs_spt_dr_gibhol = Dr_Gibbs.Checked
         gs_spt_dr_meyerh = Dr_Meyerhof.Checked
@@ -48,14 +58,6 @@ Partial Public Class SPTparametri
         ' is cast directly. With no selection the index is -1, which is cast to a DrCorrelSPT
         ' value with no name.
         gs_pundr = CType(dr_correlaz.SelectedIndex, DrCorrelSPT)
-        ' A D.P. test cannot use the Cubrinowski correlation. The dialog stays open, but the
-        ' relative-density flags and the preferred choice above are already saved.
-        If gs_punpro = TipoProva.dp And gs_pundr = DrCorrelSPT.cubish Then
-            MessageBox.Show("Correlazione per il calcolo della densità" + vbCrLf _
-                          + "relativa non disponibile per la prova D.P.", _
-                          "IS GeoStrati", MessageBoxButtons.OK, MessageBoxIcon.Information)
-            Exit Sub
-        End If
         gs_spt_fi_owaiwa = Fi_OwaIwa.Checked
         gs_spt_fi_sowers = Fi_Sowers.Checked
         gs_spt_fi_malcev = Fi_Malcev.Checked
@@ -94,12 +96,6 @@ Partial Public Class SPTparametri
         gs_spt_e_stroud = ModE_Stroud.Checked
         gs_spt_e_jamiol = ModE_Jamiol.Checked
         gs_pundr2 = CType(dr_correlaz2.SelectedIndex, DrCorrelSPT)
-        If gs_punpro = TipoProva.dp And gs_pundr2 = DrCorrelSPT.cubish Then
-            MessageBox.Show("Correlazione per il calcolo della densità" + vbCrLf _
-                          + "relativa non disponibile per la prova D.P.", _
-                          "IS GeoStrati", MessageBoxButtons.OK, MessageBoxIcon.Information)
-            Exit Sub
-        End If
         gs_spt_e_tornag = ModE_Tornaghi.Checked
         gs_spt_e_schmer = ModE_Schmert.Checked
         gs_spt_e_dapoll = ModE_Dapollonia.Checked
