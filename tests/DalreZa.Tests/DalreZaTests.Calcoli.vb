@@ -108,4 +108,30 @@ Partial Public Class DalreZaTests
         Assert.Equal(40, gs_riscpt_fi_robcam(IndiceQuota(-6)))
     End Sub
 
+    ''' <summary>
+    ''' Annulla leaves the choices as they were: the d50 option's Cubrinowski flag in the S.P.T.
+    ''' data, and the relative density correlation refused for a D.P. test.
+    ''' </summary>
+    <Fact>
+    Public Sub Annulla_LasciaLeScelteDiPrima()
+        ProfiloSpt()
+        gs_spt_attd50 = True
+        gs_spt_dr_cubish = True
+        Using f As New SPTdati2
+            f.Show()
+            f.cb_attivad50.Checked = False
+            f.Annulla.PerformClick()
+        End Using
+        Assert.True(gs_spt_dr_cubish)
+        gs_punpro = TipoProva.dp
+        gs_pundr = DrCorrelSPT.skempt
+        Using f As New SPTparametri
+            f.Show()
+            f.dr_correlaz.SelectedIndex = DrCorrelSPT.cubish
+            Assert.Single(Rispondi(Sub() f.Conferma.PerformClick()))
+            f.Annulla.PerformClick()
+        End Using
+        Assert.Equal(DrCorrelSPT.skempt, gs_pundr)
+    End Sub
+
 End Class
