@@ -205,6 +205,27 @@ Public Class InviluppoTests
     End Sub
 
     <Fact>
+    Public Sub GeometriaNodoBase_OrientamentoDellAstaDelNodoBase()
+        ' al nodo 2 la trave 2 (orientamento 1, ruotata di 90) prende gli assi del pilastro 3
+        ' (orientamento 0): il taglio Fy della trave va lungo -X
+        Scrivi("orientam.str", "2", "0", "90")
+        Dim righe As New List(Of String) From {"9 3 1"}
+        For asta As Integer = 1 To 3
+            For pro As Integer = 0 To 2
+                righe.Add(asta & " 0 " & pro & " 0 " & If(asta = 2, 10, 0) & " 0 0 0 0")
+            Next
+        Next
+        Scrivi("solaste.002", righe.ToArray())
+        Dim f = Apri("ni31_cas_attivo 0 = 0", "ni31_cas_attivo 1 = 1", "ni31_cas_attivo 2 = 0", "ni31_sel_tiposelezione = 0",
+                     "ni31_sel_stringanominodi = 2", "ni31_sel_stringanomiaste 0 = 1", "ni31_sel_stringanomiaste 1 = 2")
+        Clic(f.esegui_c)
+        Dim k As Integer = If(n33_nodo(0) = 2, 0, 1)
+        Assert.Equal(2, n33_nodo(k))
+        Assert.Equal(-10.0, n33_sollec(0, k), 9)
+        Assert.Equal(0.0, n33_sollec(1, k), 9)
+    End Sub
+
+    <Fact>
     Public Sub Incolla_NodiEAsteDallaSelezioneDelCad()
         Dim f = Apri()
         Scrivi("clip_prinera_3d.tmp", "NomeLavoro = telaio", "Formato = selezione_oggetti_struttura", "NumeroNodi = 3",
@@ -235,5 +256,13 @@ Public Class InviluppoTests
         Assert.Equal({"2", "3"}, s.c_punast.Items.Cast(Of String).ToArray())
         Assert.NotNull(s.c_schemanodo.Image)
         Assert.StartsWith("O ", s.c_rifRis_versori.Text)
+
+        ' rotazione trascinando con il tasto sinistro: una casella d'angolo vuota parte da 0
+        s.c_assoX.Text = ""
+        Dim mouse = Sub(nome As String, y As Integer) GetType(Control).GetMethod(nome, Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(s.c_schemanodo, New Object() {New MouseEventArgs(MouseButtons.Left, 1, 10, y, 0)})
+        mouse("OnMouseDown", 10)
+        mouse("OnMouseMove", 30)
+        Assert.Equal("1", s.c_assoX.Text)
+        Assert.Equal("30", s.c_assoZ.Text)
     End Sub
 End Class
