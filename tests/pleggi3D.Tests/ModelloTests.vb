@@ -94,6 +94,20 @@ Public Class ModelloTests
     End Sub
 
     <Fact>
+    Public Sub StrutturaRilettaSenzaMacrogusci_NessunMacroguscioRimasto()
+        Dim righe() As String = IO.File.ReadAllLines(IO.Path.Combine(m_dir, "struttur.str"))
+        Dim str As New p_leggi3D.LegStr
+        Dim r As Integer
+        Scrivi("struttur.str", righe.Concat({"1 [macrogusci]", "5 MG1", "1 0 0", "0 1 0", "0 0 1", "1", "2"}).ToArray())
+        str.legstr(m_dir, "struttur.str", r, 0, 0)
+        Assert.Equal(1, str.m3d_mgunro)
+        Scrivi("struttur.str", righe)
+        str.legstr(m_dir, "struttur.str", r, 0, 0)
+        Assert.Equal(1, r)
+        Assert.Equal(0, str.m3d_mgunro)
+    End Sub
+
+    <Fact>
     Public Sub SollecitazioniModificate_RiscritteDaAggAst()
         Dim r As Integer
         Dim ast As New p_leggi3D.LegAst
