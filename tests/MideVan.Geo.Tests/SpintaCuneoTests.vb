@@ -111,4 +111,40 @@ Public Class SpintaCuneoTests
         Assert.Null(m.CalcolaSpinta(0.0, GeoMuroSpintaCuneo.TipoSpinta.Attiva, 0))
     End Sub
 
+    ' Muro con cappello sporgente verso monte e mensola di base sotto di esso: il raggio dalla
+    ' mensola incontra il cappello e il profilo di calcolo risale fino alla testa.
+    <Fact>
+    Public Sub Mensola_SottoIlCappelloDelMuro()
+        Dim pm As New G2dPolilinea()
+        pm.Aggiungi(2, 6) : pm.Aggiungi(2, 5) : pm.Aggiungi(0, 5) : pm.Aggiungi(0, 1) : pm.Aggiungi(1.5, 1) : pm.Aggiungi(1.5, 0)
+        Dim pt As New G2dPolilinea()
+        pt.Aggiungi(2, 6) : pt.Aggiungi(20, 6)
+        Dim m As New GeoMuroSpintaCuneo(pm, pt)
+        m.AggiungiStrato(New GeoMuroSpintaCuneo.DatiStrato(6.0, 30.0, 0.0, 18.0, 20.0))
+        Dim sp As GeoMuroSpintaCuneo.DatiSpinta = m.CalcolaSpinta(0.0, GeoMuroSpintaCuneo.TipoSpinta.Attiva, 0)
+        Dim pc As G2dPolilinea = sp.Profili.ProfiloMuroCalcolo
+        Assert.Equal(5, pc.NumVertici)
+        Assert.Equal(1.5, pc(2).x, 9)
+        Assert.Equal(5.0, pc(2).y, 9)
+    End Sub
+
+    ' Faccia di 1 m sotto il piano campagna in argilla (φ = 0, c = su = 20 kPa, γ = 18): la
+    ' pressione attiva 18 z − 40 è negativa ovunque, la spinta nulla ha un punto definito; su 5 m
+    ' agisce sotto i 2,22 m della fessura: 0,5·50·2,78 = 69,44 a un terzo della parte spinta.
+    <Fact>
+    Public Sub SpintaRettangolo_ArgillaConFessura()
+        Dim s As New GeoStrPiana2d()
+        s.FalSvuota()
+        s.HUltimo = 20
+        s.ImpostaGd(18) : s.ImpostaGt(20) : s.ImpostaFi(0) : s.ImpostaC(20) : s.ImpostaSu(20)
+        Dim sr As New GeoMuroSpintaKaKp.SpintaRettangolo()
+        Assert.True(sr.Calcola(s.SondaggioVerticale(), New G3dPunto(0, 0, -0.5), New G3dVettore(1, 0, 0), New G3dVettore(0, 0, 1), 1.0, 1.0))
+        Assert.Equal(0.0, sr.ForzaKaDrenTot.Modulo)
+        Assert.False(Double.IsNaN(sr.PuntoKaDrenTot.z))
+        Assert.False(Double.IsNaN(sr.PuntoKaNonDrenTot.z))
+        Assert.True(sr.Calcola(s.SondaggioVerticale(), New G3dPunto(0, 0, -2.5), New G3dVettore(1, 0, 0), New G3dVettore(0, 0, 1), 1.0, 5.0))
+        Assert.Equal(625.0 / 9.0, sr.ForzaKaDrenTot.Modulo, 6)
+        Assert.Equal(-5.0 + 25.0 / 27.0, sr.PuntoKaDrenTot.z, 6)
+    End Sub
+
 End Class

@@ -50,4 +50,21 @@ Public Class StratigrafiaTests
         End Using
     End Sub
 
+    ' Stratigrafia piana: ImpostaZ0 mette i tetti degli strati uno sotto l'altro (0, -300, -600) e
+    ' la falda inserita sopra quella da -700 a -1000 la sposta in basso con il suo piezometro.
+    <Fact>
+    Public Sub StratigrafiaPiana_QuoteStratiEFaldaInserita()
+        Dim s As New GeoStrPiana2d()
+        s.StrAggiungi(300.0)
+        s.StrAggiungi(300.0)
+        s.ImpostaZ0(0.0)
+        Assert.Equal(-300.0, s.StrZ0(1))
+        Assert.Equal(-600.0, s.StrZ0(2))
+        Assert.Equal(-900.0, s.StrZ1(2))
+        Assert.Equal(0, s.Controlla())
+        s.FalInserisci(0)
+        Assert.Equal(-1000.0, s.Falda(1).z0)
+        Assert.Equal(-1000.0, s.Falda(1).zp)
+    End Sub
+
 End Class
