@@ -55,7 +55,7 @@ Public NotInheritable Class ModSpintaMuro
         End If
         m_ka = Geo.KaCoulomb(m_d.Fi, m_d.InclinazioneTerrapieno, m_d.Delta, m_d.InclinazioneParamento)
         Dim h As Double = m_d.Altezza
-        m_sp = Math.Max((0.5 * m_d.Gamma * h * h + m_d.Sovraccarico * h) * m_ka - Geo.CaRankine(m_d.Coe, m_ka) * h, 0.0)
+        m_sp = Math.Max((0.5 * m_d.Gamma * h * h + m_d.Sovraccarico * h) * m_ka + Geo.CaRankine(m_d.Coe, m_ka) * h, 0.0)
         m_val = True
         Return True
     End Function

@@ -523,9 +523,9 @@ Public Module Geo
     Return Math.Cos(f + b) * Math.Cos(f + b) / den
   End Function
 
-  ''' <summary>Riduzione della spinta attiva dovuta alla coesione: 2 c radq(Ka).</summary>
+  ''' <summary>Riduzione della spinta attiva dovuta alla coesione: - 2 c radq(Ka).</summary>
   Public Function CaRankine(ByVal c As Double, ByVal ka As Double) As Double
-    Return 2.0 * c * Math.Sqrt(ka)
+    Return -2.0 * c * Math.Sqrt(ka)
   End Function
 
   ''' <summary>Incremento della spinta passiva dovuto alla coesione: 2 c radq(Kp).</summary>
