@@ -67,7 +67,7 @@ Public Class Risultati_utente
 
     Private Sub foglio_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles foglio.Resize
 
-        Call Me.Invalidate()
+        Call foglio.Invalidate()
 
     End Sub
 
@@ -1021,24 +1021,28 @@ Public Class Risultati_utente
         g.DrawString("qc " & umis_tens_scritta, font, crb, rfs, formatoTestoCentrato)
         g.DrawRectangle(penna, brcc)
         'Intestazione densità relativa
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 133, 213, 170))
         rfs = New RectangleF(rq.X, rq.Y, rq.Width, rq.Height)
         g.FillRectangle(br, rfs)
         g.DrawString("Densità relativa [%]", font, crb, rfs, formatoTestoCentrato)
         g.DrawRectangle(penna, rq)
         'Intestazione angolo di attrito
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 187, 232, 140))
         rfs = New RectangleF(rh.X, rh.Y, rh.Width, rh.Height)
         g.FillRectangle(br, rfs)
         g.DrawString("Angolo d'attrito [gradi]", font, crb, rfs, formatoTestoCentrato)
         g.DrawRectangle(penna, rh)
         'Intestazione modulo elastico
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 220, 243, 122))
         rfs = New RectangleF([me].X, [me].Y, [me].Width, [me].Height)
         g.FillRectangle(br, rfs)
         g.DrawString("Modulo elastico " & umis_tens_scritta, font, crb, rfs, formatoTestoCentrato)
         g.DrawRectangle(penna, [me])
         'Intestazione modulo di taglio
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 255, 255, 102))
         rfs = New RectangleF(mos.X, mos.Y, mos.Width, mos.Height)
         g.FillRectangle(br, rfs)
@@ -1046,6 +1050,7 @@ Public Class Risultati_utente
         g.DrawRectangle(penna, mos)
 
         'intestazione resistenza non drenata
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 255, 231, 110))
         rfs = New RectangleF(ru.X, ru.Y, ru.Width, ru.Height)
         g.FillRectangle(br, rfs)
@@ -1053,18 +1058,21 @@ Public Class Risultati_utente
         g.DrawRectangle(penna, ru)
 
         'Intestazione modulo edometrico
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 255, 200, 120))
         rfs = New RectangleF(mel.X, mel.Y, mel.Width, mel.Height)
         g.FillRectangle(br, rfs)
         g.DrawString("Modulo confinato " & umis_tens_scritta, font, crb, rfs, formatoTestoCentrato)
         g.DrawRectangle(penna, mel)
         'Intestazione grado di sovraconsolidazione
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 255, 162, 135))
         rfs = New RectangleF(ocr.X, ocr.Y, ocr.Width, ocr.Height)
         g.FillRectangle(br, rfs)
         g.DrawString("Grado di sovraconsolidazione [-]", font, crb, rfs, formatoTestoCentrato)
         g.DrawRectangle(penna, ocr)
         'Intestazione coefficiente di spinta a riposo
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 255, 145, 169))
         rfs = New RectangleF(k0.X, k0.Y, k0.Width, k0.Height)
         g.FillRectangle(br, rfs)
@@ -1076,12 +1084,18 @@ Public Class Risultati_utente
             rfs = New RectangleF(brs.X, brs.Bottom, bgr.Width, 200)
             g.DrawString("Calcoli non eseguiti", font, Brushes.Red, rfs, formatoTestoCentrato)
             g.DrawRectangle(penna, Rectangle.Round(rfs))
+            br.Dispose()
+            crb.Dispose()
+            pen1.Dispose()
+            penna.Dispose()
+            font.Dispose()
             Exit Sub
         End If
 
         'ESEGUE I VALORI
         font.Dispose()
         font = New Font("Times new roman", 15, FontStyle.Regular, GraphicsUnit.Pixel)
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 137, 172, 228))
         formatoTestoCentrato.Alignment = StringAlignment.Center
         formatoTestoCentrato.LineAlignment = StringAlignment.Center
@@ -1132,6 +1146,7 @@ Public Class Risultati_utente
             g.DrawRectangle(penna, Rectangle.Round(rfs))
         Next ns
         'Colonna Dr
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 133, 213, 170))
         For ns = 0 To gs_numris - 1
             rfs = New RectangleF(col_dr.Left, col_dr.Top + (ns * ri), col_dr.Width, ri)
@@ -1178,6 +1193,7 @@ Public Class Risultati_utente
             g.DrawRectangle(penna, Rectangle.Round(rfs))
         Next ns
         'Colonna FI
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 187, 232, 140))
         For ns = 0 To gs_numris - 1
             rfs = New RectangleF(col_fi.Left, col_fi.Top + (ns * ri), col_fi.Width, ri)
@@ -1236,6 +1252,7 @@ Public Class Risultati_utente
             g.DrawRectangle(penna, Rectangle.Round(rfs))
         Next ns
         'Colonna modulo elastico
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 220, 243, 122))
         For ns = 0 To gs_numris - 1
             rfs = New RectangleF(col_e.Left, col_e.Top + (ns * ri), col_e.Width, ri)
@@ -1275,6 +1292,7 @@ Public Class Risultati_utente
             g.DrawRectangle(penna, Rectangle.Round(rfs))
         Next ns
         'Colonna modulo di taglio
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 255, 255, 102))
         For ns = 0 To gs_numris - 1
             rfs = New RectangleF(col_g.Left, col_g.Top + (ns * ri), col_g.Width, ri)
@@ -1302,6 +1320,7 @@ Public Class Risultati_utente
             g.DrawRectangle(penna, Rectangle.Round(rfs))
         Next ns
         'Colonna resistenza non drenata Su
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 255, 231, 110))
         For ns = 0 To gs_numris - 1
             rfs = New RectangleF(col_su.Left, col_su.Top + (ns * ri), col_su.Width, ri)
@@ -1343,6 +1362,7 @@ Public Class Risultati_utente
             g.DrawRectangle(penna, Rectangle.Round(rfs))
         Next ns
         'Colonna modulo confinato
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 255, 200, 120))
         For ns = 0 To gs_numris - 1
             rfs = New RectangleF(col_m.Left, col_m.Top + (ns * ri), col_m.Width, ri)
@@ -1372,6 +1392,7 @@ Public Class Risultati_utente
         Next ns
         'Colonna grado di sovraconsolidazione
         ReDim risocr(gs_numris)
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 255, 162, 135))
         For ns = 0 To gs_numris - 1
             rfs = New RectangleF(col_ocr.Left, col_ocr.Top + (ns * ri), col_ocr.Width, ri)
@@ -1402,6 +1423,7 @@ Public Class Risultati_utente
         Next ns
         'Colonna coefficiente di spinta a riposo
         ReDim risk0(gs_numris)
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 255, 145, 169))
         For ns = 0 To gs_numris - 1
             rfs = New RectangleF(col_k0.Left, col_k0.Top + (ns * ri), col_k0.Width, ri)
@@ -1425,6 +1447,7 @@ Public Class Risultati_utente
         Next ns
 
 
+        Call br.Dispose()
         Call crb.Dispose()
         Call pen1.Dispose()
         Call penna.Dispose()
@@ -1592,24 +1615,28 @@ Public Class Risultati_utente
         g.DrawString("Ndp", font, crb, rfs, formatoTestoCentrato)
         g.DrawRectangle(penna, brcc)
         'Intestazione densità relativa
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 133, 213, 170))
         rfs = New RectangleF(rq.X, rq.Y, rq.Width, rq.Height)
         g.FillRectangle(br, rfs)
         g.DrawString("Densità relativa [%]", font, crb, rfs, formatoTestoCentrato)
         g.DrawRectangle(penna, rq)
         'Intestazione angolo di attrito
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 187, 232, 140))
         rfs = New RectangleF(rh.X, rh.Y, rh.Width, rh.Height)
         g.FillRectangle(br, rfs)
         g.DrawString("Angolo d'attrito [gradi]", font, crb, rfs, formatoTestoCentrato)
         g.DrawRectangle(penna, rh)
         'Intestazione modulo elastico
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 220, 243, 122))
         rfs = New RectangleF([me].X, [me].Y, [me].Width, [me].Height)
         g.FillRectangle(br, rfs)
         g.DrawString("Modulo elastico " & umis_tens_scritta, font, crb, rfs, formatoTestoCentrato)
         g.DrawRectangle(penna, [me])
         'Intestazione modulo di taglio
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 255, 255, 102))
         rfs = New RectangleF(mos.X, mos.Y, mos.Width, mos.Height)
         g.FillRectangle(br, rfs)
@@ -1617,6 +1644,7 @@ Public Class Risultati_utente
         g.DrawRectangle(penna, mos)
 
         'intestazione coesione non drenata
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 255, 231, 110))
         rfs = New RectangleF(ru.X, ru.Y, ru.Width, ru.Height)
         g.FillRectangle(br, rfs)
@@ -1624,18 +1652,21 @@ Public Class Risultati_utente
         g.DrawRectangle(penna, ru)
 
         'Intestazione modulo edometrico
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 255, 200, 120))
         rfs = New RectangleF(mel.X, mel.Y, mel.Width, mel.Height)
         g.FillRectangle(br, rfs)
         g.DrawString("Modulo edometrico " & umis_tens_scritta, font, crb, rfs, formatoTestoCentrato)
         g.DrawRectangle(penna, mel)
         'Intestazione modulo elastico non drenato
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 255, 162, 135))
         rfs = New RectangleF(ssk.X, ssk.Y, ssk.Width, ssk.Height)
         g.FillRectangle(br, rfs)
         g.DrawString("Mod. elas non dren. " & umis_tens_scritta, font, crb, rfs, formatoTestoCentrato)
         g.DrawRectangle(penna, ssk)
         'Intestazione velocità onde di taglio
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 255, 145, 169))
         rfs = New RectangleF(vs.X, vs.Y, vs.Width, vs.Height)
         g.FillRectangle(br, rfs)
@@ -1647,12 +1678,18 @@ Public Class Risultati_utente
             rfs = New RectangleF(brs.X, brs.Bottom, bgr.Width, 200)
             g.DrawString("Calcoli non eseguiti", font, Brushes.Red, rfs, formatoTestoCentrato)
             g.DrawRectangle(penna, Rectangle.Round(rfs))
+            br.Dispose()
+            crb.Dispose()
+            pen1.Dispose()
+            penna.Dispose()
+            font.Dispose()
             Exit Sub
         End If
 
         'ESEGUE I VALORI
         font.Dispose()
         font = New Font("Times new roman", 15, FontStyle.Regular, GraphicsUnit.Pixel)
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 137, 172, 228))
         formatoTestoCentrato.Alignment = StringAlignment.Center
         formatoTestoCentrato.LineAlignment = StringAlignment.Center
@@ -1699,6 +1736,7 @@ Public Class Risultati_utente
             g.DrawRectangle(penna, Rectangle.Round(rfs))
         Next i
         'Colonna Dr
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 133, 213, 170))
         For i = 0 To gs_numris - 1
             rfs = New RectangleF(col_dr.Left, col_dr.Top + (i * ri), col_dr.Width, ri)
@@ -1746,6 +1784,7 @@ Public Class Risultati_utente
             g.DrawRectangle(penna, Rectangle.Round(rfs))
         Next i
         'Colonna FI
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 187, 232, 140))
         For i = 0 To gs_numris - 1
             rfs = New RectangleF(col_fi.Left, col_fi.Top + (i * ri), col_fi.Width, ri)
@@ -1840,6 +1879,7 @@ Public Class Risultati_utente
             g.DrawRectangle(penna, Rectangle.Round(rfs))
         Next i
         'Colonna modulo elastico
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 220, 243, 122))
         For i = 0 To gs_numris - 1
             rfs = New RectangleF(col_e.Left, col_e.Top + (i * ri), col_e.Width, ri)
@@ -1914,6 +1954,7 @@ Public Class Risultati_utente
             g.DrawRectangle(penna, Rectangle.Round(rfs))
         Next i
         'Colonna modulo di taglio
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 255, 255, 102))
         For i = 0 To gs_numris - 1
             rfs = New RectangleF(col_g.Left, col_g.Top + (i * ri), col_g.Width, ri)
@@ -1947,6 +1988,7 @@ Public Class Risultati_utente
             g.DrawRectangle(penna, Rectangle.Round(rfs))
         Next i
         'Colonna resistenza non drenata Cu
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 255, 231, 110))
         For i = 0 To gs_numris - 1
             rfs = New RectangleF(col_cu.Left, col_cu.Top + (i * ri), col_cu.Width, ri)
@@ -1985,6 +2027,7 @@ Public Class Risultati_utente
             g.DrawRectangle(penna, Rectangle.Round(rfs))
         Next i
         'Colonna modulo edometrico
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 255, 200, 120))
         For i = 0 To gs_numris - 1
             rfs = New RectangleF(col_m.Left, col_m.Top + (i * ri), col_m.Width, ri)
@@ -2012,6 +2055,7 @@ Public Class Risultati_utente
             g.DrawRectangle(penna, Rectangle.Round(rfs))
         Next i
         'Colonna modulo elastico non drenato
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 255, 162, 135))
         For i = 0 To gs_numris - 1
             rfs = New RectangleF(col_eu.Left, col_eu.Top + (i * ri), col_eu.Width, ri)
@@ -2039,6 +2083,7 @@ Public Class Risultati_utente
 
         'Colonna vs
         ReDim vsr(gs_numris)
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 255, 145, 169))
         For i = 0 To gs_numris - 1
             rfs = New RectangleF(col_vs.Left, col_vs.Top + (i * ri), col_vs.Width, ri)
@@ -2067,6 +2112,7 @@ Public Class Risultati_utente
             g.DrawRectangle(penna, Rectangle.Round(rfs))
         Next i
 
+        Call br.Dispose()
         Call crb.Dispose()
         Call pen1.Dispose()
         Call penna.Dispose()
@@ -3343,9 +3389,12 @@ Public Class Risultati_utente
         gr.Clear(Color.White)
 
         Call Me.DisegnaCptUtente(gr, New System.Drawing.Rectangle(0, 0, bmp.Width, bmp.Height))
-        bmp.Save(nf, ImageFormat.Jpeg)
-
-        bmp.Dispose()
+        gr.Dispose()
+        Try
+            bmp.Save(nf, ImageFormat.Jpeg)
+        Finally
+            bmp.Dispose()
+        End Try
 
     End Sub
 
@@ -3362,9 +3411,12 @@ Public Class Risultati_utente
         gr.Clear(Color.White)
 
         Call Me.DisegnaDpUtente(gr, New System.Drawing.Rectangle(0, 0, bmp.Width, bmp.Height))
-        bmp.Save(nf, ImageFormat.Jpeg)
-
-        bmp.Dispose()
+        gr.Dispose()
+        Try
+            bmp.Save(nf, ImageFormat.Jpeg)
+        Finally
+            bmp.Dispose()
+        End Try
 
     End Sub
 #End Region
