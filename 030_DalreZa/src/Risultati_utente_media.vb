@@ -127,10 +127,10 @@ Partial Public Class Risultati_utente_media
     Private Sub Risultati_utente_media_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
         If gs_punpro = TipoProva.dp Then
             ' Height grows by 30 per layer over a 300 base, e.g. 10 layers give 600. The scroll
-            ' area is set only here, so gs_numris must be set before the form loads.
-            foglio.AutoScrollMinSize = New Size(850, 300 + gs_numris * 30)
+            ' area is set only here, so gs_nrostr must be set before the form loads.
+            foglio.AutoScrollMinSize = New Size(850, 300 + gs_nrostr * 30)
         Else
-            foglio.AutoScrollMinSize = New Size(950, 300 + gs_numris * 30)
+            foglio.AutoScrollMinSize = New Size(950, 300 + gs_nrostr * 30)
         End If
     End Sub
 
