@@ -167,6 +167,11 @@ Partial Public Class RiepilogoSpt
             rf1 = New RectangleF(rQuote.X, rQuote.Bottom, Rapcont.Width, 200)
             g.DrawString("Calcoli non eseguiti", fn, Brushes.Red, rf1, fr)
             g.DrawRectangle(pn, Rectangle.Round(rf1))
+            fnb.Dispose()
+            p.Dispose()
+            pn.Dispose()
+            fn.Dispose()
+            fr.Dispose()
             Exit Sub
         End If
 
@@ -189,6 +194,7 @@ Partial Public Class RiepilogoSpt
 
         ' The array has upper bound gs_numris, one slot more than the rows use.
         Dim spt(gs_numris) As Double
+        fb.Dispose()
         fb = New System.Drawing.SolidBrush(Color.FromArgb(255, 255, 186, 166))
         For j = 0 To gs_numris - 1
             rf1 = New RectangleF(cNspt.Left, cNspt.Top + j * dz, cNspt.Width, dz)
@@ -207,6 +213,7 @@ Partial Public Class RiepilogoSpt
         ' Each correlation column is drawn only when its flag is set. Otherwise a single rectangle
         ' spans all rows and is marked unavailable.
         If gs_spt_e_stroud Then
+            fb.Dispose()
             fb = New System.Drawing.SolidBrush(Color.FromArgb(255, 137 + 90, 172 + 66, 228 + 27))
             For j = 0 To gs_numris - 1
                 rf1 = New RectangleF(cStroud.Left, cStroud.Top + j * dz, cStroud.Width, dz)
@@ -227,6 +234,7 @@ Partial Public Class RiepilogoSpt
         End If
 
         If gs_spt_e_burbur Then
+            fb.Dispose()
             fb = New System.Drawing.SolidBrush(Color.FromArgb(255, 137 + 90, 172 + 66, 228 + 27))
             For j = 0 To gs_numris - 1
                 rf1 = New RectangleF(cBurbur.Left, cBurbur.Top + j * dz, cBurbur.Width, dz)
@@ -245,6 +253,7 @@ Partial Public Class RiepilogoSpt
         End If
 
         If gs_spt_e_jamiol Then
+            fb.Dispose()
             fb = New System.Drawing.SolidBrush(Color.FromArgb(255, 137 + 90, 172 + 66, 228 + 27))
             For j = 0 To gs_numris - 1
                 rf1 = New RectangleF(cJamiol.Left, cJamiol.Top + j * dz, cJamiol.Width, dz)
@@ -259,6 +268,7 @@ Partial Public Class RiepilogoSpt
         End If
 
         If gs_spt_e_tornag Then
+            fb.Dispose()
             fb = New System.Drawing.SolidBrush(Color.FromArgb(255, 137 + 90, 172 + 66, 228 + 27))
             For j = 0 To gs_numris - 1
                 rf1 = New RectangleF(cTornag.Left, cTornag.Top + j * dz, cTornag.Width, dz)
@@ -273,6 +283,7 @@ Partial Public Class RiepilogoSpt
         End If
 
         If gs_spt_e_schmer Then
+            fb.Dispose()
             fb = New System.Drawing.SolidBrush(Color.FromArgb(255, 137 + 90, 172 + 66, 228 + 27))
             For j = 0 To gs_numris - 1
                 rf1 = New RectangleF(cSchmer.Left, cSchmer.Top + j * dz, cSchmer.Width, dz)
@@ -287,6 +298,7 @@ Partial Public Class RiepilogoSpt
         End If
 
         If gs_spt_e_dapoll Then
+            fb.Dispose()
             fb = New System.Drawing.SolidBrush(Color.FromArgb(255, 137 + 90, 172 + 66, 228 + 27))
             For j = 0 To gs_numris - 1
                 rf1 = New RectangleF(cDapoll.Left, cDapoll.Top + j * dz, cDapoll.Width, dz)
@@ -301,6 +313,7 @@ Partial Public Class RiepilogoSpt
         End If
 
         If gs_spt_e_scmenz Then
+            fb.Dispose()
             fb = New System.Drawing.SolidBrush(Color.FromArgb(255, 137 + 90, 172 + 66, 228 + 27))
             For j = 0 To gs_numris - 1
                 rf1 = New RectangleF(cScmenz.Left, cScmenz.Top + j * dz, cScmenz.Width, dz)
@@ -315,6 +328,7 @@ Partial Public Class RiepilogoSpt
         End If
 
         If gs_spt_e_webb Then
+            fb.Dispose()
             fb = New System.Drawing.SolidBrush(Color.FromArgb(255, 137 + 90, 172 + 66, 228 + 27))
             For j = 0 To gs_numris - 1
                 rf1 = New RectangleF(cWebb.Left, cWebb.Top + j * dz, cWebb.Width, dz)
@@ -329,6 +343,7 @@ Partial Public Class RiepilogoSpt
         End If
 
         ' The average column is always drawn, whichever correlations are enabled.
+        fb.Dispose()
         fb = New System.Drawing.SolidBrush(Color.FromArgb(255, 137 + 90, 172 + 66, 228 + 27))
         For j = 0 To gs_numris - 1
             rf1 = New RectangleF(cMedio.Left, cMedio.Top + j * dz, cMedio.Width, dz)
@@ -350,6 +365,7 @@ Partial Public Class RiepilogoSpt
             If j <= UBound(spt) Then spt(j) = 0
             kbis = 0
         Next
+        fb.Dispose()
         fb = New System.Drawing.SolidBrush(Color.FromArgb(255, 255, 220, 210))
         ' Merges consecutive rows of the same layer into one cell holding the layer average. Rows
         ' of a layer must be contiguous, because totals are kept per layer index and a layer met
@@ -406,9 +422,11 @@ Partial Public Class RiepilogoSpt
             End If
         Next
 
+        fb.Dispose()
         fnb.Dispose()
         p.Dispose()
         pn.Dispose()
         fn.Dispose()
+        fr.Dispose()
     End Sub
 End Class

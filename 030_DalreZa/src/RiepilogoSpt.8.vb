@@ -140,6 +140,11 @@ Partial Public Class RiepilogoSpt
             rec = New RectangleF(ii1.X, ii1.Bottom, rtot.Width, 200)
             g.DrawString("Calcoli non eseguiti", font, Brushes.Red, rec, ns)
             g.DrawRectangle(rt, Rectangle.Round(rec))
+            seleniob.Dispose()
+            fle.Dispose()
+            rt.Dispose()
+            font.Dispose()
+            ns.Dispose()
             Exit Sub
         End If
 
@@ -165,6 +170,7 @@ Partial Public Class RiepilogoSpt
 
         ' VB ReDim takes an upper bound, so this holds gs_numris + 1 entries.
         ReDim rivv(gs_numris)
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 255, 186, 166))
 
 
@@ -194,6 +200,7 @@ Partial Public Class RiepilogoSpt
         ' not-available drawing.
         If gs_spt_m_farrent Then
 
+            br.Dispose()
             br = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
 
             For jk = 0 To gs_numris - 1
@@ -212,6 +219,7 @@ Partial Public Class RiepilogoSpt
         End If
 
         If gs_spt_m_menzmal Then
+            br.Dispose()
             br = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
 
             For jk = 0 To gs_numris - 1
@@ -229,6 +237,7 @@ Partial Public Class RiepilogoSpt
             DisegnaGraficoNonDisponibile(Rectangle.Round(rec), g)
         End If
 
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
 
 
@@ -259,6 +268,7 @@ Partial Public Class RiepilogoSpt
             nrstr = 0
         Next jk
 
+        br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 255, 220, 210))
 
 
@@ -321,9 +331,11 @@ Partial Public Class RiepilogoSpt
             End If
         Next jk
 
+        br.Dispose()
         seleniob.Dispose()
         fle.Dispose()
         rt.Dispose()
         font.Dispose()
+        ns.Dispose()
     End Sub
 End Class

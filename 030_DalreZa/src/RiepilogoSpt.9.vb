@@ -151,6 +151,11 @@ Partial Public Class RiepilogoSpt
                 rftmp = New RectangleF(rfQuota.X, rfQuota.Bottom, rtitolo.Width, 200)
                 g.DrawString("Calcoli non eseguiti", fnt, Brushes.Red, rftmp, stringformat)
                 g.DrawRectangle(pn, Rectangle.Round(rftmp))
+                brush.Dispose()
+                pnFill.Dispose()
+                pn.Dispose()
+                fnt.Dispose()
+                stringformat.Dispose()
                 Exit Sub
             End If
             fnt.Dispose()
@@ -173,6 +178,7 @@ Partial Public Class RiepilogoSpt
             ' - 1 are used.
             Dim ValoreNspt(gs_numris) As Double
             'DISEGNO Nspt
+            brushSfondo.Dispose()
             brushSfondo = New SolidBrush(Color.FromArgb(255, 255, 186, 166))
             For h = 0 To gs_numris - 1
                 rftmp = New RectangleF(rfLivMedia.Left, rfLivMedia.Top + (h * deltaX), rfLivMedia.Width, deltaX)
@@ -192,6 +198,7 @@ Partial Public Class RiepilogoSpt
             ' spans all rows and carries a vertical notice.
             If gs_spt_liq_sid = True Then
                 'disegno Seed & Idriss
+                brushSfondo.Dispose()
                 brushSfondo = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
                 For h = 0 To gs_numris - 1
                     rftmp = New RectangleF(rfValSeed.Left, rfValSeed.Top + (h * deltaX), rfValSeed.Width, deltaX)
@@ -208,6 +215,7 @@ Partial Public Class RiepilogoSpt
             End If
             If gs_spt_liq_iwa = True Then
                 'disegno Iwasaki
+                brushSfondo.Dispose()
                 brushSfondo = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
                 For h = 0 To gs_numris - 1
                     rftmp = New RectangleF(rfValIwa.Left, rfValIwa.Top + (h * deltaX), rfValIwa.Width, deltaX)
@@ -222,6 +230,7 @@ Partial Public Class RiepilogoSpt
             End If
             If gs_spt_liq_see = True Then
                 'disegno Seed & Al
+                brushSfondo.Dispose()
                 brushSfondo = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
                 For h = 0 To gs_numris - 1
                     rftmp = New RectangleF(rfValSee.Left, rfValSee.Top + (h * deltaX), rfValSee.Width, deltaX)
@@ -236,6 +245,7 @@ Partial Public Class RiepilogoSpt
             End If
             If gs_spt_liq_tok = True Then
                 'disegno Tokiswhi & Al
+                brushSfondo.Dispose()
                 brushSfondo = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
                 For h = 0 To gs_numris - 1
                     rftmp = New RectangleF(rfValTok.Left, rfValTok.Top + (h * deltaX), rfValTok.Width, deltaX)
@@ -250,6 +260,7 @@ Partial Public Class RiepilogoSpt
             End If
 
             'disegno media
+            brushSfondo.Dispose()
             brushSfondo = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
             ' The row mean is always drawn, with no method flag, straight from gs_liq_fi_med.
             For h = 0 To gs_numris - 1
@@ -272,6 +283,7 @@ Partial Public Class RiepilogoSpt
                 If h <= UBound(ValoreNspt) Then ValoreNspt(h) = 0
                 ss = 0
             Next h
+            brushSfondo.Dispose()
             brushSfondo = New SolidBrush(Color.FromArgb(255, 255, 220, 210))
             Dim sp As Integer
             For h = 0 To gs_numris - 1
@@ -336,18 +348,26 @@ Partial Public Class RiepilogoSpt
             Next h
 
             brush.Dispose()
+            brushSfondo.Dispose()
             pnFill.Dispose()
             pn.Dispose()
             fnt.Dispose()
         ElseIf gs_punpro = TipoProva.dp Then
             ' DP has no liquefaction table; only a notice below the title is drawn.
+            fnt.Dispose()
             fnt = New Font("Times new roman", rtitolo.Height / 5, FontStyle.Regular, GraphicsUnit.Pixel)
 
             rftmp = New RectangleF(rtitolo.X, rtitolo.Bottom, rtitolo.Width, 200)
             g.DrawString("Calcoli non eseguiti per la prova D.P.", fnt, Brushes.Red, rftmp, stringformat)
             g.DrawRectangle(pn, Rectangle.Round(rftmp))
+            brush.Dispose()
+            pnFill.Dispose()
+            pn.Dispose()
+            fnt.Dispose()
+            stringformat.Dispose()
             Exit Sub
         End If
+        stringformat.Dispose()
     End Sub
     Private Sub DisegnaAddens(ByVal g As System.Drawing.Graphics, ByVal rf As Rectangle)
         Dim brushSfondo As Brush
@@ -446,6 +466,11 @@ Partial Public Class RiepilogoSpt
             rftmp = New RectangleF(rfQuota.X, rfQuota.Bottom, rtitolo.Width, 200)
             g.DrawString("Calcoli non eseguiti", fnt, Brushes.Red, rftmp, stringformat)
             g.DrawRectangle(pn, Rectangle.Round(rftmp))
+            brush.Dispose()
+            pnFill.Dispose()
+            pn.Dispose()
+            fnt.Dispose()
+            stringformat.Dispose()
             Exit Sub
         End If
         fnt.Dispose()
@@ -464,6 +489,7 @@ Partial Public Class RiepilogoSpt
         ' one in the liquefaction table.
         ReDim Nspt(gs_numris)
         'DISEGNO Nspt
+        brushSfondo.Dispose()
         brushSfondo = New SolidBrush(Color.FromArgb(255, 255, 186, 166))
         For h = 0 To gs_numris - 1
             rftmp = New RectangleF(rftot.Left, rftot.Top + (h * deltaX), rftot.Width, deltaX)
@@ -478,6 +504,7 @@ Partial Public Class RiepilogoSpt
             g.DrawRectangle(pn, Rectangle.Round(rftmp))
         Next h
         'DISEGNO Addensamento
+        brushSfondo.Dispose()
         brushSfondo = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
         For h = 0 To gs_numris - 1
             rftmp = New RectangleF(Rectang.Left, Rectang.Top + (h * deltaX), Rectang.Width, deltaX)
@@ -557,9 +584,11 @@ Partial Public Class RiepilogoSpt
         Next h
 
         brush.Dispose()
+        brushSfondo.Dispose()
         pnFill.Dispose()
         pn.Dispose()
         fnt.Dispose()
+        stringformat.Dispose()
     End Sub
     ''' <summary>
     ''' Vertical notice for a method column that was not computed. The font is a quarter of the
