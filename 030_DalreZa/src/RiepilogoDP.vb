@@ -269,16 +269,16 @@ Public Class RiepilogoDP
         ' cell at row 0 and a one-row cell at row 2.
         For lg = 0 To gs_numris - 1
             appoggioP(lg) = StratoQuota(gs_risz(lg))
-            ' The first row is always booked to layer 0, whatever StratoQuota returns for it.
+            ' The first row opens the layer that StratoQuota returns for it.
             If lg = 0 Then
-                appoggioP1 = 0
+                appoggioP1 = appoggioP(lg)
                 ' Values of zero or below count towards the cell height but not towards the
                 ' average.
                 If gs_risdp_dr(lg) > 0 Then
-                    appoggioNMQ(0) = appoggioNMQ(0) + gs_risdp_dr(lg)
-                    strato(0) = strato(0) + 1
+                    appoggioNMQ(appoggioP1) = appoggioNMQ(appoggioP1) + gs_risdp_dr(lg)
+                    strato(appoggioP1) = strato(appoggioP1) + 1
                 End If
-                nris(0) = nris(0) + 1
+                nris(appoggioP1) = nris(appoggioP1) + 1
             Else
                 If appoggioP(lg) <> appoggioP1 Then
                     appoggioNMQ1 = appoggioNMQ1 + nris(appoggioP1)

@@ -269,12 +269,12 @@ Partial Public Class RiepilogoSpt
 
 
             If (IJspt = 0) Then
-                VZstr = 0
+                VZstr = ValeurZold(IJspt)
                 If (Somma(IJspt) > 0) Then
-                    ValeurZstr(0) = ValeurZstr(0) + Somma(IJspt)
-                    StrNSpt(0) = StrNSpt(0) + 1
+                    ValeurZstr(VZstr) = ValeurZstr(VZstr) + Somma(IJspt)
+                    StrNSpt(VZstr) = StrNSpt(VZstr) + 1
                 End If
-                MediaSpt(0) = MediaSpt(0) + 1
+                MediaSpt(VZstr) = MediaSpt(VZstr) + 1
             Else
                 If (VZstr <> ValeurZold(IJspt)) Then
 
@@ -652,13 +652,13 @@ Partial Public Class RiepilogoSpt
             ValeurZold(IJspt) = StratoQuota(gs_risz(IJspt))
 
             If (IJspt = 0) Then
-                NN = 0
+                NN = ValeurZold(IJspt)
 
                 If (gs_risspt_vs_medio(IJspt) > 0) Then
-                    ValeurZstr(0) = ValeurZstr(0) + gs_risspt_vs_medio(IJspt)
-                    StrNSpt(0) = StrNSpt(0) + 1
+                    ValeurZstr(NN) = ValeurZstr(NN) + gs_risspt_vs_medio(IJspt)
+                    StrNSpt(NN) = StrNSpt(NN) + 1
                 End If
-                MediaSpt(0) = MediaSpt(0) + 1
+                MediaSpt(NN) = MediaSpt(NN) + 1
             Else
                 If (NN <> ValeurZold(IJspt)) Then
 

@@ -490,17 +490,16 @@ Partial Public Class RiepilogoSpt
             pp(i) = StratoQuota(gs_risz(i))
 
             If i = 0 Then
-                ' big is the layer being accumulated; the first reading is always counted in layer
-                ' 0.
-                big = 0
+                ' big is the layer being accumulated, starting with the first reading's own layer.
+                big = pp(i)
                 ' Only positive means enter the layer mean. c counts contributing readings, while
                 ' c1 counts all rows and sets the cell height. Example: means of 40 and 0 in one
                 ' layer give 40 / 1 = 40, spread over two rows.
                 If gs_risspt_dr_medio(i) > 0 Then
-                    str(0) = str(0) + gs_risspt_dr_medio(i)
-                    c(0) = c(0) + 1
+                    str(big) = str(big) + gs_risspt_dr_medio(i)
+                    c(big) = c(big) + 1
                 End If
-                c1(0) = c1(0) + 1
+                c1(big) = c1(big) + 1
             Else
                 ' A change of layer closes the previous one. ss1 is the running row total, so the
                 ' cell starts at (ss1 - c1(big)) * rh. For layers 0,0,1,1,1 the first cell covers

@@ -288,17 +288,16 @@ Partial Public Class RiepilogoSpt
             ' StratoQuota's result is used as an index into the per-layer arrays, so it must lie
             ' between 0 and gs_nrostr.
             qt_str(i) = StratoQuota(gs_risz(i))
-            ' The first row always opens the layer count at index 0, whatever StratoQuota returned
-            ' for it.
+            ' The first row opens the layer count at the index StratoQuota returned for it.
             If i = 0 Then
-                hd = 0
+                hd = CInt(qt_str(i))
                 ' Only positive averages enter the layer mean, but media still counts every row,
                 ' so the merged cell keeps the full height of the layer.
                 If gs_risspt_dr_medio(i) > 0 Then
-                    media_str(0) = media_str(0) + gs_risspt_dr_medio(i)
-                    num_str(0) = num_str(0) + 1
+                    media_str(hd) = media_str(hd) + gs_risspt_dr_medio(i)
+                    num_str(hd) = num_str(hd) + 1
                 End If
-                media(0) = media(0) + 1
+                media(hd) = media(hd) + 1
             Else
                 ' A layer's merged cell is drawn only when the next row falls in a different
                 ' layer. Rows must therefore come grouped by layer in depth order, or one layer's

@@ -372,16 +372,16 @@ Partial Public Class RiepilogoSpt
         ' again later would add to its earlier totals and span.
         For j = 0 To gs_numris - 1
             v(j) = StratoQuota(gs_risz(j))
-            ' Row 0 is always booked to layer 0, whatever StratoQuota returns for it.
+            ' Row 0 is booked to the layer StratoQuota returns for it.
             If j = 0 Then
-                ikbis = 0
+                ikbis = CInt(v(j))
                 ' Only positive averages enter the layer mean, but every row still counts toward
                 ' the cell height in dst.
                 If gs_risspt_e_medio(j) > 0 Then
-                    medst(0) = medst(0) + gs_risspt_e_medio(j)
-                    nvloccolbis(0) = nvloccolbis(0) + 1
+                    medst(ikbis) = medst(ikbis) + gs_risspt_e_medio(j)
+                    nvloccolbis(ikbis) = nvloccolbis(ikbis) + 1
                 End If
-                dst(0) = dst(0) + 1
+                dst(ikbis) = dst(ikbis) + 1
             Else
                 ' A change of layer closes the previous one. kbis becomes the number of rows
                 ' already closed, and the cell starts dst rows above that. Example: layers of 3

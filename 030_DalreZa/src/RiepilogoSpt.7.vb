@@ -297,16 +297,15 @@ Partial Public Class RiepilogoSpt
 
             st(i) = StratoQuota(gs_risz(i))
 
-            ' The first row is booked under index 0 whatever its own layer number is, because prec
-            ' starts at 0.
+            ' The first row is booked under its own layer number, where prec starts.
             If i = 0 Then
 
-                prec = 0
+                prec = st(i)
                 If gs_risspt_cu_medio(i) > 0 Then
-                    medio(0) = medio(0) + gs_risspt_cu_medio(i)
-                    conta(0) = conta(0) + 1
+                    medio(prec) = medio(prec) + gs_risspt_cu_medio(i)
+                    conta(prec) = conta(prec) + 1
                 End If
-                conq(0) = conq(0) + 1
+                conq(prec) = conq(prec) + 1
 
             Else
 

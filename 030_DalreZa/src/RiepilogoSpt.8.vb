@@ -277,15 +277,15 @@ Partial Public Class RiepilogoSpt
         ' drawn at the top, and at jk = 4 a cell 3d tall is drawn at (5 - 3) * d.
         For jk = 0 To gs_numris - 1
             pms(jk) = StratoQuota(gs_risz(jk))
-            ' The first row is always counted in slot 0, whatever layer pms(0) gives.
+            ' The first row is counted in the slot of the layer that pms(0) gives.
             If jk = 0 Then
-                nstr = 0
+                nstr = pms(jk)
                 ' Only positive moduli enter the mean, so zero entries neither lower it nor count.
                 If gs_risspt_m_medio(jk) > 0 Then
-                    baa(0) = baa(0) + gs_risspt_m_medio(jk)
-                    nn(0) += 1
+                    baa(nstr) = baa(nstr) + gs_risspt_m_medio(jk)
+                    nn(nstr) += 1
                 End If
-                nns(0) += 1
+                nns(nstr) += 1
             Else
                 If Not pms(jk) = nstr Then
                     nrstr += nns(nstr)

@@ -288,18 +288,18 @@ Partial Public Class RiepilogoSpt
             Dim sp As Integer
             For h = 0 To gs_numris - 1
                 ValMedio(h) = StratoQuota(gs_risz(h))
-                ' The first row always opens group 0, whatever layer StratoQuota gives for it.
+                ' The first row opens the group of the layer StratoQuota gives for it.
                 If h = 0 Then
-                    sp = 0
+                    sp = CInt(ValMedio(h))
                     ' Only positive safety factors enter the layer mean, but every row counts
                     ' toward the cell height. Example: rows 1.2, 0 and 1.6 give (1.2 + 1.6) / 2 =
                     ' 1.40 in a cell three rows tall.
                     If gs_liq_fi_med(h) > 0 Then
-                        ValStr(0) = ValStr(0) + gs_liq_fi_med(h)
-                        MediaStr(0) = MediaStr(0) + 1
+                        ValStr(sp) = ValStr(sp) + gs_liq_fi_med(h)
+                        MediaStr(sp) = MediaStr(sp) + 1
 
                     End If
-                    ContStr(0) = ContStr(0) + 1
+                    ContStr(sp) = ContStr(sp) + 1
 
                 Else
 
