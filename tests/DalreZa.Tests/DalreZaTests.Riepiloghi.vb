@@ -164,6 +164,105 @@ Partial Public Class DalreZaTests
     End Sub
 
     ''' <summary>
+    ''' Shade of the first data row of the last column ("Media strato"), near its right border
+    ''' (found from the black frame of the title box).
+    ''' </summary>
+    Private Shared Function SfondoMediaStrato(ByVal pn As Panel) As Color
+        Using b As New Bitmap(pn.Width, pn.Height)
+            pn.DrawToBitmap(b, New Rectangle(0, 0, b.Width, b.Height))
+            Dim xr As Integer = b.Width - 1
+            While xr > 0 AndAlso b.GetPixel(xr, 60).GetBrightness() >= 0.2
+                xr -= 1
+            End While
+            Return b.GetPixel(xr - 5, 226)
+        End Using
+    End Function
+
+    ''' <summary>
+    ''' Results computed, then a 0.5 m layer added above the top: every result lies in layer 1, so
+    ''' the layer mean column of each S.P.T. sheet and of the D.P. summary is one shaded cell (odd
+    ''' layer), the first row included.
+    ''' </summary>
+    <Fact>
+    Public Sub RiepiloghiSptDp_PrimoRisultatoInStrato1_UnaSolaCella()
+        Dim strato1 As Action = Sub()
+                                    gs_nrostr = 2
+                                    gs_quosup(1) = 0
+                                    gs_quosup(0) = 0.5
+                                    gs_litolo(1) = gs_litolo(0)
+                                    gs_punret(1) = gs_punret(0)
+                                    gs_gamma(1) = gs_gamma(0)
+                                    gs_OCR(1) = 1
+                                End Sub
+        Dim divise As New List(Of String)
+        Dim ombra As Action(Of Panel) = Sub(pn)
+                                            Dim c As Color = SfondoMediaStrato(pn)
+                                            If c.R < 230 Or Math.Abs(c.G - 220) > 15 Or Math.Abs(c.B - 210) > 15 Then divise.Add(pn.Name)
+                                        End Sub
+        ProfiloSpt()
+        Elabora()
+        strato1()
+        Using f As New RiepilogoSpt
+            f.Show()
+            f.Size = New Size(1400, 900)
+            For Each pn As Panel In {f.fogliodr, f.foglioe, f.foglioeu, f.fogliog, f.fogliom, f.foglioliq, f.fogliovs}
+                f.tabcontrol.SelectedTab = CType(pn.Parent, TabPage)
+                Application.DoEvents()
+                ombra(pn)
+            Next
+        End Using
+        ProfiloSpt()
+        gs_punpro = TipoProva.dp
+        gs_pundp = TipoDP.dpl
+        gs_numdp = 3
+        For i As Integer = 0 To 2
+            gs_zdp(i) = -(i + 1)
+            gs_ndp(i) = 10
+        Next
+        Elabora()
+        strato1()
+        Using f As New RiepilogoDP
+            f.Show()
+            f.Size = New Size(1400, 900)
+            Application.DoEvents()
+            ombra(f.foglio)
+        End Using
+        Assert.Empty(divise)
+    End Sub
+
+    ''' <summary>
+    ''' One C.P.T. result and a second layer added below it: the saved layer mean table has one
+    ''' row per layer inside the picture, and the copied table one line per layer.
+    ''' </summary>
+    <Fact>
+    Public Sub RisultatiUtenteMediaCpt_PiuStratiCheRisultati()
+        ProfiloCptStrato(1)
+        Elabora()
+        Assert.Equal(1, gs_numris)
+        gs_nrostr = 2
+        gs_quosup(1) = -0.3
+        gs_litolo(1) = gs_litolo(0)
+        gs_punret(1) = gs_punret(0)
+        gs_gamma(1) = gs_gamma(0)
+        Dim nf As String = IO.Path.Combine(m_dir, "media.jpg")
+        Using f As New Risultati_utente_media
+            f.Show()
+            Rispondi(Sub() f.tsb_salva.PerformClick(), nf)
+            f.tsb_copia.PerformClick()
+        End Using
+        ' Row borders in the first column, below the 220 px of title and headers.
+        Dim righe As Integer = 0
+        Using b As New Bitmap(nf)
+            For y As Integer = 222 To b.Height - 1
+                If b.GetPixel(12, y).GetBrightness() < 0.3 And b.GetPixel(12, y - 1).GetBrightness() >= 0.3 Then righe += 1
+            Next
+        End Using
+        Assert.Equal(2, righe)
+        Dim copia() As String = Clipboard.GetText().Replace(vbCr, "").Split(CChar(vbLf))
+        Assert.StartsWith("Strato 2" & vbTab, copia(3))
+    End Sub
+
+    ''' <summary>
     ''' The friction angle table copied for a spreadsheet: the Malcev column holds Malcev's
     ''' values (29, 27, 26 at -1, -2, -3 m), not Schmertmann 1978's (42, 40, 38).
     ''' </summary>
