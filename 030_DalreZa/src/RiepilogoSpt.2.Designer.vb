@@ -229,7 +229,7 @@ Partial Public Class RiepilogoSpt
                     g.FillRectangle(ABrush, R)
                 End If
                 If (gs_risspt_eumin_stroud(IJspt) <> gs_risspt_eumax_stroud(IJspt)) Then
-                    g.DrawString(String.Format("{0:N0}", gs_risspt_eumin_stroud(IJspt) & " ÷ " &
+                    g.DrawString(String.Format("{0:N0} ÷ {1:N0}", gs_risspt_eumin_stroud(IJspt),
                                                gs_risspt_eumax_stroud(IJspt)), F, TitleBrush, R, sf)
                     Somma(IJspt) = Math.Round((gs_risspt_eumin_stroud(IJspt) + gs_risspt_eumax_stroud(IJspt)) / 2)
                 Else

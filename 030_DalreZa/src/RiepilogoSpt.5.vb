@@ -221,7 +221,7 @@ Partial Public Class RiepilogoSpt
                 ' Stroud and Burland & Burbidge give a range, which is shown as "min ÷ max" only
                 ' when the two ends differ.
                 If gs_risspt_emin_stroud(j) <> gs_risspt_emax_stroud(j) Then
-                    g.DrawString(String.Format("{0:N0}", gs_risspt_emin_stroud(j) & " ÷ " & gs_risspt_emax_stroud(j)), fn, fnb, rf1, fr)
+                    g.DrawString(String.Format("{0:N0} ÷ {1:N0}", gs_risspt_emin_stroud(j), gs_risspt_emax_stroud(j)), fn, fnb, rf1, fr)
                 Else
                     g.DrawString(String.Format("{0:N0}", gs_risspt_emin_stroud(j)), fn, fnb, rf1, fr)
                 End If
@@ -240,7 +240,7 @@ Partial Public Class RiepilogoSpt
                 rf1 = New RectangleF(cBurbur.Left, cBurbur.Top + j * dz, cBurbur.Width, dz)
                 If j Mod 2 Then g.FillRectangle(fb, rf1)
                 If gs_risspt_emin_burbur(j) <> gs_risspt_emax_burbur(j) Then
-                    g.DrawString(String.Format("{0:N0}", gs_risspt_emin_burbur(j) & " ÷ " & gs_risspt_emax_burbur(j)), fn, fnb, rf1, fr)
+                    g.DrawString(String.Format("{0:N0} ÷ {1:N0}", gs_risspt_emin_burbur(j), gs_risspt_emax_burbur(j)), fn, fnb, rf1, fr)
                 Else
                     g.DrawString(String.Format("{0:N0}", gs_risspt_emin_burbur(j)), fn, fnb, rf1, fr)
                 End If
