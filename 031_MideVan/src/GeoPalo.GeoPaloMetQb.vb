@@ -573,13 +573,12 @@ Protected Function CalcolaQbConAreaBase2(ByVal dp As GeoDatiPalo, ByVal ida As I
   Dim qModSch As Integer
   Dim aba0 As Double
   ' Both steps must run before the averaging below, because the mean reads Qb(k) and SDc(k) as
-  ' they stand after these calls. Their errors go to Err.PattumieraErroriEsteso, not to eer.
-  ' Only the boolean result stops the calculation.
-  If Not Me.CalcolaPl(dp, ida, fsic, orel, Err.PattumieraErroriEsteso) _
+  ' they stand after these calls. Their errors go to eer.
+  If Not Me.CalcolaPl(dp, ida, fsic, orel, eer) _
   Then
     Return False
   End If
-  If Not Me.CalcolaSDMobil(dp, ida, fsic, Err.PattumieraErroriEsteso) _
+  If Not Me.CalcolaSDMobil(dp, ida, fsic, eer) _
   Then
     Return False
   End If
@@ -953,13 +952,12 @@ End Function
 Protected Function CalcolaQaacConAreaBase2(ByVal dp As GeoDatiPalo, ByVal iaac As Integer, ByVal ida As Integer, ByVal fsic As GeoPalo.OpzCalcolo, ByVal orel As GeoPalo.OpzRelazione, ByVal eer As IErrAscoltatoreEsteso) As Boolean
   Dim qModSch As Integer
   Dim aba0 As Double
-  ' Same order as in CalcolaQbConAreaBase2: both steps run before the averaging, and only their
-  ' boolean result is checked.
-  If Not Me.CalcolaPlaac(dp, ida, iaac, fsic, orel, Err.PattumieraErroriEsteso) _
+  ' Same order as in CalcolaQbConAreaBase2: both steps run before the averaging.
+  If Not Me.CalcolaPlaac(dp, ida, iaac, fsic, orel, eer) _
   Then
     Return False
   End If
-  If Not Me.CalcolaSDaacMobil(dp, ida, iaac, fsic, Err.PattumieraErroriEsteso) _
+  If Not Me.CalcolaSDaacMobil(dp, ida, iaac, fsic, eer) _
   Then
     Return False
   End If
