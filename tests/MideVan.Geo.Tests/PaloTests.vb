@@ -6,7 +6,7 @@ Imports Xunit
 ''' </summary>
 Public Class PaloTests
 
-    Private Shared Function DatiPalo() As GeoDatiPalo
+    Private Shared Function DatiPalo(ByVal pa As IGeoPalo) As GeoDatiPalo
         Dim s As New GeoStrPiana2d()
         s.FalSvuota()
         s.HUltimo = 30
@@ -15,7 +15,7 @@ Public Class PaloTests
         t.ClasseTerreno = GeoClasseTerreno.ClasseArgillaMedia
         t.Gd = 19 : t.Gt = 19
         t.SuNumero = 1 : t.Su(0) = 50
-        Dim dp As New GeoDatiPalo(New PaloVerticale(0, -10, 0.6), s.SondaggioVerticale(), New List(Of IGeoProvaSPT), New List(Of IGeoProvaCPT))
+        Dim dp As New GeoDatiPalo(pa, s.SondaggioVerticale(), New List(Of IGeoProvaSPT), New List(Of IGeoProvaCPT))
         Assert.True(dp.Calcola(New GeoPalo.OpzCalcolo()))
         Return dp
     End Function
@@ -24,7 +24,7 @@ Public Class PaloTests
     ' fino a 2,63 m (ψ = Su/σ'v > 1) e 0,5 ψ^−0,5 sotto; l'integrale esatto è 628,9 kN.
     <Fact>
     Public Sub PortataPalo_BaseEFusto()
-        Dim dp As GeoDatiPalo = DatiPalo()
+        Dim dp As GeoDatiPalo = DatiPalo(New PaloVerticale(0, -10, 0.6))
         Dim opz As New GeoPalo.OpzCalcolo()
         Dim mb As New GeoPaloInsMetQb()
         mb.AttivaTutti(False)
@@ -53,5 +53,70 @@ Public Class PaloTests
         Assert.Equal(0.0, GeoPaloMetQsAlfa.Alfa(50, 0))
         Assert.Equal(0.0, GeoPaloMetQsAlfa.Alfa(0, 100))
     End Sub
+
+    ' Minima e massima con i coefficienti del palo: vince il secondo metodo (AGI, poi
+    ' Bustamante-Doix, dopo il metodo alfa) e il suo s/D = 0,01 è diviso per γs = 1,15 e γst = 1,25.
+    <Fact>
+    Public Sub PortataFusto_MinimaEMassima()
+        For Each c As GeoPaloInsMetQs.MetCalPortata In {GeoPaloInsMetQs.MetCalPortata.Minima, GeoPaloInsMetQs.MetCalPortata.Massima}
+            Dim dp As GeoDatiPalo = DatiPalo(New PaloVerticale(0, -10, 0.6))
+            Dim opz As New GeoPalo.OpzCalcolo()
+            opz.UsaFsPalo = True
+            Dim ms As New GeoPaloInsMetQs()
+            ms.AttivaTutti(False)
+            ms.Attiva(Geo.MCalPaloQs.MetodoAlfa, True)
+            ms.Attiva(If(c = GeoPaloInsMetQs.MetCalPortata.Minima, Geo.MCalPaloQs.AGI, Geo.MCalPaloQs.BustamanteDoix), True)
+            ms.Metodo = c
+            Assert.True(ms.CalcolaQs(dp, 0, opz, Nothing))
+            Assert.Equal(0.01 / 1.15, dp.Portate.QsSDcParz(0), 12)
+            Assert.Equal(0.01 / 1.25, dp.Portate.QsSDtParz(0), 12)
+        Next
+    End Sub
+
+    ' Parametri dei metodi del fusto: K/K0 di Kulhavy per un micropalo nel campo 0,75-1,25, e il
+    ' metodo generale con i valori "migliori" (K e δ derivati da K0 e φ) che passa il controllo.
+    <Fact>
+    Public Sub MetodiFusto_Parametri()
+        Assert.Equal(1.0, GeoPaloMetQsKulhavy.CalcolaK(Geo.ModEsecPalo.Micropalo, GeoPaloMetQsKulhavy.TipoCompattazione.Trascurabile, 0.5), 12)
+        Dim g As New GeoPaloMetQsGenerale()
+        g.Imposta(Nothing, 0, Util.Scala5Valori.Medio)
+        Assert.Equal(0, g.Controlla(New ErrAscoltaEccezione(Nothing, False)))
+    End Sub
+
+    ' Allargamento anulare a 1 m sotto il piano campagna in un palo che ne sporge di 2 m: la zona di
+    ' influenza sale fuori dal terreno e il calcolo fallisce senza eccezioni.
+    <Fact>
+    Public Sub Allargamento_ZonaFuoriTerreno()
+        Dim dp As GeoDatiPalo = DatiPalo(New PaloAllargato())
+        Dim mb As New GeoPaloInsMetQb()
+        mb.AttivaTutti(False)
+        mb.Attiva(Geo.MCalPaloQb.Coesivo, True)
+        Assert.False(mb.CalcolaQaac(dp, 0, New GeoPalo.OpzCalcolo(), Nothing))
+    End Sub
+
+    ' Palo da +2 a -10 m con un allargamento di diametro esterno 1 m a 3 m dalla testa.
+    Private Class PaloAllargato
+        Inherits PaloVerticale
+        Implements IGeoPalo
+
+        Public Sub New()
+            MyBase.New(2, -10, 0.6)
+        End Sub
+
+        Public ReadOnly Property QaacNum As Integer Implements IGeoPalo.QaacNum
+            Get
+                Return 1
+            End Get
+        End Property
+
+        Public Function QaacZ(ByVal i As Integer) As Double Implements IGeoPalo.QaacZ
+            Return 3.0
+        End Function
+
+        Public Function QaacDe(ByVal i As Integer) As Double Implements IGeoPalo.QaacDe
+            Return 1.0
+        End Function
+
+    End Class
 
 End Class
