@@ -1,4 +1,3 @@
-using Microsoft.VisualBasic.CompilerServices;
 using System;
 using System.Xml;
 
@@ -49,79 +48,68 @@ namespace MideVan
 		/// <returns>Un valore negativo se x pi` in basso o a sinistra di y, nullo se x ha le medesime componenti di y e positivo se x pi` in alto e a destra di y.</returns>
 		public static int Confronta(SdcTernaSpo x, SdcTernaSpo y, Sdc.CarSol2d sol, bool neg)
 		{
-			int num;
 			// Nulls sort after any triple: both null gives 0, only x null gives 1, only y null
 			// gives -1. The neg flag is not applied to these cases.
 			if ((object)x == null & (object)y == null)
 			{
-				num = 0;
+				return 0;
 			}
 			else if ((object)x == null)
 			{
-				num = 1;
+				return 1;
 			}
 			else if ((object)y == null)
 			{
-				num = -1;
+				return -1;
 			}
 			else
 			{
-				SdcTernaSpo sdcTernaSpo = x;
-				SdcTernaSpo sdcTernaSpo1 = y;
-				int num1 = 0;
-				Sdc.CarSol2d carSol2d = sol;
-				// Any other value of sol leaves num1 at 0, so every pair compares as equal.
-				if (carSol2d == Sdc.CarSol2d.NorX)
+				int cfr = 0;
+				// Any other value of sol leaves cfr at 0, so every pair compares as equal.
+				if (sol == Sdc.CarSol2d.NorX)
 				{
-					if (sdcTernaSpo.m_U < sdcTernaSpo1.m_U)
+					if (x.m_U < y.m_U)
 					{
-						num1 = -1;
+						cfr = -1;
 					}
-					else if (sdcTernaSpo.m_U > sdcTernaSpo1.m_U)
+					else if (x.m_U > y.m_U)
 					{
-						num1 = 1;
+						cfr = 1;
 					}
 				}
-				else if (carSol2d == Sdc.CarSol2d.TagY)
+				else if (sol == Sdc.CarSol2d.TagY)
 				{
-					if (sdcTernaSpo.m_V < sdcTernaSpo1.m_V)
+					if (x.m_V < y.m_V)
 					{
-						num1 = -1;
+						cfr = -1;
 					}
-					else if (sdcTernaSpo.m_V > sdcTernaSpo1.m_V)
+					else if (x.m_V > y.m_V)
 					{
-						num1 = 1;
+						cfr = 1;
 					}
 				}
-				else if (carSol2d == Sdc.CarSol2d.MomZ)
+				else if (sol == Sdc.CarSol2d.MomZ)
 				{
-					if (sdcTernaSpo.m_R < sdcTernaSpo1.m_R)
+					if (x.m_R < y.m_R)
 					{
-						num1 = -1;
+						cfr = -1;
 					}
-					else if (sdcTernaSpo.m_R > sdcTernaSpo1.m_R)
+					else if (x.m_R > y.m_R)
 					{
-						num1 = 1;
+						cfr = 1;
 					}
 				}
 				// With neg the sign is flipped after the component test, e.g. U of 1 against 2
 				// gives -1, then 1.
 				if (!neg)
 				{
-					num = num1;
+					return cfr;
 				}
 				else
 				{
-					int num2 = -1;
-					// The operand is only -1, 0 or 1, so the checked product never overflows.
-					checked
-					{
-						num1 *= num2;
-						num = num1;
-					}
+					return -cfr;
 				}
 			}
-			return num;
 		}
 
 		/// <summary>
@@ -211,39 +199,34 @@ namespace MideVan
 		/// </summary>
 		public override bool Equals(object obj)
 		{
-			bool flag;
 			if (obj == null)
 			{
-				flag = false;
+				return false;
 			}
 			else if (!(obj is SdcTernaSpo))
 			{
-				flag = false;
+				return false;
 			}
 			else
 			{
-				SdcTernaSpo sdcTernaSpo = (SdcTernaSpo)obj;
-				if (this.m_U != sdcTernaSpo.m_U)
+				SdcTernaSpo ter = (SdcTernaSpo)obj;
+				if (this.m_U != ter.m_U)
 				{
-					flag = false;
-					return flag;
+					return false;
 				}
-				else if (this.m_V != sdcTernaSpo.m_V)
+				else if (this.m_V != ter.m_V)
 				{
-					flag = false;
-					return flag;
+					return false;
 				}
-				else if (this.m_R != sdcTernaSpo.m_R)
+				else if (this.m_R != ter.m_R)
 				{
-					flag = false;
-					return flag;
+					return false;
 				}
 				else
 				{
-					flag = true;
+					return true;
 				}
 			}
-			return flag;
 		}
 
 		/// <summary>
@@ -251,18 +234,16 @@ namespace MideVan
 		/// </summary>
 		public static bool operator ==(SdcTernaSpo a, SdcTernaSpo b)
 		{
-			bool flag;
 			// A null left operand gives true only when b is also null, so a == b is true for two
 			// nulls and != is false.
 			if ((object)a != null)
 			{
-				flag = a.Equals(b);
+				return a.Equals(b);
 			}
 			else
 			{
-				flag = (object)b == null;
+				return (object)b == null;
 			}
-			return flag;
 		}
 
 		/// <summary>
@@ -300,32 +281,32 @@ namespace MideVan
 		/// <param name="ns_uri">Il namespace dell'elemento radice.</param>
 		public void ConvertiDaXml(XmlReader rdr, string ns_uri)
 		{
-			if (rdr.NodeType != XmlNodeType.Element || Operators.CompareString(rdr.LocalName, "SdcTernaSpo", false) != 0)
+			if (rdr.NodeType != XmlNodeType.Element || rdr.LocalName != "SdcTernaSpo")
 			{
 				throw new ErrXmlConvNomeElementoException("SdcTernaSpo", rdr.LocalName);
 			}
 			// The version check only looks at the first attribute; any other attribute order is
 			// rejected.
-			if (!rdr.MoveToFirstAttribute() || Operators.CompareString(rdr.LocalName, "versione", false) != 0)
+			if (!rdr.MoveToFirstAttribute() || rdr.LocalName != "versione")
 			{
 				throw new ErrXmlConvAttributoMancanteException("SdcTernaSpo", "versione");
 			}
-			if (Operators.CompareString(rdr.Value, "1.0", false) == 0)
+			if (rdr.Value == "1.0")
 			{
 				// The loop starts on the version attribute, which matches no name and is skipped.
 				// Unknown attributes are ignored, and a missing component keeps its earlier value.
 				while (true)
 				{
 					string localName = rdr.LocalName;
-					if (Operators.CompareString(localName, "Spou", false) == 0)
+					if (localName == "Spou")
 					{
 						this.m_U = XmlConvert.ToDouble(rdr.Value);
 					}
-					else if (Operators.CompareString(localName, "Spov", false) == 0)
+					else if (localName == "Spov")
 					{
 						this.m_V = XmlConvert.ToDouble(rdr.Value);
 					}
-					else if (Operators.CompareString(localName, "Rot", false) == 0)
+					else if (localName == "Rot")
 					{
 						this.m_R = XmlConvert.ToDouble(rdr.Value);
 					}
@@ -350,17 +331,15 @@ namespace MideVan
 		/// <returns>Il nome da utilizzare per l' elemento XML.</returns>
 		public static string NomeElementoXml(string ns_prefix)
 		{
-			string str;
 			// Both a null and an empty prefix give the bare element name.
 			if (!string.IsNullOrEmpty(ns_prefix))
 			{
-				str = string.Concat(ns_prefix, ":SdcTernaSpo");
+				return string.Concat(ns_prefix, ":SdcTernaSpo");
 			}
 			else
 			{
-				str = "SdcTernaSpo";
+				return "SdcTernaSpo";
 			}
-			return str;
 		}
 
 		/// <summary>
@@ -374,51 +353,38 @@ namespace MideVan
 			/// </summary>
 			public int Compare(object x, object y)
 			{
-				int num;
 				if (x == null & y == null)
 				{
-					num = 0;
+					return 0;
 				}
 				else if (x == null)
 				{
-					num = 1;
+					return 1;
 				}
 				else if (y == null)
 				{
-					num = -1;
+					return -1;
 				}
 				else
 				{
-					SdcTernaSpo sdcTernaSpo = (SdcTernaSpo)x;
-					SdcTernaSpo sdcTernaSpo1 = (SdcTernaSpo)y;
-					num = this.Compare(sdcTernaSpo, sdcTernaSpo1);
+					return this.Compare((SdcTernaSpo)x, (SdcTernaSpo)y);
 				}
-				return num;
 			}
 
 			public int Compare(SdcTernaSpo x, SdcTernaSpo y)
 			{
-				int num;
-				int num1;
+				int cfr;
 				// The result is already -1, 0 or 1, so the later Math.Sign leaves it unchanged. If
 				// either U is NaN the result is 0.
 				if (x.m_U >= y.m_U)
 				{
-					num1 = (x.m_U > y.m_U ? 1 : 0);
+					cfr = (x.m_U > y.m_U ? 1 : 0);
 				}
 				else
 				{
-					num1 = -1;
+					cfr = -1;
 				}
-				if (num1 == 0)
-				{
-					num = 0;
-				}
-				else
-				{
-					num = Math.Sign(num1);
-				}
-				return num;
+				return Math.Sign(cfr);
 			}
 		}
 
@@ -429,26 +395,22 @@ namespace MideVan
 		{
 			public int Compare(object x, object y)
 			{
-				int num;
 				if (x == null & y == null)
 				{
-					num = 0;
+					return 0;
 				}
 				else if (x == null)
 				{
-					num = 1;
+					return 1;
 				}
 				else if (y == null)
 				{
-					num = -1;
+					return -1;
 				}
 				else
 				{
-					SdcTernaSpo sdcTernaSpo = (SdcTernaSpo)x;
-					SdcTernaSpo sdcTernaSpo1 = (SdcTernaSpo)y;
-					num = this.Compare(sdcTernaSpo, sdcTernaSpo1);
+					return this.Compare((SdcTernaSpo)x, (SdcTernaSpo)y);
 				}
-				return num;
 			}
 
 			/// <summary>
@@ -457,25 +419,16 @@ namespace MideVan
 			/// </summary>
 			public int Compare(SdcTernaSpo x, SdcTernaSpo y)
 			{
-				int num;
-				int num1;
+				int cfr;
 				if (x.m_U >= y.m_U)
 				{
-					num1 = (x.m_U > y.m_U ? -1 : 0);
+					cfr = (x.m_U > y.m_U ? -1 : 0);
 				}
 				else
 				{
-					num1 = 1;
+					cfr = 1;
 				}
-				if (num1 == 0)
-				{
-					num = 0;
-				}
-				else
-				{
-					num = Math.Sign(num1);
-				}
-				return num;
+				return Math.Sign(cfr);
 			}
 		}
 
@@ -486,49 +439,36 @@ namespace MideVan
 		{
 			public int Compare(object x, object y)
 			{
-				int num;
 				if (x == null & y == null)
 				{
-					num = 0;
+					return 0;
 				}
 				else if (x == null)
 				{
-					num = 1;
+					return 1;
 				}
 				else if (y == null)
 				{
-					num = -1;
+					return -1;
 				}
 				else
 				{
-					SdcTernaSpo sdcTernaSpo = (SdcTernaSpo)x;
-					SdcTernaSpo sdcTernaSpo1 = (SdcTernaSpo)y;
-					num = this.Compare(sdcTernaSpo, sdcTernaSpo1);
+					return this.Compare((SdcTernaSpo)x, (SdcTernaSpo)y);
 				}
-				return num;
 			}
 
 			public int Compare(SdcTernaSpo x, SdcTernaSpo y)
 			{
-				int num;
-				int num1;
+				int cfr;
 				if (x.m_V >= y.m_V)
 				{
-					num1 = (x.m_V > y.m_V ? 1 : 0);
+					cfr = (x.m_V > y.m_V ? 1 : 0);
 				}
 				else
 				{
-					num1 = -1;
+					cfr = -1;
 				}
-				if (num1 == 0)
-				{
-					num = 0;
-				}
-				else
-				{
-					num = Math.Sign(num1);
-				}
-				return num;
+				return Math.Sign(cfr);
 			}
 		}
 
@@ -539,49 +479,36 @@ namespace MideVan
 		{
 			public int Compare(object x, object y)
 			{
-				int num;
 				if (x == null & y == null)
 				{
-					num = 0;
+					return 0;
 				}
 				else if (x == null)
 				{
-					num = 1;
+					return 1;
 				}
 				else if (y == null)
 				{
-					num = -1;
+					return -1;
 				}
 				else
 				{
-					SdcTernaSpo sdcTernaSpo = (SdcTernaSpo)x;
-					SdcTernaSpo sdcTernaSpo1 = (SdcTernaSpo)y;
-					num = this.Compare(sdcTernaSpo, sdcTernaSpo1);
+					return this.Compare((SdcTernaSpo)x, (SdcTernaSpo)y);
 				}
-				return num;
 			}
 
 			public int Compare(SdcTernaSpo x, SdcTernaSpo y)
 			{
-				int num;
-				int num1;
+				int cfr;
 				if (x.m_V >= y.m_V)
 				{
-					num1 = (x.m_V > y.m_V ? -1 : 0);
+					cfr = (x.m_V > y.m_V ? -1 : 0);
 				}
 				else
 				{
-					num1 = 1;
+					cfr = 1;
 				}
-				if (num1 == 0)
-				{
-					num = 0;
-				}
-				else
-				{
-					num = Math.Sign(num1);
-				}
-				return num;
+				return Math.Sign(cfr);
 			}
 		}
 
@@ -592,49 +519,36 @@ namespace MideVan
 		{
 			public int Compare(object x, object y)
 			{
-				int num;
 				if (x == null & y == null)
 				{
-					num = 0;
+					return 0;
 				}
 				else if (x == null)
 				{
-					num = 1;
+					return 1;
 				}
 				else if (y == null)
 				{
-					num = -1;
+					return -1;
 				}
 				else
 				{
-					SdcTernaSpo sdcTernaSpo = (SdcTernaSpo)x;
-					SdcTernaSpo sdcTernaSpo1 = (SdcTernaSpo)y;
-					num = this.Compare(sdcTernaSpo, sdcTernaSpo1);
+					return this.Compare((SdcTernaSpo)x, (SdcTernaSpo)y);
 				}
-				return num;
 			}
 
 			public int Compare(SdcTernaSpo x, SdcTernaSpo y)
 			{
-				int num;
-				int num1;
+				int cfr;
 				if (x.m_R >= y.m_R)
 				{
-					num1 = (x.m_R > y.m_R ? 1 : 0);
+					cfr = (x.m_R > y.m_R ? 1 : 0);
 				}
 				else
 				{
-					num1 = -1;
+					cfr = -1;
 				}
-				if (num1 == 0)
-				{
-					num = 0;
-				}
-				else
-				{
-					num = Math.Sign(num1);
-				}
-				return num;
+				return Math.Sign(cfr);
 			}
 		}
 
@@ -645,49 +559,36 @@ namespace MideVan
 		{
 			public int Compare(object x, object y)
 			{
-				int num;
 				if (x == null & y == null)
 				{
-					num = 0;
+					return 0;
 				}
 				else if (x == null)
 				{
-					num = 1;
+					return 1;
 				}
 				else if (y == null)
 				{
-					num = -1;
+					return -1;
 				}
 				else
 				{
-					SdcTernaSpo sdcTernaSpo = (SdcTernaSpo)x;
-					SdcTernaSpo sdcTernaSpo1 = (SdcTernaSpo)y;
-					num = this.Compare(sdcTernaSpo, sdcTernaSpo1);
+					return this.Compare((SdcTernaSpo)x, (SdcTernaSpo)y);
 				}
-				return num;
 			}
 
 			public int Compare(SdcTernaSpo x, SdcTernaSpo y)
 			{
-				int num;
-				int num1;
+				int cfr;
 				if (x.m_R >= y.m_R)
 				{
-					num1 = (x.m_R > y.m_R ? -1 : 0);
+					cfr = (x.m_R > y.m_R ? -1 : 0);
 				}
 				else
 				{
-					num1 = 1;
+					cfr = 1;
 				}
-				if (num1 == 0)
-				{
-					num = 0;
-				}
-				else
-				{
-					num = Math.Sign(num1);
-				}
-				return num;
+				return Math.Sign(cfr);
 			}
 		}
 
@@ -698,26 +599,22 @@ namespace MideVan
 		{
 			public int Compare(object x, object y)
 			{
-				int num;
 				if (x == null & y == null)
 				{
-					num = 0;
+					return 0;
 				}
 				else if (x == null)
 				{
-					num = 1;
+					return 1;
 				}
 				else if (y == null)
 				{
-					num = -1;
+					return -1;
 				}
 				else
 				{
-					SdcTernaSpo sdcTernaSpo = (SdcTernaSpo)x;
-					SdcTernaSpo sdcTernaSpo1 = (SdcTernaSpo)y;
-					num = this.Compare(sdcTernaSpo, sdcTernaSpo1);
+					return this.Compare((SdcTernaSpo)x, (SdcTernaSpo)y);
 				}
-				return num;
 			}
 
 			/// <summary>
@@ -726,32 +623,30 @@ namespace MideVan
 			/// </summary>
 			public int Compare(SdcTernaSpo x, SdcTernaSpo y)
 			{
-				int num;
 				if (x.m_U < y.m_U)
 				{
-					num = -1;
+					return -1;
 				}
 				else if (x.m_U > y.m_U)
 				{
-					num = 1;
+					return 1;
 				}
 				else if (x.m_R < y.m_R)
 				{
-					num = -1;
+					return -1;
 				}
 				else if (x.m_R > y.m_R)
 				{
-					num = 1;
+					return 1;
 				}
 				else if (x.m_V < y.m_V)
 				{
-					num = -1;
+					return -1;
 				}
 				else
 				{
-					num = (x.m_V > y.m_V ? 1 : 0);
+					return (x.m_V > y.m_V ? 1 : 0);
 				}
-				return num;
 			}
 		}
 	}
