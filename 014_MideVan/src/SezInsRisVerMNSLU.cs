@@ -1,4 +1,3 @@
-using Microsoft.VisualBasic.CompilerServices;
 using System;
 using System.Collections.Generic;
 using System.Xml;
@@ -65,77 +64,62 @@ namespace MideVan
 			// The values are deep-copied but the strain is not, so a clone has a default
 			// DefoSezione.
 			SezInsRisVerMNSLU x = new SezInsRisVerMNSLU();
-			using (SortedDictionary<string, SezRisVerMNSLU>.Enumerator enumerator = this.Dati.GetEnumerator())
+			foreach (var voce in this.Dati)
 			{
-				while (enumerator.MoveNext())
-				{
-					var current = enumerator.Current;
-					x.Dati.Add(current.Key, current.Value.Clone());
-				}
+				x.Dati.Add(voce.Key, voce.Value.Clone());
 			}
 			return x;
 		}
 
 		public override bool Equals(object obj)
 		{
-			bool flag;
 			// Two sets are equal when they hold the same names with equal results; their strains
 			// are not compared.
-			if (!base.Equals(System.Runtime.CompilerServices.RuntimeHelpers.GetObjectValue(obj)))
+			if (!base.Equals(obj))
 			{
-				flag = false;
+				return false;
 			}
 			else if (obj == null)
 			{
-				flag = false;
+				return false;
 			}
 			else if (!(obj is SezInsRisVerMNSLU))
 			{
-				flag = false;
+				return false;
 			}
 			else
 			{
-				SezInsRisVerMNSLU sezInsRisVerMNSLU = (SezInsRisVerMNSLU)obj;
-				if (this.Numero != sezInsRisVerMNSLU.Numero)
+				SezInsRisVerMNSLU alt = (SezInsRisVerMNSLU)obj;
+				if (this.Numero != alt.Numero)
 				{
-					flag = false;
-					return flag;
+					return false;
 				}
-				using (SortedDictionary<string, SezRisVerMNSLU>.Enumerator enumerator = this.Dati.GetEnumerator())
+				foreach (var voce in this.Dati)
 				{
-					while (enumerator.MoveNext())
+					SezRisVerMNSLU ris = null;
+					if (!alt.Dati.TryGetValue(voce.Key, out ris))
 					{
-						var current = enumerator.Current;
-						SezRisVerMNSLU sezRisVerMNSLUum = null;
-						if (!sezInsRisVerMNSLU.Dati.TryGetValue(current.Key, out sezRisVerMNSLUum))
-						{
-							flag = false;
-							return flag;
-						}
-						else if (!object.Equals(current.Value, sezRisVerMNSLUum))
-						{
-							flag = false;
-							return flag;
-						}
+						return false;
+					}
+					else if (!object.Equals(voce.Value, ris))
+					{
+						return false;
 					}
 				}
-				flag = true;
+				return true;
 			}
-			return flag;
 		}
 
 		public static bool operator ==(SezInsRisVerMNSLU a, SezInsRisVerMNSLU b)
 		{
-			bool flag;
 			if ((object)a != null)
 			{
-				flag = a.Equals(b);
+				return a.Equals(b);
 			}
 			else
 			{
-				flag = (object)b == null;
+				return (object)b == null;
 			}
-			return flag;
 		}
 
 		public static bool operator !=(SezInsRisVerMNSLU a, SezInsRisVerMNSLU b)
@@ -156,14 +140,10 @@ namespace MideVan
 			// The entry count is written before the pairs, and the reader loops over exactly that
 			// number.
 			wrt.WriteAttributeString("n", ns_uri, XmlConvert.ToString(this.Numero));
-			using (SortedDictionary<string, SezRisVerMNSLU>.Enumerator enumerator = this.Dati.GetEnumerator())
+			foreach (var voce in this.Dati)
 			{
-				while (enumerator.MoveNext())
-				{
-					var current = enumerator.Current;
-					XmlConv.XmlEleStringSalva(wrt, ns_uri, current.Key);
-					current.Value.ConvertiInXml(wrt, ns_uri);
-				}
+				XmlConv.XmlEleStringSalva(wrt, ns_uri, voce.Key);
+				voce.Value.ConvertiInXml(wrt, ns_uri);
 			}
 			wrt.WriteEndElement();
 		}
@@ -175,23 +155,23 @@ namespace MideVan
 		/// <param name="ns_uri">Il namespace dell'elemento radice.</param>
 		public void ConvertiDaXml(XmlReader rdr, string ns_uri)
 		{
-			if (rdr.NodeType != XmlNodeType.Element || Operators.CompareString(rdr.LocalName, "SezInsRisVerMNSLU", false) != 0)
+			if (rdr.NodeType != XmlNodeType.Element || rdr.LocalName != "SezInsRisVerMNSLU")
 			{
 				throw new ErrXmlConvNomeElementoException("SezInsRisVerMNSLU", rdr.LocalName);
 			}
-			if (!rdr.MoveToFirstAttribute() || Operators.CompareString(rdr.LocalName, "versione", false) != 0)
+			if (!rdr.MoveToFirstAttribute() || rdr.LocalName != "versione")
 			{
 				throw new ErrXmlConvAttributoMancanteException("SezInsRisVerMNSLU", "versione");
 			}
-			if (Operators.CompareString(rdr.Value, "1.0", false) != 0)
+			if (rdr.Value != "1.0")
 			{
 				throw new ErrXmlConvVersioneException("SezInsRisVerMNSLU", rdr.Value);
 			}
-			if (!rdr.MoveToNextAttribute() || Operators.CompareString(rdr.LocalName, "n", false) != 0)
+			if (!rdr.MoveToNextAttribute() || rdr.LocalName != "n")
 			{
 				throw new ErrXmlConvAttributoMancanteException("SezInsRisVerMNSLU", "n");
 			}
-			int num1 = XmlConvert.ToInt32(rdr.Value);
+			int n = XmlConvert.ToInt32(rdr.Value);
 			rdr.MoveToElement();
 			int depth = rdr.Depth;
 			rdr.Read();
@@ -200,11 +180,9 @@ namespace MideVan
 			if (rdr.Depth > depth)
 			{
 				this.Dati.Clear();
-				int num2 = 0;
 				checked
 				{
-					int num3 = num1 - 1;
-					for (int i = num2; i <= num3; i++)
+					for (int i = 0; i <= n - 1; i++)
 					{
 						while (rdr.NodeType != XmlNodeType.Element)
 						{
@@ -216,7 +194,7 @@ namespace MideVan
 								return;
 							}
 						}
-						string str = XmlConv.XmlEleStringLeggi(rdr, ns_uri);
+						string chiave = XmlConv.XmlEleStringLeggi(rdr, ns_uri);
 						while (rdr.NodeType != XmlNodeType.Element)
 						{
 							rdr.Read();
@@ -228,7 +206,7 @@ namespace MideVan
 						SezRisVerMNSLU sezRisVerMNSLU = new SezRisVerMNSLU(string.Empty);
 						sezRisVerMNSLU.ConvertiDaXml(rdr, ns_uri);
 						// A duplicate key in the file makes Add throw ArgumentException.
-						this.Dati.Add(str, sezRisVerMNSLU);
+						this.Dati.Add(chiave, sezRisVerMNSLU);
 					}
 					XmlConv.XmlEsciDaElemento(rdr, depth);
 				}
@@ -242,16 +220,14 @@ namespace MideVan
 		/// <returns>Il nome da utilizzare per l' elemento XML.</returns>
 		public static string NomeElementoXml(string ns_prefix)
 		{
-			string str;
 			if (!string.IsNullOrEmpty(ns_prefix))
 			{
-				str = string.Concat(ns_prefix, ":SezInsRisVerMNSLU");
+				return string.Concat(ns_prefix, ":SezInsRisVerMNSLU");
 			}
 			else
 			{
-				str = "SezInsRisVerMNSLU";
+				return "SezInsRisVerMNSLU";
 			}
-			return str;
 		}
 	}
 }

@@ -1,4 +1,3 @@
-using Microsoft.VisualBasic.CompilerServices;
 using System;
 using System.Collections.Generic;
 using System.Xml;
@@ -65,77 +64,62 @@ namespace MideVan
 			// Each entry value is cloned. DefoSezione is not copied and stays at a new
 			// SdcDefoPiana.
 			SezInsRisVerMNTA x = new SezInsRisVerMNTA();
-			using (SortedDictionary<string, SezRisVerMNTA>.Enumerator enumerator = this.Dati.GetEnumerator())
+			foreach (var voce in this.Dati)
 			{
-				while (enumerator.MoveNext())
-				{
-					var current = enumerator.Current;
-					x.Dati.Add(current.Key, current.Value.Clone());
-				}
+				x.Dati.Add(voce.Key, voce.Value.Clone());
 			}
 			return x;
 		}
 
 		public override bool Equals(object obj)
 		{
-			bool flag;
 			// The base comparison runs first; this override then also checks the entry count,
 			// every key and every value with object.Equals. DefoSezione does not take part.
-			if (!base.Equals(System.Runtime.CompilerServices.RuntimeHelpers.GetObjectValue(obj)))
+			if (!base.Equals(obj))
 			{
-				flag = false;
+				return false;
 			}
 			else if (obj == null)
 			{
-				flag = false;
+				return false;
 			}
 			else if (!(obj is SezInsRisVerMNTA))
 			{
-				flag = false;
+				return false;
 			}
 			else
 			{
-				SezInsRisVerMNTA sezInsRisVerMNTA = (SezInsRisVerMNTA)obj;
-				if (this.Numero != sezInsRisVerMNTA.Numero)
+				SezInsRisVerMNTA alt = (SezInsRisVerMNTA)obj;
+				if (this.Numero != alt.Numero)
 				{
-					flag = false;
-					return flag;
+					return false;
 				}
-				using (SortedDictionary<string, SezRisVerMNTA>.Enumerator enumerator = this.Dati.GetEnumerator())
+				foreach (var voce in this.Dati)
 				{
-					while (enumerator.MoveNext())
+					SezRisVerMNTA ris = null;
+					if (!alt.Dati.TryGetValue(voce.Key, out ris))
 					{
-						var current = enumerator.Current;
-						SezRisVerMNTA sezRisVerMNTum = null;
-						if (!sezInsRisVerMNTA.Dati.TryGetValue(current.Key, out sezRisVerMNTum))
-						{
-							flag = false;
-							return flag;
-						}
-						else if (!object.Equals(current.Value, sezRisVerMNTum))
-						{
-							flag = false;
-							return flag;
-						}
+						return false;
+					}
+					else if (!object.Equals(voce.Value, ris))
+					{
+						return false;
 					}
 				}
-				flag = true;
+				return true;
 			}
-			return flag;
 		}
 
 		public static bool operator ==(SezInsRisVerMNTA a, SezInsRisVerMNTA b)
 		{
-			bool flag;
 			if ((object)a != null)
 			{
-				flag = a.Equals(b);
+				return a.Equals(b);
 			}
 			else
 			{
-				flag = (object)b == null;
+				return (object)b == null;
 			}
-			return flag;
 		}
 
 		public static bool operator !=(SezInsRisVerMNTA a, SezInsRisVerMNTA b)
@@ -156,16 +140,12 @@ namespace MideVan
 			// The count is written before the entries so the reader knows how many key/value pairs
 			// follow.
 			wrt.WriteAttributeString("n", ns_uri, XmlConvert.ToString(this.Numero));
-			using (SortedDictionary<string, SezRisVerMNTA>.Enumerator enumerator = this.Dati.GetEnumerator())
+			foreach (var voce in this.Dati)
 			{
-				while (enumerator.MoveNext())
-				{
-					var current = enumerator.Current;
-					// Each entry is written as a string element for the key followed by the result
-					// element for the value, which is the order ConvertiDaXml reads them in.
-					XmlConv.XmlEleStringSalva(wrt, ns_uri, current.Key);
-					current.Value.ConvertiInXml(wrt, ns_uri);
-				}
+				// Each entry is written as a string element for the key followed by the result
+				// element for the value, which is the order ConvertiDaXml reads them in.
+				XmlConv.XmlEleStringSalva(wrt, ns_uri, voce.Key);
+				voce.Value.ConvertiInXml(wrt, ns_uri);
 			}
 			wrt.WriteEndElement();
 		}
@@ -177,24 +157,24 @@ namespace MideVan
 		/// <param name="ns_uri">Il namespace dell'elemento radice.</param>
 		public void ConvertiDaXml(XmlReader rdr, string ns_uri)
 		{
-			if (rdr.NodeType != XmlNodeType.Element || Operators.CompareString(rdr.LocalName, "SezInsRisVerMNTA", false) != 0)
+			if (rdr.NodeType != XmlNodeType.Element || rdr.LocalName != "SezInsRisVerMNTA")
 			{
 				throw new ErrXmlConvNomeElementoException("SezInsRisVerMNTA", rdr.LocalName);
 			}
-			if (!rdr.MoveToFirstAttribute() || Operators.CompareString(rdr.LocalName, "versione", false) != 0)
+			if (!rdr.MoveToFirstAttribute() || rdr.LocalName != "versione")
 			{
 				throw new ErrXmlConvAttributoMancanteException("SezInsRisVerMNTA", "versione");
 			}
-			if (Operators.CompareString(rdr.Value, "1.0", false) != 0)
+			if (rdr.Value != "1.0")
 			{
 				throw new ErrXmlConvVersioneException("SezInsRisVerMNTA", rdr.Value);
 			}
 			// The count n must be the second attribute, straight after versione.
-			if (!rdr.MoveToNextAttribute() || Operators.CompareString(rdr.LocalName, "n", false) != 0)
+			if (!rdr.MoveToNextAttribute() || rdr.LocalName != "n")
 			{
 				throw new ErrXmlConvAttributoMancanteException("SezInsRisVerMNTA", "n");
 			}
-			int num1 = XmlConvert.ToInt32(rdr.Value);
+			int n = XmlConvert.ToInt32(rdr.Value);
 			rdr.MoveToElement();
 			int depth = rdr.Depth;
 			rdr.Read();
@@ -203,11 +183,9 @@ namespace MideVan
 			if (rdr.Depth > depth)
 			{
 				this.Dati.Clear();
-				int num2 = 0;
 				checked
 				{
-					int num3 = num1 - 1;
-					for (int i = num2; i <= num3; i++)
+					for (int i = 0; i <= n - 1; i++)
 					{
 						while (rdr.NodeType != XmlNodeType.Element)
 						{
@@ -219,7 +197,7 @@ namespace MideVan
 								return;
 							}
 						}
-						string str = XmlConv.XmlEleStringLeggi(rdr, ns_uri);
+						string chiave = XmlConv.XmlEleStringLeggi(rdr, ns_uri);
 						while (rdr.NodeType != XmlNodeType.Element)
 						{
 							rdr.Read();
@@ -232,7 +210,7 @@ namespace MideVan
 						// saved fields. A repeated key makes Dati.Add throw.
 						SezRisVerMNTA sezRisVerMNTA = new SezRisVerMNTA(string.Empty);
 						sezRisVerMNTA.ConvertiDaXml(rdr, ns_uri);
-						this.Dati.Add(str, sezRisVerMNTA);
+						this.Dati.Add(chiave, sezRisVerMNTA);
 					}
 					// Moves the reader past the end of this element whatever follows the last
 					// pair.
@@ -248,16 +226,14 @@ namespace MideVan
 		/// <returns>Il nome da utilizzare per l' elemento XML.</returns>
 		public static string NomeElementoXml(string ns_prefix)
 		{
-			string str;
 			if (!string.IsNullOrEmpty(ns_prefix))
 			{
-				str = string.Concat(ns_prefix, ":SezInsRisVerMNTA");
+				return string.Concat(ns_prefix, ":SezInsRisVerMNTA");
 			}
 			else
 			{
-				str = "SezInsRisVerMNTA";
+				return "SezInsRisVerMNTA";
 			}
-			return str;
 		}
 	}
 }
