@@ -38,8 +38,7 @@ namespace MideVan
 			// distance y.
 			double areaOmog = basx * alty;
 			double momJ = G2d.MomJRettangolo(basx, alty);
-			int num1 = afer.Numero - 1;
-			for (int k = 0; k <= num1; k++)
+			for (int k = 0; k < afer.Numero; k++)
 			{
 				double area = afer[k].Area;
 				double y = afer[k].Y;
@@ -89,56 +88,55 @@ namespace MideVan
 			}
 			SdcDefoPiana sdcDefoPiana = new SdcDefoPiana(defox, defoy, 0);
 			ris.DefoSezione = sdcDefoPiana;
-			SezRisVerMNTA sezRisVerMNTA = new SezRisVerMNTA(cls.Nome)
+			SezRisVerMNTA risCls = new SezRisVerMNTA(cls.Nome)
 			{
 				TensioneAmmissibile = clsSigAmm
 			};
 			// Strain at the two extreme fibres at plus and minus alty/2, put in order so that defo
 			// holds the smaller one.
 			double defo = sdcDefoPiana.Defo(0, 0.5 * alty);
-			double num3 = sdcDefoPiana.Defo(0, -(0.5 * alty));
-			if (defo > num3)
+			double tens = sdcDefoPiana.Defo(0, -(0.5 * alty));
+			if (defo > tens)
 			{
-				Gen.Scambia<double>(ref defo, ref num3);
+				Gen.Scambia<double>(ref defo, ref tens);
 			}
-			sezRisVerMNTA.DefoMinima = defo;
-			sezRisVerMNTA.DefoMassima = num3;
+			risCls.DefoMinima = defo;
+			risCls.DefoMassima = tens;
 			// Both concrete stresses are capped at 0, so only compression (negative) is reported
 			// and a tensile fibre reads 0.
-			sezRisVerMNTA.TensioneMinima = Math.Min(defo * clsModulo, 0);
-			sezRisVerMNTA.TensioneMassima = Math.Min(num3 * clsModulo, 0);
-			ris.Aggiungi(cls.Nome, sezRisVerMNTA);
-			SezRisVerMNTA sezRisVerMNTA1 = new SezRisVerMNTA(acc.Nome)
+			risCls.TensioneMinima = Math.Min(defo * clsModulo, 0);
+			risCls.TensioneMassima = Math.Min(tens * clsModulo, 0);
+			ris.Aggiungi(cls.Nome, risCls);
+			SezRisVerMNTA risAcc = new SezRisVerMNTA(acc.Nome)
 			{
 				TensioneAmmissibile = accSigAmm
 			};
-			int num4 = afer.Numero - 1;
-			for (int l = 0; l <= num4; l++)
+			for (int l = 0; l < afer.Numero; l++)
 			{
 				defo = sdcDefoPiana.Defo(0, afer[l].Y);
 				// Bar stress is the strain times clsModulo*coeffOmog, the same steel modulus
 				// passed to the reaction routine.
-				num3 = defo * clsModulo * coeffOmog;
+				tens = defo * clsModulo * coeffOmog;
 				// The running maxima and minima start from the values set by the SezRisVerMNTA
 				// constructor. With no bars the steel result keeps those values.
-				if (defo > sezRisVerMNTA1.DefoMassima)
+				if (defo > risAcc.DefoMassima)
 				{
-					sezRisVerMNTA1.DefoMassima = defo;
+					risAcc.DefoMassima = defo;
 				}
-				if (defo < sezRisVerMNTA1.DefoMinima)
+				if (defo < risAcc.DefoMinima)
 				{
-					sezRisVerMNTA1.DefoMinima = defo;
+					risAcc.DefoMinima = defo;
 				}
-				if (num3 > sezRisVerMNTA1.TensioneMassima)
+				if (tens > risAcc.TensioneMassima)
 				{
-					sezRisVerMNTA1.TensioneMassima = num3;
+					risAcc.TensioneMassima = tens;
 				}
-				if (num3 < sezRisVerMNTA1.TensioneMinima)
+				if (tens < risAcc.TensioneMinima)
 				{
-					sezRisVerMNTA1.TensioneMinima = num3;
+					risAcc.TensioneMinima = tens;
 				}
 			}
-			ris.Aggiungi(acc.Nome, sezRisVerMNTA1);
+			ris.Aggiungi(acc.Nome, risAcc);
 			return true;
 		}
 
@@ -171,8 +169,7 @@ namespace MideVan
 			acc.DatiVerMomNorSLU(ref accFyd, ref accFtd, ref accEpsUd, ref accEpsYd, ref accModulo);
 			double areaOmog = basx * alty;
 			double momJ = G2d.MomJRettangolo(basx, alty);
-			int num1 = afer.Numero - 1;
-			for (int k = 0; k <= num1; k++)
+			for (int k = 0; k < afer.Numero; k++)
 			{
 				double area = afer[k].Area;
 				double y = afer[k].Y;
@@ -218,7 +215,7 @@ namespace MideVan
 			ris.DefoSezione = sdcDefoPiana;
 			// Concrete has only a compressive strain limit of -clsEpsCu; there is no tensile
 			// limit.
-			SezRisVerMNSLU sezRisVerMNSLU = new SezRisVerMNSLU(cls.Nome)
+			SezRisVerMNSLU risCls = new SezRisVerMNSLU(cls.Nome)
 			{
 				DefoLimPositiva = double.PositiveInfinity,
 				HaDefoLimPositiva = false,
@@ -231,8 +228,8 @@ namespace MideVan
 			{
 				Gen.Scambia<double>(ref defo, ref tens);
 			}
-			sezRisVerMNSLU.DefoMinima = defo;
-			sezRisVerMNSLU.DefoMassima = tens;
+			risCls.DefoMinima = defo;
+			risCls.DefoMassima = tens;
 			// The sign is flipped on the value returned by CsdParaRettSigma, and the two values
 			// are sorted again because the flip can reverse their order.
 			defo = -Sdc.CsdParaRettSigma(defo, clsEpsC2, clsEpsCu, clsFcd, clsCoeff, true);
@@ -241,40 +238,39 @@ namespace MideVan
 			{
 				Gen.Scambia<double>(ref defo, ref tens);
 			}
-			sezRisVerMNSLU.TensioneMinima = defo;
-			sezRisVerMNSLU.TensioneMassima = tens;
-			ris.Aggiungi(cls.Nome, sezRisVerMNSLU);
+			risCls.TensioneMinima = defo;
+			risCls.TensioneMassima = tens;
+			ris.Aggiungi(cls.Nome, risCls);
 			// The steel strain limit is symmetric, plus or minus accEpsUd.
-			SezRisVerMNSLU sezRisVerMNSLU1 = new SezRisVerMNSLU(acc.Nome)
+			SezRisVerMNSLU risAcc = new SezRisVerMNSLU(acc.Nome)
 			{
 				DefoLimPositiva = accEpsUd,
 				HaDefoLimPositiva = true,
 				DefoLimNegativa = -(accEpsUd),
 				HaDefoLimNegativa = true
 			};
-			int num3 = afer.Numero - 1;
-			for (int l = 0; l <= num3; l++)
+			for (int l = 0; l < afer.Numero; l++)
 			{
 				defo = sdcDefoPiana.Defo(0, afer[l].Y);
 				tens = Sdc.CsdBilatInclSigma(defo, accFyd, accEpsUd, accFtd, accEpsYd, true);
-				if (defo > sezRisVerMNSLU1.DefoMassima)
+				if (defo > risAcc.DefoMassima)
 				{
-					sezRisVerMNSLU1.DefoMassima = defo;
+					risAcc.DefoMassima = defo;
 				}
-				if (defo < sezRisVerMNSLU1.DefoMinima)
+				if (defo < risAcc.DefoMinima)
 				{
-					sezRisVerMNSLU1.DefoMinima = defo;
+					risAcc.DefoMinima = defo;
 				}
-				if (tens > sezRisVerMNSLU1.TensioneMassima)
+				if (tens > risAcc.TensioneMassima)
 				{
-					sezRisVerMNSLU1.TensioneMassima = tens;
+					risAcc.TensioneMassima = tens;
 				}
-				if (tens < sezRisVerMNSLU1.TensioneMinima)
+				if (tens < risAcc.TensioneMinima)
 				{
-					sezRisVerMNSLU1.TensioneMinima = tens;
+					risAcc.TensioneMinima = tens;
 				}
 			}
-			ris.Aggiungi(acc.Nome, sezRisVerMNSLU1);
+			ris.Aggiungi(acc.Nome, risAcc);
 			return true;
 		}
 	}
