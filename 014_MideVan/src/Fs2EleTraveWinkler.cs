@@ -134,7 +134,7 @@ namespace MideVan
         {
             // With a missing node the length is zero, which the other methods treat as a beam with
             // no extent.
-            if (NumeroNodi != 2 || (object)base[0] == null || (object)base[1] == null)
+            if (NumeroNodi != 2 || base[0] == null || base[1] == null)
                 return 0;
             return G2d.DistanzaPuntoPunto(base[0].Coordinate, base[1].Coordinate);
         }
@@ -146,7 +146,7 @@ namespace MideVan
         /// </summary>
         public double AngoloXGlobale()
         {
-            if (NumeroNodi != 2 || (object)base[0] == null || (object)base[1] == null)
+            if (NumeroNodi != 2 || base[0] == null || base[1] == null)
                 return 0;
             G2dVettore v = new G2dVettore(base[0].Coordinate, base[1].Coordinate);
             // The angle is measured from the global x axis to the vector from the first node to
@@ -224,7 +224,7 @@ namespace MideVan
         // su sistema di riferimento locale
         public G2dVettore Spostamento(double x)
         {
-            if (NumeroNodi != 2 || (object)base[0] == null || (object)base[1] == null)
+            if (NumeroNodi != 2 || base[0] == null || base[1] == null)
                 return G2dVettore.Zero;
 
             double lun = Lunghezza();
@@ -302,7 +302,7 @@ namespace MideVan
         public SdcTernaSol Sollecitazioni(double x)
         {
             var tn = new SdcTernaSol(0, 0, 0);
-            if (NumeroNodi != 2 || (object)base[0] == null || (object)base[1] == null)
+            if (NumeroNodi != 2 || base[0] == null || base[1] == null)
                 return tn;
 
             double lun = Lunghezza();
@@ -376,7 +376,7 @@ namespace MideVan
         /// <returns>a point on a struct element</returns>
         public G2dPunto PuntoSuTrave(double x)
         {
-            if (NumeroNodi != 2 || (object)base[0] == null || (object)base[1] == null)
+            if (NumeroNodi != 2 || base[0] == null || base[1] == null)
                 return G2dPunto.Zero;
 
             double lun = Lunghezza();
@@ -406,7 +406,7 @@ namespace MideVan
         /// <returns>a point on a struct element</returns>
         public G2dPunto PuntoSuTrave(double x, double coed)
         {
-            if (NumeroNodi != 2 || (object)base[0] == null || (object)base[1] == null)
+            if (NumeroNodi != 2 || base[0] == null || base[1] == null)
                 return G2dPunto.Zero;
 
             G2dPunto p = PuntoSuTrave(x);
