@@ -86,7 +86,7 @@ namespace MideVan
         // As with the outer class, a null left operand gives true only when the right operand is
         // also null.
         if ((object)a == null) return (object)b == null;
-        return a.Equals((object)b);
+        return a.Equals(b);
       }
 
       public static bool operator !=(Posizione a, Posizione b)
@@ -1181,7 +1181,7 @@ namespace MideVan
     {
       // A null left operand gives true only when the right operand is also null.
       if ((object)a == null) return (object)b == null;
-      return a.Equals((object)b);
+      return a.Equals(b);
     }
 
     public static bool operator !=(MatFunLineaSpezzata a, MatFunLineaSpezzata b)
