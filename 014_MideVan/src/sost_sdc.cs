@@ -33,17 +33,16 @@ namespace MideVan {
 			if ((object)x == null && (object)y == null) { return 0; }
 			if ((object)x == null) { return 1; }
 			if ((object)y == null) { return -1; }
-			// The casts do nothing, since x and y already have this type.
-			SdcSestettoSpo xx = (SdcSestettoSpo)x; SdcSestettoSpo yy = (SdcSestettoSpo)y; int i = 0;
+			int i = 0;
 			// A sol value outside the six listed cases leaves i at 0, so the two instances count
 			// as equal. A NaN component also gives 0, because both the < and > tests are false.
 			switch (sol) {
-			case Sdc.CarSol3d.NorX: if (xx.m_Sx < yy.m_Sx) { i = -1; } else if (xx.m_Sx > yy.m_Sx) { i = 1; } break;
-			case Sdc.CarSol3d.NorY: if (xx.m_Sy < yy.m_Sy) { i = -1; } else if (xx.m_Sy > yy.m_Sy) { i = 1; } break;
-			case Sdc.CarSol3d.NorZ: if (xx.m_Sz < yy.m_Sz) { i = -1; } else if (xx.m_Sz > yy.m_Sz) { i = 1; } break;
-			case Sdc.CarSol3d.MomX: if (xx.m_Rx < yy.m_Rx) { i = -1; } else if (xx.m_Rx > yy.m_Rx) { i = 1; } break;
-			case Sdc.CarSol3d.MomY: if (xx.m_Ry < yy.m_Ry) { i = -1; } else if (xx.m_Ry > yy.m_Ry) { i = 1; } break;
-			case Sdc.CarSol3d.MomZ: if (xx.m_Rz < yy.m_Rz) { i = -1; } else if (xx.m_Rz > yy.m_Rz) { i = 1; } break;
+			case Sdc.CarSol3d.NorX: if (x.m_Sx < y.m_Sx) { i = -1; } else if (x.m_Sx > y.m_Sx) { i = 1; } break;
+			case Sdc.CarSol3d.NorY: if (x.m_Sy < y.m_Sy) { i = -1; } else if (x.m_Sy > y.m_Sy) { i = 1; } break;
+			case Sdc.CarSol3d.NorZ: if (x.m_Sz < y.m_Sz) { i = -1; } else if (x.m_Sz > y.m_Sz) { i = 1; } break;
+			case Sdc.CarSol3d.MomX: if (x.m_Rx < y.m_Rx) { i = -1; } else if (x.m_Rx > y.m_Rx) { i = 1; } break;
+			case Sdc.CarSol3d.MomY: if (x.m_Ry < y.m_Ry) { i = -1; } else if (x.m_Ry > y.m_Ry) { i = 1; } break;
+			case Sdc.CarSol3d.MomZ: if (x.m_Rz < y.m_Rz) { i = -1; } else if (x.m_Rz > y.m_Rz) { i = 1; } break;
 			}
 			// neg turns the ascending order into a descending one. For example, 1 becomes -1. It
 			// changes only the order of non-null instances.
@@ -437,12 +436,12 @@ namespace MideVan {
 			if ((object)x == null && (object)y == null) { return 0; }
 			if ((object)x == null) { return 1; }
 			if ((object)y == null) { return -1; }
-			SdcTernaSol xx = (SdcTernaSol)x; SdcTernaSol yy = (SdcTernaSol)y; int i = 0;
+			int i = 0;
 			switch (sol) {
 			// Only these three components are compared. Any other sol value gives 0.
-			case global::MideVan.Sdc.CarSol2d.NorX: if (xx.m_N < yy.m_N) { i = -1; } else if (xx.m_N > yy.m_N) { i = 1; } break;
-			case global::MideVan.Sdc.CarSol2d.TagY: if (xx.m_T < yy.m_T) { i = -1; } else if (xx.m_T > yy.m_T) { i = 1; } break;
-			case global::MideVan.Sdc.CarSol2d.MomZ: if (xx.m_M < yy.m_M) { i = -1; } else if (xx.m_M > yy.m_M) { i = 1; } break;
+			case global::MideVan.Sdc.CarSol2d.NorX: if (x.m_N < y.m_N) { i = -1; } else if (x.m_N > y.m_N) { i = 1; } break;
+			case global::MideVan.Sdc.CarSol2d.TagY: if (x.m_T < y.m_T) { i = -1; } else if (x.m_T > y.m_T) { i = 1; } break;
+			case global::MideVan.Sdc.CarSol2d.MomZ: if (x.m_M < y.m_M) { i = -1; } else if (x.m_M > y.m_M) { i = 1; } break;
 			}
 			// With neg set, the order becomes descending, so the instance with the larger
 			// component comes first.
