@@ -235,13 +235,12 @@ namespace MideVan
             double fn0 = default, fn1 = default;
             double spx = default;
             {
-                var withBlock = this;
                 fn0 = 0;
                 fn1 = 0;
                 // The axial loads are reduced to their combined start and end intensities; with kx
                 // zero or negative the beam is treated with no axial bed.
-                Fs2.RisultanteCarichiTrapeziX((IList<Fs2CarAstaTrapezioXLoc>)m_qtx, ref fn0, ref fn1);
-                if (withBlock.m_kx > 0)
+                Fs2.RisultanteCarichiTrapeziX(m_qtx, ref fn0, ref fn1);
+                if (m_kx > 0)
                     spx = Sdc.WinklerDeformazioneAssialeTrave(lun, m_A, m_E, m_kx, sx0, sx1, fn0, fn1, x);
                 else
                     spx = Sdc.DeformazioneAssialeTrave(lun, m_A, m_E, sx0, sx1, fn0, fn1, x);
@@ -249,11 +248,10 @@ namespace MideVan
             double spy = default;
             double fty0 = default, fty1 = default;
             {
-                var withBlock = this;
                 fty0 = 0;
                 fty1 = 0;
-                Fs2.RisultanteCarichiTrapeziY((IList<Fs2CarAstaTrapezioYLoc>)m_qty, ref fty0, ref fty1);
-                if (withBlock.m_ky > 0)
+                Fs2.RisultanteCarichiTrapeziY(m_qty, ref fty0, ref fty1);
+                if (m_ky > 0)
                 {
                     double sy0w = default, rz0w = default, sy1w = default, rz1w = default;
                     SpostamentiWinkCarLin(lun, fty0, fty1, ref sy0w, ref sy1w, ref rz0w, ref rz1w);
@@ -268,7 +266,7 @@ namespace MideVan
                     // the corrected end displacements; they are later treated as a force and a
                     // couple at each end of a beam of unbounded length on the elastic bed.
                     double r13primo_6 = default, r23primo_0 = default, r33primo_0 = default, r43primo_2 = default, r13s_6 = default, r23s_0 = default, r33s_0 = default, r43s_2 = default, r14s_6 = default, r24s_0 = default, r34s_0 = default, r44s_2 = default, r14p_6 = default, r24p_0 = default, r34p_0 = default, r44p_2 = default;
-                    Fs2.TerminiRigidezzaTraveWinklerInf(lun, m_J, m_E, withBlock.m_ky,
+                    Fs2.TerminiRigidezzaTraveWinklerInf(lun, m_J, m_E, m_ky,
                         ref r13primo_6, ref r23primo_0, ref r33primo_0, ref r43primo_2,
                         ref r13s_6, ref r23s_0, ref r33s_0, ref r43s_2,
                         ref r14s_6, ref r24s_0, ref r34s_0, ref r44s_2,
@@ -280,10 +278,10 @@ namespace MideVan
                     // The first pair is evaluated at x and the second at x minus the length, so
                     // each end's contribution is measured from its own node; the ratio is never
                     // taken at exactly zero because Max and Min keep it at least 1e-10 away.
-                    spy = Sdc.WinklerInfCarConSpoY(withBlock.m_E, m_J, withBlock.m_ky, r43, Math.Max(x, 1e-10));
-                    spy += Sdc.WinklerInfCopConSpoY(withBlock.m_E, m_J, withBlock.m_ky, r23, Math.Max(x, 1e-10));
-                    spy += Sdc.WinklerInfCarConSpoY(withBlock.m_E, m_J, withBlock.m_ky, r44, Math.Min(x - lun, -1e-10));
-                    spy += Sdc.WinklerInfCopConSpoY(withBlock.m_E, m_J, withBlock.m_ky, r24, Math.Min(x - lun, -1e-10));
+                    spy = Sdc.WinklerInfCarConSpoY(m_E, m_J, m_ky, r43, Math.Max(x, 1e-10));
+                    spy += Sdc.WinklerInfCopConSpoY(m_E, m_J, m_ky, r23, Math.Max(x, 1e-10));
+                    spy += Sdc.WinklerInfCarConSpoY(m_E, m_J, m_ky, r44, Math.Min(x - lun, -1e-10));
+                    spy += Sdc.WinklerInfCopConSpoY(m_E, m_J, m_ky, r24, Math.Min(x - lun, -1e-10));
                     // The particular solution of the distributed load is added back as a straight
                     // line between the end values, e.g. with sy0w 2, sy1w 4 and length 10, at x 5
                     // this adds 3.
@@ -292,9 +290,7 @@ namespace MideVan
                 else
                     spy = Sdc.LineaElasticaTrave(lun, m_J, m_E, rz0, sy0, rz1, sy1, fty0, fty1, x);
             }
-            G2dVettore sp;
-            sp = new G2dVettore(spx, spy);
-            return sp;
+            return new G2dVettore(spx, spy);
         }
 
 
@@ -312,7 +308,7 @@ namespace MideVan
             double fnx = default;
             fn0 = 0;
             fn1 = 0;
-            Fs2.RisultanteCarichiTrapeziX((IList<Fs2CarAstaTrapezioXLoc>)m_qtx, ref fn0, ref fn1);
+            Fs2.RisultanteCarichiTrapeziX(m_qtx, ref fn0, ref fn1);
             if (m_kx > 0)
                 fnx = Sdc.WinklerSforzoNormaleTrave(lun, m_A, m_E, m_kx, sx0, sx1, fn0, fn1, x);
             else
@@ -321,10 +317,9 @@ namespace MideVan
             double fty = default, mom = default;
             fty0 = 0;
             fty1 = 0;
-            Fs2.RisultanteCarichiTrapeziY((IList<Fs2CarAstaTrapezioYLoc>)m_qty, ref fty0, ref fty1);
+            Fs2.RisultanteCarichiTrapeziY(m_qty, ref fty0, ref fty1);
             {
-                var withBlock = this;
-                if (withBlock.m_ky > 0)
+                if (m_ky > 0)
                 {
                     double sy0w = default, rz0w = default, sy1w = default, rz1w = default;
                     SpostamentiWinkCarLin(lun, fty0, fty1, ref sy0w, ref sy1w, ref rz0w, ref rz1w);
@@ -333,7 +328,7 @@ namespace MideVan
                     double rz0d = rz0 - rz0w;
                     double rz1d = rz1 - rz1w;
                     double r13primo_6 = default, r23primo_0 = default, r33primo_0 = default, r43primo_2 = default, r13s_6 = default, r23s_0 = default, r33s_0 = default, r43s_2 = default, r14s_6 = default, r24s_0 = default, r34s_0 = default, r44s_2 = default, r14p_6 = default, r24p_0 = default, r34p_0 = default, r44p_2 = default;
-                    Fs2.TerminiRigidezzaTraveWinklerInf(lun, m_J, m_E, withBlock.m_ky,
+                    Fs2.TerminiRigidezzaTraveWinklerInf(lun, m_J, m_E, m_ky,
                         ref r13primo_6, ref r23primo_0, ref r33primo_0, ref r43primo_2,
                         ref r13s_6, ref r23s_0, ref r33s_0, ref r43s_2,
                         ref r14s_6, ref r24s_0, ref r34s_0, ref r44s_2,
@@ -437,7 +432,7 @@ namespace MideVan
             tn5 = 0;
             lun = Lunghezza();
             double qmin = 0, qmax = 0;
-            Fs2.RisultanteCarichiTrapeziY((IList<Fs2CarAstaTrapezioYLoc>)m_qty, ref qmin, ref qmax);
+            Fs2.RisultanteCarichiTrapeziY(m_qty, ref qmin, ref qmax);
             // With a positive ky the fixed-end terms come from the bed solution, otherwise from a
             // beam fixed at both ends.
             if (m_ky > 0)
@@ -449,7 +444,7 @@ namespace MideVan
         {
             lun = Lunghezza();
             double qmin = 0, qmax = 0;
-            Fs2.RisultanteCarichiTrapeziX((IList<Fs2CarAstaTrapezioXLoc>)m_qtx, ref qmin, ref qmax);
+            Fs2.RisultanteCarichiTrapeziX(m_qtx, ref qmin, ref qmax);
             if (m_kx > 0)
                 Fs2.TerminiNotiCarLonTraveWinkler(qmin, qmax, lun, m_A, m_E, m_kx, ref tn0, ref tn3);
             else
@@ -579,12 +574,12 @@ namespace MideVan
         private void SpostamentiLocali(ref double sx0, ref double sy0, ref double rz0,
             ref double sx1, ref double sy1, ref double rz1)
         {
-            double sx0g = ((Fs2Nodo)base[0]).SpostamentoX;
-            double sy0g = ((Fs2Nodo)base[0]).SpostamentoY;
-            rz0 = ((Fs2Nodo)base[0]).RotazioneZ;
-            double sx1g = ((Fs2Nodo)base[1]).SpostamentoX;
-            double sy1g = ((Fs2Nodo)base[1]).SpostamentoY;
-            rz1 = ((Fs2Nodo)base[1]).RotazioneZ;
+            double sx0g = base[0].SpostamentoX;
+            double sy0g = base[0].SpostamentoY;
+            rz0 = base[0].RotazioneZ;
+            double sx1g = base[1].SpostamentoX;
+            double sy1g = base[1].SpostamentoY;
+            rz1 = base[1].RotazioneZ;
             double ang = AngoloXGlobale();
             double cs = Math.Cos(ang);
             double sn = Math.Sin(ang);
