@@ -878,7 +878,7 @@ namespace MideVan
             pu = p0;
             vu = v0;
             tu = 0.0;
-            int flag;
+            int esito;
             double  t0;
             double  acc;
             G3dVettore  frictMaf = default( G3dVettore ), frictMat = default( G3dVettore ), frictMvt = default( G3dVettore ), accB;
@@ -895,8 +895,8 @@ namespace MideVan
                 return 0;                   // piano impossibile.
             // The result is 0 for no motion, 1 for starting from rest under a push that overcomes
             // friction, and 2 for already moving.
-            flag = MotoScorrimentoDati( v0, a, trian, fi, ref frictMvt, ref frictMat, ref frictMaf, prec );
-            if ( flag == 0 )
+            esito = MotoScorrimentoDati( v0, a, trian, fi, ref frictMvt, ref frictMat, ref frictMaf, prec );
+            if ( esito == 0 )
             {                   // velocità e accelerazione relative al percorso della proiezione,
                                 // probabilmente v e a sono ortogonali al triangolo e all'orizzonte.
                 vu = G3dVettore.Zero;   // velocità 0
@@ -905,16 +905,16 @@ namespace MideVan
             accB = frictMat + frictMaf;
             // A moving body follows its tangential velocity. Otherwise it follows the net
             // tangential acceleration. Both are normalised to give a ray direction.
-            if ( flag == 2 )
+            if ( esito == 2 )
                 accB = frictMvt;        // in questo caso il moto alternativo dall'orizzontale dimostra che il moto in
                                         //  realtà c'è, e quindi non va arrestato
             accB.Versore();
 
             // A ray is cast from p0 along accB, and pi receives the hit point. A negative result
             // aborts.
-            flag = G3d.PosizioneRaggioTriangolo( p0, accB, p0t, p1t, p2t, trian, ref pi, prec );
+            esito = G3d.PosizioneRaggioTriangolo( p0, accB, p0t, p1t, p2t, trian, ref pi, prec );
 
-            if ( flag < 0 )
+            if ( esito < 0 )
                 return 0;       // problemi nel triangolo? impossibile
 
             double  step, changeForce, brakeForce;
@@ -948,9 +948,9 @@ namespace MideVan
             pu  = pi;
             vu  = brakeForce * accB;
             tu  = t0;
-            // The ray-triangle result is offset by 3, so a flag of 0 maps to code 3. The
+            // The ray-triangle result is offset by 3, so an esito of 0 maps to code 3. The
             // documented codes 3 to 9 then cover vertices, edges and face.
-            return 3 + flag;
+            return 3 + esito;
         }
 
         /// <summary>
@@ -997,7 +997,7 @@ namespace MideVan
         {
             t0 = 0.0;
             t1 = 0.0;
-            int                 flag;
+            int                 dir;
             double              mvt = 0.0, mat = 0.0, maf = 0.0;
             int                 n;
             G2dPunto            pi;
@@ -1007,11 +1007,11 @@ namespace MideVan
                 return 0;                   // segmento troppo corto, impossibile
 
             vseg.Versore();
-            flag = -1;
-            // The flag ends as 1 (toward p1s), 0 (toward p0s) or −1 (no motion or held by static
+            dir = -1;
+            // dir ends as 1 (toward p1s), 0 (toward p0s) or −1 (no motion or held by static
             // friction).
-            MotoScorrimentoDati( v0, a, vseg, fi, ref flag, ref mvt, ref mat, ref maf, prec );
-            if ( flag < 0 )
+            MotoScorrimentoDati( v0, a, vseg, fi, ref dir, ref mvt, ref mat, ref maf, prec );
+            if ( dir < 0 )
                 return 0;           // non ci sono movimenti.
 
             pi = p0;
@@ -1027,7 +1027,7 @@ namespace MideVan
                 n = 1;
             }
             double  d;
-            if ( flag > 0 )         // moto in avanti o for- o back- ward (relativi ai punti del segmento).
+            if ( dir > 0 )         // moto in avanti o for- o back- ward (relativi ai punti del segmento).
             {
                 // The distance is unsigned, so with forward motion both roots of the 1d equation
                 // are returned unfiltered.
