@@ -1,4 +1,0 @@
-Partial Public Class Principale
-    Inherits System.Windows.Forms.Form
-
-End Class
