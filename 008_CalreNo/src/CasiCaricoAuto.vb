@@ -936,21 +936,21 @@ Public Class CasiCaricoAuto
         For icar = 0 To PL1_n_plinti - 1
             If rb_coeff_1.Checked = True Then
                 For isoll = 0 To PL2_cascar_numQuint(PL2_cascar_num) - 1
-                    PL2_cascar_N(PL2_cascar_num, isoll, icar) = CDbl(PL2_cascar_N(acar, isoll, icar)) * Me.c_duplica_coeff.NumValore
-                    PL2_cascar_Mx(PL2_cascar_num, isoll, icar) = CDbl(PL2_cascar_Mx(acar, isoll, icar)) * Me.c_duplica_coeff.NumValore
-                    PL2_cascar_My(PL2_cascar_num, isoll, icar) = CDbl(PL2_cascar_My(acar, isoll, icar)) * Me.c_duplica_coeff.NumValore
-                    PL2_cascar_Tx(PL2_cascar_num, isoll, icar) = CDbl(PL2_cascar_Tx(acar, isoll, icar)) * Me.c_duplica_coeff.NumValore
-                    PL2_cascar_Ty(PL2_cascar_num, isoll, icar) = CDbl(PL2_cascar_Ty(acar, isoll, icar)) * Me.c_duplica_coeff.NumValore
+                    PL2_cascar_N(PL2_cascar_num, isoll, icar) = PL2_cascar_N(acar, isoll, icar) * Me.c_duplica_coeff.NumValore
+                    PL2_cascar_Mx(PL2_cascar_num, isoll, icar) = PL2_cascar_Mx(acar, isoll, icar) * Me.c_duplica_coeff.NumValore
+                    PL2_cascar_My(PL2_cascar_num, isoll, icar) = PL2_cascar_My(acar, isoll, icar) * Me.c_duplica_coeff.NumValore
+                    PL2_cascar_Tx(PL2_cascar_num, isoll, icar) = PL2_cascar_Tx(acar, isoll, icar) * Me.c_duplica_coeff.NumValore
+                    PL2_cascar_Ty(PL2_cascar_num, isoll, icar) = PL2_cascar_Ty(acar, isoll, icar) * Me.c_duplica_coeff.NumValore
                 Next isoll
             ElseIf rb_coeff_2.Checked = True Then
                 ' In per-component mode the M factor scales both Mx and My, and the T factor
                 ' scales both Tx and Ty.
                 For isoll = 0 To PL2_cascar_numQuint(PL2_cascar_num) - 1
-                    PL2_cascar_N(PL2_cascar_num, isoll, icar) = CDbl(PL2_cascar_N(acar, isoll, icar)) * Me.c_dup_N.NumValore
-                    PL2_cascar_Mx(PL2_cascar_num, isoll, icar) = CDbl(PL2_cascar_Mx(acar, isoll, icar)) * Me.c_dup_M.NumValore
-                    PL2_cascar_My(PL2_cascar_num, isoll, icar) = CDbl(PL2_cascar_My(acar, isoll, icar)) * Me.c_dup_M.NumValore
-                    PL2_cascar_Tx(PL2_cascar_num, isoll, icar) = CDbl(PL2_cascar_Tx(acar, isoll, icar)) * Me.c_dup_T.NumValore
-                    PL2_cascar_Ty(PL2_cascar_num, isoll, icar) = CDbl(PL2_cascar_Ty(acar, isoll, icar)) * Me.c_dup_T.NumValore
+                    PL2_cascar_N(PL2_cascar_num, isoll, icar) = PL2_cascar_N(acar, isoll, icar) * Me.c_dup_N.NumValore
+                    PL2_cascar_Mx(PL2_cascar_num, isoll, icar) = PL2_cascar_Mx(acar, isoll, icar) * Me.c_dup_M.NumValore
+                    PL2_cascar_My(PL2_cascar_num, isoll, icar) = PL2_cascar_My(acar, isoll, icar) * Me.c_dup_M.NumValore
+                    PL2_cascar_Tx(PL2_cascar_num, isoll, icar) = PL2_cascar_Tx(acar, isoll, icar) * Me.c_dup_T.NumValore
+                    PL2_cascar_Ty(PL2_cascar_num, isoll, icar) = PL2_cascar_Ty(acar, isoll, icar) * Me.c_dup_T.NumValore
                 Next isoll
             End If
         Next icar

@@ -352,8 +352,8 @@ Public Class NI00_schemanodo
         Dim risctl As Double
         Dim risori As Integer = 1
 
-        risctr = CDbl(Val(c_assoX.Text))
-        risctl = CDbl(Val(c_assoZ.Text))
+        risctr = Val(c_assoX.Text)
+        risctl = Val(c_assoZ.Text)
 
         Dim comorx As Double = 0
         Dim comoy As Double = 0
@@ -766,7 +766,7 @@ Public Class NI00_schemanodo
         If (testosupunta <> "") Then
             ' The label sits beyond the tip by twice the text height of the "disegno-assi" slot.
             ' basecar and altcar are then reused to hold the 2D label position.
-            basecar = 2 * CDbl(dg_schemanodo.altCarat_(dg_schemanodo.punslt_("disegno-assi", 1), 0))
+            basecar = 2 * dg_schemanodo.altCarat_(dg_schemanodo.punslt_("disegno-assi", 1), 0)
             copia_vettore_e_fissa_lunghezza(vp, vp1, modulo_vettore_spazio_(vp) + basecar)
             puntopiuvettore(x3d1, y3d1, z3d1, xparz, yparz, zparz, vp1)
             basecar = NI20_sisrif.SR32_X0_(xparz, yparz, zparz, 0)
