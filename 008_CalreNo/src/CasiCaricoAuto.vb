@@ -380,8 +380,8 @@ Public Class CasiCaricoAuto
         ' controllo limite
         If PL1_n_plinti = 0 Then Exit Sub
         ' At most 150 cases can be added here.
-        If PL2_cascar_num >= 150L Then
-            MessageBox.Show("raggiunto massimo numero di dati!(" & CLng(150).ToString & ")", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
+        If PL2_cascar_num >= MAX_CASI Then
+            MessageBox.Show("raggiunto massimo numero di dati!(" & MAX_CASI.ToString & ")", g_dp.TitoloProg, MessageBoxButtons.OK, MessageBoxIcon.Exclamation)
             Exit Sub
         End If
         Me.Width = WDT_MAX

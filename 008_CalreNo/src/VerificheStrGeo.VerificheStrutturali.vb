@@ -71,27 +71,27 @@ Partial Module VerificheStrGeo
 
 
                 ' ReDim takes upper bounds, so each array spans load cases 0 to PL2_cascar_num,
-                ' sub-cases 0 to 128 and piles 0 to np_mag. The sub-case bound is fixed at 128
+                ' sub-cases 0 to 128 and piles 0 to np_mag. The sub-case bound is fixed at MAX_SEST
                 ' whatever PL2_cascar_numQuint holds. With 3 load cases and 4 piles, pali_calc has
                 ' 4 × 129 × 5 elements.
-                ReDim PL9_ver(i).pali_calc(PL2_cascar_num, 128, np_mag)
-                ReDim PL9_ver(i).pali_Norm(PL2_cascar_num, 128, np_mag)
-                ReDim PL9_ver(i).pali_Momx(PL2_cascar_num, 128, np_mag)
-                ReDim PL9_ver(i).pali_Momy(PL2_cascar_num, 128, np_mag)
-                ReDim PL9_ver(i).pali_Tagx(PL2_cascar_num, 128, np_mag)
-                ReDim PL9_ver(i).pali_Tagy(PL2_cascar_num, 128, np_mag)
+                ReDim PL9_ver(i).pali_calc(PL2_cascar_num, MAX_SEST, np_mag)
+                ReDim PL9_ver(i).pali_Norm(PL2_cascar_num, MAX_SEST, np_mag)
+                ReDim PL9_ver(i).pali_Momx(PL2_cascar_num, MAX_SEST, np_mag)
+                ReDim PL9_ver(i).pali_Momy(PL2_cascar_num, MAX_SEST, np_mag)
+                ReDim PL9_ver(i).pali_Tagx(PL2_cascar_num, MAX_SEST, np_mag)
+                ReDim PL9_ver(i).pali_Tagy(PL2_cascar_num, MAX_SEST, np_mag)
 
 
-                ReDim PL9_ver(i).pali_NMax_sz(PL2_cascar_num, 128)
-                ReDim PL9_ver(i).pali_Nmin_sz(PL2_cascar_num, 128)
-                ReDim PL9_ver(i).pali_TxMax_sx(PL2_cascar_num, 128)
-                ReDim PL9_ver(i).pali_Txmin_sx(PL2_cascar_num, 128)
-                ReDim PL9_ver(i).pali_TyMax_sy(PL2_cascar_num, 128)
-                ReDim PL9_ver(i).pali_Tymin_sy(PL2_cascar_num, 128)
-                ReDim PL9_ver(i).pali_MxMax_rx(PL2_cascar_num, 128)
-                ReDim PL9_ver(i).pali_Mxmin_rx(PL2_cascar_num, 128)
-                ReDim PL9_ver(i).pali_MyMax_ry(PL2_cascar_num, 128)
-                ReDim PL9_ver(i).pali_Mymin_ry(PL2_cascar_num, 128)
+                ReDim PL9_ver(i).pali_NMax_sz(PL2_cascar_num, MAX_SEST)
+                ReDim PL9_ver(i).pali_Nmin_sz(PL2_cascar_num, MAX_SEST)
+                ReDim PL9_ver(i).pali_TxMax_sx(PL2_cascar_num, MAX_SEST)
+                ReDim PL9_ver(i).pali_Txmin_sx(PL2_cascar_num, MAX_SEST)
+                ReDim PL9_ver(i).pali_TyMax_sy(PL2_cascar_num, MAX_SEST)
+                ReDim PL9_ver(i).pali_Tymin_sy(PL2_cascar_num, MAX_SEST)
+                ReDim PL9_ver(i).pali_MxMax_rx(PL2_cascar_num, MAX_SEST)
+                ReDim PL9_ver(i).pali_Mxmin_rx(PL2_cascar_num, MAX_SEST)
+                ReDim PL9_ver(i).pali_MyMax_ry(PL2_cascar_num, MAX_SEST)
+                ReDim PL9_ver(i).pali_Mymin_ry(PL2_cascar_num, MAX_SEST)
 
 
                 ' The settlement array has indices 0 to 3.
