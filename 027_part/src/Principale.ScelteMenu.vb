@@ -44,14 +44,14 @@ Partial Public Class Principale
                 ' example, 1234.6 becomes "1,235" with English settings or "1.235" with Italian
                 ' settings.
                 lb_carico.Text = String.Format("{0:N0}", ci_carpro)
-                lb_carico.Font = New Font("Symbol", CSng(18), FontStyle.Bold, GraphicsUnit.Point)
+                lb_carico.Font = New Font("Symbol", 18, FontStyle.Bold, GraphicsUnit.Point)
                 lb_carico_ped.Visible = False
             Else
                 ' The "q" placeholder is what the report commands test for, so it must stay in
                 ' step with the check used before creating a report.
                 lb_carico.Location = New Point(200, 461)
                 lb_carico.Text = "q"
-                lb_carico.Font = New Font("Arial", CSng(14), FontStyle.Bold, GraphicsUnit.Point)
+                lb_carico.Font = New Font("Arial", 14, FontStyle.Bold, GraphicsUnit.Point)
                 lb_carico_ped.Visible = True
             End If
         End If
@@ -85,12 +85,12 @@ Partial Public Class Principale
                 CalcolaCaricoProgetto()
                 lb_carico.Location = New Point(170, 458)
                 lb_carico.Text = String.Format("{0:N0}", ci_carpro)
-                lb_carico.Font = New Font("Symbol", CSng(18), FontStyle.Bold, GraphicsUnit.Point)
+                lb_carico.Font = New Font("Symbol", 18, FontStyle.Bold, GraphicsUnit.Point)
                 lb_carico_ped.Visible = False
             Else
                 lb_carico.Location = New Point(200, 461)
                 lb_carico.Text = "q"
-                lb_carico.Font = New Font("Arial", CSng(14), FontStyle.Bold, GraphicsUnit.Point)
+                lb_carico.Font = New Font("Arial", 14, FontStyle.Bold, GraphicsUnit.Point)
                 lb_carico_ped.Visible = True
             End If
         End If
@@ -122,12 +122,12 @@ Partial Public Class Principale
                 CalcolaCaricoProgetto()
                 lb_carico.Location = New Point(170, 458)
                 lb_carico.Text = String.Format("{0:N0}", ci_carpro)
-                lb_carico.Font = New Font("Symbol", CSng(18), FontStyle.Bold, GraphicsUnit.Point)
+                lb_carico.Font = New Font("Symbol", 18, FontStyle.Bold, GraphicsUnit.Point)
                 lb_carico_ped.Visible = False
             Else
                 lb_carico.Location = New Point(200, 461)
                 lb_carico.Text = "q"
-                lb_carico.Font = New Font("Arial", CSng(14), FontStyle.Bold, GraphicsUnit.Point)
+                lb_carico.Font = New Font("Arial", 14, FontStyle.Bold, GraphicsUnit.Point)
                 lb_carico_ped.Visible = True
             End If
         End If
