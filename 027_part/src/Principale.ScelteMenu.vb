@@ -734,7 +734,7 @@ Partial Public Class Principale
     Private Sub Button1_Click(sender As System.Object, e As System.EventArgs) Handles Button1.Click
         Try
             Process.Start("http://www.video-demo.example/Demo_Video_Man/Video/fuoco/fc_promo_corto.html")
-        Catch mi As Exception
+        Catch ex As Exception
             ' Falls back to the local Fuoco dialog when the default browser cannot be started.
             Dim f = New Fuoco
             f.ShowDialog(Me)

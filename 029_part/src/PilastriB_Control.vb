@@ -230,8 +230,8 @@ Partial Public Class PilastriB
         Dim temp As Double
         Try
             temp = Double.Parse(txt_ac.Text)
-        Catch obj As Exception
-            Err_Prov.SetError(txt_ac, "Testo non adatto perchè:" & obj.Message)
+        Catch ex As Exception
+            Err_Prov.SetError(txt_ac, "Testo non adatto perchè:" & ex.Message)
             Exit Sub
         End Try
         ' Zero and negative areas are rejected, and the stored value stays unchanged.
@@ -265,8 +265,8 @@ Partial Public Class PilastriB
         Dim temp As Double
         Try
             temp = Double.Parse(txt_as.Text)
-        Catch obj As Exception
-            Err_Prov.SetError(txt_as, "Testo non adatto perchè:" & obj.Message)
+        Catch ex As Exception
+            Err_Prov.SetError(txt_as, "Testo non adatto perchè:" & ex.Message)
             Exit Sub
         End Try
         If temp <= 0 Then
@@ -299,8 +299,8 @@ Partial Public Class PilastriB
         Dim temp As Double
         Try
             temp = Double.Parse(txt_nfuoco.Text)
-        Catch obj As Exception
-            Err_Prov.SetError(txt_nfuoco, "Testo non adatto perchè:" & obj.Message)
+        Catch ex As Exception
+            Err_Prov.SetError(txt_nfuoco, "Testo non adatto perchè:" & ex.Message)
             Exit Sub
         End Try
         If temp <= 0 Then
