@@ -298,14 +298,14 @@ Partial Public Class Principale
                     ' The endpoints are swapped as x,y pairs so that the start x never exceeds the
                     ' end x.
                     If gp_xinizi(gp_carsel) > gp_xfinal(gp_carsel) Then
-                        Dim temp As Double
-                        Dim temp1 As Double
-                        temp = gp_xfinal(gp_carsel)
-                        temp1 = gp_yfinal(gp_carsel)
+                        Dim xfin As Double
+                        Dim yfin As Double
+                        xfin = gp_xfinal(gp_carsel)
+                        yfin = gp_yfinal(gp_carsel)
                         gp_xfinal(gp_carsel) = gp_xinizi(gp_carsel)
                         gp_yfinal(gp_carsel) = gp_yinizi(gp_carsel)
-                        gp_xinizi(gp_carsel) = temp
-                        gp_yinizi(gp_carsel) = temp1
+                        gp_xinizi(gp_carsel) = xfin
+                        gp_yinizi(gp_carsel) = yfin
                     End If
                     f_funatt = NumeroFunzione.Nessuna
                     Select Case gp_norma
