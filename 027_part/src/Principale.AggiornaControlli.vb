@@ -22,7 +22,7 @@ Partial Public Class Principale
         Tab_risultati.UseVisualStyleBackColor = False
 
         ' scheda input
-        num_superficie.NumValore = UMis.ConvertiSuperficie(com_supcom, 1, 0)
+        num_superficie.NumValore = UMis.ConvertiSuperficie(com_supcom, UMis.UnitaSuperficie.MetroQuadro, 0)
         ' An empty message removes any error icon left on the surface field.
         Call Err.SetError(num_superficie, "")
 

@@ -362,7 +362,7 @@ Partial Public Class Principale
         Err.SetError(num_superficie, "")
         If e.ValoreNuovo > 0 Then
             e.ConsentiModifica = True
-            com_supcom = MideVan.UMis.ConvertiSuperficie(e.ValoreNuovo, CType(0, MideVan.UMis.UnitaSuperficie), CType(1, MideVan.UMis.UnitaSuperficie))
+            com_supcom = MideVan.UMis.ConvertiSuperficie(e.ValoreNuovo, CType(0, MideVan.UMis.UnitaSuperficie), MideVan.UMis.UnitaSuperficie.MetroQuadro)
             AggiornaControlli()
         Else
             Err.SetError(num_superficie, "Valore non corretto")
