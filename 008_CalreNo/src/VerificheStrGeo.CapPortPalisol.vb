@@ -485,7 +485,7 @@ Partial Module VerificheStrGeo
                 SollTotali(i, k, ipm, 3, Nor, Momx, Momy, Tagx, Tagy)
                 ' Every load set from the same case gets the same name: case name, a dash and the
                 ' case type.
-                ps.Dati.SolNome(j) = PL2_cascar_nome(i) & " - " & CType(PL2_cascar_tipo(i), tipo_cas).ToString
+                ps.Dati.SolNome(j) = PL2_cascar_nome(i) & " - " & PL2_cascar_tipo(i).ToString
                 ps.Dati.SolNz(j) = -Nor
                 ps.Dati.SolMx(j) = Momx
                 ps.Dati.SolMy(j) = Momy
