@@ -1,4 +1,0 @@
-Partial Class RiepilogoCpt
-    Inherits System.Windows.Forms.Form
-
-End Class
