@@ -75,7 +75,7 @@ Partial Public Module ModuloDisegna
         '
         ' grafici
         '
-        Dim dep_s_ran_ver_cors As Single
+        Dim scala_grafico As Single
         ' LineLimit lays out only whole lines, and default clipping stays on. A label taller than
         ' its band is dropped rather than cut, which is why dense steps group several rows under
         ' one label below.
@@ -170,7 +170,7 @@ Partial Public Module ModuloDisegna
         ' or the row heights below come out negative. Example: depths from 10.00 down to 8.00 in
         ' steps of 0.20 with a 440 px column give 440 / 2.20 = 200 px per unit, so each row is 40
         ' px.
-        dep_s_ran_ver_cors = CSng(rect_quote_finale.Height / (gs_risz(0) - gs_risz(gs_numris - 1) + gs_pascal))
+        scala_grafico = CSng(rect_quote_finale.Height / (gs_risz(0) - gs_risz(gs_numris - 1) + gs_pascal))
         ' The label font is a fixed 15 px whatever the chart size, so whether a label shows
         ' depends on the row height in pixels.
         font_scritta = New Font("Times new roman", 15, FontStyle.Regular, GraphicsUnit.Pixel)
@@ -181,11 +181,11 @@ Partial Public Module ModuloDisegna
         If gs_pundov = 0 Then
             For i = 0 To gs_numris - 1
                 If i <> gs_numris - 1 Then
-                    rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * dep_s_ran_ver_cors, rect_quote_finale.Width, (gs_risz(i) - gs_risz(i + 1)) * dep_s_ran_ver_cors)
+                    rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * scala_grafico, rect_quote_finale.Width, (gs_risz(i) - gs_risz(i + 1)) * scala_grafico)
                 Else
                     ' The last depth has no following entry, so its band uses one step, gs_pascal,
                     ' as its height.
-                    rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * dep_s_ran_ver_cors, rect_quote_finale.Width, gs_pascal * dep_s_ran_ver_cors)
+                    rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * scala_grafico, rect_quote_finale.Width, gs_pascal * scala_grafico)
                 End If
                 ' Two decimals, with separators from the current culture.
                 g.DrawString(String.Format("{0:N2}", gs_risz(i)), font_scritta, brush_scritta, rectstring, sf)
@@ -197,9 +197,9 @@ Partial Public Module ModuloDisegna
             If gs_pascal > 0.5 Then
                 For i = 0 To gs_numris - 1
                     If i <> gs_numris - 1 Then
-                        rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * dep_s_ran_ver_cors, rect_quote_finale.Width, (gs_risz(i) - gs_risz(i + 1)) * dep_s_ran_ver_cors)
+                        rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * scala_grafico, rect_quote_finale.Width, (gs_risz(i) - gs_risz(i + 1)) * scala_grafico)
                     Else
-                        rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * dep_s_ran_ver_cors, rect_quote_finale.Width, gs_pascal * dep_s_ran_ver_cors)
+                        rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * scala_grafico, rect_quote_finale.Width, gs_pascal * scala_grafico)
                     End If
                     g.DrawString(String.Format("{0:N2}", gs_risz(i)), font_scritta, brush_scritta, rectstring, sf)
                     g.DrawLine(pen_linee_separa, rectstring.Left, rectstring.Bottom, rectstring.Right, rectstring.Bottom)
@@ -212,15 +212,15 @@ Partial Public Module ModuloDisegna
                 For i = 0 To gs_numris - 1
                     If i Mod 4 = 0 Then
                         If i = 0 Then
-                            rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * dep_s_ran_ver_cors, rect_quote_finale.Width, If(gs_numris > 4, (gs_risz(i) - gs_risz(i + 4)) * dep_s_ran_ver_cors, rect_quote_finale.Height))
+                            rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * scala_grafico, rect_quote_finale.Width, If(gs_numris > 4, (gs_risz(i) - gs_risz(i + 4)) * scala_grafico, rect_quote_finale.Height))
                         ElseIf i <> gs_numris - 1 Then
                             ' For later labels the top still comes from row i. The height runs
                             ' from i-3 to i+1, which is four steps when the spacing is even.
-                            rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * dep_s_ran_ver_cors, rect_quote_finale.Width, (gs_risz(i - 3) - gs_risz(i + 1)) * dep_s_ran_ver_cors)
+                            rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * scala_grafico, rect_quote_finale.Width, (gs_risz(i - 3) - gs_risz(i + 1)) * scala_grafico)
                         Else
                             ' If the last index is a multiple of four, its band is a single step,
                             ' matching the extra step added to the span.
-                            rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * dep_s_ran_ver_cors, rect_quote_finale.Width, gs_pascal * dep_s_ran_ver_cors)
+                            rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * scala_grafico, rect_quote_finale.Width, gs_pascal * scala_grafico)
                         End If
                         g.DrawString(String.Format("{0:N2}", gs_risz(i)), font_scritta, brush_scritta, rectstring, sf)
                         g.DrawLine(pen_linee_separa, rectstring.Left, rectstring.Bottom, rectstring.Right, rectstring.Bottom)
@@ -230,11 +230,11 @@ Partial Public Module ModuloDisegna
                 For i = 0 To gs_numris - 1
                     If i Mod 5 = 0 Then
                         If i = 0 Then
-                            rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * dep_s_ran_ver_cors, rect_quote_finale.Width, If(gs_numris > 5, (gs_risz(i) - gs_risz(i + 5)) * dep_s_ran_ver_cors, rect_quote_finale.Height))
+                            rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * scala_grafico, rect_quote_finale.Width, If(gs_numris > 5, (gs_risz(i) - gs_risz(i + 5)) * scala_grafico, rect_quote_finale.Height))
                         ElseIf i <> gs_numris - 1 Then
-                            rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * dep_s_ran_ver_cors, rect_quote_finale.Width, (gs_risz(i - 4) - gs_risz(i + 1)) * dep_s_ran_ver_cors)
+                            rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * scala_grafico, rect_quote_finale.Width, (gs_risz(i - 4) - gs_risz(i + 1)) * scala_grafico)
                         Else
-                            rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * dep_s_ran_ver_cors, rect_quote_finale.Width, gs_pascal * dep_s_ran_ver_cors)
+                            rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * scala_grafico, rect_quote_finale.Width, gs_pascal * scala_grafico)
                         End If
                         g.DrawString(String.Format("{0:N2}", gs_risz(i)), font_scritta, brush_scritta, rectstring, sf)
                         g.DrawLine(pen_linee_separa, rectstring.Left, rectstring.Bottom, rectstring.Right, rectstring.Bottom)
@@ -422,7 +422,7 @@ Partial Public Module ModuloDisegna
         '
         ' grafici
         '
-        Dim dep_s_ran_ver_cors As Single
+        Dim scala_grafico As Single
         Dim sf As StringFormat = New StringFormat(StringFormatFlags.LineLimit)
         pen = New Pen(Color.Black, 2)
         brush_hatch_diag_dark = New LinearGradientBrush(rect_titolo, Color.FromArgb(CType(255, Byte), CType(137, Byte), CType(172, Byte), CType(228, Byte)), Color.White, LinearGradientMode.ForwardDiagonal)
@@ -510,16 +510,16 @@ Partial Public Module ModuloDisegna
         pen.Dispose()
         ' Same scale as the liquefaction chart. One extra step is added to the depth span so the
         ' last row has full height, and gs_risz must decrease with the index.
-        dep_s_ran_ver_cors = CSng(rect_quote_finale.Height / (gs_risz(0) - gs_risz(gs_numris - 1) + gs_pascal))
+        scala_grafico = CSng(rect_quote_finale.Height / (gs_risz(0) - gs_risz(gs_numris - 1) + gs_pascal))
         font_scritta = New Font("Times new roman", 15, FontStyle.Regular, GraphicsUnit.Pixel)
         sf.Alignment = StringAlignment.Center
         sf.LineAlignment = StringAlignment.Near
         If gs_pundov = 0 Then
             For i = 0 To gs_numris - 1
                 If i <> gs_numris - 1 Then
-                    rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * dep_s_ran_ver_cors, rect_quote_finale.Width, (gs_risz(i) - gs_risz(i + 1)) * dep_s_ran_ver_cors)
+                    rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * scala_grafico, rect_quote_finale.Width, (gs_risz(i) - gs_risz(i + 1)) * scala_grafico)
                 Else
-                    rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * dep_s_ran_ver_cors, rect_quote_finale.Width, gs_pascal * dep_s_ran_ver_cors)
+                    rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * scala_grafico, rect_quote_finale.Width, gs_pascal * scala_grafico)
                 End If
                 g.DrawString(String.Format("{0:N2}", gs_risz(i)), font_scritta, brush_scritta, rectstring, sf)
                 g.DrawLine(pen_linee_separa, rectstring.Left, rectstring.Bottom, rectstring.Right, rectstring.Bottom)
@@ -528,9 +528,9 @@ Partial Public Module ModuloDisegna
             If gs_pascal > 0.5 Then
                 For i = 0 To gs_numris - 1
                     If i <> gs_numris - 1 Then
-                        rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * dep_s_ran_ver_cors, rect_quote_finale.Width, (gs_risz(i) - gs_risz(i + 1)) * dep_s_ran_ver_cors)
+                        rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * scala_grafico, rect_quote_finale.Width, (gs_risz(i) - gs_risz(i + 1)) * scala_grafico)
                     Else
-                        rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * dep_s_ran_ver_cors, rect_quote_finale.Width, gs_pascal * dep_s_ran_ver_cors)
+                        rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * scala_grafico, rect_quote_finale.Width, gs_pascal * scala_grafico)
                     End If
                     g.DrawString(String.Format("{0:N2}", gs_risz(i)), font_scritta, brush_scritta, rectstring, sf)
                     g.DrawLine(pen_linee_separa, rectstring.Left, rectstring.Bottom, rectstring.Right, rectstring.Bottom)
@@ -541,11 +541,11 @@ Partial Public Module ModuloDisegna
                 For i = 0 To gs_numris - 1
                     If i Mod 4 = 0 Then
                         If i = 0 Then
-                            rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * dep_s_ran_ver_cors, rect_quote_finale.Width, If(gs_numris > 4, (gs_risz(i) - gs_risz(i + 4)) * dep_s_ran_ver_cors, rect_quote_finale.Height))
+                            rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * scala_grafico, rect_quote_finale.Width, If(gs_numris > 4, (gs_risz(i) - gs_risz(i + 4)) * scala_grafico, rect_quote_finale.Height))
                         ElseIf i <> gs_numris - 1 Then
-                            rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * dep_s_ran_ver_cors, rect_quote_finale.Width, (gs_risz(i - 3) - gs_risz(i + 1)) * dep_s_ran_ver_cors)
+                            rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * scala_grafico, rect_quote_finale.Width, (gs_risz(i - 3) - gs_risz(i + 1)) * scala_grafico)
                         Else
-                            rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * dep_s_ran_ver_cors, rect_quote_finale.Width, gs_pascal * dep_s_ran_ver_cors)
+                            rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * scala_grafico, rect_quote_finale.Width, gs_pascal * scala_grafico)
                         End If
                         g.DrawString(String.Format("{0:N2}", gs_risz(i)), font_scritta, brush_scritta, rectstring, sf)
                         g.DrawLine(pen_linee_separa, rectstring.Left, rectstring.Bottom, rectstring.Right, rectstring.Bottom)
@@ -557,11 +557,11 @@ Partial Public Module ModuloDisegna
                 For i = 0 To gs_numris - 1
                     If i Mod 5 = 0 Then
                         If i = 0 Then
-                            rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * dep_s_ran_ver_cors, rect_quote_finale.Width, If(gs_numris > 5, (gs_risz(i) - gs_risz(i + 5)) * dep_s_ran_ver_cors, rect_quote_finale.Height))
+                            rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * scala_grafico, rect_quote_finale.Width, If(gs_numris > 5, (gs_risz(i) - gs_risz(i + 5)) * scala_grafico, rect_quote_finale.Height))
                         ElseIf i <> gs_numris - 1 Then
-                            rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * dep_s_ran_ver_cors, rect_quote_finale.Width, (gs_risz(i - 4) - gs_risz(i + 1)) * dep_s_ran_ver_cors)
+                            rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * scala_grafico, rect_quote_finale.Width, (gs_risz(i - 4) - gs_risz(i + 1)) * scala_grafico)
                         Else
-                            rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * dep_s_ran_ver_cors, rect_quote_finale.Width, gs_pascal * dep_s_ran_ver_cors)
+                            rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * scala_grafico, rect_quote_finale.Width, gs_pascal * scala_grafico)
                         End If
                         g.DrawString(String.Format("{0:N2}", gs_risz(i)), font_scritta, brush_scritta, rectstring, sf)
                         g.DrawLine(pen_linee_separa, rectstring.Left, rectstring.Bottom, rectstring.Right, rectstring.Bottom)
