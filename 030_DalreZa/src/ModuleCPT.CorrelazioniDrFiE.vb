@@ -23,10 +23,10 @@ Partial Module ModuleCPT
         ' vertical stress are rescaled before the logs, so removing either factor shifts the
         ' result by a constant. Example: qc 10 gives 101.971, stress 100 gives 1.01971, and -97.8
         ' + 36.6*4.625 - 26.9*0.0195 = 70.9, returned as 71.
-        Dim unitpeso As Double
-        Dim cowsor As Integer
+        Dim fs As Double
+        Dim ps As Integer
         Dim qc, tensv As Double
-        TrovaQc(z, cowsor, qc, unitpeso)
+        TrovaQc(z, ps, qc, fs)
         qc = qc * 10.1971
         tensv = CalcTensEff(z)
         ' Zero or negative stress is rejected here because Math.Log of it would return -Infinity
@@ -46,10 +46,10 @@ Partial Module ModuleCPT
     ''' log10 = 2, Dr = 68.
     ''' </summary>
     Function CptDrLancellotta(ByVal z As Double) As Integer
-        Dim unitpeso As Double
-        Dim cowsor As Integer
+        Dim fs As Double
+        Dim ps As Integer
         Dim qc, tensv As Double
-        TrovaQc(z, cowsor, qc, unitpeso)
+        TrovaQc(z, ps, qc, fs)
         tensv = CalcTensEff(z)
         ' The check must come before the square root and log, which would otherwise give NaN or
         ' Infinity.
@@ -74,11 +74,11 @@ Partial Module ModuleCPT
         Dim Dr As Integer
         Dim fi As Double
         Dim litol As Litologia
-        Dim cowsor As Integer
+        Dim ps As Integer
         Dim qc As Double
-        Dim unitpeso As Double
+        Dim fs As Double
 
-        TrovaQc(z, cowsor, qc, unitpeso)
+        TrovaQc(z, ps, qc, fs)
 
         ' gs_cptdr picks the density method for this angle only. The other methods read gs_cptdr2,
         ' gs_cptdr3 and gs_cptdrE. If no case matches, Dr keeps its default of 0.
@@ -97,7 +97,7 @@ Partial Module ModuleCPT
 
         ' The density call runs before the soil check, so on an unsuitable soil its own error,
         ' such as negative stress, can surface first.
-        litol = RetinoClassificazione2(gs_punret(cowsor))
+        litol = RetinoClassificazione2(gs_punret(ps))
 
         Select Case litol
             Case Litologia.SabbiaArgillosa, Litologia.SabbiaConFinePlastico, Litologia.SabbiaFine, Litologia.ArgillaSabbiosa
@@ -126,10 +126,10 @@ Partial Module ModuleCPT
         ' angles at the band's two stress ends. Dr is then mapped from the 60..100 scale onto
         ' them.
         Dim Dr As Integer
-        Dim phi10, phi100, fi, qc, unitpeso, tensv As Double
-        Dim cowsor As Integer
+        Dim phi10, phi100, fi, qc, fs, tensv As Double
+        Dim ps As Integer
 
-        TrovaQc(z, cowsor, qc, unitpeso)
+        TrovaQc(z, ps, qc, fs)
 
         tensv = CalcTensEff(z)
         ' This rejects zero and negative stress. Values above 0 and below 10, and values above
@@ -204,12 +204,12 @@ Partial Module ModuleCPT
         ' are whole degrees, and qc and stress are used as returned, without rescaling.
         Dim Dr As Integer
         Dim litol As Litologia
-        Dim coworsif As Integer
+        Dim ps As Integer
         Dim qc As Double
-        Dim unitpeso As Double
+        Dim fs As Double
         Dim tensv As Double
 
-        TrovaQc(z, coworsif, qc, unitpeso)
+        TrovaQc(z, ps, qc, fs)
 
         tensv = CalcTensEff(z)
         If tensv <= 0 Then Throw New Exception("Tensione verticale efficace negativa!")
@@ -229,7 +229,7 @@ Partial Module ModuleCPT
                 Dr = CptDrLancellotta(z)
         End Select
 
-        litol = RetinoClassificazione2(gs_punret(coworsif))
+        litol = RetinoClassificazione2(gs_punret(ps))
 
         Select Case litol
             Case Litologia.LimoSabbioso, Litologia.SabbiaArgillosa, Litologia.SabbiaConFinePlastico, Litologia.SabbiaFine, Litologia.SabbiaLimosa, Litologia.SabbiaMedia, Litologia.SabbiaGrossa, Litologia.SabbiaGhiaia, Litologia.ArgillaSabbiosa
@@ -449,12 +449,12 @@ Partial Module ModuleCPT
     Function CptFiDurMitc(ByVal z As Double) As Integer
         ' Dürrenmatt-Mitchell angle on log-scaled qc and stress. Only sands qualify.
         Dim litol As Litologia
-        Dim coworsif As Integer
+        Dim ps As Integer
         Dim qc As Double
-        Dim unitpeso As Double
+        Dim fs As Double
         Dim tensv As Double
 
-        TrovaQc(z, coworsif, qc, unitpeso)
+        TrovaQc(z, ps, qc, fs)
         ' The same rescaling as Schmertmann density. The two log terms depend on it.
         qc = qc * 10.1971
 
@@ -462,14 +462,14 @@ Partial Module ModuleCPT
         If tensv <= 0 Then Throw New Exception("Tensione verticale efficace negativa!")
         tensv = tensv * 0.0101971
 
-        litol = RetinoClassificazione2(gs_punret(coworsif))
+        litol = RetinoClassificazione2(gs_punret(ps))
 
         Select Case litol
             Case Litologia.LimoSabbioso, Litologia.SabbiaArgillosa, Litologia.SabbiaConFinePlastico, Litologia.SabbiaFine, Litologia.SabbiaLimosa, Litologia.SabbiaMedia, Litologia.SabbiaGrossa, Litologia.SabbiaGhiaia, Litologia.ArgillaSabbiosa
                 gs_cpt_fidurmit_sisab = True
                 ' Only an OCR of exactly 1 uses the base formula. Any other value, above or below
                 ' 1, adds 1.5 degrees.
-                If gs_OCR(coworsif) = 1 Then
+                If gs_OCR(ps) = 1 Then
                     ' Example: qc 10 and stress 100 give 14.4 + 4.8*4.625 - 4.5*0.0195 = 36.5,
                     ' returned as 37. With OCR not equal to 1 the result is 38.
                     CptFiDurMitc = Math.Max(-1.0, 14.4 + 4.8 * Math.Log(qc) - 4.5 * Math.Log(tensv))
@@ -491,26 +491,26 @@ Partial Module ModuleCPT
         ' Caquot angle from ln(qc / stress) after rescaling. The two factors together raise the
         ' ratio by 1000 over the raw values.
         Dim litol As Litologia
-        Dim coworsif As Integer
+        Dim ps As Integer
         Dim qc As Double
-        Dim unitpeso As Double
+        Dim fs As Double
         Dim tensv As Double
 
-        TrovaQc(z, coworsif, qc, unitpeso)
+        TrovaQc(z, ps, qc, fs)
         qc = qc * 10.1971
 
         tensv = CalcTensEff(z)
         If tensv <= 0 Then Throw New Exception("Tensione verticale efficace negativa!")
         tensv = tensv * 0.0101971
 
-        litol = RetinoClassificazione2(gs_punret(coworsif))
+        litol = RetinoClassificazione2(gs_punret(ps))
 
         Select Case litol
             Case Litologia.LimoSabbioso, Litologia.SabbiaArgillosa, Litologia.SabbiaConFinePlastico, Litologia.SabbiaFine, Litologia.SabbiaLimosa, Litologia.SabbiaMedia, Litologia.SabbiaGrossa, Litologia.SabbiaGhiaia, Litologia.ArgillaSabbiosa
                 ' This flag records that the method found a suitable soil. It is set before the
                 ' result is computed.
                 gs_cpt_ficaquot_sisab = True
-                If gs_OCR(coworsif) = 1 Then
+                If gs_OCR(ps) = 1 Then
                     ' Example: qc 10 and stress 100 give a ratio of 100, and 9.8 + 4.96*4.605 =
                     ' 32.6, returned as 33.
                     CptFiCaquot = Math.Max(-1.0, 9.8 + 4.96 * Math.Log(qc / tensv))
@@ -535,26 +535,26 @@ Partial Module ModuleCPT
         ' Koppejan angle. It uses the same rescaled ratio, the same sand list and the same OCR
         ' rule as Caquot, with its own coefficients.
         Dim litol As Litologia
-        Dim coworsif As Integer
+        Dim ps As Integer
         Dim qc As Double
-        Dim unitpeso As Double
+        Dim fs As Double
         Dim tensv As Double
 
-        TrovaQc(z, coworsif, qc, unitpeso)
+        TrovaQc(z, ps, qc, fs)
         qc = qc * 10.1971
 
         tensv = CalcTensEff(z)
         If tensv <= 0 Then Throw New Exception("Tensione verticale efficace negativa!")
         tensv = tensv * 0.0101971
 
-        litol = RetinoClassificazione2(gs_punret(coworsif))
+        litol = RetinoClassificazione2(gs_punret(ps))
 
         Select Case litol
 
             Case Litologia.LimoSabbioso, Litologia.SabbiaArgillosa, Litologia.SabbiaConFinePlastico, Litologia.SabbiaFine, Litologia.SabbiaLimosa, Litologia.SabbiaMedia, Litologia.SabbiaGrossa, Litologia.SabbiaGhiaia, Litologia.ArgillaSabbiosa
 
                 gs_cpt_fikoppej_sisab = True
-                If gs_OCR(coworsif) = 1 Then
+                If gs_OCR(ps) = 1 Then
                     ' Example: ratio 100 gives 5.8 + 5.21*4.605 = 29.8, returned as 30.
                     CptFiKoppejan = Math.Max(-1.0, 5.8 + 5.21 * Math.Log(qc / tensv))
                     If CptFiKoppejan < 0 Then CptFiKoppejan = 0
@@ -577,24 +577,24 @@ Partial Module ModuleCPT
         ' De Beer angle. It uses the same rescaled ratio, the same sand list and the same OCR rule
         ' as Caquot.
         Dim litol As Litologia
-        Dim coworsif As Integer
+        Dim ps As Integer
         Dim qc As Double
-        Dim unitpeso As Double
+        Dim fs As Double
         Dim tensv As Double
 
-        TrovaQc(z, coworsif, qc, unitpeso)
+        TrovaQc(z, ps, qc, fs)
         qc = qc * 10.1971
 
         tensv = CalcTensEff(z)
         If tensv <= 0 Then Throw New Exception("Tensione verticale efficace negativa!")
         tensv = tensv * 0.0101971
 
-        litol = RetinoClassificazione2(gs_punret(coworsif))
+        litol = RetinoClassificazione2(gs_punret(ps))
 
         Select Case litol
             Case Litologia.LimoSabbioso, Litologia.SabbiaArgillosa, Litologia.SabbiaConFinePlastico, Litologia.SabbiaFine, Litologia.SabbiaLimosa, Litologia.SabbiaMedia, Litologia.SabbiaGrossa, Litologia.SabbiaGhiaia, Litologia.ArgillaSabbiosa
                 gs_cpt_fidebeer_sisab = True
-                If gs_OCR(coworsif) = 1 Then
+                If gs_OCR(ps) = 1 Then
                     ' Example: ratio 100 gives 5.9 + 4.76*4.605 = 27.8, returned as 28.
                     CptFiDeBeer = Math.Max(-1.0, 5.9 + 4.76 * Math.Log(qc / tensv))
                     If CptFiDeBeer < 0 Then CptFiDeBeer = 0
@@ -619,11 +619,11 @@ Partial Module ModuleCPT
     Function CptESchmert(ByVal z As Double) As Double
         ' Deformation modulus as 2.5 times qc, then multiplied by the stress unit factor. Soil
         ' type is not checked, so every class gets a value.
-        Dim cowsor As Integer
+        Dim ps As Integer
         Dim qc As Double
-        Dim unitav As Double
+        Dim fs As Double
 
-        TrovaQc(z, cowsor, qc, unitav)
+        TrovaQc(z, ps, qc, fs)
         CptESchmert = 2.5 * qc
         CptESchmert *= umis_tens_moltMPa
     End Function
@@ -633,17 +633,17 @@ Partial Module ModuleCPT
     Sub CptEJamiol(ByVal z As Double, ByRef emin As Double, ByRef emax As Double)
         ' Returns a modulus range through emin and emax. On a soil that fails the check, both stay
         ' as the caller passed them, because the method throws first.
-        Dim cowsor As Integer
+        Dim ps As Integer
         Dim qc As Double
-        Dim unitpeso As Double
+        Dim fs As Double
 
-        TrovaQc(z, cowsor, qc, unitpeso)
-        Dim litol As Litologia = RetinoClassificazione2(gs_punret(cowsor))
+        TrovaQc(z, ps, qc, fs)
+        Dim litol As Litologia = RetinoClassificazione2(gs_punret(ps))
         Select Case litol
             Case Litologia.LimoSabbioso, Litologia.SabbiaArgillosa, Litologia.SabbiaConFinePlastico, Litologia.SabbiaFine, Litologia.SabbiaLimosa, Litologia.SabbiaMedia, Litologia.SabbiaGrossa, Litologia.SabbiaGhiaia, Litologia.ArgillaSabbiosa
                 gs_cpt_Ejamiol_sisab = True
                 ' OCR exactly 1 gives 2.5 to 6 times qc. Any other OCR gives 6 to 10 times qc.
-                If gs_OCR(cowsor) = 1 Then
+                If gs_OCR(ps) = 1 Then
                     emin = 2.5 * qc
                     emax = 6 * qc
                     emin *= umis_tens_moltMPa
@@ -666,11 +666,11 @@ Partial Module ModuleCPT
         ' and leaves out ArgillaSabbiosa, unlike the angle methods.
         Dim Dr As Integer
         Dim litol As Litologia
-        Dim cowsor As Integer
+        Dim ps As Integer
         Dim qc As Double
-        Dim unitpeso As Double
+        Dim fs As Double
 
-        TrovaQc(z, cowsor, qc, unitpeso)
+        TrovaQc(z, ps, qc, fs)
 
         ' gs_cptdrE selects the density method used only for this modulus.
         Select Case gs_cptdrE
@@ -686,7 +686,7 @@ Partial Module ModuleCPT
                 Dr = CptDrLancellotta(z)
         End Select
 
-        litol = RetinoClassificazione2(gs_punret(cowsor))
+        litol = RetinoClassificazione2(gs_punret(ps))
 
         Select Case litol
 
