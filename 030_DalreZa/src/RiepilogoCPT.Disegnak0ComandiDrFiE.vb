@@ -7,22 +7,22 @@ Partial Public Class RiepilogoCpt
 
         Dim fb As Brush
         Dim sb As Brush
-        Dim druz As Integer
-        Dim druzciz As Integer
-        Dim distciz As Integer
+        Dim ybase As Integer
+        Dim diffy As Integer
+        Dim dy As Integer
         ' With no results there are no data rows. The header takes a third of the height and a
         ' message is drawn below it.
         If (gs_numris <= 0) Then
-            druz = rf.Height / 3
-            distciz = 0
-            druzciz = 0
+            ybase = rf.Height / 3
+            dy = 0
+            diffy = 0
         Else
-            druz = 100
-            distciz = druz / 10
+            ybase = 100
+            dy = ybase / 10
             ' The two 100 px header rows, the 10 px margin and three gaps come off the height, and
             ' the rest is split among the data rows. Example: rf.Height 1230 with 50 results gives
             ' (1230 - 200 - 30) / 50 = 20 px per row. Floor keeps the rows inside rf.
-            druzciz = Math.Floor((rf.Height - 2 * druz - 3 * distciz) / gs_numris)
+            diffy = Math.Floor((rf.Height - 2 * ybase - 3 * dy) / gs_numris)
         End If
 
 
@@ -37,19 +37,19 @@ Partial Public Class RiepilogoCpt
         Dim lpn As Pen
 
         'devo disegnare un rettangolo 
-        Dim r0 As New Rectangle(rf.X + 10, rf.Y + 10, rf.Width - 2 * distciz, druz)
-        Dim r1 As Rectangle = New Rectangle(r0.X, r0.Bottom + 10, r0.Width / 5, druz)
+        Dim r0 As New Rectangle(rf.X + 10, rf.Y + 10, rf.Width - 2 * dy, ybase)
+        Dim r1 As Rectangle = New Rectangle(r0.X, r0.Bottom + 10, r0.Width / 5, ybase)
         Dim r2 As Rectangle = New Rectangle(r1.Right, r1.Top, (r0.Width - r1.Width) / 3, r1.Height)
         Dim r3 As Rectangle = New Rectangle(r2.Right, r1.Top, (r0.Width - r1.Width) / 3, r1.Height)
         ' r4 takes whatever width is left, so rounding in the other columns never leaves a gap at
         ' the right edge. Example: r0.Width 1000 gives r1 200, r2 and r3 267 each, r4 266.
         Dim r4 As Rectangle = New Rectangle(r3.Right, r1.Top, r0.Right - r3.Right, r1.Height)
 
-        ' The data columns run from under the header down to distciz above the bottom of rf.
-        Dim r5 As Rectangle = New Rectangle(r1.X, r1.Bottom, r1.Width, rf.Bottom - distciz - r1.Bottom)
-        Dim r6 As Rectangle = New Rectangle(r2.X, r2.Bottom, r2.Width, rf.Bottom - distciz - r2.Bottom)
-        Dim r7 As Rectangle = New Rectangle(r3.X, r3.Bottom, r3.Width, rf.Bottom - distciz - r3.Bottom)
-        Dim r8 As Rectangle = New Rectangle(r4.X, r4.Bottom, r4.Width, rf.Bottom - distciz - r4.Bottom)
+        ' The data columns run from under the header down to dy above the bottom of rf.
+        Dim r5 As Rectangle = New Rectangle(r1.X, r1.Bottom, r1.Width, rf.Bottom - dy - r1.Bottom)
+        Dim r6 As Rectangle = New Rectangle(r2.X, r2.Bottom, r2.Width, rf.Bottom - dy - r2.Bottom)
+        Dim r7 As Rectangle = New Rectangle(r3.X, r3.Bottom, r3.Width, rf.Bottom - dy - r3.Bottom)
+        Dim r8 As Rectangle = New Rectangle(r4.X, r4.Bottom, r4.Width, rf.Bottom - dy - r4.Bottom)
         Dim sf As New StringFormat(StringFormatFlags.LineLimit)
         Dim rectF As RectangleF
 
@@ -129,7 +129,7 @@ Partial Public Class RiepilogoCpt
         sf.LineAlignment = StringAlignment.Center
 
         For i = 0 To gs_numris - 1
-            rectF = New RectangleF(r5.Left, r5.Top + i * druzciz, r5.Width, druzciz)
+            rectF = New RectangleF(r5.Left, r5.Top + i * diffy, r5.Width, diffy)
             ' Odd rows are shaded to give alternating stripes.
             If Not (i Mod 2 = 0) Then
                 g.FillRectangle(fb, rectF)
@@ -146,7 +146,7 @@ Partial Public Class RiepilogoCpt
         fb.Dispose()
         fb = New SolidBrush(Color.FromArgb(255, 255, 186, 166))
         For i = 0 To gs_numris - 1
-            rectF = New RectangleF(r6.Left, r6.Top + i * druzciz, r6.Width, druzciz)
+            rectF = New RectangleF(r6.Left, r6.Top + i * diffy, r6.Width, diffy)
             If Not (i Mod 2 = 0) Then
                 g.FillRectangle(fb, rectF)
             End If
@@ -163,7 +163,7 @@ Partial Public Class RiepilogoCpt
             fb.Dispose()
             fb = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
             For i = 0 To gs_numris - 1
-                rectF = New RectangleF(r7.Left, r7.Top + i * druzciz, r7.Width, druzciz)
+                rectF = New RectangleF(r7.Left, r7.Top + i * diffy, r7.Width, diffy)
                 If Not (i Mod 2 = 0) Then
                     g.FillRectangle(fb, rectF)
                 End If
@@ -171,7 +171,7 @@ Partial Public Class RiepilogoCpt
                 g.DrawRectangle(lpn, Rectangle.Round(rectF))
             Next
         Else
-            rectF = New RectangleF(r7.Left, r7.Top, r7.Width, druzciz * gs_numris)
+            rectF = New RectangleF(r7.Left, r7.Top, r7.Width, diffy * gs_numris)
             g.DrawRectangle(lpn, Rectangle.Round(rectF))
             DisegnaGraficoNonDisponibile(Rectangle.Round(rectF), g)
 
@@ -209,7 +209,7 @@ Partial Public Class RiepilogoCpt
                 ' over rows 0–2 here at i = 3, and a cell over rows 3–4 at the last row.
                 If rapq(i) <> ks Then
                     conta = conta + jstr(ks)
-                    rectF = New RectangleF(r8.Left, r8.Top + (conta - jstr(ks)) * druzciz, r8.Width, druzciz * jstr(ks))
+                    rectF = New RectangleF(r8.Left, r8.Top + (conta - jstr(ks)) * diffy, r8.Width, diffy * jstr(ks))
                     ' Layer cells are shaded by the parity of the layer index, not the row index,
                     ' so neighbouring layers alternate.
                     If Not (ks Mod 2 = 0) Then
@@ -240,7 +240,7 @@ Partial Public Class RiepilogoCpt
             ' No later layer change exists to close the last layer, so its cell is drawn here.
             If i = gs_numris - 1 Then
                 conta = conta + jstr(ks)
-                rectF = New RectangleF(r8.Left, r8.Top + (conta - jstr(ks)) * druzciz, r8.Width, druzciz * jstr(ks))
+                rectF = New RectangleF(r8.Left, r8.Top + (conta - jstr(ks)) * diffy, r8.Width, diffy * jstr(ks))
                 If Not (ks Mod 2 = 0) Then
                     g.FillRectangle(fb, rectF)
                 End If
