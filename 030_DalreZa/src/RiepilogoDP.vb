@@ -53,7 +53,7 @@ Public Class RiepilogoDP
     ''' </summary>
     Private Sub Disegna(ByVal g As Graphics, ByVal rf As System.Drawing.Rectangle)
 
-        Dim bucati, bucaz As Integer
+        Dim diffy, ybase As Integer
         Dim hu As Integer
         Dim lg As Integer
 
@@ -61,14 +61,14 @@ Public Class RiepilogoDP
         ' headers are 100 px, margins 10 px, and the rows share what is left: on a 900 px sheet
         ' with 20 results each row gets Int((900 - 230) / 20) = 33 px.
         If gs_numris <= 0 Then
-            bucaz = rf.Height / 3
+            ybase = rf.Height / 3
             hu = 0
-            bucati = 0
+            diffy = 0
             'non ci sono dati
         Else
-            bucaz = 100
-            hu = bucaz / 10
-            bucati = Int((rf.Height - 2 * bucaz - 3 * hu) / gs_numris)
+            ybase = 100
+            hu = ybase / 10
+            diffy = Int((rf.Height - 2 * ybase - 3 * hu) / gs_numris)
         End If
 
 
@@ -82,13 +82,13 @@ Public Class RiepilogoDP
         Dim appoggioUc() As Integer
 
         Dim rectsul As Rectangle = New Rectangle( _
-        (rf.X + 10), (rf.Y + 10), (rf.Width - 2 * hu), bucaz)
+        (rf.X + 10), (rf.Y + 10), (rf.Width - 2 * hu), ybase)
 
         ' The depth column takes a sixth of the width and the next three take a quarter of the
         ' rest each. The last column takes whatever remains, so rounding never runs past the title
         ' box. A 430 px width gives 72, 90, 90, 90 and 88 px.
         Dim rectRisG1 As Rectangle = New Rectangle( _
-        (rectsul.X), (rectsul.Bottom + 10), (rectsul.Width / 6), bucaz)
+        (rectsul.X), (rectsul.Bottom + 10), (rectsul.Width / 6), ybase)
         Dim rectRisG2 As Rectangle = New Rectangle( _
         (rectRisG1.Right), rectRisG1.Top, ((rectsul.Width - rectRisG1.Width) / 4), rectRisG1.Height)
         Dim rectRisG3 As Rectangle = New Rectangle( _
@@ -190,7 +190,7 @@ Public Class RiepilogoDP
         ' Odd rows are shaded in every column so the rows line up across the table.
         For lg = 0 To gs_numris - 1
 
-            cf = New RectangleF(rectgrid1.Left, rectgrid1.Top + lg * bucati, rectgrid1.Width, bucati)
+            cf = New RectangleF(rectgrid1.Left, rectgrid1.Top + lg * diffy, rectgrid1.Width, diffy)
             If lg Mod 2 <> 0 Then
                 g.FillRectangle(brushP1, cf)
             End If
@@ -208,7 +208,7 @@ Public Class RiepilogoDP
         ' The Uc column below reads appoggioUc as filled by this loop, so the two loops must stay
         ' in this order.
         For lg = 0 To gs_numris - 1
-            cf = New RectangleF(rectgridq.Left, rectgridq.Top + lg * bucati, rectgridq.Width, bucati)
+            cf = New RectangleF(rectgridq.Left, rectgridq.Top + lg * diffy, rectgridq.Width, diffy)
             If lg Mod 2 <> 0 Then
                 g.FillRectangle(brushP1, cf)
             End If
@@ -222,7 +222,7 @@ Public Class RiepilogoDP
         brushP1.Dispose()
         brushP1 = New SolidBrush(Color.FromArgb(255, 255, 186, 166))
         For lg = 0 To gs_numris - 1
-            cf = New RectangleF(rectridp.Left, rectridp.Top + lg * bucati, rectridp.Width, bucati)
+            cf = New RectangleF(rectridp.Left, rectridp.Top + lg * diffy, rectridp.Width, diffy)
             If lg Mod 2 <> 0 Then
                 g.FillRectangle(brushP1, cf)
             End If
@@ -234,7 +234,7 @@ Public Class RiepilogoDP
         brushP1.Dispose()
         brushP1 = New SolidBrush(Color.FromArgb(255, 227, 238, 255))
         For lg = 0 To gs_numris - 1
-            cf = New RectangleF(rectgfid.Left, rectgfid.Top + lg * bucati, rectgfid.Width, bucati)
+            cf = New RectangleF(rectgfid.Left, rectgfid.Top + lg * diffy, rectgfid.Width, diffy)
             If lg Mod 2 <> 0 Then
                 g.FillRectangle(brushP1, cf)
             End If
@@ -282,7 +282,7 @@ Public Class RiepilogoDP
             Else
                 If appoggioP(lg) <> appoggioP1 Then
                     appoggioNMQ1 = appoggioNMQ1 + nris(appoggioP1)
-                    cf = New RectangleF(rectgFiI.Left, rectgFiI.Top + (appoggioNMQ1 - nris(appoggioP1)) * bucati, rectgFiI.Width, bucati * nris(appoggioP1))
+                    cf = New RectangleF(rectgFiI.Left, rectgFiI.Top + (appoggioNMQ1 - nris(appoggioP1)) * diffy, rectgFiI.Width, diffy * nris(appoggioP1))
                     ' Shading alternates by layer number, not by row.
                     If appoggioP1 Mod 2 <> 0 Then
                         g.FillRectangle(brushP1, cf)
@@ -307,7 +307,7 @@ Public Class RiepilogoDP
 
             If lg = gs_numris - 1 Then
                 appoggioNMQ1 = appoggioNMQ1 + nris(appoggioP1)
-                cf = New RectangleF(rectgFiI.Left, rectgFiI.Top + (appoggioNMQ1 - nris(appoggioP1)) * bucati, rectgFiI.Width, bucati * nris(appoggioP1))
+                cf = New RectangleF(rectgFiI.Left, rectgFiI.Top + (appoggioNMQ1 - nris(appoggioP1)) * diffy, rectgFiI.Width, diffy * nris(appoggioP1))
                 If appoggioP1 Mod 2 <> 0 Then
                     g.FillRectangle(brushP1, cf)
                 End If
