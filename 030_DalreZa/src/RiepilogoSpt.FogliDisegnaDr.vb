@@ -150,12 +150,12 @@ Partial Public Class RiepilogoSpt
         Dim rretit As RectangleF
         Dim rstr As Rectangle
         Dim rnom As Rectangle
+        Dim rscmeze As Rectangle
+        Dim rmeyerh As Rectangle
+        Dim rgibhol As Rectangle
         Dim rskem As Rectangle
-        Dim rgh As Rectangle
-        Dim rme As Rectangle
-        Dim rcsc As Rectangle
-        Dim rcu As Rectangle
-        Dim ruu As Rectangle
+        Dim rcubish As Rectangle
+        Dim rbazara As Rectangle
         Dim rmed As Rectangle
         Dim rmedst As Rectangle
         Dim rgquote, rgnspt, rgskem, rggibhol, rgmeyerh, rgbazara, rgcubish, rgscmeze, rgmed, rgmedst As Rectangle
@@ -169,7 +169,7 @@ Partial Public Class RiepilogoSpt
         Dim str() As Double
         Dim pp() As Double
         Dim nomedia() As Double
-        Dim big, fok As Integer
+        Dim istr, fok As Integer
         Dim gap As Integer
 
         ' With no readings the header still needs room, so the title takes a third of the height
@@ -196,17 +196,15 @@ Partial Public Class RiepilogoSpt
         rstr = New Rectangle(rtitolo.X, rtitolo.Bottom + gap, CInt(rtitolo.Width / 11), hst)
 
         rnom = New Rectangle(rstr.Right, rstr.Top, CInt((rtitolo.Width - rstr.Width) / 9), rstr.Height)
-        ' The header rectangle names do not match their labels: rcsc carries Skempton, rme Gibbs &
-        ' Holts, rgh Meyerhof, ruu Bazaraa, rcu Cubrinowski & Ischiara and rskem Schultze &
-        ' Mezembach. Each body column below is built from the header with the same label, so move
-        ' these pairings together when reordering.
-        rcsc = New Rectangle(rnom.Right, rstr.Top, CInt((rtitolo.Width - rstr.Width) / 9), rstr.Height)
-        rme = New Rectangle(rcsc.Right, rstr.Top, CInt((rtitolo.Width - rstr.Width) / 9), rstr.Height)
-        rgh = New Rectangle(rme.Right, rstr.Top, CInt((rtitolo.Width - rstr.Width) / 9), rstr.Height)
-        ruu = New Rectangle(rgh.Right, rstr.Top, CInt((rtitolo.Width - rstr.Width) / 9), rstr.Height)
-        rcu = New Rectangle(ruu.Right, rstr.Top, CInt((rtitolo.Width - rstr.Width) / 9), rstr.Height)
-        rskem = New Rectangle(rcu.Right, rstr.Top, CInt((rtitolo.Width - rstr.Width) / 9), rstr.Height)
-        rmed = New Rectangle(rskem.Right, rstr.Top, CInt((rtitolo.Width - rstr.Width) / 9), rstr.Height)
+        ' Each body column below is built from the header with the same label, so move these
+        ' pairings together when reordering.
+        rskem = New Rectangle(rnom.Right, rstr.Top, CInt((rtitolo.Width - rstr.Width) / 9), rstr.Height)
+        rgibhol = New Rectangle(rskem.Right, rstr.Top, CInt((rtitolo.Width - rstr.Width) / 9), rstr.Height)
+        rmeyerh = New Rectangle(rgibhol.Right, rstr.Top, CInt((rtitolo.Width - rstr.Width) / 9), rstr.Height)
+        rbazara = New Rectangle(rmeyerh.Right, rstr.Top, CInt((rtitolo.Width - rstr.Width) / 9), rstr.Height)
+        rcubish = New Rectangle(rbazara.Right, rstr.Top, CInt((rtitolo.Width - rstr.Width) / 9), rstr.Height)
+        rscmeze = New Rectangle(rcubish.Right, rstr.Top, CInt((rtitolo.Width - rstr.Width) / 9), rstr.Height)
+        rmed = New Rectangle(rscmeze.Right, rstr.Top, CInt((rtitolo.Width - rstr.Width) / 9), rstr.Height)
         ' The last column runs to the right edge, so the rounding left over by the eight ninths
         ' ends up here. On the 900 px sheet: usable width 880, depth 80, eight columns of CInt(800
         ' / 9) = 89, last column 880 - 80 - 712 = 88.
@@ -216,12 +214,12 @@ Partial Public Class RiepilogoSpt
         ' inside them with rh.
         rgquote = New Rectangle(rstr.X, rstr.Bottom, rstr.Width, rf.Bottom - gap - rstr.Bottom)
         rgnspt = New Rectangle(rnom.X, rnom.Bottom, rnom.Width, rf.Bottom - gap - rnom.Bottom)
-        rgskem = New Rectangle(rcsc.X, rcsc.Bottom, rcsc.Width, rf.Bottom - gap - rcsc.Bottom)
-        rggibhol = New Rectangle(rme.X, rme.Bottom, rme.Width, rf.Bottom - gap - rme.Bottom)
-        rgmeyerh = New Rectangle(rgh.X, rgh.Bottom, rgh.Width, rf.Bottom - gap - rgh.Bottom)
-        rgbazara = New Rectangle(ruu.X, ruu.Bottom, ruu.Width, rf.Bottom - gap - ruu.Bottom)
-        rgcubish = New Rectangle(rcu.X, rcu.Bottom, rcu.Width, rf.Bottom - gap - rcu.Bottom)
-        rgscmeze = New Rectangle(rskem.X, rskem.Bottom, rskem.Width, rf.Bottom - gap - rskem.Bottom)
+        rgskem = New Rectangle(rskem.X, rskem.Bottom, rskem.Width, rf.Bottom - gap - rskem.Bottom)
+        rggibhol = New Rectangle(rgibhol.X, rgibhol.Bottom, rgibhol.Width, rf.Bottom - gap - rgibhol.Bottom)
+        rgmeyerh = New Rectangle(rmeyerh.X, rmeyerh.Bottom, rmeyerh.Width, rf.Bottom - gap - rmeyerh.Bottom)
+        rgbazara = New Rectangle(rbazara.X, rbazara.Bottom, rbazara.Width, rf.Bottom - gap - rbazara.Bottom)
+        rgcubish = New Rectangle(rcubish.X, rcubish.Bottom, rcubish.Width, rf.Bottom - gap - rcubish.Bottom)
+        rgscmeze = New Rectangle(rscmeze.X, rscmeze.Bottom, rscmeze.Width, rf.Bottom - gap - rscmeze.Bottom)
         rgmed = New Rectangle(rmed.X, rmed.Bottom, rmed.Width, rf.Bottom - gap - rmed.Bottom)
         rgmedst = New Rectangle(rmedst.X, rmedst.Bottom, rmedst.Width, rf.Bottom - gap - rmedst.Bottom)
 
@@ -285,29 +283,29 @@ Partial Public Class RiepilogoSpt
         End If
         g.DrawRectangle(hpenstr, rnom)
 
-        rretit = New RectangleF(rcsc.X, rcsc.Y, rcsc.Width, rcsc.Height)
-        g.DrawString("Skempton", hfont, hbr, rretit, sf)
-        g.DrawRectangle(hpenstr, rcsc)
-
-        rretit = New RectangleF(rme.X, rme.Y, rme.Width, rme.Height)
-        g.DrawString("Gibbs & Holts", hfont, hbr, rretit, sf)
-        g.DrawRectangle(hpenstr, rme)
-
-        rretit = New RectangleF(rgh.X, rgh.Y, rgh.Width, rgh.Height)
-        g.DrawString("Meyerhof", hfont, hbr, rretit, sf)
-        g.DrawRectangle(hpenstr, rgh)
-
-        rretit = New RectangleF(ruu.X, ruu.Y, ruu.Width, ruu.Height)
-        g.DrawString("Bazaraa", hfont, hbr, rretit, sf)
-        g.DrawRectangle(hpenstr, ruu)
-
-        rretit = New RectangleF(rcu.X, rcu.Y, rcu.Width, rcu.Height)
-        g.DrawString("Cubrinowski & Ischiara", hfont, hbr, rretit, sf)
-        g.DrawRectangle(hpenstr, rcu)
-
         rretit = New RectangleF(rskem.X, rskem.Y, rskem.Width, rskem.Height)
-        g.DrawString("Schultze & Mezembach", hfont, hbr, rretit, sf)
+        g.DrawString("Skempton", hfont, hbr, rretit, sf)
         g.DrawRectangle(hpenstr, rskem)
+
+        rretit = New RectangleF(rgibhol.X, rgibhol.Y, rgibhol.Width, rgibhol.Height)
+        g.DrawString("Gibbs & Holts", hfont, hbr, rretit, sf)
+        g.DrawRectangle(hpenstr, rgibhol)
+
+        rretit = New RectangleF(rmeyerh.X, rmeyerh.Y, rmeyerh.Width, rmeyerh.Height)
+        g.DrawString("Meyerhof", hfont, hbr, rretit, sf)
+        g.DrawRectangle(hpenstr, rmeyerh)
+
+        rretit = New RectangleF(rbazara.X, rbazara.Y, rbazara.Width, rbazara.Height)
+        g.DrawString("Bazaraa", hfont, hbr, rretit, sf)
+        g.DrawRectangle(hpenstr, rbazara)
+
+        rretit = New RectangleF(rcubish.X, rcubish.Y, rcubish.Width, rcubish.Height)
+        g.DrawString("Cubrinowski & Ischiara", hfont, hbr, rretit, sf)
+        g.DrawRectangle(hpenstr, rcubish)
+
+        rretit = New RectangleF(rscmeze.X, rscmeze.Y, rscmeze.Width, rscmeze.Height)
+        g.DrawString("Schultze & Mezembach", hfont, hbr, rretit, sf)
+        g.DrawRectangle(hpenstr, rscmeze)
 
         rretit = New RectangleF(rmed.X, rmed.Y, rmed.Width, rmed.Height)
         g.DrawString("Media", hfont, hbr, rretit, sf)
@@ -490,49 +488,49 @@ Partial Public Class RiepilogoSpt
             pp(i) = StratoQuota(gs_risz(i))
 
             If i = 0 Then
-                ' big is the layer being accumulated, starting with the first reading's own layer.
-                big = pp(i)
+                ' istr is the layer being accumulated, starting with the first reading's own layer.
+                istr = pp(i)
                 ' Only positive means enter the layer mean. c counts contributing readings, while
                 ' c1 counts all rows and sets the cell height. Example: means of 40 and 0 in one
                 ' layer give 40 / 1 = 40, spread over two rows.
                 If gs_risspt_dr_medio(i) > 0 Then
-                    str(big) = str(big) + gs_risspt_dr_medio(i)
-                    c(big) = c(big) + 1
+                    str(istr) = str(istr) + gs_risspt_dr_medio(i)
+                    c(istr) = c(istr) + 1
                 End If
-                c1(big) = c1(big) + 1
+                c1(istr) = c1(istr) + 1
             Else
                 ' A change of layer closes the previous one. ss1 is the running row total, so the
-                ' cell starts at (ss1 - c1(big)) * rh. For layers 0,0,1,1,1 the first cell covers
+                ' cell starts at (ss1 - c1(istr)) * rh. For layers 0,0,1,1,1 the first cell covers
                 ' rows 0 to 1 and is drawn at i = 2; the second covers rows 2 to 4 and is drawn at
                 ' the last row.
-                If pp(i) <> big Then
-                    ss1 = ss1 + c1(big)
-                    rs = New RectangleF(rgmedst.Left, rgmedst.Top + ((ss1 - c1(big)) * rh), rgmedst.Width, rh * c1(big))
+                If pp(i) <> istr Then
+                    ss1 = ss1 + c1(istr)
+                    rs = New RectangleF(rgmedst.Left, rgmedst.Top + ((ss1 - c1(istr)) * rh), rgmedst.Width, rh * c1(istr))
                     ' Layer cells are shaded by layer parity, not row parity.
-                    If big Mod 2 <> 0 Then g.FillRectangle(bg, rs)
-                    ' A zero sum means no positive reading in the layer, so c(big) is zero and 0
+                    If istr Mod 2 <> 0 Then g.FillRectangle(bg, rs)
+                    ' A zero sum means no positive reading in the layer, so c(istr) is zero and 0
                     ' is written instead of dividing.
-                    If str(big) <> 0 Then
-                        g.DrawString((String.Format("{0:N0}", (str(big) / c(big)))), hfont, hbr, rs, sf)
+                    If str(istr) <> 0 Then
+                        g.DrawString((String.Format("{0:N0}", (str(istr) / c(istr)))), hfont, hbr, rs, sf)
                     Else : g.DrawString(0, hfont, hbr, rs, sf)
                     End If
                     g.DrawRectangle(hpenstr, Rectangle.Round(rs))
-                    big = pp(i)
+                    istr = pp(i)
                 End If
                 If gs_risspt_dr_medio(i) > 0 Then
-                    str(big) = str(big) + gs_risspt_dr_medio(i)
-                    c(big) = c(big) + 1
+                    str(istr) = str(istr) + gs_risspt_dr_medio(i)
+                    c(istr) = c(istr) + 1
                 End If
-                c1(big) = c1(big) + 1
+                c1(istr) = c1(istr) + 1
             End If
             ' Nothing follows the last layer to close it, so it is drawn on the last row.
             If i = gs_numris - 1 Then
-                ss1 = ss1 + c1(big)
+                ss1 = ss1 + c1(istr)
                 'definisco il rettangolo della MEDIA STRATO
-                rs = New RectangleF(rgmedst.Left, rgmedst.Top + ((ss1 - c1(big)) * rh), rgmedst.Width, rh * c1(big))
-                If big Mod 2 <> 0 Then g.FillRectangle(bg, rs)
-                If str(big) <> 0 Then
-                    g.DrawString((String.Format("{0:N0}", (str(big) / c(big)))), hfont, hbr, rs, sf)
+                rs = New RectangleF(rgmedst.Left, rgmedst.Top + ((ss1 - c1(istr)) * rh), rgmedst.Width, rh * c1(istr))
+                If istr Mod 2 <> 0 Then g.FillRectangle(bg, rs)
+                If str(istr) <> 0 Then
+                    g.DrawString((String.Format("{0:N0}", (str(istr) / c(istr)))), hfont, hbr, rs, sf)
                 Else : g.DrawString(0, hfont, hbr, rs, sf)
                 End If
                 g.DrawRectangle(hpenstr, Rectangle.Round(rs))
