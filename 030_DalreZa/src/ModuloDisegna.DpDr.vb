@@ -45,10 +45,10 @@ Partial Public Module ModuloDisegna
         Dim matitagriglia As New Pen(Color.Black, 2.0F)
         ' The gradient is built on the title rectangle, so it runs blue at top-left to white at
         ' bottom-right of that box only.
-        Dim pensionello As New LinearGradientBrush(titolo, Color.FromArgb(255, 137, 172, 228), Color.White, LinearGradientMode.ForwardDiagonal)
+        Dim bgrad As New LinearGradientBrush(titolo, Color.FromArgb(255, 137, 172, 228), Color.White, LinearGradientMode.ForwardDiagonal)
 
-        g.FillRectangle(pensionello, titolo)
-        pensionello.Dispose()
+        g.FillRectangle(bgrad, titolo)
+        bgrad.Dispose()
 
         ' titolo
         Dim f As New Font("Times new roman", CSng(titolo.Height / 4), FontStyle.Regular, GraphicsUnit.Pixel)
@@ -437,10 +437,10 @@ Partial Public Module ModuloDisegna
         ' sfondo inizio
         Dim formato As New StringFormat(System.Drawing.StringFormatFlags.LineLimit)
         Dim matitagriglia As New Pen(Color.Black, 2.0F)
-        Dim pensionello As New LinearGradientBrush(titolo, Color.FromArgb(255, 137, 172, 228), Color.White, LinearGradientMode.ForwardDiagonal)
+        Dim bgrad As New LinearGradientBrush(titolo, Color.FromArgb(255, 137, 172, 228), Color.White, LinearGradientMode.ForwardDiagonal)
 
-        g.FillRectangle(pensionello, titolo)
-        pensionello.Dispose()
+        g.FillRectangle(bgrad, titolo)
+        bgrad.Dispose()
 
         ' titolo
         Dim f As New Font("Times new roman", CSng(titolo.Height / 5), FontStyle.Regular, GraphicsUnit.Pixel)
