@@ -24,7 +24,7 @@ Partial Public Class RiepilogoSpt
 
         Dim br As Brush
 
-        Dim seleniob As Brush = New SolidBrush(Color.DarkBlue)
+        Dim hbr As Brush = New SolidBrush(Color.DarkBlue)
 
         Dim fle As Pen = New Pen(Color.DarkBlue)
 
@@ -83,9 +83,9 @@ Partial Public Class RiepilogoSpt
         rec = New RectangleF(rtot.X, rtot.Y, rtot.Width, rtot.Height)
 
         If gs_punpro = TipoProva.spt Then
-            g.DrawString("Risultati Modulo di Deformazione Edometrica per la prova S.P.T. " & umis_tens_scritta, font, seleniob, rec, ns)
+            g.DrawString("Risultati Modulo di Deformazione Edometrica per la prova S.P.T. " & umis_tens_scritta, font, hbr, rec, ns)
         ElseIf gs_punpro = TipoProva.dp Then
-            g.DrawString("Risultati Modulo di Deformazione Edometrica per la prova D.P. " & umis_tens_scritta, font, seleniob, rec, ns)
+            g.DrawString("Risultati Modulo di Deformazione Edometrica per la prova D.P. " & umis_tens_scritta, font, hbr, rec, ns)
         End If
         font.Dispose()
 
@@ -107,32 +107,32 @@ Partial Public Class RiepilogoSpt
         ns.LineAlignment = StringAlignment.Center
 
         rec = New RectangleF(ii1.X, ii1.Y, ii1.Width, ii1.Height)
-        g.DrawString("Quote", font, seleniob, rec, ns)
+        g.DrawString("Quote", font, hbr, rec, ns)
         g.DrawRectangle(rt, ii1)
 
         rec = New RectangleF(ii2.X, ii2.Y, ii2.Width, ii2.Height)
         If gs_punpro = TipoProva.spt Then
-            g.DrawString("Nspt", font, seleniob, rec, ns)
+            g.DrawString("Nspt", font, hbr, rec, ns)
         ElseIf gs_punpro = TipoProva.dp Then
-            g.DrawString("Ndp", font, seleniob, rec, ns)
+            g.DrawString("Ndp", font, hbr, rec, ns)
         End If
 
         g.DrawRectangle(rt, ii2)
 
         rec = New RectangleF(ir3.X, ir3.Y, ir3.Width, ir3.Height)
-        g.DrawString("Farrent", font, seleniob, rec, ns)
+        g.DrawString("Farrent", font, hbr, rec, ns)
         g.DrawRectangle(rt, ir3)
 
         rec = New RectangleF(ir4.X, ir4.Y, ir4.Width, ir4.Height)
-        g.DrawString("Menzebach & Malcev", font, seleniob, rec, ns)
+        g.DrawString("Menzebach & Malcev", font, hbr, rec, ns)
         g.DrawRectangle(rt, ir4)
 
         rec = New RectangleF(ir5.X, ir5.Y, ir5.Width, ir5.Height)
-        g.DrawString("Media", font, seleniob, rec, ns)
+        g.DrawString("Media", font, hbr, rec, ns)
         g.DrawRectangle(rt, ir5)
 
         rec = New RectangleF(ir6.X, ir6.Y, ir6.Width, ir6.Height)
-        g.DrawString("Media strato", font, seleniob, rec, ns)
+        g.DrawString("Media strato", font, hbr, rec, ns)
         g.DrawRectangle(rt, ir6)
 
         ' Returns before any result cells are drawn.
@@ -140,7 +140,7 @@ Partial Public Class RiepilogoSpt
             rec = New RectangleF(ii1.X, ii1.Bottom, rtot.Width, 200)
             g.DrawString("Calcoli non eseguiti", font, Brushes.Red, rec, ns)
             g.DrawRectangle(rt, Rectangle.Round(rec))
-            seleniob.Dispose()
+            hbr.Dispose()
             fle.Dispose()
             rt.Dispose()
             font.Dispose()
@@ -164,7 +164,7 @@ Partial Public Class RiepilogoSpt
                 g.FillRectangle(br, rec)
             End If
 
-            g.DrawString(String.Format("{0:N2}", gs_risz(jk)), font, seleniob, rec, ns)
+            g.DrawString(String.Format("{0:N2}", gs_risz(jk)), font, hbr, rec, ns)
             g.DrawRectangle(rt, Rectangle.Round(rec))
         Next jk
 
@@ -192,7 +192,7 @@ Partial Public Class RiepilogoSpt
 
             End If
 
-            g.DrawString(String.Format("{0:N1}", rivv(jk)), font, seleniob, rec, ns)
+            g.DrawString(String.Format("{0:N1}", rivv(jk)), font, hbr, rec, ns)
             g.DrawRectangle(rt, Rectangle.Round(rec))
         Next jk
 
@@ -209,7 +209,7 @@ Partial Public Class RiepilogoSpt
                     g.FillRectangle(br, rec)
                 End If
 
-                g.DrawString(String.Format("{0:N0}", gs_risspt_m_farrent(jk)), font, seleniob, rec, ns)
+                g.DrawString(String.Format("{0:N0}", gs_risspt_m_farrent(jk)), font, hbr, rec, ns)
                 g.DrawRectangle(rt, Rectangle.Round(rec))
             Next jk
         Else
@@ -228,7 +228,7 @@ Partial Public Class RiepilogoSpt
                     g.FillRectangle(br, rec)
                 End If
 
-                g.DrawString(String.Format("{0:N0}", gs_risspt_m_menzmal(jk)), font, seleniob, rec, ns)
+                g.DrawString(String.Format("{0:N0}", gs_risspt_m_menzmal(jk)), font, hbr, rec, ns)
                 g.DrawRectangle(rt, Rectangle.Round(rec))
             Next jk
         Else
@@ -247,7 +247,7 @@ Partial Public Class RiepilogoSpt
                 g.FillRectangle(br, rec)
             End If
 
-            g.DrawString(String.Format("{0:N0}", gs_risspt_m_medio(jk)), font, seleniob, rec, ns)
+            g.DrawString(String.Format("{0:N0}", gs_risspt_m_medio(jk)), font, hbr, rec, ns)
             g.DrawRectangle(rt, Rectangle.Round(rec))
         Next jk
 
@@ -297,9 +297,9 @@ Partial Public Class RiepilogoSpt
                     End If
                     ' A layer with no positive modulus shows 0 and is never divided by zero.
                     If baa(nstr) <> 0 Then
-                        g.DrawString(String.Format("{0:N0}", baa(nstr) / nn(nstr)), font, seleniob, rec, ns)
+                        g.DrawString(String.Format("{0:N0}", baa(nstr) / nn(nstr)), font, hbr, rec, ns)
                     Else
-                        g.DrawString(0, font, seleniob, rec, ns)
+                        g.DrawString(0, font, hbr, rec, ns)
                     End If
                     g.DrawRectangle(rt, Rectangle.Round(rec))
 
@@ -323,16 +323,16 @@ Partial Public Class RiepilogoSpt
                     g.FillRectangle(br, rec)
                 End If
                 If baa(nstr) <> 0 Then
-                    g.DrawString(String.Format("{0:N0}", baa(nstr) / nn(nstr)), font, seleniob, rec, ns)
+                    g.DrawString(String.Format("{0:N0}", baa(nstr) / nn(nstr)), font, hbr, rec, ns)
                 Else
-                    g.DrawString(0, font, seleniob, rec, ns)
+                    g.DrawString(0, font, hbr, rec, ns)
                 End If
                 g.DrawRectangle(rt, Rectangle.Round(rec))
             End If
         Next jk
 
         br.Dispose()
-        seleniob.Dispose()
+        hbr.Dispose()
         fle.Dispose()
         rt.Dispose()
         font.Dispose()
