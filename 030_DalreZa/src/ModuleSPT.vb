@@ -2027,11 +2027,10 @@ Module ModuleSPT
 
     Public Function SptGOthaGoto(ByVal z As Double) As Integer
 
-        ' Despite the name Vs, the variable ends up holding the shear modulus.
         Dim Nspt, gas As Double     'numero di colpi e peso di volume
         Dim lito As Litologia
-        Dim Vs As Double            'modulo di taglio
-        Dim Fa As Double
+        Dim G As Double            'modulo di taglio
+        Dim Vs As Double
         Dim nump As Integer     'numero di colpi del dp
 
         TrovaNSptCorretto(z, nump, Nspt)
@@ -2063,31 +2062,31 @@ Module ModuleSPT
                 ' not lie above it. A negative base raised to 0.199 is NaN. The last factor
                 ' depends on lithology: 1.45 gravel, 1.15 sand with gravel, 1.14 coarse, 1.09
                 ' medium, 1.07 fine and silty sands.
-                Fa = 67.3 * Nspt ^ 0.171 * (gs_quosup(0) - z) ^ 0.199 * 1.15 * 1.45
+                Vs = 67.3 * Nspt ^ 0.171 * (gs_quosup(0) - z) ^ 0.199 * 1.15 * 1.45
             Case Litologia.SabbiaGhiaia
                 gs_spt_gothago_sisab = True
-                Fa = 67.3 * Nspt ^ 0.171 * (gs_quosup(0) - z) ^ 0.199 * 1.15 * 1.15
+                Vs = 67.3 * Nspt ^ 0.171 * (gs_quosup(0) - z) ^ 0.199 * 1.15 * 1.15
             Case Litologia.SabbiaGrossa
                 gs_spt_gothago_sisab = True
-                Fa = 67.3 * Nspt ^ 0.171 * (gs_quosup(0) - z) ^ 0.199 * 1.15 * 1.14
+                Vs = 67.3 * Nspt ^ 0.171 * (gs_quosup(0) - z) ^ 0.199 * 1.15 * 1.14
             Case Litologia.SabbiaMedia
                 gs_spt_gothago_sisab = True
-                Fa = 67.3 * Nspt ^ 0.171 * (gs_quosup(0) - z) ^ 0.199 * 1.15 * 1.09
+                Vs = 67.3 * Nspt ^ 0.171 * (gs_quosup(0) - z) ^ 0.199 * 1.15 * 1.09
             Case Litologia.ArgillaSabbiosa, Litologia.LimoSabbioso, Litologia.SabbiaArgillosa, _
                 Litologia.SabbiaConFinePlastico, Litologia.SabbiaFine, Litologia.SabbiaLimosa
                 gs_spt_gothago_sisab = True
-                Fa = 67.3 * Nspt ^ 0.171 * (gs_quosup(0) - z) ^ 0.199 * 1.15 * 1.07
+                Vs = 67.3 * Nspt ^ 0.171 * (gs_quosup(0) - z) ^ 0.199 * 1.15 * 1.07
         End Select
 
         ' Unit weight / g is density, and density × velocity² is the modulus. Example: N = 20
-        ' at 5 m in fine sand gives Fa = 190.4, and with γ = 19 the result is 1.937 × 36,252 =
+        ' at 5 m in fine sand gives Vs = 190.4, and with γ = 19 the result is 1.937 × 36,252 =
         ' 70,200.
-        Vs = gas / 9.81 * Fa ^ 2
-        If Vs < 0 Then : Vs = 0
+        G = gas / 9.81 * Vs ^ 2
+        If G < 0 Then : G = 0
         End If
 
         ' Scaled from kPa to the display unit.
-        SptGOthaGoto = CInt(Vs * umis_tens_moltkPa)
+        SptGOthaGoto = CInt(G * umis_tens_moltkPa)
 
     End Function
 
@@ -2101,9 +2100,8 @@ Module ModuleSPT
 
     Public Function SptGOhsakiIwasaki(ByVal z As Double) As Integer
 
-        ' Despite the name Vs, the variable holds the modulus.
         Dim Nspt As Double      'numero di colpi 
-        Dim Vs As Double        'velocita delle onde X
+        Dim G As Double        'modulo di taglio
         Dim lito As Litologia
         Dim nump As Integer     'numero di colpi del dp
 
@@ -2127,18 +2125,18 @@ Module ModuleSPT
                 gs_spt_gohsaiw_sisab = True
                 ' Example: N = 20 gives 650 × 16.71 = 10,862, and × 10.197162 gives 110,760
                 ' before unit scaling.
-                Vs = 650 * Nspt ^ 0.94
-                Vs = Vs * 10.197162     'conversione unita' di misura
-                If Vs < 0 Then : Vs = 0
+                G = 650 * Nspt ^ 0.94
+                G = G * 10.197162     'conversione unita' di misura
+                If G < 0 Then : G = 0
                 End If
-                SptGOhsakiIwasaki = CInt(Vs * umis_tens_moltkPa)
+                SptGOhsakiIwasaki = CInt(G * umis_tens_moltkPa)
             Case Litologia.SabbiaConFinePlastico, Litologia.SabbiaArgillosa, Litologia.SabbiaLimosa
                 gs_spt_gohsaiw_sisab = True
-                Vs = 1182 * Nspt ^ 0.76
-                Vs = Vs * 10.197162     'conversione unita' di misura
-                If Vs < 0 Then : Vs = 0
+                G = 1182 * Nspt ^ 0.76
+                G = G * 10.197162     'conversione unita' di misura
+                If G < 0 Then : G = 0
                 End If
-                SptGOhsakiIwasaki = CInt(Vs * umis_tens_moltkPa)
+                SptGOhsakiIwasaki = CInt(G * umis_tens_moltkPa)
             Case Else
                 Exit Function
         End Select
@@ -2157,7 +2155,7 @@ Module ModuleSPT
 
         ' Sands only, one formula for all of them.
         Dim Nspt As Double      'numero di colpi 
-        Dim Vs As Double        'velocita delle onde 
+        Dim G As Double        'modulo di taglio
         Dim lito As Litologia
         Dim nump As Integer     'numero di colpi del dp
 
@@ -2182,12 +2180,12 @@ Module ModuleSPT
         gs_spt_gcrespv_sisab = True
         ' Example: N = 20 gives 794 × 6.24 = 4,952, and × 10.197162 gives 50,500 before unit
         ' scaling.
-        Vs = 794 * Nspt ^ 0.611
-        Vs = Vs * 10.197162     'conversione unita' di misura
-        If Vs < 0 Then
+        G = 794 * Nspt ^ 0.611
+        G = G * 10.197162     'conversione unita' di misura
+        If G < 0 Then
             SptGCrespVann = 0
         Else
-            SptGCrespVann = CInt(Vs * umis_tens_moltkPa)
+            SptGCrespVann = CInt(G * umis_tens_moltkPa)
         End If
 
     End Function
@@ -3005,7 +3003,7 @@ Module ModuleSPT
         ' CalcolaLiquefazioneSeedIdr, the report's correction paragraphs) includes
         ' CorrezioneSptTotale, even if the user had turned corrections off.
         Dim i As Integer
-        Dim fcanca, a, b, denom, numer As Double
+        Dim fc, a, b, denom, numer As Double
         Dim lito As Litologia
         Dim accettato As Boolean
         Dim j As Integer
@@ -3045,7 +3043,7 @@ Module ModuleSPT
             'calcolo del contenuto in fine IP è preso come 50
             'Calcolo della percentuale in fino
             'Guda a pag:257 della Ingegneria geotecnica
-            fcanca = 0
+            fc = 0
             ' Fines content comes from gs_fc, interpolated like the count. It stays 0 when no
             ' pair brackets z.
             If gs_numspt > 0 Then
@@ -3053,11 +3051,11 @@ Module ModuleSPT
                     For i = 0 To gs_numspt - 1
                         If gs_zspt(i) >= z Then 'il punto delta z è compreso tra il sondaggio i-esimo e l'(i+1)-esimo
                             If gs_zspt(i) - 0.45 <= z Then    'la quota z è dentro l'i-esima prova
-                                fcanca = fcanca
+                                fc = fc
                                 Exit For
                             ElseIf i < gs_numspt - 1 Then
                                 If gs_zspt(i + 1) <= z Then
-                                    fcanca = gs_fc(i) + (z - gs_zspt(i)) * (gs_fc(i + 1) - gs_fc(i)) / (gs_zspt(i + 1) - gs_zspt(i))
+                                    fc = gs_fc(i) + (z - gs_zspt(i)) * (gs_fc(i + 1) - gs_fc(i)) / (gs_zspt(i + 1) - gs_zspt(i))
                                     Exit For
                                 End If
                             End If
@@ -3068,16 +3066,16 @@ Module ModuleSPT
             End If
 
             ' Fines of 5 or less give a = 0 and b = 1, so the count is used unchanged.
-            If fcanca <= 5 Then
+            If fc <= 5 Then
                 a = 0
                 b = 1
-            ElseIf fcanca >= 5 And fcanca < 35 Then
+            ElseIf fc >= 5 And fc < 35 Then
                 ' The middle band joins both ends smoothly. At 5 it gives a = 0.003 and b =
                 ' 1.001; at 35 it gives a = 4.98 and b = 1.197, matching the fixed 5 and 1.2
                 ' above.
-                a = Math.Exp(1.76 - 190 / (fcanca ^ 2))
-                b = 0.99 + fcanca ^ 1.5 / 1000
-            ElseIf fcanca >= 35 Then
+                a = Math.Exp(1.76 - 190 / (fc ^ 2))
+                b = 0.99 + fc ^ 1.5 / 1000
+            ElseIf fc >= 35 Then
                 a = 5
                 b = 1.2
             End If
