@@ -126,7 +126,7 @@ Module ModuleDP
         'Calcola il valore della densità relativa Dr
         'requisiti: Litologia sabbiosa, si utilizza la correlazione presente in letteratura
         Dim ndp As Double           'numero di colpi sonda
-        Dim ldtuomo As Litologia    'litologia dello strato alla quota
+        Dim lito As Litologia    'litologia dello strato alla quota
         Dim retdef As Integer       'strato alla quota
         Dim retspt As Integer       'uc alla quota
         Dim Dr As Integer           'valore in %
@@ -136,10 +136,10 @@ Module ModuleDP
 
         ' The lithology comes from the pattern assigned to the layer found at z. Only the classes
         ' in the test below count as sandy for this method.
-        ldtuomo = RetinoClassificazione2(gs_punret(retdef))
-        If ldtuomo = Litologia.SabbiaFine Or ldtuomo = Litologia.SabbiaMedia Or ldtuomo = Litologia.SabbiaGrossa _
-            Or ldtuomo = Litologia.LimoSabbioso Or ldtuomo = Litologia.ArgillaSabbiosa Or ldtuomo = Litologia.SabbiaArgillosa _
-            Or ldtuomo = Litologia.SabbiaConFinePlastico Or ldtuomo = Litologia.SabbiaGhiaia Or ldtuomo = Litologia.SabbiaLimosa Then
+        lito = RetinoClassificazione2(gs_punret(retdef))
+        If lito = Litologia.SabbiaFine Or lito = Litologia.SabbiaMedia Or lito = Litologia.SabbiaGrossa _
+            Or lito = Litologia.LimoSabbioso Or lito = Litologia.ArgillaSabbiosa Or lito = Litologia.SabbiaArgillosa _
+            Or lito = Litologia.SabbiaConFinePlastico Or lito = Litologia.SabbiaGhiaia Or lito = Litologia.SabbiaLimosa Then
             'litologia con materiale sabbioso
             If retspt <= 3 Then
                 'formula valida per le sabbie sia parzialemnte satura che satura
