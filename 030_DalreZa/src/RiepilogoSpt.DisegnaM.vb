@@ -26,12 +26,12 @@ Partial Public Class RiepilogoSpt
 
         Dim hbr As Brush = New SolidBrush(Color.DarkBlue)
 
-        Dim fle As Pen = New Pen(Color.DarkBlue)
+        Dim pen As Pen = New Pen(Color.DarkBlue)
 
         Dim font As Font = Nothing
         Dim ns As StringFormat = New StringFormat(StringFormatFlags.LineLimit)
         Dim jk As Integer
-        Dim rivv() As Double
+        Dim ncolpi() As Double
         Dim nrstr As Integer
         Dim nstr As Integer
         Dim pms() As Double
@@ -141,7 +141,7 @@ Partial Public Class RiepilogoSpt
             g.DrawString("Calcoli non eseguiti", font, Brushes.Red, rec, ns)
             g.DrawRectangle(rt, Rectangle.Round(rec))
             hbr.Dispose()
-            fle.Dispose()
+            pen.Dispose()
             rt.Dispose()
             font.Dispose()
             ns.Dispose()
@@ -169,7 +169,7 @@ Partial Public Class RiepilogoSpt
         Next jk
 
         ' VB ReDim takes an upper bound, so this holds gs_numris + 1 entries.
-        ReDim rivv(gs_numris)
+        ReDim ncolpi(gs_numris)
         br.Dispose()
         br = New SolidBrush(Color.FromArgb(255, 255, 186, 166))
 
@@ -183,16 +183,16 @@ Partial Public Class RiepilogoSpt
             If gs_punpro = TipoProva.spt Then
 
                 ' For SPT the shown count is the count at that depth times the total correction.
-                rivv(jk) = CalcNSptQuota(gs_risz(jk)) * (CorrezioneSptTotale(gs_risz(jk)))
+                ncolpi(jk) = CalcNSptQuota(gs_risz(jk)) * (CorrezioneSptTotale(gs_risz(jk)))
 
             Else
 
-                ' For DP the cell shows whatever rivv(jk) holds after this call.
-                CalcNdpQuota(gs_risz(jk), rivv(jk), nst)
+                ' For DP the cell shows whatever ncolpi(jk) holds after this call.
+                CalcNdpQuota(gs_risz(jk), ncolpi(jk), nst)
 
             End If
 
-            g.DrawString(String.Format("{0:N1}", rivv(jk)), font, hbr, rec, ns)
+            g.DrawString(String.Format("{0:N1}", ncolpi(jk)), font, hbr, rec, ns)
             g.DrawRectangle(rt, Rectangle.Round(rec))
         Next jk
 
@@ -264,7 +264,7 @@ Partial Public Class RiepilogoSpt
         For jk = 0 To gs_nrostr - 1
             baa(jk) = 0
             nn(jk) = 0
-            If jk <= UBound(rivv) Then rivv(jk) = 0
+            If jk <= UBound(ncolpi) Then ncolpi(jk) = 0
             nrstr = 0
         Next jk
 
@@ -333,7 +333,7 @@ Partial Public Class RiepilogoSpt
 
         br.Dispose()
         hbr.Dispose()
-        fle.Dispose()
+        pen.Dispose()
         rt.Dispose()
         font.Dispose()
         ns.Dispose()
