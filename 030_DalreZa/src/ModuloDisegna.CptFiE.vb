@@ -131,7 +131,7 @@ Partial Public Module ModuloDisegna
         ' Label density. When gs_pundov is 0, every row gets a label. When it is 1, the step size
         ' decides: above 0.5 every row, from above 0.1 up to 0.5 every 4th row, and exactly 0.1
         ' every 5th row. Smaller steps, or other gs_pundov values, draw no depth labels.
-        If gs_pundov = 0 Then
+        If gs_pundov = TipoOrizz.cpass Then
             For i = 0 To gs_numris - 1
                 ' The last row has no next depth, so its height is one gs_pascal. This matches the
                 ' extra step included in dA.
@@ -418,7 +418,7 @@ Partial Public Module ModuloDisegna
         font = New Font("Times new roman", 15, FontStyle.Regular, GraphicsUnit.Pixel)
         sf.Alignment = StringAlignment.Center
         sf.LineAlignment = StringAlignment.Near
-        If gs_pundov = 0 Then
+        If gs_pundov = TipoOrizz.cpass Then
             For i = 0 To gs_numris - 1
                 If i <> gs_numris - 1 Then
                     rf2 = New RectangleF(rcqY.Left, rcqY.Top + (gs_risz(0) - gs_risz(i)) * dA, _

@@ -135,7 +135,7 @@ Partial Public Module ModuloDisegna
         formatTest.LineAlignment = StringAlignment.Near
 
         ' Sampling at defined points: every level gets its own labelled row.
-        If gs_pundov = 0 Then 'campionamento con punto definito
+        If gs_pundov = TipoOrizz.cpass Then 'campionamento con punto definito
             For i = 0 To gs_numris - 1
                 If i <> gs_numris - 1 Then
                     ' Rows run downward only while gs_risz falls as the index grows. Each row is
@@ -372,7 +372,7 @@ Partial Public Module ModuloDisegna
         formatTest.Alignment = StringAlignment.Center
         formatTest.LineAlignment = StringAlignment.Near
 
-        If gs_pundov = 0 Then 'campionamento con punto definito
+        If gs_pundov = TipoOrizz.cpass Then 'campionamento con punto definito
             For i = 0 To gs_numris - 1
                 If i <> gs_numris - 1 Then
                     rectF1 = New RectangleF(rctTitolo.Left, rctTitolo.Top + (gs_risz(0) - gs_risz(i)) * ipc, rctTitolo.Width, (gs_risz(i) - gs_risz(i + 1)) * ipc)

@@ -101,7 +101,7 @@ Partial Public Module ModuloDisegna
       frm.LineAlignment = StringAlignment.Near
       ' With gs_pundov at 0 every depth is labelled, and at 1 labels are thinned by step size. Any
       ' other value draws no labels, only the frame.
-      If gs_pundov = 0 Then
+      If gs_pundov = TipoOrizz.cpass Then
          For i = 0 To gs_numris - 1
             If i <> gs_numris - 1 Then
                ' Each band starts at its offset from the first depth and is as tall as the gap to
@@ -310,7 +310,7 @@ Partial Public Module ModuloDisegna
       myFont = New Font("Times new roman", 15, FontStyle.Regular, GraphicsUnit.Pixel)
       frm.Alignment = StringAlignment.Center
       frm.LineAlignment = StringAlignment.Near
-      If gs_pundov = 0 Then
+      If gs_pundov = TipoOrizz.cpass Then
          For i = 0 To gs_numris - 1
             If i <> gs_numris - 1 Then
                rft = New RectangleF(rs.Left, rs.Top + (gs_risz(0) - gs_risz(i)) * f_dis,

@@ -81,7 +81,7 @@ Partial Public Module ModuloDisegna
         sf.Alignment = StringAlignment.Center
         ' Near places each depth figure at the top of its band, level with the depth it names.
         sf.LineAlignment = StringAlignment.Near
-        If gs_pundov = 0 Then
+        If gs_pundov = TipoOrizz.cpass Then
             'scrivo tutte le quote z
             For i = 0 To gs_numris - 1
                 'scala verticale 

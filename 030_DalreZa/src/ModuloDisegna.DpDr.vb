@@ -147,7 +147,7 @@ Partial Public Module ModuloDisegna
         Dim i As Integer
         ' Mode 0 labels every row at any step. Mode 1 thins the labels for small steps. Any other
         ' gs_pundov draws no depth labels.
-        If gs_pundov = 0 Then
+        If gs_pundov = TipoOrizz.cpass Then
             ' solo intervallo
             For i = 0 To gs_numris - 1
                 ' verifico che non sia l'ultima riga
@@ -505,7 +505,7 @@ Partial Public Module ModuloDisegna
         formato.Alignment = StringAlignment.Center
         formato.LineAlignment = StringAlignment.Near
         Dim i As Integer
-        If gs_pundov = 0 Then
+        If gs_pundov = TipoOrizz.cpass Then
             ' solo intervallo
             For i = 0 To gs_numris - 1
                 ' verifico che non sia l'ultima riga

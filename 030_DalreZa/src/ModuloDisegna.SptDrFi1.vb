@@ -128,7 +128,7 @@ Partial Public Module ModuloDisegna
         ' Near puts each label at the top of its band, level with the depth it names.
         stringa.LineAlignment = Drawing.StringAlignment.Near
         'disegnamo le quote
-        If gs_pundov = 0 Then
+        If gs_pundov = TipoOrizz.cpass Then
             For ii = 0 To gs_numris - 1
                 If (ii <> gs_numris - 1) Then
                     ' The band of row ii starts at its distance from the first depth and is as
@@ -399,7 +399,7 @@ Partial Public Module ModuloDisegna
         stringa.Alignment = Drawing.StringAlignment.Center
         stringa.LineAlignment = Drawing.StringAlignment.Near
         'disegnamo le quote
-        If gs_pundov = 0 Then
+        If gs_pundov = TipoOrizz.cpass Then
             For ii = 0 To gs_numris - 1
                 If (ii <> gs_numris - 1) Then
                     r = New Drawing.RectangleF(rquotegr.Left, rquotegr.Top + (gs_risz(0) - gs_risz(ii)) * scalax, rquotegr.Width, (gs_risz(ii) - gs_risz(ii + 1)) * scalax)

@@ -135,7 +135,7 @@ Partial Public Module ModuloDisegna
         Dim FattoreScalaQ As Single = rettPn.Height / (gs_risz(0) - gs_risz(gs_numris - 1) + gs_pascal)
         ff = New Font("Times new roman", 15, FontStyle.Regular, GraphicsUnit.Pixel)
         strF.Alignment = StringAlignment.Center : strF.LineAlignment = StringAlignment.Near
-        If gs_pundov = 0 Then
+        If gs_pundov = TipoOrizz.cpass Then
             For i = 0 To gs_numris - 1
                 If i <> gs_numris - 1 Then
                     ' gs_risz(0) is drawn at the top, so each row's offset is its distance below

@@ -236,7 +236,7 @@ Partial Public Module ModuloDisegna
 
         ' gs_pundov 0 labels every depth. 1 thins the labels according to the step gs_pascal. Any
         ' other value draws no depth labels, only the column outline.
-        If gs_pundov = 0 Then
+        If gs_pundov = TipoOrizz.cpass Then
             'disegno le quote
             For i = 0 To gs_numris - 1
                 'scrivo su carta i numeri relativi alle quote

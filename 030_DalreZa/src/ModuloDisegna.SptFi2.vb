@@ -152,7 +152,7 @@ Partial Public Module ModuloDisegna
         sf.LineAlignment = StringAlignment.Near
 
         ' Values 0 and 1 select the two scale layouts. Any other value draws no labels.
-        If gs_pundov = 0 Then  'scala livello ovest
+        If gs_pundov = TipoOrizz.cpass Then  'scala livello ovest
             For k = 0 To gs_numris - 1
                 If k <> gs_numris - 1 Then
                     ' Levels fall as k grows, so gs_risz(0) - gs_risz(k) is the row's offset from

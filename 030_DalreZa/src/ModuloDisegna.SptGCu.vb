@@ -159,7 +159,7 @@ Partial Public Module ModuloDisegna
             stringform.LineAlignment = StringAlignment.Near
 
             ' Mode 0 labels every result regardless of step size.
-            If gs_pundov = 0 Then
+            If gs_pundov = TipoOrizz.cpass Then
                 For i = 0 To gs_numris - 1
 
                     ' Row i reaches down to the next elevation, so gs_risz must decrease with the
@@ -521,7 +521,7 @@ Partial Public Module ModuloDisegna
             stringform.Alignment = StringAlignment.Center
             stringform.LineAlignment = StringAlignment.Near
 
-            If gs_pundov = 0 Then
+            If gs_pundov = TipoOrizz.cpass Then
                 For i = 0 To gs_numris - 1
 
                     If i <> gs_numris - 1 Then

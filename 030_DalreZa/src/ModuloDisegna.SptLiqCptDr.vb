@@ -178,7 +178,7 @@ Partial Public Module ModuloDisegna
         sf.LineAlignment = StringAlignment.Near
         ' gs_pundov 0 labels every depth whatever the step. gs_pundov 1 picks a label density from
         ' gs_pascal. Any other value leaves the depth column with only its border.
-        If gs_pundov = 0 Then
+        If gs_pundov = TipoOrizz.cpass Then
             For i = 0 To gs_numris - 1
                 If i <> gs_numris - 1 Then
                     rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * scala_grafico, rect_quote_finale.Width, (gs_risz(i) - gs_risz(i + 1)) * scala_grafico)
@@ -514,7 +514,7 @@ Partial Public Module ModuloDisegna
         font_scritta = New Font("Times new roman", 15, FontStyle.Regular, GraphicsUnit.Pixel)
         sf.Alignment = StringAlignment.Center
         sf.LineAlignment = StringAlignment.Near
-        If gs_pundov = 0 Then
+        If gs_pundov = TipoOrizz.cpass Then
             For i = 0 To gs_numris - 1
                 If i <> gs_numris - 1 Then
                     rectstring = New RectangleF(rect_quote_finale.Left, rect_quote_finale.Top + (gs_risz(0) - gs_risz(i)) * scala_grafico, rect_quote_finale.Width, (gs_risz(i) - gs_risz(i + 1)) * scala_grafico)

@@ -126,7 +126,7 @@ Partial Public Module ModuloDisegna
 
             ' gs_pundov = 0 labels every row. With gs_pundov = 1, the label density follows the
             ' step gs_pascal.
-            If gs_pundov = 0 Then
+            If gs_pundov = TipoOrizz.cpass Then
                 For i = 0 To gs_numris - 1
                     If i <> gs_numris - 1 Then
                         rfTesto = New RectangleF(rfLegenda.Left, rfLegenda.Top + ((gs_risz(0) - gs_risz(i)) * ris), rfLegenda.Width, (gs_risz(i) - gs_risz(i + 1)) * ris)
@@ -367,7 +367,7 @@ Partial Public Module ModuloDisegna
             sf.Alignment = StringAlignment.Center
             sf.LineAlignment = StringAlignment.Near
 
-            If gs_pundov = 0 Then
+            If gs_pundov = TipoOrizz.cpass Then
                 For i = 0 To gs_numris - 1
                     If i <> gs_numris - 1 Then
                         rfTesto = New RectangleF(rfMed.Left, rfMed.Top + ((gs_risz(0) - gs_risz(i)) * ris), rfMed.Width, (gs_risz(i) - gs_risz(i + 1)) * ris)

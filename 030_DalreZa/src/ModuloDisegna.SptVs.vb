@@ -108,7 +108,7 @@ Partial Public Module ModuloDisegna
         ' from 0 down to -9.5 with gs_pascal 0.5 span 10 units, so a 445 px body gives 44.5 px per
         ' unit. Rows go downward only while gs_risz decreases with the index. A gs_pundov other
         ' than 0 or 1 draws no depth labels.
-        If gs_pundov = 0 Then
+        If gs_pundov = TipoOrizz.cpass Then
 
             '  disegno normale
             For index_onda = 0 To gs_numris - 1
@@ -311,7 +311,7 @@ Partial Public Module ModuloDisegna
         sf.Alignment = StringAlignment.Center
         sf.LineAlignment = StringAlignment.Near
 
-        If gs_pundov = 0 Then
+        If gs_pundov = TipoOrizz.cpass Then
 
             '  disegno normale
             For index_onda = 0 To gs_numris - 1

@@ -30,7 +30,7 @@ Public Class SceltaProva
 
         ' Only 0 (layer centre) and 1 (constant step) are handled; any other value leaves both
         ' options unchecked.
-        If gs_pundov = 0 Then
+        If gs_pundov = TipoOrizz.cpass Then
             CheckCentroStrato.Checked = True
             num_pascalcolo.Enabled = False
         ElseIf gs_pundov = 1 Then
@@ -102,7 +102,7 @@ Public Class SceltaProva
     Private Sub CheckCentroStrato_CheckedChanged(ByVal sender As Object, ByVal e As System.EventArgs) Handles CheckCentroStrato.CheckedChanged
         If CheckCentroStrato.Checked Then
             num_pascalcolo.Enabled = False
-            gs_pundov = 0
+            gs_pundov = TipoOrizz.cpass
             ' Centre-of-layer mode forces the step to 1 m, which the box takes as 100 cm.
             gs_pascal = 1
 
