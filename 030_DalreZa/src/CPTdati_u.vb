@@ -181,12 +181,12 @@ Public Class CPTdati_u
         ' edits and written back into the gs_ arrays.
         If b_eventoff Then Exit Sub
 
-        Select Case CType(e, CtrGriStringhe.ISGriIndexEventArgs).ICol
+        Select Case e.ICol
             Case 0
                 ' Depth is allowed only at or below zero (zero included); a rejected edit leaves
                 ' the stored value unchanged.
                 If e.ValoreNumeroNuovo <= 0.0 Then
-                    gs_zcpt(CType(e, CtrGriStringhe.ISGriIndexEventArgs).IRig) = e.ValoreNumeroNuovo / 100.0
+                    gs_zcpt(e.IRig) = e.ValoreNumeroNuovo / 100.0
                     e.ConsentiModifica = True
                 Else
                     e.ConsentiModifica = False
@@ -195,35 +195,35 @@ Public Class CPTdati_u
                 ' Readings must be zero or positive; negative input is refused and the stored
                 ' value is kept.
                 If e.ValoreNumeroNuovo >= 0.0 Then
-                    gs_qc(CType(e, CtrGriStringhe.ISGriIndexEventArgs).IRig) = e.ValoreNumeroNuovo / 10.0
+                    gs_qc(e.IRig) = e.ValoreNumeroNuovo / 10.0
                     e.ConsentiModifica = True
                 Else
                     e.ConsentiModifica = False
                 End If
             Case 2
                 If e.ValoreNumeroNuovo >= 0.0 Then
-                    gs_fs(CType(e, CtrGriStringhe.ISGriIndexEventArgs).IRig) = e.ValoreNumeroNuovo / 10.0
+                    gs_fs(e.IRig) = e.ValoreNumeroNuovo / 10.0
                     e.ConsentiModifica = True
                 Else
                     e.ConsentiModifica = False
                 End If
             Case 3
                 If e.ValoreNumeroNuovo >= 0.0 Then
-                    gs_u1(CType(e, CtrGriStringhe.ISGriIndexEventArgs).IRig) = e.ValoreNumeroNuovo / 10.0
+                    gs_u1(e.IRig) = e.ValoreNumeroNuovo / 10.0
                     e.ConsentiModifica = True
                 Else
                     e.ConsentiModifica = False
                 End If
             Case 4
                 If e.ValoreNumeroNuovo >= 0.0 Then
-                    gs_u2(CType(e, CtrGriStringhe.ISGriIndexEventArgs).IRig) = e.ValoreNumeroNuovo / 10.0
+                    gs_u2(e.IRig) = e.ValoreNumeroNuovo / 10.0
                     e.ConsentiModifica = True
                 Else
                     e.ConsentiModifica = False
                 End If
             Case 5
                 If e.ValoreNumeroNuovo >= 0.0 Then
-                    gs_u3(CType(e, CtrGriStringhe.ISGriIndexEventArgs).IRig) = e.ValoreNumeroNuovo / 10.0
+                    gs_u3(e.IRig) = e.ValoreNumeroNuovo / 10.0
                     e.ConsentiModifica = True
                 Else
                     e.ConsentiModifica = False
