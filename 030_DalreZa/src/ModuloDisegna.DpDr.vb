@@ -17,9 +17,9 @@ Partial Public Module ModuloDisegna
         Dim intest As New Rectangle(titolo.X, titolo.Bottom() + 10, CInt(titolo.Width / 8), CInt(rf.Height / 12))
         ' The five method columns each get a sixth of the width left after the depth column. With
         ' titolo.Width 800: depth 100, each method CInt(700 / 6) = 117.
-        Dim qsuont As New Rectangle(intest.Right(), intest.Top(), CInt((titolo.Width - intest.Width()) / 6), intest.Height())
-        Dim qgheads As New Rectangle(qsuont.Right(), intest.Top(), CInt((titolo.Width - intest.Width()) / 6), intest.Height())
-        Dim qmeyerh As New Rectangle(qgheads.Right(), intest.Top(), CInt((titolo.Width - intest.Width()) / 6), intest.Height())
+        Dim qskempt As New Rectangle(intest.Right(), intest.Top(), CInt((titolo.Width - intest.Width()) / 6), intest.Height())
+        Dim qgibhol As New Rectangle(qskempt.Right(), intest.Top(), CInt((titolo.Width - intest.Width()) / 6), intest.Height())
+        Dim qmeyerh As New Rectangle(qgibhol.Right(), intest.Top(), CInt((titolo.Width - intest.Width()) / 6), intest.Height())
         Dim qbazaraa As New Rectangle(qmeyerh.Right(), intest.Top(), CInt((titolo.Width - intest.Width()) / 6), intest.Height())
         Dim qschmeza As New Rectangle(qbazaraa.Right(), intest.Top(), CInt((titolo.Width - intest.Width()) / 6), intest.Height())
         ' The average column takes whatever is left up to titolo.Right, absorbing rounding. In the
@@ -30,8 +30,8 @@ Partial Public Module ModuloDisegna
         Dim quote As New Rectangle(intest.X, intest.Bottom, intest.Width, rf.Bottom - 10 - intest.Bottom)
 
         ' calcoli
-        Dim qsuont_sigma As New Rectangle(qsuont.X, qsuont.Bottom, qsuont.Width, rf.Bottom - 10 - qsuont.Bottom)
-        Dim qgheads_sigma As New Rectangle(qgheads.X, qgheads.Bottom, qgheads.Width, rf.Bottom - 10 - qgheads.Bottom)
+        Dim qskempt_sigma As New Rectangle(qskempt.X, qskempt.Bottom, qskempt.Width, rf.Bottom - 10 - qskempt.Bottom)
+        Dim qgibhol_sigma As New Rectangle(qgibhol.X, qgibhol.Bottom, qgibhol.Width, rf.Bottom - 10 - qgibhol.Bottom)
         Dim qmeyerh_sigma As New Rectangle(qmeyerh.X, qmeyerh.Bottom, qmeyerh.Width, rf.Bottom - 10 - qmeyerh.Bottom)
         Dim qbazaraa_sigma As New Rectangle(qbazaraa.X, qbazaraa.Bottom, qbazaraa.Width, rf.Bottom - 10 - qbazaraa.Bottom)
         Dim qschmeza_sigma As New Rectangle(qschmeza.X, qschmeza.Bottom, qschmeza.Width, rf.Bottom - 10 - qschmeza.Bottom)
@@ -91,13 +91,13 @@ Partial Public Module ModuloDisegna
         g.DrawString("Quote", f, textbrush, rectf, formato)
         g.DrawRectangle(matitagriglia, intest)
 
-        rectf = New RectangleF(qsuont.X, qsuont.Y, qsuont.Width, qsuont.Height)
+        rectf = New RectangleF(qskempt.X, qskempt.Y, qskempt.Width, qskempt.Height)
         g.DrawString("Skempton", f, textbrush, rectf, formato)
-        g.DrawRectangle(matitagriglia, qsuont)
+        g.DrawRectangle(matitagriglia, qskempt)
 
-        rectf = New RectangleF(qgheads.X, qgheads.Y, qgheads.Width, qgheads.Height)
+        rectf = New RectangleF(qgibhol.X, qgibhol.Y, qgibhol.Width, qgibhol.Height)
         g.DrawString("Gibbs & Holts", f, textbrush, rectf, formato)
-        g.DrawRectangle(matitagriglia, qgheads)
+        g.DrawRectangle(matitagriglia, qgibhol)
 
         rectf = New RectangleF(qmeyerh.X, qmeyerh.Y, qmeyerh.Width, qmeyerh.Height)
         g.DrawString("Meyerhof", f, textbrush, rectf, formato)
@@ -225,26 +225,26 @@ Partial Public Module ModuloDisegna
             ' When Skempton is enabled but its sand flag is off, the column shows the non-sand
             ' placeholder instead of values.
             If gs_spt_drskempt_sisab Then
-                DisegnaGrafico(gs_risspt_dr_skempt, qsuont_sigma, g, Color.FromArgb(255, 170, 0, 0))
+                DisegnaGrafico(gs_risspt_dr_skempt, qskempt_sigma, g, Color.FromArgb(255, 170, 0, 0))
             Else
                 ' disegno grafico silt
-                DisegnaGraficoNoSabbia(qsuont_sigma, g)
+                DisegnaGraficoNoSabbia(qskempt_sigma, g)
             End If
         Else
             ' disegno indisponibile
-            DisegnaGraficoNonDisponibile(qsuont_sigma, g)
+            DisegnaGraficoNonDisponibile(qskempt_sigma, g)
         End If
         ' Each column border is drawn after its chart so the chart cannot paint over it.
-        g.DrawRectangle(matitagriglia, qsuont_sigma)
+        g.DrawRectangle(matitagriglia, qskempt_sigma)
 
         ' disegno grafico gheads e hols
         If gs_spt_dr_gibhol Then
-            DisegnaGrafico(gs_risspt_dr_gibhol, qgheads_sigma, g, Color.FromArgb(255, 255, 0, 0))
+            DisegnaGrafico(gs_risspt_dr_gibhol, qgibhol_sigma, g, Color.FromArgb(255, 255, 0, 0))
         Else
             ' disegno indisponibile
-            DisegnaGraficoNonDisponibile(qgheads_sigma, g)
+            DisegnaGraficoNonDisponibile(qgibhol_sigma, g)
         End If
-        g.DrawRectangle(matitagriglia, qgheads_sigma)
+        g.DrawRectangle(matitagriglia, qgibhol_sigma)
 
         ' disegno grafico meyerhof
         If gs_spt_dr_meyerh Then
