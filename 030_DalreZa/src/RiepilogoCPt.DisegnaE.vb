@@ -21,7 +21,7 @@ Partial Public Class RiepilogoCpt
 
         Dim quota() As Double
 
-        Dim spess() As Double
+        Dim istr() As Double
 
         Dim increm As Integer
         Dim rect1, rect2, rect3, rect4, rect5, rect6, rect7, rect8 As Rectangle
@@ -32,7 +32,7 @@ Partial Public Class RiepilogoCpt
         Dim yy As Integer
         Dim cont As Integer()
         Dim somma As Double()
-        Dim yypp As Integer
+        Dim nrighe As Integer
         Dim valnetto As Integer()
         Dim sf As New StringFormat(StringFormatFlags.LineLimit)
 
@@ -285,29 +285,29 @@ Partial Public Class RiepilogoCpt
         ' number must therefore lie between 0 and gs_nrostr.
         ReDim valnetto(0 To gs_nrostr)
         ReDim cont(0 To gs_nrostr)
-        ReDim spess(0 To gs_numris)
+        ReDim istr(0 To gs_numris)
         ReDim somma(0 To gs_nrostr)
 
         For j = 0 To gs_nrostr - 1
             somma(j) = 0
             valnetto(j) = 0
             cont(j) = 0
-            yypp = 0
+            nrighe = 0
         Next
 
         sb.Dispose()
         sb = New SolidBrush(Color.FromArgb(255, 255, 220, 210))
 
         ' Each layer's depths must be consecutive, because a layer cell is drawn only when the
-        ' layer number changes. yypp counts the rows already covered by drawn cells. For example,
+        ' layer number changes. nrighe counts the rows already covered by drawn cells. For example,
         ' with layers 0,0,1,1,1 the first cell covers rows 0 to 1 and the last covers rows 2 to 4.
         For j = 0 To gs_numris - 1
 
-            spess(j) = StratoQuota(gs_risz(j))
+            istr(j) = StratoQuota(gs_risz(j))
 
             ' The first depth starts the layer that StratoQuota returned for it.
             If j = 0 Then
-                yy = spess(j)
+                yy = istr(j)
                 ' Only positive means go into the layer average, while cont counts every row so
                 ' the cell height stays right. For example, means of 10, 0 and 20 give an average
                 ' of 15 over a cell three rows high.
@@ -317,11 +317,11 @@ Partial Public Class RiepilogoCpt
                 End If
                 cont(yy) = cont(yy) + 1
             Else
-                If spess(j) <> yy Then
+                If istr(j) <> yy Then
 
-                    yypp = yypp + cont(yy)
+                    nrighe = nrighe + cont(yy)
 
-                    rctF = New RectangleF(rect8.Left, rect8.Top + (yypp - cont(yy)) * increm, rect8.Width, increm * cont(yy))
+                    rctF = New RectangleF(rect8.Left, rect8.Top + (nrighe - cont(yy)) * increm, rect8.Width, increm * cont(yy))
 
                     ' In this column the shading alternates by layer number, not by row.
                     If yy Mod 2 <> 0 Then
@@ -337,7 +337,7 @@ Partial Public Class RiepilogoCpt
                     End If
                     g.DrawRectangle(pen, Rectangle.Round(rctF))
 
-                    yy = spess(j)
+                    yy = istr(j)
                 End If
 
                 If gs_riscpt_E_medio(j) > 0 Then
@@ -350,9 +350,9 @@ Partial Public Class RiepilogoCpt
             ' The last depth never triggers a layer change, so the final layer's cell is drawn
             ' here.
             If j = gs_numris - 1 Then
-                yypp = yypp + cont(yy)
+                nrighe = nrighe + cont(yy)
 
-                rctF = New RectangleF(rect8.Left, rect8.Top + (yypp - cont(yy)) * increm, rect8.Width, increm * cont(yy))
+                rctF = New RectangleF(rect8.Left, rect8.Top + (nrighe - cont(yy)) * increm, rect8.Width, increm * cont(yy))
                 If yy Mod 2 <> 0 Then
                     g.FillRectangle(sb, rctF)
                 End If
