@@ -274,7 +274,7 @@ Partial Public Class RiepilogoSpt
             'DISEGNA STRATIGRAFIA
             Dim MediaStr(gs_nrostr) As Integer
             Dim ContStr(gs_nrostr) As Integer
-            Dim ValMedio(gs_numris) As Double
+            Dim istr(gs_numris) As Double
             Dim ValStr(gs_nrostr) As Double
             Dim ss As Integer
             For h = 0 To gs_nrostr - 1
@@ -287,10 +287,10 @@ Partial Public Class RiepilogoSpt
             brushSfondo = New SolidBrush(Color.FromArgb(255, 255, 220, 210))
             Dim sp As Integer
             For h = 0 To gs_numris - 1
-                ValMedio(h) = StratoQuota(gs_risz(h))
+                istr(h) = StratoQuota(gs_risz(h))
                 ' The first row opens the group of the layer StratoQuota gives for it.
                 If h = 0 Then
-                    sp = CInt(ValMedio(h))
+                    sp = CInt(istr(h))
                     ' Only positive safety factors enter the layer mean, but every row counts
                     ' toward the cell height. Example: rows 1.2, 0 and 1.6 give (1.2 + 1.6) / 2 =
                     ' 1.40 in a cell three rows tall.
@@ -305,7 +305,7 @@ Partial Public Class RiepilogoSpt
 
                     ' A change of layer closes the previous group. It is drawn before the current
                     ' row is added, so the row lands in the new layer.
-                    If ValMedio(h) <> sp Then
+                    If istr(h) <> sp Then
 
                         ' ss is the running row total after this group. The cell top is therefore
                         ' (ss - ContStr) rows down.
@@ -322,7 +322,7 @@ Partial Public Class RiepilogoSpt
                             g.DrawString(CStr(0), fnt, brush, rftmp, stringformat)
                         End If
                         g.DrawRectangle(pn, Rectangle.Round(rftmp))
-                        sp = CInt(ValMedio(h))
+                        sp = CInt(istr(h))
                     End If
                     If gs_liq_fi_med(h) > 0 Then
                         ValStr(sp) = ValStr(sp) + gs_liq_fi_med(h)
