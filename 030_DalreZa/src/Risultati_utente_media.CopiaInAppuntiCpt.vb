@@ -27,18 +27,18 @@ Partial Public Class Risultati_utente_media
         Dim NRIG As Integer
         Dim nstz() As Integer
         Dim numord As Integer
-        Dim somms() As Integer
+        Dim istr() As Integer
         Dim sz() As Double
         Dim tmps() As Double
 
 
         ' These arrays have one more slot than the count passed, since VB array bounds are upper
-        ' indices. sz and nstz are indexed by layer and somms by reading.
+        ' indices. sz and nstz are indexed by layer and istr by reading.
         tmps = New Double(gs_numris) {}
         sz = New Double(gs_nrostr) {}
 
         nstz = New Integer(gs_nrostr) {}
-        somms = New Integer(gs_numris) {}
+        istr = New Integer(gs_numris) {}
 
         Dim appogg(,) As String
 
@@ -69,15 +69,15 @@ Partial Public Class Risultati_utente_media
         '********************* medie per strato
 
         For i = 0 To gs_numris - 1
-            ' somms(i) is the layer index of reading i. It picks both the accumulator slot and
+            ' istr(i) is the layer index of reading i. It picks both the accumulator slot and
             ' that layer's chosen correlation below.
-            somms(i) = StratoQuota(gs_risz(i))
+            istr(i) = StratoQuota(gs_risz(i))
             CalcQcQuota(gs_risz(i), tmps(i), kriscz)
         Next i
         ' For qc every reading in a layer counts toward the average, whatever its value.
         For i = 0 To gs_numris - 1
-            sz(somms(i)) = sz(somms(i)) + tmps(i)
-            nstz(somms(i)) = nstz(somms(i)) + 1
+            sz(istr(i)) = sz(istr(i)) + tmps(i)
+            nstz(istr(i)) = nstz(istr(i)) + 1
         Next i
 
         'qc
@@ -105,44 +105,44 @@ Partial Public Class Risultati_utente_media
             ' The correlation is chosen per layer, not per reading. A reading counts only when
             ' that correlation is enabled and its result is positive. Otherwise it is left out of
             ' both the sum and the count, not averaged in as zero.
-            Select Case gs_cpt_dr(somms(i))
+            Select Case gs_cpt_dr(istr(i))
                 Case DrCorrelCPT.baldi
                     If gs_cpt_dr_baldi And gs_riscpt_dr_baldi(i) > 0 Then
-                        sz(somms(i)) = sz(somms(i)) + gs_riscpt_dr_baldi(i)
-                        nstz(somms(i)) = nstz(somms(i)) + 1
+                        sz(istr(i)) = sz(istr(i)) + gs_riscpt_dr_baldi(i)
+                        nstz(istr(i)) = nstz(istr(i)) + 1
                     Else
-                        sz(somms(i)) = sz(somms(i)) + 0
+                        sz(istr(i)) = sz(istr(i)) + 0
                     End If
                 Case DrCorrelCPT.harman
                     If gs_cpt_dr_harman And gs_riscpt_dr_harman(i) > 0 Then
-                        sz(somms(i)) = sz(somms(i)) + gs_riscpt_dr_harman(i)
-                        nstz(somms(i)) = nstz(somms(i)) + 1
+                        sz(istr(i)) = sz(istr(i)) + gs_riscpt_dr_harman(i)
+                        nstz(istr(i)) = nstz(istr(i)) + 1
                     Else
-                        sz(somms(i)) = sz(somms(i)) + 0
+                        sz(istr(i)) = sz(istr(i)) + 0
                     End If
                 Case DrCorrelCPT.jamiol
                     If gs_cpt_dr_jamiol And gs_riscpt_dr_jamiol(i) > 0 Then
-                        sz(somms(i)) = sz(somms(i)) + gs_riscpt_dr_jamiol(i)
-                        nstz(somms(i)) = nstz(somms(i)) + 1
+                        sz(istr(i)) = sz(istr(i)) + gs_riscpt_dr_jamiol(i)
+                        nstz(istr(i)) = nstz(istr(i)) + 1
                     Else
-                        sz(somms(i)) = sz(somms(i)) + 0
+                        sz(istr(i)) = sz(istr(i)) + 0
                     End If
                 Case DrCorrelCPT.lancellotta
                     If gs_cpt_dr_lancel And gs_riscpt_dr_lancel(i) > 0 Then
-                        sz(somms(i)) = sz(somms(i)) + gs_riscpt_dr_lancel(i)
-                        nstz(somms(i)) = nstz(somms(i)) + 1
+                        sz(istr(i)) = sz(istr(i)) + gs_riscpt_dr_lancel(i)
+                        nstz(istr(i)) = nstz(istr(i)) + 1
                     Else
-                        sz(somms(i)) = sz(somms(i)) + 0
+                        sz(istr(i)) = sz(istr(i)) + 0
                     End If
                 ' With no correlation chosen the layer collects nothing, so it shows 0.
                 Case DrCorrelCPT.nessun
-                    sz(somms(i)) = sz(somms(i)) + 0
+                    sz(istr(i)) = sz(istr(i)) + 0
                 Case DrCorrelCPT.schmertmann
                     If gs_cpt_dr_schmer And gs_riscpt_dr_schmer(i) > 0 Then
-                        sz(somms(i)) = sz(somms(i)) + gs_riscpt_dr_schmer(i)
-                        nstz(somms(i)) = nstz(somms(i)) + 1
+                        sz(istr(i)) = sz(istr(i)) + gs_riscpt_dr_schmer(i)
+                        nstz(istr(i)) = nstz(istr(i)) + 1
                     Else
-                        sz(somms(i)) = sz(somms(i)) + 0
+                        sz(istr(i)) = sz(istr(i)) + 0
                     End If
             End Select
         Next i
@@ -162,57 +162,57 @@ Partial Public Class Risultati_utente_media
         mris(1, numord) = "Fi [gradi]"
         For i = 0 To gs_numris - 1
 
-            Select Case gs_cpt_fi(somms(i))
+            Select Case gs_cpt_fi(istr(i))
                 Case FiCorrelCPT.caquot
                     If gs_cpt_fi_caquot And gs_riscpt_fi_caquot(i) > 0 Then
-                        sz(somms(i)) = sz(somms(i)) + gs_riscpt_fi_caquot(i)
-                        nstz(somms(i)) = nstz(somms(i)) + 1
+                        sz(istr(i)) = sz(istr(i)) + gs_riscpt_fi_caquot(i)
+                        nstz(istr(i)) = nstz(istr(i)) + 1
                     Else
-                        sz(somms(i)) = sz(somms(i)) + 0
+                        sz(istr(i)) = sz(istr(i)) + 0
                     End If
                 Case FiCorrelCPT.debeer
                     If gs_cpt_fi_debeer And gs_riscpt_fi_debeer(i) > 0 Then
-                        sz(somms(i)) = sz(somms(i)) + gs_riscpt_fi_debeer(i)
-                        nstz(somms(i)) = nstz(somms(i)) + 1
+                        sz(istr(i)) = sz(istr(i)) + gs_riscpt_fi_debeer(i)
+                        nstz(istr(i)) = nstz(istr(i)) + 1
                     Else
-                        sz(somms(i)) = sz(somms(i)) + 0
+                        sz(istr(i)) = sz(istr(i)) + 0
                     End If
                 Case FiCorrelCPT.durmitc
                     If gs_cpt_fi_durmit And gs_riscpt_fi_durmit(i) > 0 Then
-                        sz(somms(i)) = sz(somms(i)) + gs_riscpt_fi_durmit(i)
-                        nstz(somms(i)) = nstz(somms(i)) + 1
+                        sz(istr(i)) = sz(istr(i)) + gs_riscpt_fi_durmit(i)
+                        nstz(istr(i)) = nstz(istr(i)) + 1
                     Else
-                        sz(somms(i)) = sz(somms(i)) + 0
+                        sz(istr(i)) = sz(istr(i)) + 0
                     End If
                 Case FiCorrelCPT.kleven
                     If gs_cpt_fi_kleven And gs_riscpt_fi_kleven(i) > 0 Then
-                        sz(somms(i)) = sz(somms(i)) + gs_riscpt_fi_kleven(i)
-                        nstz(somms(i)) = nstz(somms(i)) + 1
+                        sz(istr(i)) = sz(istr(i)) + gs_riscpt_fi_kleven(i)
+                        nstz(istr(i)) = nstz(istr(i)) + 1
                     Else
-                        sz(somms(i)) = sz(somms(i)) + 0
+                        sz(istr(i)) = sz(istr(i)) + 0
                     End If
                 Case FiCorrelCPT.koppeyan
                     If gs_cpt_fi_koppej And gs_riscpt_fi_koppej(i) > 0 Then
-                        sz(somms(i)) = sz(somms(i)) + gs_riscpt_fi_koppej(i)
-                        nstz(somms(i)) = nstz(somms(i)) + 1
+                        sz(istr(i)) = sz(istr(i)) + gs_riscpt_fi_koppej(i)
+                        nstz(istr(i)) = nstz(istr(i)) + 1
                     Else
-                        sz(somms(i)) = sz(somms(i)) + 0
+                        sz(istr(i)) = sz(istr(i)) + 0
                     End If
                 Case FiCorrelCPT.nessun
-                    sz(somms(i)) = sz(somms(i)) + 0
+                    sz(istr(i)) = sz(istr(i)) + 0
                 Case FiCorrelCPT.robcam
                     If gs_cpt_fi_robcam And gs_riscpt_fi_robcam(i) > 0 Then
-                        sz(somms(i)) = sz(somms(i)) + gs_riscpt_fi_robcam(i)
-                        nstz(somms(i)) = nstz(somms(i)) + 1
+                        sz(istr(i)) = sz(istr(i)) + gs_riscpt_fi_robcam(i)
+                        nstz(istr(i)) = nstz(istr(i)) + 1
                     Else
-                        sz(somms(i)) = sz(somms(i)) + 0
+                        sz(istr(i)) = sz(istr(i)) + 0
                     End If
                 Case FiCorrelCPT.schmer
                     If gs_cpt_fi_schmert And gs_riscpt_fi_schmert(i) > 0 Then
-                        sz(somms(i)) = sz(somms(i)) + gs_riscpt_fi_schmert(i)
-                        nstz(somms(i)) = nstz(somms(i)) + 1
+                        sz(istr(i)) = sz(istr(i)) + gs_riscpt_fi_schmert(i)
+                        nstz(istr(i)) = nstz(istr(i)) + 1
                     Else
-                        sz(somms(i)) = sz(somms(i)) + 0
+                        sz(istr(i)) = sz(istr(i)) + 0
                     End If
             End Select
         Next i
@@ -230,38 +230,38 @@ Partial Public Class Risultati_utente_media
         mris(1, numord) = "E " & umis_tens_scritta
         For i = 0 To gs_numris - 1
 
-            Select Case gs_cpt_e(somms(i))
+            Select Case gs_cpt_e(istr(i))
                 Case ECorrelCPT.jamiol
                     ' Only the minimum is checked for being positive. The reading then contributes
                     ' the midpoint of its range, for example Emin 10 and Emax 20 add 15.
                     If gs_cpt_E_jamiol And gs_riscpt_Emin_jamiol(i) > 0 Then
-                        sz(somms(i)) = sz(somms(i)) + (gs_riscpt_Emin_jamiol(i) + gs_riscpt_Emax_jamiol(i)) / 2
-                        nstz(somms(i)) = nstz(somms(i)) + 1
+                        sz(istr(i)) = sz(istr(i)) + (gs_riscpt_Emin_jamiol(i) + gs_riscpt_Emax_jamiol(i)) / 2
+                        nstz(istr(i)) = nstz(istr(i)) + 1
                     Else
-                        sz(somms(i)) = sz(somms(i)) + 0
+                        sz(istr(i)) = sz(istr(i)) + 0
                     End If
                 Case ECorrelCPT.nessun
-                    sz(somms(i)) = sz(somms(i)) + 0
+                    sz(istr(i)) = sz(istr(i)) + 0
                 Case ECorrelCPT.schmer
                     If gs_cpt_E_schmert And gs_riscpt_E_schmert(i) > 0 Then
-                        sz(somms(i)) = sz(somms(i)) + gs_riscpt_E_schmert(i)
-                        nstz(somms(i)) = nstz(somms(i)) + 1
+                        sz(istr(i)) = sz(istr(i)) + gs_riscpt_E_schmert(i)
+                        nstz(istr(i)) = nstz(istr(i)) + 1
                     Else
-                        sz(somms(i)) = sz(somms(i)) + 0
+                        sz(istr(i)) = sz(istr(i)) + 0
                     End If
                 Case ECorrelCPT.debeer
                     If gs_cpt_E_debeer And gs_riscpt_E_debeer(i) > 0 Then
-                        sz(somms(i)) = sz(somms(i)) + gs_riscpt_E_debeer(i)
-                        nstz(somms(i)) = nstz(somms(i)) + 1
+                        sz(istr(i)) = sz(istr(i)) + gs_riscpt_E_debeer(i)
+                        nstz(istr(i)) = nstz(istr(i)) + 1
                     Else
-                        sz(somms(i)) = sz(somms(i)) + 0
+                        sz(istr(i)) = sz(istr(i)) + 0
                     End If
                 Case ECorrelCPT.bowles
                     If gs_cpt_E_bowles And gs_riscpt_Emin_bowles(i) > 0 Then
-                        sz(somms(i)) = sz(somms(i)) + (gs_riscpt_Emin_bowles(i) + gs_riscpt_Emax_bowles(i)) / 2
-                        nstz(somms(i)) = nstz(somms(i)) + 1
+                        sz(istr(i)) = sz(istr(i)) + (gs_riscpt_Emin_bowles(i) + gs_riscpt_Emax_bowles(i)) / 2
+                        nstz(istr(i)) = nstz(istr(i)) + 1
                     Else
-                        sz(somms(i)) = sz(somms(i)) + 0
+                        sz(istr(i)) = sz(istr(i)) + 0
                     End If
             End Select
         Next i
@@ -280,22 +280,22 @@ Partial Public Class Risultati_utente_media
         mris(1, numord) = "G " & umis_tens_scritta
         For i = 0 To gs_numris - 1
 
-            Select Case gs_cpt_g(somms(i))
+            Select Case gs_cpt_g(istr(i))
                 Case GCorrelCPT.imatom
                     If gs_cpt_G_imatom And gs_riscpt_G_imatom(i) > 0 Then
-                        sz(somms(i)) = sz(somms(i)) + gs_riscpt_G_imatom(i)
-                        nstz(somms(i)) = nstz(somms(i)) + 1
+                        sz(istr(i)) = sz(istr(i)) + gs_riscpt_G_imatom(i)
+                        nstz(istr(i)) = nstz(istr(i)) + 1
                     Else
-                        sz(somms(i)) = sz(somms(i)) + 0
+                        sz(istr(i)) = sz(istr(i)) + 0
                     End If
                 Case GCorrelCPT.nessun
-                    sz(somms(i)) = sz(somms(i)) + 0
+                    sz(istr(i)) = sz(istr(i)) + 0
                 Case GCorrelCPT.mayrix
                     If gs_cpt_G_mayrix And gs_riscpt_G_mayrix(i) > 0 Then
-                        sz(somms(i)) = sz(somms(i)) + gs_riscpt_G_mayrix(i)
-                        nstz(somms(i)) = nstz(somms(i)) + 1
+                        sz(istr(i)) = sz(istr(i)) + gs_riscpt_G_mayrix(i)
+                        nstz(istr(i)) = nstz(istr(i)) + 1
                     Else
-                        sz(somms(i)) = sz(somms(i)) + 0
+                        sz(istr(i)) = sz(istr(i)) + 0
                     End If
             End Select
         Next i
@@ -313,31 +313,31 @@ Partial Public Class Risultati_utente_media
         mris(1, numord) = "Su " & umis_tens_scritta
         For i = 0 To gs_numris - 1
 
-            Select Case gs_cpt_su(somms(i))
+            Select Case gs_cpt_su(istr(i))
                 Case SuCorrelCPT.levbal
                     ' As with E, a ranged Su result adds the midpoint of its minimum and maximum,
                     ' gated only on the minimum being positive.
                     If gs_cpt_Su_levbal And gs_riscpt_Sumin_levbal(i) > 0 Then
-                        sz(somms(i)) = sz(somms(i)) + (gs_riscpt_Sumin_levbal(i) + gs_riscpt_Sumax_levbal(i)) / 2
-                        nstz(somms(i)) = nstz(somms(i)) + 1
+                        sz(istr(i)) = sz(istr(i)) + (gs_riscpt_Sumin_levbal(i) + gs_riscpt_Sumax_levbal(i)) / 2
+                        nstz(istr(i)) = nstz(istr(i)) + 1
                     Else
-                        sz(somms(i)) = sz(somms(i)) + 0
+                        sz(istr(i)) = sz(istr(i)) + 0
                     End If
                 Case SuCorrelCPT.nessun
-                    sz(somms(i)) = sz(somms(i)) + 0
+                    sz(istr(i)) = sz(istr(i)) + 0
                 Case SuCorrelCPT.racagi
                     If gs_cpt_su_agi77 And gs_riscpt_Sumin_agi77(i) > 0 Then
-                        sz(somms(i)) = sz(somms(i)) + (gs_riscpt_Sumin_agi77(i) + gs_riscpt_Sumax_agi77(i)) / 2
-                        nstz(somms(i)) = nstz(somms(i)) + 1
+                        sz(istr(i)) = sz(istr(i)) + (gs_riscpt_Sumin_agi77(i) + gs_riscpt_Sumax_agi77(i)) / 2
+                        nstz(istr(i)) = nstz(istr(i)) + 1
                     Else
-                        sz(somms(i)) = sz(somms(i)) + 0
+                        sz(istr(i)) = sz(istr(i)) + 0
                     End If
                 Case SuCorrelCPT.lumeid
                     If gs_cpt_su_lumeid And gs_riscpt_Su_lumeid(i) > 0 Then
-                        sz(somms(i)) = sz(somms(i)) + gs_riscpt_Su_lumeid(i)
-                        nstz(somms(i)) = nstz(somms(i)) + 1
+                        sz(istr(i)) = sz(istr(i)) + gs_riscpt_Su_lumeid(i)
+                        nstz(istr(i)) = nstz(istr(i)) + 1
                     Else
-                        sz(somms(i)) = sz(somms(i)) + 0
+                        sz(istr(i)) = sz(istr(i)) + 0
                     End If
             End Select
         Next i
@@ -355,23 +355,23 @@ Partial Public Class Risultati_utente_media
         mris(1, numord) = "M " & umis_tens_scritta
         For i = 0 To gs_numris - 1
 
-            Select Case gs_cpt_m(somms(i))
+            Select Case gs_cpt_m(istr(i))
                 Case MCorrelCPT.lumchr
                     If gs_cpt_M_lumnchri And gs_riscpt_M_lumnchri(i) > 0 Then
-                        sz(somms(i)) = sz(somms(i)) + gs_riscpt_M_lumnchri(i)
-                        nstz(somms(i)) = nstz(somms(i)) + 1
+                        sz(istr(i)) = sz(istr(i)) + gs_riscpt_M_lumnchri(i)
+                        nstz(istr(i)) = nstz(istr(i)) + 1
                     Else
-                        sz(somms(i)) = sz(somms(i)) + 0
+                        sz(istr(i)) = sz(istr(i)) + 0
                     End If
                 Case MCorrelCPT.mitgar
                     If gs_cpt_M_mitgard And gs_riscpt_M_mitgard(i) > 0 Then
-                        sz(somms(i)) = sz(somms(i)) + gs_riscpt_M_mitgard(i)
-                        nstz(somms(i)) = nstz(somms(i)) + 1
+                        sz(istr(i)) = sz(istr(i)) + gs_riscpt_M_mitgard(i)
+                        nstz(istr(i)) = nstz(istr(i)) + 1
                     Else
-                        sz(somms(i)) = sz(somms(i)) + 0
+                        sz(istr(i)) = sz(istr(i)) + 0
                     End If
                 Case MCorrelCPT.nessun
-                    sz(somms(i)) = sz(somms(i)) + 0
+                    sz(istr(i)) = sz(istr(i)) + 0
             End Select
         Next i
         For i = 0 To gs_nrostr - 1
@@ -388,22 +388,22 @@ Partial Public Class Risultati_utente_media
         mris(1, numord) = "OCR" & " [-]"
         For i = 0 To gs_numris - 1
 
-            Select Case gs_cpt_ocr(somms(i))
+            Select Case gs_cpt_ocr(istr(i))
                 Case OCRCorrelCPT.mayhol
                     If gs_cpt_ocr_mayhol And gs_riscpt_ocr_mayhol(i) > 0 Then
-                        sz(somms(i)) = sz(somms(i)) + gs_riscpt_ocr_mayhol(i)
-                        nstz(somms(i)) = nstz(somms(i)) + 1
+                        sz(istr(i)) = sz(istr(i)) + gs_riscpt_ocr_mayhol(i)
+                        nstz(istr(i)) = nstz(istr(i)) + 1
                     Else
-                        sz(somms(i)) = sz(somms(i)) + 0
+                        sz(istr(i)) = sz(istr(i)) + 0
                     End If
                 Case OCRCorrelCPT.nessun
-                    sz(somms(i)) = sz(somms(i)) + 0
+                    sz(istr(i)) = sz(istr(i)) + 0
                 Case OCRCorrelCPT.sully
                     If gs_cpt_ocr_sully And gs_riscpt_ocr_sully(i) > 0 Then
-                        sz(somms(i)) = sz(somms(i)) + gs_riscpt_ocr_sully(i)
-                        nstz(somms(i)) = nstz(somms(i)) + 1
+                        sz(istr(i)) = sz(istr(i)) + gs_riscpt_ocr_sully(i)
+                        nstz(istr(i)) = nstz(istr(i)) + 1
                     Else
-                        sz(somms(i)) = sz(somms(i)) + 0
+                        sz(istr(i)) = sz(istr(i)) + 0
                     End If
             End Select
         Next i
@@ -421,16 +421,16 @@ Partial Public Class Risultati_utente_media
         mris(1, numord) = "k0" & " [-]"
         For i = 0 To gs_numris - 1
 
-            Select Case gs_cpt_k0(somms(i))
+            Select Case gs_cpt_k0(istr(i))
                 Case KoCorrelCPT.kulmay
                     If gs_cpt_k0_kulmay And gs_riscpt_k0_kulmay(i) > 0 Then
-                        sz(somms(i)) = sz(somms(i)) + gs_riscpt_k0_kulmay(i)
-                        nstz(somms(i)) = nstz(somms(i)) + 1
+                        sz(istr(i)) = sz(istr(i)) + gs_riscpt_k0_kulmay(i)
+                        nstz(istr(i)) = nstz(istr(i)) + 1
                     Else
-                        sz(somms(i)) = sz(somms(i)) + 0
+                        sz(istr(i)) = sz(istr(i)) + 0
                     End If
                 Case KoCorrelCPT.nessun
-                    sz(somms(i)) = sz(somms(i)) + 0
+                    sz(istr(i)) = sz(istr(i)) + 0
             End Select
         Next i
         For i = 0 To gs_nrostr - 1
