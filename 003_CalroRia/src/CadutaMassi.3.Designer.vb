@@ -1,4 +1,0 @@
-Partial Class CadutaMassi
-    Inherits System.Windows.Forms.Form
-
-End Class
