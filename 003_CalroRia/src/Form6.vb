@@ -237,40 +237,40 @@ Public Class Form6
             tgdis = False
         End If
 
-        Dim str1 As String
-        Dim num1 As Double
+        Dim nome As String
+        Dim valore As Double
         Dim indice As Integer
 
         If e.Column.ColumnName = "Nome piano" Then
-            str1 = e.ProposedValue.ToString
+            nome = e.ProposedValue.ToString
             ' Indici is 1-based and the g_ arrays are 0-based, hence indice - 1.
             indice = e.Row("Indici")
-            If str1.Length = 0 Then
+            If nome.Length = 0 Then
                 e.Row.SetColumnError(e.Column.ColumnName, "il nome non può essere nullo")
             Else
                 e.Row.ClearErrors()
-                g_nome(indice - 1) = str1
+                g_nome(indice - 1) = nome
             End If
         End If
 
         If e.Column.ColumnName = "Dip" Then
-            num1 = e.ProposedValue
+            valore = e.ProposedValue
             indice = e.Row("Indici")
-            If num1 < 0 Or num1 > 90 Then
+            If valore < 0 Or valore > 90 Then
                 e.Row.SetColumnError(e.Column.ColumnName, "il valore deve essere compreso tra 0° e 90°")
             Else
                 e.Row.ClearErrors()
-                g_dip(indice - 1) = num1
+                g_dip(indice - 1) = valore
             End If
         End If
         If e.Column.ColumnName = "Dip-dir" Then
-            num1 = e.ProposedValue
+            valore = e.ProposedValue
             indice = e.Row("Indici")
-            If num1 < 0 Or num1 > 360 Then
+            If valore < 0 Or valore > 360 Then
                 e.Row.SetColumnError(e.Column.ColumnName, "il valore deve essere compreso tra 0° e 360°")
             Else
                 e.Row.ClearErrors()
-                g_dipdir(indice - 1) = num1
+                g_dipdir(indice - 1) = valore
             End If
         End If
 
