@@ -18,7 +18,7 @@ Public Class classif_SeG
         InitializeComponent()
 
         ' Aggiungere le eventuali istruzioni di inizializzazione dopo la chiamata a InitializeComponent().
-        MideVan.WGui.ScalaFontDpi(CType(Me, Windows.Forms.Control), 96)
+        MideVan.WGui.ScalaFontDpi(Me, 96)
 
     End Sub
 
