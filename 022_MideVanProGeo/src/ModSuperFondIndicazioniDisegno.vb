@@ -43,7 +43,7 @@ Public Class ModSuperFondIndicazioniDisegno
     ''' </summary>
     Public Sub New(ByVal id As ModSuperFondIndicazioniDisegno)
         '
-        MyBase.New(CType(id, Model.IndicazioniDisegno))
+        MyBase.New(id)
         '
         m_dsp = id.m_dsp
         m_icnd = id.m_icnd
