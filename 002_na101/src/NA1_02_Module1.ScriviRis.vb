@@ -14,11 +14,11 @@ Partial Module NA1_02_Module1
 
         ' Holds the header at index 0 plus the geometric check entries. Together the two filler
         ' calls must not write past index 10.
-        Dim strs(10) As String
+        Dim strs(NA1_30_VER_MAXCONTROLLIGEOMETRICI) As String
         ' Rows are sextet indices 0..3700 and columns are bolt or point indices 0..5.
         ' NA1_32_sol(0).Numero must not exceed 3701, and no check loop may use more than six
         ' points. The gussets already use all six columns.
-        Dim MatrNStampa(3700, 5) As Integer
+        Dim MatrNStampa(NA1_30_MAXSOL, 5) As Integer
         Dim inizio As Integer
         Dim It As Integer
         Dim selezionato As Integer
