@@ -90,8 +90,7 @@ Public Class BU3_dati  'multiplo
     Public Function Anom_(Optional ByVal puntip As Integer = -1) As Double
         ' dianom_ is in mm, so multiplying by 0.1 gives cm and the area comes out in cm², like
         ' Ares_.
-        Dim Ris1 As Double = na101.VarBan.VarieBanali.areaCerchio_(dianom_(puntip) * 0.1)
-        Return Ris1
+        Return na101.VarBan.VarieBanali.areaCerchio_(dianom_(puntip) * 0.1)
     End Function
     ''' <summary>
     ''' Spanner width in mm; for indices above 21 it is A_Esse.

@@ -230,24 +230,18 @@ Module MA1_modulo
     End Function
     '
     Public Function MA4_acc_sal_res_gol_eff_(ByVal spessore As Double, Optional ByVal tipo As Integer = -1, Optional ByVal dtb As Integer = 0) As Double
-        Dim r As Double
         ' Example: tipo 1, thickness 20: 4300 / (0.85 * 1.25) = 4300 / 1.0625, about 4047.06.
-        r = MA4_acc_ftk_eff_(spessore, tipo, dtb) / (MA4_acc_sal_beta0_(tipo, dtb) * MA4_gammaM2_())
-        Return r
+        Return MA4_acc_ftk_eff_(spessore, tipo, dtb) / (MA4_acc_sal_beta0_(tipo, dtb) * MA4_gammaM2_())
     End Function
     '
     Public Function MA4_acc_sal_res_gol_rib_1_(ByVal spessore As Double, Optional ByVal tipo As Integer = -1, Optional ByVal dtb As Integer = 0) As Double
-        Dim r As Double
         ' Example: tipo 1, thickness 20: 2750 * 0.7 = 1925.
-        r = MA4_acc_fyk_eff_(spessore, tipo, dtb) * MA4_acc_sal_beta1_(tipo, dtb)
-        Return r
+        Return MA4_acc_fyk_eff_(spessore, tipo, dtb) * MA4_acc_sal_beta1_(tipo, dtb)
     End Function
     '
     Public Function MA4_acc_sal_res_gol_rib_2_(ByVal spessore As Double, Optional ByVal tipo As Integer = -1, Optional ByVal dtb As Integer = 0) As Double
-        Dim r As Double
         ' Example: tipo 1, thickness 20: 2750 * 0.85 = 2337.5.
-        r = MA4_acc_fyk_eff_(spessore, tipo, dtb) * MA4_acc_sal_beta2_(tipo, dtb)
-        Return r
+        Return MA4_acc_fyk_eff_(spessore, tipo, dtb) * MA4_acc_sal_beta2_(tipo, dtb)
     End Function
     '
     Public Function MA4_acc_ftk_mag_(Optional ByVal tipo As Integer = -1, Optional ByVal dtb As Integer = 0) As Double

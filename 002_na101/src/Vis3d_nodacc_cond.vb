@@ -144,10 +144,7 @@ Module Vis3d_nodacc_cond
     ''' The path is rebuilt on each call from the temp folder and the ini file name.
     ''' </summary>
     Public Function vis3d_na_50_nomefile_() As String
-        Dim Ris As String
-        '
-        Ris = ge2_dir.dirTem & "\" & ge2_INIFILE & VIS3D_NA_VIS3D_ESTENSIONENOME
-        Return Ris
+        Return ge2_dir.dirTem & "\" & ge2_INIFILE & VIS3D_NA_VIS3D_ESTENSIONENOME
     End Function
 
     '

@@ -159,9 +159,7 @@ Module VettoriSpazio_cond
     ''' <returns>modulo del vettore t</returns>
     ''' <remarks>il vettore nullo ha lunghezza 0.</remarks>
     Function modulo_vettore_spazio_(ByVal t() As Double) As Double
-        Dim r_ris As Double
-        r_ris = Sqrt(t(0) * t(0) + t(1) * t(1) + t(2) * t(2))
-        Return r_ris
+        Return Sqrt(t(0) * t(0) + t(1) * t(1) + t(2) * t(2))
     End Function
 
     ''' <summary>
