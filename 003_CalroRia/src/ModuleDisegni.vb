@@ -15,8 +15,7 @@ Module ModuleDisegni
         ' GetManifestResourceStream returns Nothing when no resource matches. The stream is left
         ' open because GDI+ needs it for the whole lifetime of the Image.
         Dim stream As Stream = assembly.GetManifestResourceStream(nomerisorsa)
-        Dim img As Image = Image.FromStream(stream, True)
-        Return img
+        Return Image.FromStream(stream, True)
     End Function
 
     Public Function LogoOmnia() As System.Drawing.Image
@@ -24,8 +23,7 @@ Module ModuleDisegni
         Dim nomerisorsa As String = "CalroRia.LogoMideVan.jpg"
         ' Same loading rules as ImmagineSfondo, for the large logo.
         Dim stream As Stream = assembly.GetManifestResourceStream(nomerisorsa)
-        Dim img As Image = Image.FromStream(stream, True)
-        Return img
+        Return Image.FromStream(stream, True)
     End Function
 
     Public Function LogoOmniaPiccolo() As System.Drawing.Image
@@ -33,8 +31,7 @@ Module ModuleDisegni
         Dim nomerisorsa As String = "CalroRia.LogoMideVan3.jpg"
         ' Same loading rules as ImmagineSfondo, for the small logo.
         Dim stream As Stream = assembly.GetManifestResourceStream(nomerisorsa)
-        Dim img As Image = Image.FromStream(stream, True)
-        Return img
+        Return Image.FromStream(stream, True)
     End Function
 
 
