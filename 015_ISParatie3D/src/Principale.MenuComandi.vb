@@ -104,7 +104,7 @@ Partial Public Class Principale
         End If
     End Sub
 
-    Private Sub cb_fal_tr_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cb_tir.CheckedChanged
+    Private Sub cb_tir_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cb_tir.CheckedChanged
         If event_off = False Then
             Ridisegna3D(cb_step.SelectedIndex)
         End If
@@ -206,7 +206,7 @@ Partial Public Class Principale
         End If
     End Sub
 
-    Private Sub rb_esc_com_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rb_esc_nor.CheckedChanged
+    Private Sub rb_esc_nor_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rb_esc_nor.CheckedChanged
         If event_off = False Then
             Ridisegna3D(cb_step.SelectedIndex)
         End If
@@ -218,7 +218,7 @@ Partial Public Class Principale
         End If
     End Sub
 
-    Private Sub RadioButton1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rb_esc_com.CheckedChanged
+    Private Sub rb_esc_com_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rb_esc_com.CheckedChanged
         If event_off = False Then
             Ridisegna3D(cb_step.SelectedIndex)
         End If
