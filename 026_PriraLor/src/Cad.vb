@@ -84,7 +84,7 @@ Friend Class CmdSelezioneRuota
       m_p0 = e.TrappolaPuntoReale
       ' Anchors ImpostaCadTrappola at the centre for the next clicks.
       m_f.ImpostaCadTrappola(True, m_p0, True)
-      CType(info, MideVan.IAppCmdRichieste).RichiediDato(Nome, "Inserire secondo punto.")
+      info.RichiediDato(Nome, "Inserire secondo punto.")
       Return Risposta.DatoPronto
     ElseIf Passo = 1 Then
       m_p1 = e.TrappolaPuntoReale
@@ -93,7 +93,7 @@ Friend Class CmdSelezioneRuota
       If m_p1 = m_p0 Then Return Risposta.DatoNonValido
 
       m_f.ImpostaCadTrappola(True, m_p1, True)
-      CType(info, MideVan.IAppCmdRichieste).RichiediDato(Nome, "Inserire terzo punto.")
+      info.RichiediDato(Nome, "Inserire terzo punto.")
       Return Risposta.DatoPronto
     Else
       m_p2 = e.TrappolaPuntoReale
@@ -201,7 +201,7 @@ Friend Class CmdSelezioneCopia
     If Passo = 0 Then
       m_p0 = e.TrappolaPuntoReale
       m_f.ImpostaCadTrappola(True, m_p0, True)
-      CType(info, MideVan.IAppCmdRichieste).RichiediDato(Nome, "Inserire secondo punto.")
+      info.RichiediDato(Nome, "Inserire secondo punto.")
       Return Risposta.DatoPronto
     Else
       m_p1 = e.TrappolaPuntoReale
