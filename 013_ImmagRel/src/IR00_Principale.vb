@@ -182,7 +182,7 @@ Public Class IR00_Principale
         If ritorno = 0 Then Exit Sub
 
         'aggiorna numero immagini
-        ritorno = incrIndice_(IR02_Module1.out_numeroimmagini, 50, "immagini per relazione", 1, 0)
+        ritorno = incrIndice_(IR02_Module1.out_numeroimmagini, IR02_Module1.IR30_NROIMMAGINIMAX, "immagini per relazione", 1, 0)
         If ritorno = 0 Then Exit Sub
 
         'aggiorna elenco nomi file e date in entrata
@@ -199,7 +199,7 @@ Public Class IR00_Principale
 
         Dim indice, cont, contcampi As Integer
         Dim itrovatotutti As Integer
-        Dim trovato(50) As Integer
+        Dim trovato(IR02_Module1.IR30_NROIMMAGINIMAX) As Integer
 
         itrovatotutti = 0
         ritorno = 1
