@@ -90,10 +90,10 @@ Partial Public Class L00_principale
         l10_reset_database()
 
         'sistema struttura ELEF
-        l10_fil_aprifile(gest.Gestionale.ge2_dir.dirlav & "\le_pannello.lgn", Risultato)
+        l10_fil_aprifile(gest.Gestionale.ge2_dir.dirlav & "\" & L30_nomefile, Risultato)
         ' The material list in the custom folder is opened only when le_pannello.lgn could not be
         ' read (Risultato = 0).
-        If Risultato = 0 Then Call l10_fil_mat_aprifile(gest.Gestionale.ge2_dir.dirCus & "\le_material.tx1", Risultato)
+        If Risultato = 0 Then Call l10_fil_mat_aprifile(gest.Gestionale.ge2_dir.dirCus & "\" & L30_mat_nomfil, Risultato)
 
 
         ' The panel is fully rebuilt here before any 3D data is read. The same call with all zeros

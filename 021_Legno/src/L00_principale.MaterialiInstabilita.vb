@@ -748,12 +748,12 @@ Partial Public Class L00_principale
     ''' SalvaCus_c is checked.
     ''' </summary>
     Sub f10_pnn2_salvaimpostazioni(ByRef ritorno As Integer)
-        l10_fil_salvafile(gest.Gestionale.ge2_dir.dirlav & "\" & "le_pannello.lgn", ritorno)
+        l10_fil_salvafile(gest.Gestionale.ge2_dir.dirlav & "\" & L30_nomefile, ritorno)
         If ritorno = 0 Then
             Exit Sub
         End If
         If SalvaCus_c.Checked Then
-            l10_fil_mat_salvafile(gest.Gestionale.ge2_dir.dirCus & "\" & "le_material.tx1", ritorno)
+            l10_fil_mat_salvafile(gest.Gestionale.ge2_dir.dirCus & "\" & L30_mat_nomfil, ritorno)
         End If
     End Sub
     
