@@ -96,7 +96,7 @@ Public Class Form6
         Me.Close()
     End Sub
 
-    Private Sub Panel1_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles p_piani.Paint
+    Private Sub p_piani_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles p_piani.Paint
         Dim ncol_selezionato As Integer = CtrGri_Giaciture.GriSelCol
         Dim raggio As Integer
         Dim nriga_selezionato As Integer = CtrGri_Giaciture.GriSelRig
@@ -116,7 +116,7 @@ Public Class Form6
         End If
     End Sub
 
-    Private Sub Panel1_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles p_piani.MouseMove
+    Private Sub p_piani_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles p_piani.MouseMove
         Dim raggio As Integer
         Dim rett As Rectangle = p_piani.ClientRectangle
         Dim x0, y0 As Integer
@@ -127,11 +127,11 @@ Public Class Form6
         ToolTip1.SetToolTip(p_piani, msg)
     End Sub
 
-    Private Sub Panel1_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles p_piani.MouseLeave
+    Private Sub p_piani_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles p_piani.MouseLeave
         ToolTip1.SetToolTip(p_piani, "")
     End Sub
 
-    Private Sub Panel1_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles p_piani.Resize
+    Private Sub p_piani_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles p_piani.Resize
         p_piani.Invalidate()
     End Sub
 
@@ -187,7 +187,7 @@ Public Class Form6
         Ridisegna()
     End Sub
 
-    Private Sub Panel2_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles p_poli.Paint
+    Private Sub p_poli_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles p_poli.Paint
         Dim ncol_selezionato As Integer = CtrGri_Giaciture.GriSelCol
         Dim raggio As Integer
         Dim nriga_selezionato As Integer = CtrGri_Giaciture.GriSelRig
@@ -202,7 +202,7 @@ Public Class Form6
         End If
     End Sub
 
-    Private Sub Panel2_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles p_poli.MouseMove
+    Private Sub p_poli_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles p_poli.MouseMove
         Dim raggio As Integer
         Dim rett As Rectangle = p_poli.ClientRectangle
         Dim x0, y0 As Integer
@@ -530,11 +530,11 @@ Public Class Form6
         p_markland.Invalidate()
     End Sub
 
-    Private Sub Panel7_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles p_markland.MouseLeave
+    Private Sub p_markland_MouseLeave(ByVal sender As Object, ByVal e As System.EventArgs) Handles p_markland.MouseLeave
         ToolTip1.SetToolTip(p_markland, "")
     End Sub
 
-    Private Sub Panel7_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles p_markland.MouseMove
+    Private Sub p_markland_MouseMove(ByVal sender As Object, ByVal e As System.Windows.Forms.MouseEventArgs) Handles p_markland.MouseMove
         Dim raggio As Integer
         Dim rett As Rectangle = p_markland.ClientRectangle
         Dim x0, y0 As Integer
@@ -543,7 +543,7 @@ Public Class Form6
         ToolTip1.SetToolTip(p_markland, msg)
     End Sub
 
-    Private Sub Panel7_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles p_markland.Paint
+    Private Sub p_markland_Paint(ByVal sender As Object, ByVal e As System.Windows.Forms.PaintEventArgs) Handles p_markland.Paint
         Dim ncol_selezionato As Integer = CtrGri_Giaciture.GriSelCol
         Dim raggio As Integer
         Dim nriga_selezionato As Integer = CtrGri_Giaciture.GriSelRig
@@ -608,7 +608,7 @@ Public Class Form6
         End If
     End Sub
 
-    Private Sub Panel7_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles p_markland.Resize
+    Private Sub p_markland_Resize(ByVal sender As Object, ByVal e As System.EventArgs) Handles p_markland.Resize
         p_markland.Invalidate()
     End Sub
 
@@ -780,7 +780,7 @@ Public Class Form6
         g_dp.ProgSalvaRelazione(SaveFileDialog1, AddressOf CreaRelazioneMarkland, True, True, String.Empty)
     End Sub
 
-    Private Sub ComboBox2_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cm_test.SelectedIndexChanged
+    Private Sub cm_test_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cm_test.SelectedIndexChanged
         c_markl_dip1.NumValore = g_dip_markI_1(cm_test.SelectedIndex)
         c_markl_dipdir1.NumValore = g_dipdir_markI_1(cm_test.SelectedIndex)
         c_markl_dip2.NumValore = g_dip_markI_2(cm_test.SelectedIndex)
@@ -821,7 +821,7 @@ Public Class Form6
     Private Sub AggiornaMarkland(ByVal ind As Integer)
         ind = Math.Max(0, ind)
         ' After Clear, SelectedIndex is -1, so setting it below always fires
-        ' ComboBox2_SelectedIndexChanged. That handler loads the same five controls that are set
+        ' cm_test_SelectedIndexChanged. That handler loads the same five controls that are set
         ' again here.
         cm_test.Items.Clear()
         cm_test.BeginUpdate()
