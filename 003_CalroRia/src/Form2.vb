@@ -17,7 +17,7 @@ Public Class Form2
     ''' summary. The rebuild runs whether the window returned OK or not, so anything it stored
     ''' before being cancelled still shows up.
     ''' </summary>
-    Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_RMR.Click
+    Private Sub bt_RMR_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_RMR.Click
         Dim Form As New Form3
         Dim Sb As New System.Text.StringBuilder
         ' ShowDialog blocks until the input window closes, so the summary below reads the results
@@ -32,7 +32,7 @@ Public Class Form2
         TestoRisultatiClassificazione()
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_Q.Click
+    Private Sub bt_Q_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_Q.Click
         Dim Form As New Form4
         If Form.ShowDialog(Me) = DialogResult.OK Then
             Dim Sb As New System.Text.StringBuilder
@@ -43,7 +43,7 @@ Public Class Form2
         TestoRisultatiClassificazione()
     End Sub
 
-    Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_GSI.Click
+    Private Sub bt_GSI_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_GSI.Click
         Dim Form As New Form5
         Dim Sb As New System.Text.StringBuilder
         If Form.ShowDialog(Me) = DialogResult.OK Then
@@ -553,7 +553,7 @@ Public Class Form2
         TestoRisultatiClassificazione()
     End Sub
 
-    Private Sub rb_rob_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_rob.Click
+    Private Sub bt_rob_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_rob.Click
         ' The summary's Robertson section depends on rob_CoePhi as left by this window.
         Dim Form = New classif_ROBERTSON
         If Form.ShowDialog(Me) = DialogResult.OK Then
@@ -588,7 +588,7 @@ Public Class Form2
     ''' <summary>
     ''' Hidden by default. The summary has no Sing e Goel section either.
     ''' </summary>
-    Private Sub rb_SeG_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles bt_SeG.Click
+    Private Sub bt_SeG_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles bt_SeG.Click
         Dim form As New classif_SeG
         If form.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
 
@@ -603,7 +603,7 @@ Public Class Form2
     ''' <summary>
     ''' Hidden by default. The summary has no Bieniawsky e Romana section.
     ''' </summary>
-    Private Sub rb_BeR_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles bt_BeR.Click
+    Private Sub bt_BeR_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles bt_BeR.Click
         Dim form As New classif_BeR
         If form.ShowDialog(Me) = Windows.Forms.DialogResult.OK Then
 
@@ -615,11 +615,11 @@ Public Class Form2
 
     End Sub
 
-    Private Sub rb_SeG_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles bt_SeG.MouseEnter
+    Private Sub bt_SeG_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles bt_SeG.MouseEnter
         ColoreTastiClass(10)
     End Sub
 
-    Private Sub rb_BeR_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles bt_BeR.MouseEnter
+    Private Sub bt_BeR_MouseEnter(ByVal sender As Object, ByVal e As System.EventArgs) Handles bt_BeR.MouseEnter
         ColoreTastiClass(11)
     End Sub
 
