@@ -640,27 +640,27 @@ Public Class classif_SEN
 
     End Sub
 
-    Private Sub rb_A6_1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rb_A6_1_1.CheckedChanged
+    Private Sub rb_A6_1_1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rb_A6_1_1.CheckedChanged
 
         ColoriRb()
     End Sub
 
-    Private Sub rb_A6_2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rb_A6_1_2.CheckedChanged
+    Private Sub rb_A6_1_2_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rb_A6_1_2.CheckedChanged
 
         ColoriRb()
     End Sub
 
-    Private Sub rb_A6_3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rb_A6_1_3.CheckedChanged
+    Private Sub rb_A6_1_3_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rb_A6_1_3.CheckedChanged
 
         ColoriRb()
 
     End Sub
 
-    Private Sub rb_A6_4_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rb_A6_1_4.CheckedChanged
+    Private Sub rb_A6_1_4_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rb_A6_1_4.CheckedChanged
 
         ColoriRb()
     End Sub
-    Private Sub rb_A6_5_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rb_A6_1_5.CheckedChanged
+    Private Sub rb_A6_1_5_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rb_A6_1_5.CheckedChanged
 
         ColoriRb()
     End Sub
@@ -702,7 +702,7 @@ Public Class classif_SEN
         Me.Close()
     End Sub
 
-    Private Sub RadioButton1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rb_A1_K.CheckedChanged
+    Private Sub rb_A1_K_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles rb_A1_K.CheckedChanged
         AggiornaRbA1()
     End Sub
 
