@@ -2,12 +2,12 @@ Partial Public Class finPar
     Inherits System.Windows.Forms.UserControl
 
     '---------------------------------------------------------------------------------------------
-    'nomeevento: LinkLabel1_LinkClicked    (titolo)
+    'nomeevento: titolo_c_LinkClicked    (titolo)
     'inputs:     sender as object  evento as linklabelLinkClickedeventarg
     'outputs:    sender as object  evento as linklabelLinkClickedeventarg
     'do:         click sul link
     '---------------------------------------------------------------------------------------------
-    Private Sub LinkLabel1_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles titolo_c.LinkClicked
+    Private Sub titolo_c_LinkClicked(ByVal sender As System.Object, ByVal e As System.Windows.Forms.LinkLabelLinkClickedEventArgs) Handles titolo_c.LinkClicked
         Dim risp, posme0_, posme1_ As Integer
         Call nodoAttivo(posme0_, posme1_)
         ' posme1_ = -1 means the main folder is active. The title then only shows its name and no
