@@ -953,7 +953,7 @@ Partial Public Class CadForm
 
   End Sub
 
-  Private Sub c_cm_quota_all_Click(ByVal sender As System.Object, _
+  Private Sub c_tool_quota_all_Click(ByVal sender As System.Object, _
                                    ByVal e As System.EventArgs) Handles c_tool_quota_all.Click
 
     If (m_eventoff) Then Exit Sub
@@ -964,7 +964,7 @@ Partial Public Class CadForm
     c_tool_quota.Image = c_tool_quota_all.Image
   End Sub
 
-  Private Sub c_cm_quota_ori_Click(ByVal sender As System.Object, _
+  Private Sub c_tool_quota_ori_Click(ByVal sender As System.Object, _
                                    ByVal e As System.EventArgs) Handles c_tool_quota_ori.Click
 
     If (m_eventoff) Then Exit Sub
@@ -973,7 +973,7 @@ Partial Public Class CadForm
     c_tool_quota.Image = c_tool_quota_ori.Image
   End Sub
 
-  Private Sub c_cm_quota_ver_Click(ByVal sender As System.Object, _
+  Private Sub c_tool_quota_ver_Click(ByVal sender As System.Object, _
                                    ByVal e As System.EventArgs) Handles c_tool_quota_ver.Click
 
     If (m_eventoff) Then Exit Sub
