@@ -1760,7 +1760,7 @@ namespace MideVan
         {
             // The default tolerance is float.Epsilon widened to double, so only vertices that are
             // collinear to the last bit are removed.
-            EliminaVerticiAllineati(1.401298464324817E-45d);
+            EliminaVerticiAllineati(float.Epsilon);
         }
 
         /// <summary>
