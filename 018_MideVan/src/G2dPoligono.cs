@@ -1012,10 +1012,9 @@ namespace MideVan
         /// <remarks></remarks>
         public G2dPunto Baricentro()
         {
-            double a;
             G2dPunto c = default(G2dPunto);
             // Only the centroid is returned. The area value produced by the same call is not used.
-            a = G2d.CentroidePoli(m_v, NumVertici, ref c);
+            G2d.CentroidePoli(m_v, NumVertici, ref c);
             return c;
         }
 
