@@ -1050,13 +1050,13 @@ namespace MideVan
         /// <remarks></remarks>
         public bool Contiene(G2dPunto p)
         {
-            bool scult;
+            bool antior;
             // The sign of PuntoInPoli is read against the orientation. Inside means a positive
             // result for a counterclockwise polygon or a negative one for a clockwise polygon.
-            int lcplg = G2d.PuntoInPoli(m_v, NumVertici, p);
-            scult = Antiorario;
-            if (lcplg > 0 && scult ||
-                lcplg < 0 && !scult)
+            int pos = G2d.PuntoInPoli(m_v, NumVertici, p);
+            antior = Antiorario;
+            if (pos > 0 && antior ||
+                pos < 0 && !antior)
                 return true;
             return false;
         }
@@ -1380,7 +1380,7 @@ namespace MideVan
         /// </remarks>
         public G2dPolilinea Apri(G2dPunto pr, G2dVettore vr)
         {
-            int n, current_index;
+            int n, imin;
             G2dPunto p0 = default(G2dPunto), p1 = default(G2dPunto);
             double dd, dmin;
 
@@ -1409,7 +1409,7 @@ namespace MideVan
                 }
             }
 
-            current_index = 0;
+            imin = 0;
             if (ivi.Numero <= 0)
             {
                 return null;
@@ -1421,7 +1421,7 @@ namespace MideVan
             {
                 dd = G2d.DistanzaPuntoPunto2(pr, ivi[0]);
                 dmin = dd;
-                current_index = 0;
+                imin = 0;
                 checked
                 {
                     for (int j = 1, loopTo1 = ivi.Numero - 1; j <= loopTo1; j++)
@@ -1430,17 +1430,17 @@ namespace MideVan
                         if (dd < dmin)
                         {
                             dmin = dd;
-                            current_index = j;
+                            imin = j;
                         }
                     }
                 }
             }
             else
             {
-                current_index = 0;
+                imin = 0;
             }
 
-            return ApriInPunto(ii[current_index], ivi[current_index]);
+            return ApriInPunto(ii[imin], ivi[imin]);
         }
 
         /// <summary>
