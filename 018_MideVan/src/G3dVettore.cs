@@ -1113,28 +1113,28 @@ namespace MideVan
 			alfa = 0;
 			beta = 0;
 			gamma = 0;
-			double aa, bb, cc;
-			double a, b;
-			double dd = y0 - y1;
-			aa = x1 - x0;
-			double g, h, i;
-			double j = x0 * y1;
-			double l, m;
-			double n = x1 * y0;
-			a = y1 - y2;
-			bb = x2 - x1;
-			l = x1 * y2;
-			double o = x2 * y1;
-			b = y2 - y0;
-			cc = x0 - x2;
-			m = x2 * y0;
-			double p = x0 * y2;
-			// h, i and g are the values of each edge-line equation at the opposite vertex. A zero
-			// means the triangle is degenerate.
-			h = a * x0 + bb * y0 + l - o;
-			i = b * x1 + cc * y1 + m - p;
-			g = dd * x2 + aa * y2 + j - n;
-			if (h == 0 || i == 0 || g == 0)
+			double vg, va, vb;
+			double ua, ub;
+			double ug = y0 - y1;
+			vg = x1 - x0;
+			double dg, da, db;
+			double pg = x0 * y1;
+			double pa, pb;
+			double qg = x1 * y0;
+			ua = y1 - y2;
+			va = x2 - x1;
+			pa = x1 * y2;
+			double qa = x2 * y1;
+			ub = y2 - y0;
+			vb = x0 - x2;
+			pb = x2 * y0;
+			double qb = x0 * y2;
+			// da, db and dg are the values of the edge-line equations u * x + v * y + p - q of alfa,
+			// beta and gamma at the opposite vertex. A zero means the triangle is degenerate.
+			da = ua * x0 + va * y0 + pa - qa;
+			db = ub * x1 + vb * y1 + pb - qb;
+			dg = ug * x2 + vg * y2 + pg - qg;
+			if (da == 0 || db == 0 || dg == 0)
 			{
 				return false;
 			}
@@ -1142,9 +1142,9 @@ namespace MideVan
 			{
 				// Each coordinate is the edge equation at (x,y), relative to its value at the
 				// opposite vertex. All three sum to 1 inside the plane.
-				alfa = (a * x + bb * y + l - o) / h;
-				beta = (b * x + cc * y + m - p) / i;
-				gamma = (dd * x + aa * y + j - n) / g;
+				alfa = (ua * x + va * y + pa - qa) / da;
+				beta = (ub * x + vb * y + pb - qb) / db;
+				gamma = (ug * x + vg * y + pg - qg) / dg;
 				return true;
 			}
 		}
