@@ -217,7 +217,7 @@ namespace MideVan
 			if ((object)a == null)
 				return (object)b == null;
 			else
-				return a.Equals((Object)b);
+				return a.Equals(b);
 		}
 		public static bool operator !=(RelStileTab a, RelStileTab b)
 		{
@@ -697,7 +697,7 @@ namespace MideVan
 			if ((object)a == null)
 				return (object)b == null;
 			else
-				return a.Equals((Object)b);
+				return a.Equals(b);
 		}
 		public static bool operator !=(RelStileTes a, RelStileTes b)
 		{
@@ -1234,7 +1234,7 @@ namespace MideVan
 			if ((object)a == null)
 				return (object)b == null;
 			else
-				return a.Equals((Object)b);
+				return a.Equals(b);
 		}
 		public static bool operator !=(RelTabCella a, RelTabCella b)
 		{
