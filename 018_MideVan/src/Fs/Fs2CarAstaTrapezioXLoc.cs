@@ -58,7 +58,7 @@ namespace MideVan
         public override bool Equals(object obj)
         {
             Fs2CarAstaTrapezioXLoc c = obj as Fs2CarAstaTrapezioXLoc;
-            if ((object)c == null)
+            if (c == null)
                 return false;
             return m_q0 == c.m_q0 && m_q1 == c.m_q1;
         }

@@ -58,7 +58,7 @@ namespace MideVan
         public override bool Equals(object obj)
         {
             Fs3CarAstaTrapezio c = obj as Fs3CarAstaTrapezio;
-            if ((object)c == null)
+            if (c == null)
                 return false;
             return m_q0 == c.m_q0 && m_q1 == c.m_q1;
         }

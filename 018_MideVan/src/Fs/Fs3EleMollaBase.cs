@@ -98,7 +98,7 @@ namespace MideVan
             if (!base.Equals(obj))
                 return false;
             Fs3EleMollaBase m = obj as Fs3EleMollaBase;
-            if ((object)m == null)
+            if (m == null)
                 return false;
             return m_ktx == m.m_ktx &&
                 m_kty == m.m_kty &&

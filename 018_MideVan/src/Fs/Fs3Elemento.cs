@@ -121,7 +121,7 @@ namespace MideVan
         public override bool Equals(object obj)
         {
             Fs3Elemento e = obj as Fs3Elemento;
-            if ((object)e == null)
+            if (e == null)
                 return false;
             if (m_ndi.Length != e.m_ndi.Length)
                 return false;
