@@ -55,7 +55,7 @@ namespace MideVan
         public override bool Equals(object obj)
         {
             RelCopertina cfr = obj as RelCopertina;
-            return (object)cfr != null && m_ele.Equals(cfr.m_ele);
+            return cfr != null && m_ele.Equals(cfr.m_ele);
         }
 
         public override int GetHashCode()

@@ -94,7 +94,7 @@ namespace MideVan
         public override bool Equals(object obj)
         {
             RelEImmagine cfr = obj as RelEImmagine;
-            if ((object)cfr == null)
+            if (cfr == null)
             {
                 return false;
             }

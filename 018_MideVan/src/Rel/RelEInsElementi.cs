@@ -203,7 +203,7 @@ namespace MideVan
         public override bool Equals(object obj)
         {
             RelEInsElementi cfr = obj as RelEInsElementi;
-            if ((object)cfr == null || cfr.m_ele.Count != m_ele.Count || cfr.m_opzliv != m_opzliv || cfr.m_modliv != m_modliv)
+            if (cfr == null || cfr.m_ele.Count != m_ele.Count || cfr.m_opzliv != m_opzliv || cfr.m_modliv != m_modliv)
             {
                 return false;
             }

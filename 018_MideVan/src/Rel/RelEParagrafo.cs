@@ -119,7 +119,7 @@ namespace MideVan
         public override bool Equals(object obj)
         {
             RelEParagrafo cfr = obj as RelEParagrafo;
-            if ((object)cfr == null)
+            if (cfr == null)
             {
                 return false;
             }

@@ -120,7 +120,7 @@ namespace MideVan
         public override bool Equals(object obj)
         {
             RelETabella cfr = obj as RelETabella;
-            if ((object)cfr == null || cfr.m_rig.Count != m_rig.Count || cfr.m_sti != m_sti || cfr.m_sti_par != m_sti_par)
+            if (cfr == null || cfr.m_rig.Count != m_rig.Count || cfr.m_sti != m_sti || cfr.m_sti_par != m_sti_par)
             {
                 return false;
             }

@@ -72,7 +72,7 @@ namespace MideVan
         public override bool Equals(object obj)
         {
             RelETitolo cfr = obj as RelETitolo;
-            if ((object)cfr == null)
+            if (cfr == null)
             {
                 return false;
             }

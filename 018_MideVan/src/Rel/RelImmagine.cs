@@ -87,7 +87,7 @@ namespace MideVan
         public override bool Equals(object obj)
         {
             RelImmagine cfr = obj as RelImmagine;
-            if ((object)cfr == null)
+            if (cfr == null)
             {
                 return false;
             }

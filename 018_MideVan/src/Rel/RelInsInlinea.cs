@@ -93,7 +93,7 @@ namespace MideVan
         public override bool Equals(object obj)
         {
             RelInsInlinea cfr = obj as RelInsInlinea;
-            if ((object)cfr == null || cfr.m_inl.Count != m_inl.Count)
+            if (cfr == null || cfr.m_inl.Count != m_inl.Count)
             {
                 return false;
             }

@@ -70,7 +70,7 @@ namespace MideVan
         public override bool Equals(object obj)
         {
             RelTabRiga cfr = obj as RelTabRiga;
-            if ((object)cfr == null || cfr.m_cel.Count != m_cel.Count)
+            if (cfr == null || cfr.m_cel.Count != m_cel.Count)
             {
                 return false;
             }

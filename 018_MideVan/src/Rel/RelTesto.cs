@@ -75,7 +75,7 @@ namespace MideVan
         public override bool Equals(object obj)
         {
             RelTesto cfr = obj as RelTesto;
-            if ((object)cfr == null)
+            if (cfr == null)
             {
                 return false;
             }
