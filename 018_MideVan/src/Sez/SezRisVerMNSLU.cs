@@ -130,7 +130,7 @@ namespace MideVan
         public override bool Equals(object obj)
         {
             SezRisVerMNSLU r = obj as SezRisVerMNSLU;
-            if ((object)r == null)
+            if (r == null)
                 return false;
             return string.CompareOrdinal(m_nome ?? string.Empty, r.m_nome ?? string.Empty) == 0 &&
                 m_DefoLimPositiva == r.m_DefoLimPositiva &&

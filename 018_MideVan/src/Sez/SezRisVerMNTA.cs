@@ -97,7 +97,7 @@ namespace MideVan
         public override bool Equals(object obj)
         {
             SezRisVerMNTA r = obj as SezRisVerMNTA;
-            if ((object)r == null)
+            if (r == null)
                 return false;
             return string.CompareOrdinal(m_nome ?? string.Empty, r.m_nome ?? string.Empty) == 0 &&
                 m_TensioneAmmissibile == r.m_TensioneAmmissibile &&
