@@ -50,22 +50,22 @@ namespace MideVan
             G3dVettore w3 = w1.ProdVett(w2);
             w3.Versore();
 
-            double az = Math.Abs(w3.u);
-            double ay = Math.Abs(w3.v);
-            double ax = Math.Abs(w3.w);
+            double au = Math.Abs(w3.u);
+            double av = Math.Abs(w3.v);
+            double aw = Math.Abs(w3.w);
 
             // The polygon is projected onto the coordinate plane that its normal faces most, so
             // the 2D outline does not collapse into a line. Plan 2 needs |v| strictly largest.
             // Plan 1 needs |u| ≥ |v| and |u| > |w|. Every other case, ties included, uses plan 3.
             plan = 3;
-            if (ay > az)
+            if (av > au)
             {
-                if (ay > ax)
+                if (av > aw)
                 {
                     plan = 2;
                 }
             }
-            else if (az > ax)
+            else if (au > aw)
             {
                 plan = 1;
             }
