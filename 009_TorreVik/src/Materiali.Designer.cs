@@ -323,8 +323,8 @@ namespace TorreVik {
 
                 this.AggiornaControlli();
                 this.AggiornaControlli_fnd();
-            } catch (System.Exception exception1) {
-                ProjectData.SetProjectError(exception1);
+            } catch (System.Exception ex) {
+                ProjectData.SetProjectError(ex);
                 ProjectData.ClearProjectError();
             }
 
