@@ -91,18 +91,18 @@ public sealed class G3dPolilinea : IG3dLinea, IXmlConvertibile
 public void LatoVicino(G3dPunto p, ref int ind, ref double d2){
   d2 = System.Double.MaxValue;
   ind = -1;
-  double d2min;
+  double d2lato;
   // With fewer than two vertices the loop never runs and the result stays ind = -1, d2 =
   // Double.MaxValue.
   for (int i = 0; i <= m_v.Numero - 2; i++)
   {
     // Squared distances are compared throughout, so no square root is taken per segment; the
     // strict < keeps the first segment on ties.
-    d2min = G3d.DistanzaPuntoSegmento2(p, m_v[i], m_v[i + 1]);
-    if (d2min < d2)
+    d2lato = G3d.DistanzaPuntoSegmento2(p, m_v[i], m_v[i + 1]);
+    if (d2lato < d2)
     {
       ind = i;
-      d2 = d2min;
+      d2 = d2lato;
     }
   }
 } // fine LatoVicino()
