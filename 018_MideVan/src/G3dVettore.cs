@@ -20,8 +20,7 @@ namespace MideVan
 		{
 			get
 			{
-				G3dVettore v = new G3dVettore(0, 0, 0);
-				return v;
+				return new G3dVettore(0, 0, 0);
 			}
 		}
 
@@ -29,8 +28,7 @@ namespace MideVan
 		{
 			get
 			{
-				G3dVettore v = new G3dVettore(1, 0, 0);
-				return v;
+				return new G3dVettore(1, 0, 0);
 			}
 		}
 
@@ -38,8 +36,7 @@ namespace MideVan
 		{
 			get
 			{
-				G3dVettore v = new G3dVettore(0, 1, 0);
-				return v;
+				return new G3dVettore(0, 1, 0);
 			}
 		}
 
@@ -47,8 +44,7 @@ namespace MideVan
 		{
 			get
 			{
-				G3dVettore v = new G3dVettore(0, 0, 1);
-				return v;
+				return new G3dVettore(0, 0, 1);
 			}
 		}
 
@@ -226,8 +222,7 @@ namespace MideVan
 		// calcola il prodotto scalare tra due vettori
 		public double ProdScal(G3dVettore vet)
 		{
-			double pscal = m_u * vet.u + m_v * vet.v + m_w * vet.w;
-			return pscal;
+			return m_u * vet.u + m_v * vet.v + m_w * vet.w;
 		}
 
 		public double ProdScal(G3dPunto coda, G3dPunto punta)
@@ -243,8 +238,7 @@ namespace MideVan
 			double pvx = m_v * vet.w - m_w * vet.v;
 			double pvy = m_w * vet.u - m_u * vet.w;
 			double pvz = m_u * vet.v - m_v * vet.u;
-			G3dVettore pv = new G3dVettore(pvx, pvy, pvz);
-			return pv;
+			return new G3dVettore(pvx, pvy, pvz);
 		}
 
 		public G3dVettore ProdVett(G3dPunto coda, G3dPunto punta)
@@ -254,8 +248,7 @@ namespace MideVan
 			double pvx = m_v * p1.w - m_w * p1.v;
 			double pvy = m_w * p1.u - m_u * p1.w;
 			double pvz = m_u * p1.v - m_v * p1.u;
-			G3dVettore pv = new G3dVettore(pvx, pvy, pvz);
-			return pv;
+			return new G3dVettore(pvx, pvy, pvz);
 		}
 
 
@@ -357,8 +350,7 @@ namespace MideVan
 
 		public G3dVettore Invertito()
 		{
-			G3dVettore v = new G3dVettore(-m_u, -m_v, -m_w);
-			return v;
+			return new G3dVettore(-m_u, -m_v, -m_w);
 		}
 
 		public bool Nullo()
@@ -393,15 +385,13 @@ namespace MideVan
 		// somma
 		public static G3dVettore operator +(G3dVettore a, G3dVettore b)
 		{
-			G3dVettore v = new G3dVettore(a.u + b.u, a.v + b.v, a.w + b.w);
-			return v;
+			return new G3dVettore(a.u + b.u, a.v + b.v, a.w + b.w);
 		}
 
 		// sottrazione
 		public static G3dVettore operator -(G3dVettore a, G3dVettore b)
 		{
-			G3dVettore v = new G3dVettore(a.u - b.u, a.v - b.v, a.w - b.w);
-			return v;
+			return new G3dVettore(a.u - b.u, a.v - b.v, a.w - b.w);
 		}
 
 		// prodotto scalare
@@ -417,30 +407,26 @@ namespace MideVan
 			double ux = a.v * b.w - a.w * b.v;
 			double uy = a.w * b.u - a.u * b.w;
 			double uz = a.u * b.v - a.v * b.u;
-			G3dVettore v = new G3dVettore(ux, uy, uz);
-			return v;
+			return new G3dVettore(ux, uy, uz);
 		}
 
 		// moltiplicazione per scalare
 		public static G3dVettore operator *(double r, G3dVettore v)
 		{
-			G3dVettore vris = new G3dVettore(r * v.u, r * v.v, r * v.w);
-			return vris;
+			return new G3dVettore(r * v.u, r * v.v, r * v.w);
 		}
 
 		// moltiplicazione per scalare
 		public static G3dVettore operator *(G3dVettore v, double r)
 		{
-			G3dVettore vris = new G3dVettore(r * v.u, r * v.v, r * v.w);
-			return vris;
+			return new G3dVettore(r * v.u, r * v.v, r * v.w);
 		}
 
 		// divisione per scalare
 		public static G3dVettore operator /(G3dVettore v, double r)
 		{
 			// r=0 gives infinite or NaN components, because double division does not throw.
-			G3dVettore vris = new G3dVettore(v.u / r, v.v / r, v.w / r);
-			return vris;
+			return new G3dVettore(v.u / r, v.v / r, v.w / r);
 		}
 
 
@@ -452,8 +438,7 @@ namespace MideVan
 
 		public G3dVettore Clone()
 		{
-			G3dVettore v = new G3dVettore(m_u, m_v, m_w);
-			return v;
+			return new G3dVettore(m_u, m_v, m_w);
 		}
 
 
@@ -668,16 +653,14 @@ namespace MideVan
 			double u_ris = 0, v_ris = 0, w_ris = 0;
 			// The three components are expected separated by commas, in u, v, w order.
 			Util.ParseTernaDouble(s, ",", ref u_ris, ref v_ris, ref w_ris);
-			G3dVettore vet = new G3dVettore(u_ris, v_ris, w_ris);
-			return vet;
+			return new G3dVettore(u_ris, v_ris, w_ris);
 		}
 
 		public static G3dVettore Parse(string s, System.Globalization.NumberStyles ns, IFormatProvider fp)
 		{
 			double u_ris = 0, v_ris = 0, w_ris = 0;
 			Util.ParseTernaDouble(s, ns, fp, ref u_ris, ref v_ris, ref w_ris);
-			G3dVettore vet = new G3dVettore(u_ris, v_ris, w_ris);
-			return vet;
+			return new G3dVettore(u_ris, v_ris, w_ris);
 		}
 
 	}
@@ -1047,8 +1030,7 @@ namespace MideVan
 			double lx0 = Math.Log10(x0);
 			double lx1 = Math.Log10(x1);
 			double lx = Math.Log10(x);
-			double y = InterpolaLin(lx, lx0, y0, lx1, y1);
-			return y;
+			return InterpolaLin(lx, lx0, y0, lx1, y1);
 		}
 
 
