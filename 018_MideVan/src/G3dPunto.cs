@@ -25,8 +25,7 @@ public struct G3dPunto : ICloneable,
   private double m_z;
 
   public static G3dPunto Zero {
-    get {G3dPunto p = new G3dPunto(0, 0, 0);
-         return p;
+    get {return new G3dPunto(0, 0, 0);
     }
   } // fine proprietà statica Zero
 
@@ -97,37 +96,32 @@ public struct G3dPunto : ICloneable,
   }
 
   public G3dPunto Traslato(double u, double v, double w){
-    G3dPunto p = new G3dPunto(m_x + u, m_y + v , m_z + w);
-    return p; 
+    return new G3dPunto(m_x + u, m_y + v , m_z + w);
   }
 
   public G3dPunto Traslato(G3dVettore vet){
-    G3dPunto p = new G3dPunto(m_x + vet.u, m_y + vet.v , m_z + vet.w);
-    return p; 
+    return new G3dPunto(m_x + vet.u, m_y + vet.v , m_z + vet.w);
   }
 
   public G3dPunto Traslato(G3dVettore vet, double r){
-    G3dPunto p = new G3dPunto(m_x + r * vet.u, m_y + r * vet.v , m_z + r * vet.w);
-    return p; 
+    return new G3dPunto(m_x + r * vet.u, m_y + r * vet.v , m_z + r * vet.w);
   }
 
   /// <summary>
   /// Math.Round without a mode rounds halves to even: 2.5 with 0 decimals gives 2, and 3.5 gives 4.
   /// </summary>
   public G3dPunto Arrotondato(int ncs){  // Restituisce il cad rounding
-    G3dPunto p = new G3dPunto(
+    return new G3dPunto(
          Math.Round(m_x, ncs),
          Math.Round(m_y, ncs), 
          Math.Round(m_z, ncs));
-    return p; 
   } // fine Arrotondato()
 
  public G3dPunto Arrotondato(int ncs, MidpointRounding avc){  // Restituisce il cad rounding 
-    G3dPunto p = new G3dPunto(
+    return new G3dPunto(
          Math.Round(m_x, ncs,avc),
          Math.Round(m_y, ncs,avc), 
          Math.Round(m_z, ncs, avc));
-    return p; 
   } // fine Arrotondato()
 
   public static G3dPunto operator + (G3dPunto p, G3dVettore v){
@@ -142,8 +136,7 @@ public struct G3dPunto : ICloneable,
  /// The result goes from p1 to p0, so p0 - p1 added back to p1 gives p0.
  /// </summary>
  public static G3dVettore operator - (G3dPunto p0, G3dPunto p1){
-    G3dVettore v = new G3dVettore(p1, p0);
-    return v;  
+    return new G3dVettore(p1, p0);
  }
 
  #region ICloneable Membri di
@@ -154,8 +147,7 @@ public struct G3dPunto : ICloneable,
 
  public G3dPunto Clone(){
   // Copia profonda (non c'è porosità)
-  G3dPunto p = new G3dPunto(m_x, m_y, m_z);
-  return p;
+  return new G3dPunto(m_x, m_y, m_z);
  }
 
  #endregion
@@ -299,22 +291,19 @@ public string ToString(string format, IFormatProvider formatProvider){
   // Each capital letter X, Y, Z in the format is replaced, case-sensitively, by that coordinate.
   // Example: format "X;Y" for point (1,2,3) gives "1;2". The replacements run in order, so a
   // letter inside an already inserted number could also be replaced.
-  string s = Strings.Replace(Strings.Replace(Strings.Replace(format, "X", x.ToString(), 1, -1, CompareMethod.Binary), "Y", y.ToString(), 1, -1, CompareMethod.Binary), "Z", z.ToString(), 1, -1, CompareMethod.Binary);
-  return s;
+  return Strings.Replace(Strings.Replace(Strings.Replace(format, "X", x.ToString(), 1, -1, CompareMethod.Binary), "Y", y.ToString(), 1, -1, CompareMethod.Binary), "Z", z.ToString(), 1, -1, CompareMethod.Binary);
 }
 
 public static G3dPunto Parse(string s){
   double u = 0, v = 0, w = 0;
   Util.ParseTernaDouble(s, ",", ref u, ref v, ref w);
-  G3dPunto p = new G3dPunto(u,v,w);
-  return p;
+  return new G3dPunto(u,v,w);
 } // fine Parse()
 
 public static G3dPunto Parse(string s,  NumberStyles ns, IFormatProvider fp){
   double u = 0, v = 0, w = 0;
   Util.ParseTernaDouble(s, ns, fp, ref u, ref v, ref w);
-  G3dPunto p = new G3dPunto(u,v,w);
-  return p;
+  return new G3dPunto(u,v,w);
 } // fine Parse
 
 
