@@ -21,8 +21,7 @@ namespace MideVan {
     public static G2dPunto Zero {
       get {
         // A new value is built on every read, so changing the returned point never affects Zero.
-        G2dPunto p = new G2dPunto(0, 0);
-        return p;
+        return new G2dPunto(0, 0);
       }
     }
 
@@ -131,24 +130,21 @@ namespace MideVan {
     /// </summary>
     public G2dPunto Traslato(double u, double v) {
       // Returns a new point and leaves this one unchanged, unlike Somma.
-      G2dPunto p = new G2dPunto(this.m_x + u, this.m_y + v);
-      return p;
+      return new G2dPunto(this.m_x + u, this.m_y + v);
     }
 
     /// <summary>
     /// Restituisce una copia del punto traslato del vettore passato per parametro.
     /// </summary>
     public G2dPunto Traslato(G2dVettore vet) {
-      G2dPunto p = new G2dPunto(this.m_x + vet.u, this.m_y + vet.v);
-      return p;
+      return new G2dPunto(this.m_x + vet.u, this.m_y + vet.v);
     }
 
     /// <summary>
     /// Restituisce una copia del punto traslato del vettore passato per parametro moltiplicato per r.
     /// </summary>
     public G2dPunto Traslato(G2dVettore vet, double r) {
-      G2dPunto p = new G2dPunto(this.m_x + r * vet.u, this.m_y + r * vet.v);
-      return p;
+      return new G2dPunto(this.m_x + r * vet.u, this.m_y + r * vet.v);
     }
 
     /// <summary>
@@ -156,16 +152,14 @@ namespace MideVan {
     /// </summary>
     public G2dPunto Arrotondato(int ncs) {
       // Math.Round defaults to MidpointRounding.ToEven, so 2.5 with 0 decimals becomes 2, not 3.
-      G2dPunto p = new G2dPunto(Math.Round(this.m_x, ncs), Math.Round(this.m_y, ncs));
-      return p;
+      return new G2dPunto(Math.Round(this.m_x, ncs), Math.Round(this.m_y, ncs));
     }
 
     /// <summary>
     /// Restituisce una copia del punto arrotondato alle cifre decimali specificate e con la modalità di approssimazione specificata.
     /// </summary>
     public G2dPunto Arrotondato(int ncs, MidpointRounding avc) {
-      G2dPunto p = new G2dPunto(Math.Round(this.m_x, ncs, avc), Math.Round(this.m_y, ncs, avc));
-      return p;
+      return new G2dPunto(Math.Round(this.m_x, ncs, avc), Math.Round(this.m_y, ncs, avc));
     }
 
     /// <summary>
@@ -188,8 +182,7 @@ namespace MideVan {
     /// </summary>
     public static G2dVettore operator -(G2dPunto p0, G2dPunto p1) {
       // The argument order passed to G2dVettore is p1, p0.
-      G2dVettore v = new G2dVettore(p1, p0);
-      return v;
+      return new G2dVettore(p1, p0);
     }
 
     #region Implementazione Interfaccia ICloneable
@@ -203,8 +196,7 @@ namespace MideVan {
     /// Restituisce una copia duplicata del punto.
     /// </summary>
     public G2dPunto Clone() {
-      G2dPunto p = new G2dPunto(m_x, m_y);
-      return p;
+      return new G2dPunto(m_x, m_y);
     }
     #endregion
 
@@ -902,8 +894,7 @@ namespace MideVan {
       double x = 0, y = 0;
       Util.ParseCoppiaDouble(s, ",", ref x, ref y);
 
-      G2dPunto p = new G2dPunto(x, y);
-      return p;
+      return new G2dPunto(x, y);
 
     }
 
@@ -915,8 +906,7 @@ namespace MideVan {
       double x = 0, y = 0;
       Util.ParseCoppiaDouble(s, ns, fp, ref x, ref y);
 
-      G2dPunto p = new G2dPunto(x, y);
-      return p;
+      return new G2dPunto(x, y);
 
     }
 
@@ -952,8 +942,7 @@ namespace MideVan {
     /// </summary>
     public static explicit operator G2dPunto(string value) {
       // This explicit conversion can throw the same exceptions as Parse.
-      G2dPunto p = G2dPunto.Parse(value);
-      return p;
+      return G2dPunto.Parse(value);
     }
     #endregion
 
