@@ -26,8 +26,7 @@ namespace MideVan
         {
             get
             {
-                GenCoppiaStr<T1, T2> s1 = new GenCoppiaStr<T1, T2>(default(T1), default(T2));
-                return s1;
+                return new GenCoppiaStr<T1, T2>(default(T1), default(T2));
             }
         }
 
@@ -68,8 +67,7 @@ namespace MideVan
         /// </summary>
         public GenCoppiaStr<T1, T2> Clone()
         {
-            GenCoppiaStr<T1, T2> ret = new GenCoppiaStr<T1, T2>(this.m_i1, this.m_i2);
-            return ret;
+            return new GenCoppiaStr<T1, T2>(this.m_i1, this.m_i2);
         }
         public override bool Equals(object obj)
         {

@@ -29,8 +29,7 @@ namespace MideVan
         {
             get
             {
-                GenQuaternaStr<T1, T2, T3, T4> s1 = new GenQuaternaStr<T1, T2, T3, T4>(default(T1), default(T2), default(T3), default(T4));
-                return s1;
+                return new GenQuaternaStr<T1, T2, T3, T4>(default(T1), default(T2), default(T3), default(T4));
             }
         }
 
@@ -82,8 +81,7 @@ namespace MideVan
         }
         public GenQuaternaStr<T1, T2, T3, T4> Clone()
         {
-            GenQuaternaStr<T1, T2, T3, T4> ret = new GenQuaternaStr<T1, T2, T3, T4>(this.m_i1, this.m_i2, this.m_i3, this.m_i4);
-            return ret;
+            return new GenQuaternaStr<T1, T2, T3, T4>(this.m_i1, this.m_i2, this.m_i3, this.m_i4);
         }
         public override bool Equals(object obj)
         {

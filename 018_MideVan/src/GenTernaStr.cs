@@ -26,8 +26,7 @@ namespace MideVan
         {
             get
             {
-                GenTernaStr<T1, T2, T3> s1 = new GenTernaStr<T1, T2, T3>(default(T1), default(T2), default(T3));
-                return s1;
+                return new GenTernaStr<T1, T2, T3>(default(T1), default(T2), default(T3));
             }
         }
 
@@ -72,8 +71,7 @@ namespace MideVan
         }
         public GenTernaStr<T1, T2, T3> Clone()
         {
-            GenTernaStr<T1, T2, T3> ret = new GenTernaStr<T1, T2, T3>(this.m_i1, this.m_i2, this.m_i3);
-            return ret;
+            return new GenTernaStr<T1, T2, T3>(this.m_i1, this.m_i2, this.m_i3);
         }
         public override bool Equals(object obj)
         {
