@@ -523,8 +523,7 @@ namespace MideVan
             // Drops the last point, which only approximately equals the first. The constructor
             // then re-closes with an exact copy of the first point.
             checked { PP.RemoveAt(PP.Count - 1); }
-            var POLY = new G2dPoligono(PP);
-            return POLY;
+            return new G2dPoligono(PP);
         }
 
         #endregion

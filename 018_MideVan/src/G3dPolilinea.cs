@@ -157,8 +157,7 @@ public void LatoVicino(G3dPunto p, ref int indl, ref int indv, ref double d2){
   }
 
   public G3dRett Limiti(){
-    G3dRett lim = m_v.Limiti();
-    return lim;
+    return m_v.Limiti();
   }
 
   /// <summary>
