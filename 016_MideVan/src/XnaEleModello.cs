@@ -201,8 +201,7 @@ namespace MideVan
             {
                 mat = mat * m_tr.M;
             }
-            BoundingSphere bs = mod.SferaCircoscritta().Transform(mat);
-            return bs;
+            return mod.SferaCircoscritta().Transform(mat);
         }
 
         /// <summary>
