@@ -14,7 +14,7 @@ Partial Public NotInheritable Class GeoMuroSpintaCuneo
     Public Enum TipoSpinta
         Attiva
         Passiva
-        ''' <summary>Spinta a riposo (usata da 009): calcolata come attiva con l'attrito mobilitato di Jaky (GeoMuroSpintaCuneo.7.vb).</summary>
+        ''' <summary>Spinta a riposo (usata da 009): calcolata come attiva con l'attrito mobilitato di Jaky (FiMobilitatoRiposo).</summary>
         A_riposo
     End Enum
     Public Enum MaterialePoligono
