@@ -1570,17 +1570,17 @@ riprova_fondazione:
         If CAR1_Tst_si = True Then
             'Carichi travi spinotte sul fusto
 
-            Dim num1, num2, num3 As Integer
+            Dim nodo, incOriz, incVert As Integer
             ' Element 1 is the first stem element built, so its higher node is the stem top, where
             ' the beam loads are applied.
             If f2d.fem_nod(f2d.fem_ast(1, 0), 1) > f2d.fem_nod(f2d.fem_ast(1, 1), 1) Then
-                num1 = f2d.fem_ast(1, 0)
+                nodo = f2d.fem_ast(1, 0)
             Else
-                num1 = f2d.fem_ast(1, 1)
+                nodo = f2d.fem_ast(1, 1)
             End If
-            num2 = fe3_IncognitaDaNodo_(num1, "orizzontale", ritorno) : If ritorno = 0 Then Exit Sub
-            num3 = fe3_IncognitaDaNodo_(num1, "verticale", ritorno) : If ritorno = 0 Then Exit Sub
-            Dim num4 As Integer = fe3_IncognitaDaNodo_(num1, "rotazione", ritorno) : If ritorno = 0 Then Exit Sub
+            incOriz = fe3_IncognitaDaNodo_(nodo, "orizzontale", ritorno) : If ritorno = 0 Then Exit Sub
+            incVert = fe3_IncognitaDaNodo_(nodo, "verticale", ritorno) : If ritorno = 0 Then Exit Sub
+            Dim incRot As Integer = fe3_IncognitaDaNodo_(nodo, "rotazione", ritorno) : If ritorno = 0 Then Exit Sub
             If CAS1_Ssm_SI(ic) = True Then 'x sisma
 
                 '----- Tst 1
@@ -1603,9 +1603,9 @@ riprova_fondazione:
                         End If
                     End If
 
-                    AggiungiCaricoConcentratoSuIncognita(f2d, num2, -TA)
-                    AggiungiCaricoConcentratoSuIncognita(f2d, num3, -NA)
-                    AggiungiCaricoConcentratoSuIncognita(f2d, num4, -MA)
+                    AggiungiCaricoConcentratoSuIncognita(f2d, incOriz, -TA)
+                    AggiungiCaricoConcentratoSuIncognita(f2d, incVert, -NA)
+                    AggiungiCaricoConcentratoSuIncognita(f2d, incRot, -MA)
                 End If
 
                 '----- Tst 2
@@ -1624,9 +1624,9 @@ riprova_fondazione:
                         End If
                     End If
 
-                    AggiungiCaricoConcentratoSuIncognita(f2d, num2, -TA)
-                    AggiungiCaricoConcentratoSuIncognita(f2d, num3, -NA)
-                    AggiungiCaricoConcentratoSuIncognita(f2d, num4, -MA)
+                    AggiungiCaricoConcentratoSuIncognita(f2d, incOriz, -TA)
+                    AggiungiCaricoConcentratoSuIncognita(f2d, incVert, -NA)
+                    AggiungiCaricoConcentratoSuIncognita(f2d, incRot, -MA)
                 End If
 
                 '----- Tst 3
@@ -1645,32 +1645,32 @@ riprova_fondazione:
                         End If
                     End If
 
-                    AggiungiCaricoConcentratoSuIncognita(f2d, num2, -TA)
-                    AggiungiCaricoConcentratoSuIncognita(f2d, num3, -NA)
-                    AggiungiCaricoConcentratoSuIncognita(f2d, num4, -MA)
+                    AggiungiCaricoConcentratoSuIncognita(f2d, incOriz, -TA)
+                    AggiungiCaricoConcentratoSuIncognita(f2d, incVert, -NA)
+                    AggiungiCaricoConcentratoSuIncognita(f2d, incRot, -MA)
                 End If
 
             Else
 
                 '----- Tst 1
                 If CAR1_Tst_1_si = True Then
-                    AggiungiCaricoConcentratoSuIncognita(f2d, num2, -CAR1_Tst_T * CAS1_C_str_T(ic))
-                    AggiungiCaricoConcentratoSuIncognita(f2d, num3, -CAR1_Tst_N * CAS1_C_str_T(ic))
-                    AggiungiCaricoConcentratoSuIncognita(f2d, num4, -CAR1_Tst_M * CAS1_C_str_T(ic))
+                    AggiungiCaricoConcentratoSuIncognita(f2d, incOriz, -CAR1_Tst_T * CAS1_C_str_T(ic))
+                    AggiungiCaricoConcentratoSuIncognita(f2d, incVert, -CAR1_Tst_N * CAS1_C_str_T(ic))
+                    AggiungiCaricoConcentratoSuIncognita(f2d, incRot, -CAR1_Tst_M * CAS1_C_str_T(ic))
                 End If
 
                 '----- Tst 2
                 If CAR1_Tst_2_si = True Then
-                    AggiungiCaricoConcentratoSuIncognita(f2d, num2, -CAR1_Tst_2_T * CAS1_C_str_2_T(ic))
-                    AggiungiCaricoConcentratoSuIncognita(f2d, num3, -CAR1_Tst_2_N * CAS1_C_str_2_T(ic))
-                    AggiungiCaricoConcentratoSuIncognita(f2d, num4, -CAR1_Tst_2_M * CAS1_C_str_2_T(ic))
+                    AggiungiCaricoConcentratoSuIncognita(f2d, incOriz, -CAR1_Tst_2_T * CAS1_C_str_2_T(ic))
+                    AggiungiCaricoConcentratoSuIncognita(f2d, incVert, -CAR1_Tst_2_N * CAS1_C_str_2_T(ic))
+                    AggiungiCaricoConcentratoSuIncognita(f2d, incRot, -CAR1_Tst_2_M * CAS1_C_str_2_T(ic))
                 End If
 
                 '----- Tst 3
                 If CAR1_Tst_3_si = True Then
-                    AggiungiCaricoConcentratoSuIncognita(f2d, num2, -CAR1_Tst_3_T * CAS1_C_str_3_T(ic))
-                    AggiungiCaricoConcentratoSuIncognita(f2d, num3, -CAR1_Tst_3_N * CAS1_C_str_3_T(ic))
-                    AggiungiCaricoConcentratoSuIncognita(f2d, num4, -CAR1_Tst_3_M * CAS1_C_str_3_T(ic))
+                    AggiungiCaricoConcentratoSuIncognita(f2d, incOriz, -CAR1_Tst_3_T * CAS1_C_str_3_T(ic))
+                    AggiungiCaricoConcentratoSuIncognita(f2d, incVert, -CAR1_Tst_3_N * CAS1_C_str_3_T(ic))
+                    AggiungiCaricoConcentratoSuIncognita(f2d, incRot, -CAR1_Tst_3_M * CAS1_C_str_3_T(ic))
                 End If
 
 
@@ -1684,10 +1684,10 @@ riprova_fondazione:
 
                 If CAR1_Spun_x_tipo(i) = 0 Then
                     nc = FEM_pCsc(i)
-                    Dim num2, num3, num4 As Integer
-                    num2 = fe3_IncognitaDaNodo_(nc, "orizzontale", ritorno) : If ritorno = 0 Then Exit Sub
-                    num3 = fe3_IncognitaDaNodo_(nc, "verticale", ritorno) : If ritorno = 0 Then Exit Sub
-                    num4 = fe3_IncognitaDaNodo_(nc, "rotazione", ritorno) : If ritorno = 0 Then Exit Sub
+                    Dim incOriz, incVert, incRot As Integer
+                    incOriz = fe3_IncognitaDaNodo_(nc, "orizzontale", ritorno) : If ritorno = 0 Then Exit Sub
+                    incVert = fe3_IncognitaDaNodo_(nc, "verticale", ritorno) : If ritorno = 0 Then Exit Sub
+                    incRot = fe3_IncognitaDaNodo_(nc, "rotazione", ritorno) : If ritorno = 0 Then Exit Sub
                     'Definizione carichi
                     Dim Ts, Ns, Ms As Double
                     Dim fx As Double = 0
@@ -1725,9 +1725,9 @@ riprova_fondazione:
                     Ms = ms1 - (pD.x - pn0.x) * Ns
 
 
-                    AggiungiCaricoConcentratoSuIncognita(f2d, num2, -Ts)
-                    AggiungiCaricoConcentratoSuIncognita(f2d, num3, -Ns)
-                    AggiungiCaricoConcentratoSuIncognita(f2d, num4, -Ms)
+                    AggiungiCaricoConcentratoSuIncognita(f2d, incOriz, -Ts)
+                    AggiungiCaricoConcentratoSuIncognita(f2d, incVert, -Ns)
+                    AggiungiCaricoConcentratoSuIncognita(f2d, incRot, -Ms)
                 End If
             Next
 
@@ -1752,14 +1752,14 @@ riprova_fondazione:
             '----- Orizzontali
             'Trasla Orizz.
             Dim Mom As Double
-            Dim num2 As Integer = fe3_IncognitaDaNodo_(FEM_pFdx1, "orizzontale", ritorno) : If ritorno = 0 Then Exit Sub
-            AggiungiCaricoConcentratoSuIncognita(f2d, num2, -DeltaH)
+            Dim incOriz As Integer = fe3_IncognitaDaNodo_(FEM_pFdx1, "orizzontale", ritorno) : If ritorno = 0 Then Exit Sub
+            AggiungiCaricoConcentratoSuIncognita(f2d, incOriz, -DeltaH)
 
             '----- Verticali
             'Trasla Vert.
-            Dim num4 As Integer
-            Dim num3 As Integer = fe3_IncognitaDaNodo_(FEM_pFdx1, "verticale", ritorno) : If ritorno = 0 Then Exit Sub
-            AggiungiCaricoConcentratoSuIncognita(f2d, num3, -DeltaV)
+            Dim incRot As Integer
+            Dim incVert As Integer = fe3_IncognitaDaNodo_(FEM_pFdx1, "verticale", ritorno) : If ritorno = 0 Then Exit Sub
+            AggiungiCaricoConcentratoSuIncognita(f2d, incVert, -DeltaV)
 
             'Ruota Orizz.
             Dim Dy As Double
@@ -1768,23 +1768,23 @@ riprova_fondazione:
             Dim zi As Double = (cp2_cz(1, 0) + cp2_cz(2, 0)) * 0.5
             Dy = zi - f2d.fem_nod(FEM_pFc, 1)
             Mom = Dy * DeltaH
-            num4 = fe3_IncognitaDaNodo_(FEM_pFc, "rotazione", ritorno) : If ritorno = 0 Then Exit Sub
-            AggiungiCaricoConcentratoSuIncognita(f2d, num4, -Mom)
+            incRot = fe3_IncognitaDaNodo_(FEM_pFc, "rotazione", ritorno) : If ritorno = 0 Then Exit Sub
+            AggiungiCaricoConcentratoSuIncognita(f2d, incRot, -Mom)
 
         End If
 
         'Componenti del carico generato dalle travi spinotte
         If CAR1_Spun_si = True Then
-            Dim nc, num2, num3, num4 As Integer
+            Dim nc, incOriz, incVert, incRot As Integer
             Dim Ts, Ns, Ms As Double
             For i As Integer = 0 To CAR1_Spun_num - 1
                 If CAR1_Spun_x_tipo(i) = 1 OrElse CAR1_Spun_x_tipo(i) = 2 Then
                     nc = FEM_pCsc(i)
 
                     'Trovo il numero della prima, della seconda incognita aggiunta dal carico
-                    num2 = fe3_IncognitaDaNodo_(nc, "orizzontale", ritorno) : If ritorno = 0 Then Exit Sub
-                    num3 = fe3_IncognitaDaNodo_(nc, "verticale", ritorno) : If ritorno = 0 Then Exit Sub
-                    num4 = fe3_IncognitaDaNodo_(nc, "rotazione", ritorno) : If ritorno = 0 Then Exit Sub
+                    incOriz = fe3_IncognitaDaNodo_(nc, "orizzontale", ritorno) : If ritorno = 0 Then Exit Sub
+                    incVert = fe3_IncognitaDaNodo_(nc, "verticale", ritorno) : If ritorno = 0 Then Exit Sub
+                    incRot = fe3_IncognitaDaNodo_(nc, "rotazione", ritorno) : If ritorno = 0 Then Exit Sub
 
                     'Definizione carichi
                     Ts = 0
@@ -1809,9 +1809,9 @@ riprova_fondazione:
                     ' horizontal component.
                     Ms += (pD.y - pn0.y) * Ts
 
-                    AggiungiCaricoConcentratoSuIncognita(f2d, num2, Ts)
-                    AggiungiCaricoConcentratoSuIncognita(f2d, num3, Ns)
-                    AggiungiCaricoConcentratoSuIncognita(f2d, num4, Ms)
+                    AggiungiCaricoConcentratoSuIncognita(f2d, incOriz, Ts)
+                    AggiungiCaricoConcentratoSuIncognita(f2d, incVert, Ns)
+                    AggiungiCaricoConcentratoSuIncognita(f2d, incRot, Ms)
 
                 End If
             Next
@@ -2144,7 +2144,7 @@ riprova_fondazione:
 
         Dim Area As Double
         Dim i, j As Integer
-        Dim num2 As Integer
+        Dim inc As Integer
 
 
         If ESG1_pali_si = False OrElse (ESG1_pali_si = True AndAlso g_dp.ParGlo(0).ParIndiceStringa(3) = 1) Then
@@ -2177,16 +2177,16 @@ riprova_fondazione:
 
         If ESG1_pali_si = False Then
 
-            num2 = fe3_IncognitaDaNodo_(FEM_pFc, "orizzontale", ritorno) : If ritorno = 0 Then Exit Sub
+            inc = fe3_IncognitaDaNodo_(FEM_pFc, "orizzontale", ritorno) : If ritorno = 0 Then Exit Sub
             If FEM_TEMP_scorfon = 1 Then
                 ' Sliding stiffness is floored at 1e-6 so the horizontal spring at the footing
                 ' centre is never zero. A zero spring would leave horizontal translation
                 ' unrestrained.
-                aggiungi_molla_(f2d, num2, Math.Max(FEM_TEMP_scorfon_rig, 0.000001), 0) '0.000001 valore minimo
+                aggiungi_molla_(f2d, inc, Math.Max(FEM_TEMP_scorfon_rig, 0.000001), 0) '0.000001 valore minimo
             Else
                 ' Without a sliding stiffness the footing centre is held horizontally by the very
                 ' stiff KmollaInfinito spring.
-                aggiungi_molla_(f2d, num2, KmollaInfinito, 0)
+                aggiungi_molla_(f2d, inc, KmollaInfinito, 0)
             End If
         End If
 
@@ -2195,12 +2195,12 @@ riprova_fondazione:
             Dim kpX, kpZ, kpRot As Double
             For j = 0 To ESG1_pali_num - 1
                 KmollaPalo(j, kpX, kpZ, kpRot)
-                num2 = fe3_IncognitaDaNodo_(FEM_pPal(j), "orizzontale", ritorno) : If ritorno = 0 Then Exit Sub
-                aggiungi_molla_(f2d, num2, kpX, 0)
-                num2 = fe3_IncognitaDaNodo_(FEM_pPal(j), "verticale", ritorno) : If ritorno = 0 Then Exit Sub
-                aggiungi_molla_(f2d, num2, kpZ, 0)
-                num2 = fe3_IncognitaDaNodo_(FEM_pPal(j), "rotazione", ritorno) : If ritorno = 0 Then Exit Sub
-                aggiungi_molla_(f2d, num2, kpRot, 0)
+                inc = fe3_IncognitaDaNodo_(FEM_pPal(j), "orizzontale", ritorno) : If ritorno = 0 Then Exit Sub
+                aggiungi_molla_(f2d, inc, kpX, 0)
+                inc = fe3_IncognitaDaNodo_(FEM_pPal(j), "verticale", ritorno) : If ritorno = 0 Then Exit Sub
+                aggiungi_molla_(f2d, inc, kpZ, 0)
+                inc = fe3_IncognitaDaNodo_(FEM_pPal(j), "rotazione", ritorno) : If ritorno = 0 Then Exit Sub
+                aggiungi_molla_(f2d, inc, kpRot, 0)
             Next
         End If
 
@@ -2276,7 +2276,7 @@ riprova_fondazione:
     Public Sub fe3_InserisciMollaVincoloEsterno_Tirante(ByRef ritorno As Integer)
 
         Dim i As Integer
-        Dim num2 As Integer
+        Dim inc As Integer
 
         ritorno = 1
 
@@ -2285,16 +2285,16 @@ riprova_fondazione:
                 ' Translation type 0 gives a rigid horizontal spring, type 2 the stiffness
                 ' entered, any other type none. Rotation type 0 gives a rigid rotational spring.
                 If VINC1_tp_Trasl(i) = 0 Then
-                    num2 = fe3_IncognitaDaNodo_(FEM_pVin(i), "orizzontale", ritorno) : If ritorno = 0 Then Exit Sub
-                    aggiungi_molla_(f2d, num2, KmollaInfinito, 0)
+                    inc = fe3_IncognitaDaNodo_(FEM_pVin(i), "orizzontale", ritorno) : If ritorno = 0 Then Exit Sub
+                    aggiungi_molla_(f2d, inc, KmollaInfinito, 0)
                 ElseIf VINC1_tp_Trasl(i) = 2 Then
-                    num2 = fe3_IncognitaDaNodo_(FEM_pVin(i), "orizzontale", ritorno) : If ritorno = 0 Then Exit Sub
-                    aggiungi_molla_(f2d, num2, VINC1_tp_Trasl_rig(i), 0)
+                    inc = fe3_IncognitaDaNodo_(FEM_pVin(i), "orizzontale", ritorno) : If ritorno = 0 Then Exit Sub
+                    aggiungi_molla_(f2d, inc, VINC1_tp_Trasl_rig(i), 0)
                 End If
 
                 If VINC1_tp_Rotaz(i) = 0 Then
-                    num2 = fe3_IncognitaDaNodo_(FEM_pVin(i), "rotazione", ritorno) : If ritorno = 0 Then Exit Sub
-                    aggiungi_molla_(f2d, num2, KmollaInfinito, 0)
+                    inc = fe3_IncognitaDaNodo_(FEM_pVin(i), "rotazione", ritorno) : If ritorno = 0 Then Exit Sub
+                    aggiungi_molla_(f2d, inc, KmollaInfinito, 0)
                 End If
 
             Next
@@ -2303,10 +2303,10 @@ riprova_fondazione:
         If ESG1_tirt_si = True Then
             For i = 0 To ESG1_tirt_num - 1
                 ' The anchor end node is held rigidly in both directions.
-                num2 = fe3_IncognitaDaNodo_(FEM_pTi2(i), "orizzontale", ritorno) : If ritorno = 0 Then Exit Sub
-                aggiungi_molla_(f2d, num2, KmollaInfinito, 0)
-                num2 = fe3_IncognitaDaNodo_(FEM_pTi2(i), "verticale", ritorno) : If ritorno = 0 Then Exit Sub
-                aggiungi_molla_(f2d, num2, KmollaInfinito, 0)
+                inc = fe3_IncognitaDaNodo_(FEM_pTi2(i), "orizzontale", ritorno) : If ritorno = 0 Then Exit Sub
+                aggiungi_molla_(f2d, inc, KmollaInfinito, 0)
+                inc = fe3_IncognitaDaNodo_(FEM_pTi2(i), "verticale", ritorno) : If ritorno = 0 Then Exit Sub
+                aggiungi_molla_(f2d, inc, KmollaInfinito, 0)
             Next
         End If
 
