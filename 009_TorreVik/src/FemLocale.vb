@@ -1360,13 +1360,13 @@ riprova_fondazione:
 
         Dim Dx As Double                        ' x del nodo
         Dim PunNod(1) As Integer
-        Dim str1 As String = ""
+        Dim tipo As String = ""
         ritorno = 1
         Dim q As Integer = 0
         For i As Integer = 1 To f2d.fem_nast
-            MideVan03.FunzioniBanali.EstraiStringaDaTesto(f2d.fem_InfoAst(i), "tipo", str1, "=")
+            MideVan03.FunzioniBanali.EstraiStringaDaTesto(f2d.fem_InfoAst(i), "tipo", tipo, "=")
 
-            If str1 = "concio" Or str1 = "GiunzioneFustoFondaz" Then
+            If tipo = "concio" Or tipo = "GiunzioneFustoFondaz" Then
                 ' A quota at a shared node falls in two stem elements. SuOGiu picks the first (0)
                 ' or second (1) match in element order. RIS_sol_elv_PDo holds this choice for each
                 ' check section.
@@ -1421,12 +1421,12 @@ riprova_fondazione:
                                      ByRef ritorno As Integer)
 
         Dim PunNod(1) As Integer
-        Dim str1 As String = ""
+        Dim tipo As String = ""
         ritorno = 1
         Dim q As Integer = 0
         For i As Integer = 1 To f2d.fem_nast
-            MideVan03.FunzioniBanali.EstraiStringaDaTesto(f2d.fem_InfoAst(i), "tipo", str1, "=")
-            If str1 = "fondaz" Or str1 = "GiunzioneFondazFusto" Then
+            MideVan03.FunzioniBanali.EstraiStringaDaTesto(f2d.fem_InfoAst(i), "tipo", tipo, "=")
+            If tipo = "fondaz" Or tipo = "GiunzioneFondazFusto" Then
                 ' Only x0 ≤ Quota ≤ x1 is tested, which relies on each foundation element running
                 ' from lower to higher x (nodes sorted before the elements were built).
                 If Quota >= f2d.fem_nod(f2d.fem_ast(i, 0), 0) And Quota <= f2d.fem_nod(f2d.fem_ast(i, 1), 0) Then
@@ -2828,17 +2828,17 @@ riprova_fondazione:
     End Sub
 
     Private Function fe3_NodoDentroConcio_(ByVal PunCon As Integer, ByVal PunNod As Integer) As Integer
-        Dim str1 As String = ""
+        Dim concio As String = ""
         If FEM_pSup(PunCon) = PunNod Then Return 1
-        If MideVan03.FunzioniBanali.EstraiStringaDaTesto(f2d.fem_InfoNod(PunNod), "concio", str1, "=") = False Then Return -1
-        If PunCon = Integer.Parse(str1) Then Return 1
+        If MideVan03.FunzioniBanali.EstraiStringaDaTesto(f2d.fem_InfoNod(PunNod), "concio", concio, "=") = False Then Return -1
+        If PunCon = Integer.Parse(concio) Then Return 1
         Return -1
     End Function
 
-    Private Function fe3_PuntConcioDaInfo_(ByVal str1 As String) As Integer
-        Dim str2 As String = ""
-        If MideVan03.FunzioniBanali.EstraiStringaDaTesto(str1, "concio", str2, "=") = False Then Return -1
-        Return Integer.Parse(str2)
+    Private Function fe3_PuntConcioDaInfo_(ByVal info As String) As Integer
+        Dim concio As String = ""
+        If MideVan03.FunzioniBanali.EstraiStringaDaTesto(info, "concio", concio, "=") = False Then Return -1
+        Return Integer.Parse(concio)
     End Function
 
     Private Sub fe3_ControlloPuntatoriConcio(ByVal ic As Integer, ByVal p1 As Integer, ByVal p2 As Integer)
