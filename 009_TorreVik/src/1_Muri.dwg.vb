@@ -214,7 +214,7 @@ Partial Module Disegni
             End If
         End If
 
-        Dim uuu As Double
+        Dim fs_lim As Double
 
         For j = 0 To RIS_num_fnd - 1
             ris_xy = New G2dPunto(RIS_quo_fnd(j), Yp + (tmp_min_max - Min_Z) * FattoreZ)
@@ -228,17 +228,17 @@ Partial Module Disegni
             End If
 
 
-            uuu = 0
+            fs_lim = 0
             ' Values are clamped to ±100 before plotting and labelling, so a very large factor
             ' cannot push a point far off the band.
             If fattor_z > 100 Then
-                uuu = 100
+                fs_lim = 100
             ElseIf fattor_z < -100 Then
-                uuu = -100
+                fs_lim = -100
             Else
-                uuu = fattor_z
+                fs_lim = fattor_z
             End If
-            risu_tmp = New G2dPunto(RIS_quo_fnd(j), Yp + (uuu - Min_Z) * FattoreZ)
+            risu_tmp = New G2dPunto(RIS_quo_fnd(j), Yp + (fs_lim - Min_Z) * FattoreZ)
 
             ' The first and last baseline points close the filled outline back onto the baseline.
             If j = 0 Then
@@ -284,11 +284,11 @@ Partial Module Disegni
                 'Tag-78.RT.1
                 If rtsg = RisultatoVerificaMuro.Nessuno Then
                     'Tag-80.RT.1
-                    dis.AggiungiTesto(risu_tmp.Traslato(0, 5), Math.Round(uuu, 1).ToString, 0, New Allineamento(AllinOriz.Centro, AllinVert.Basso), , , aggiungi_b_1_dw.Indice)
-                ElseIf uuu >= 1.0 Then
-                    dis.AggiungiTesto(risu_tmp.Traslato(0, 5), Math.Round(uuu, 1).ToString, 0, New Allineamento(AllinOriz.Centro, AllinVert.Basso), , , aggiungi_b_1_up.Indice)
+                    dis.AggiungiTesto(risu_tmp.Traslato(0, 5), Math.Round(fs_lim, 1).ToString, 0, New Allineamento(AllinOriz.Centro, AllinVert.Basso), , , aggiungi_b_1_dw.Indice)
+                ElseIf fs_lim >= 1.0 Then
+                    dis.AggiungiTesto(risu_tmp.Traslato(0, 5), Math.Round(fs_lim, 1).ToString, 0, New Allineamento(AllinOriz.Centro, AllinVert.Basso), , , aggiungi_b_1_up.Indice)
                 Else
-                    dis.AggiungiTesto(risu_tmp.Traslato(0, 5), Math.Round(uuu, 1).ToString, 0, New Allineamento(AllinOriz.Centro, AllinVert.Basso), , , tam_t_diAllargamento.Indice)
+                    dis.AggiungiTesto(risu_tmp.Traslato(0, 5), Math.Round(fs_lim, 1).ToString, 0, New Allineamento(AllinOriz.Centro, AllinVert.Basso), , , tam_t_diAllargamento.Indice)
                 End If
             End If
         Next

@@ -139,19 +139,19 @@ Partial Module Relazione
             ' prints nothing more, one prints a single load, and two or three print each enabled
             ' load in turn.
             If CAR1_Tst_si = True Then
-                Dim nnn = 0
+                Dim ncar = 0
                 If CAR1_Tst_1_si = True Then
-                    nnn += 1
+                    ncar += 1
                 End If
                 If CAR1_Tst_2_si = True Then
-                    nnn += 1
+                    ncar += 1
                 End If
                 If CAR1_Tst_3_si = True Then
-                    nnn += 1
+                    ncar += 1
                 End If
-                If nnn = 0 Then
+                If ncar = 0 Then
 
-                ElseIf nnn = 1 Then
+                ElseIf ncar = 1 Then
                     ' Exactly one of the three flags is True here, so the ElseIf chain below
                     ' reaches exactly one block.
                     tit = New MideVan.RelETitolo(lin_txt_("- Carichi in Testa muro:", "- Loads on top of the wall:", lc), 4, rl)

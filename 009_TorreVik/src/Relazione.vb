@@ -426,14 +426,14 @@ Partial Module Relazione
 			 "Le caselle con i trattini indicano che la verifica corrispondente non va svolta per il relativo Caso di Carico.",
 			 "Cells with dashes indicate that the verification can not be performed for the corresponding Load Case.", lc))
 
-		' okok starts False, so the failure label is printed unless Cap_RissVer sets it.
-		Dim okok As Boolean
+		' verificato starts False, so the failure label is printed unless Cap_RissVer sets it.
+		Dim verificato As Boolean
 
-		Cap_RissVer(rl, txt, True, lc, -2, okok)
+		Cap_RissVer(rl, txt, True, lc, -2, verificato)
 
 		rp = New RelEParagrafo(rl)
 		rp.Inserisci(txt, stn)
-		If okok Then
+		If verificato Then
 			rp.Inserisci(vbTab + lin_txt_("   [Verifiche Superate]", "   [Safety]", lc), sts)
 		Else
 			rp.Inserisci(vbTab + lin_txt_("   [Verifiche NON Superate]", "   [Failure]", lc), stf)
