@@ -28,7 +28,7 @@ Namespace TorreVik
             Dim srMensola As MideVan.CadStileRetino
             srMensola = dis.Stili.AggiungiStileRetino
             srMensola.UsaRiempimento = True
-            srMensola.Riempimento.Tipo = CType(1, MideVan.CadDatiTinta.TipoRetino)
+            srMensola.Riempimento.Tipo = MideVan.CadDatiTinta.TipoRetino.Solido
             srMensola.Riempimento.Tipo = MideVan.CadDatiTinta.TipoRetino.Motivo
             srMensola.Riempimento.MotivoStile = MideVan.CadDatiTinta.StileMotivo.Bacino
 
@@ -197,7 +197,7 @@ Namespace TorreVik
             Dim srMensola As MideVan.CadStileRetino
             srMensola = dis.Stili.AggiungiStileRetino
             srMensola.UsaRiempimento = True
-            srMensola.Riempimento.Tipo = CType(1, MideVan.CadDatiTinta.TipoRetino)
+            srMensola.Riempimento.Tipo = MideVan.CadDatiTinta.TipoRetino.Solido
             srMensola.Riempimento.Tipo = MideVan.CadDatiTinta.TipoRetino.Motivo
             srMensola.Riempimento.MotivoStile = MideVan.CadDatiTinta.StileMotivo.Bacino
 
