@@ -65,9 +65,9 @@ Partial Module Disegni
 
 
         If rel Then
-            tam_t_diAllargamento = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(18), "Arial", True)
+            tam_t_diAllargamento = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLung), "Arial", True)
         Else
-            tam_t_diAllargamento = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(17), "Arial", True)
+            tam_t_diAllargamento = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLarg), "Arial", True)
         End If
 
         With tam_t_diAllargamento
@@ -103,9 +103,9 @@ Partial Module Disegni
         Dim aggiungi_b_1_up As New CadStileTesto
 
         If rel Then
-            aggiungi_b_1_up = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(18), "Arial", True)
+            aggiungi_b_1_up = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLung), "Arial", True)
         Else
-            aggiungi_b_1_up = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(17), "Arial", True)
+            aggiungi_b_1_up = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLarg), "Arial", True)
         End If
 
         With aggiungi_b_1_up
@@ -124,9 +124,9 @@ Partial Module Disegni
         Dim aggiungi_b_1_dw As New CadStileTesto
 
         If rel Then
-            aggiungi_b_1_dw = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(18), "Arial", True)
+            aggiungi_b_1_dw = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLung), "Arial", True)
         Else
-            aggiungi_b_1_dw = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(17), "Arial", True)
+            aggiungi_b_1_dw = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLarg), "Arial", True)
         End If
 
         With aggiungi_b_1_dw

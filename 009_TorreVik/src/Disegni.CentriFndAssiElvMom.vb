@@ -12,9 +12,9 @@ Partial Module Disegni
         ' A report drawing takes its text height from ParDouble(18) and a screen drawing from
         ' ParDouble(17).
         If rel Then
-            stileTst = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(18), "Arial", True)
+            stileTst = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLung), "Arial", True)
         Else
-            stileTst = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(17), "Arial", True)
+            stileTst = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLarg), "Arial", True)
         End If
         With stileTst
             .UsaSfondo = True
@@ -58,9 +58,9 @@ Partial Module Disegni
         Dim stileTst As MideVan.CadStileTesto
         Dim stileTrt As MideVan.CadStileTratto
         If rel Then
-            stileTst = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(18), "Arial", True)
+            stileTst = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLung), "Arial", True)
         Else
-            stileTst = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(17), "Arial", True)
+            stileTst = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLarg), "Arial", True)
         End If
         With stileTst
             .UsaSfondo = True
@@ -112,9 +112,9 @@ Partial Module Disegni
         Dim trt_vrt As MideVan.CadStileTratto
         Dim trt_nrm As MideVan.CadStileTratto
         If rel Then
-            stile = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(18), "Arial", True)
+            stile = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLung), "Arial", True)
         Else
-            stile = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(17), "Arial", True)
+            stile = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLarg), "Arial", True)
         End If
         With stile
             .UsaSfondo = True
@@ -179,8 +179,8 @@ Partial Module Disegni
     Sub DisegnaSollecitazioni_elv_Mom(ByVal dis As MideVan.ICadDisegno, ByVal ccas As Integer, ByVal Xp As Double, ByVal lc As String, Optional ByVal rel As Boolean = False)
 
         Dim _pg1 As MideVan.G2dPunto = N_P
-        Dim colore_elv As Color = g_dp.ParGlo(0).ParColor(11)
-        Dim colore_elv_bordo As Color = g_dp.ParGlo(0).ParColor(12)
+        Dim colore_elv As Color = g_dp.ParGlo(0).ParColor(ParGloColore.CoreRetSollecitMemb)
+        Dim colore_elv_bordo As Color = g_dp.ParGlo(0).ParColor(ParGloColore.CoreTratSollecitMemb)
 
         Dim stile_riempimento As MideVan.CadStileRetino = dis.Stili.AggiungiStileRetino()
         With stile_riempimento
@@ -200,9 +200,9 @@ Partial Module Disegni
 
         Dim stile As MideVan.CadStileTesto
         If rel Then
-            stile = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(18), "Arial", True)
+            stile = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLung), "Arial", True)
         Else
-            stile = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(17), "Arial", True)
+            stile = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLarg), "Arial", True)
         End If
         With stile
             .UsaSfondo = True

@@ -43,9 +43,9 @@ Partial Module Disegni
         Dim stesp1 As New CadStileTesto
 
         If rel Then
-            stesp1 = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(18), "Arial", True)
+            stesp1 = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLung), "Arial", True)
         Else
-            stesp1 = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(17), "Arial", True)
+            stesp1 = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLarg), "Arial", True)
         End If
         stesp1.UsaSfondo = True
         stesp1.UsaBordo = True
@@ -60,9 +60,9 @@ Partial Module Disegni
         Dim stesp21 As New CadStileTesto
 
         If rel Then
-            stesp21 = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(18), "Arial", True)
+            stesp21 = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLung), "Arial", True)
         Else
-            stesp21 = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(17), "Arial", True)
+            stesp21 = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLarg), "Arial", True)
         End If
         stesp21.UsaSfondo = True
         stesp21.UsaBordo = True
@@ -75,9 +75,9 @@ Partial Module Disegni
         Dim stesp2 As New CadStileTesto
 
         If rel Then
-            stesp2 = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(18), "Arial", True)
+            stesp2 = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLung), "Arial", True)
         Else
-            stesp2 = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(17), "Arial", True)
+            stesp2 = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLarg), "Arial", True)
         End If
         stesp2.UsaSfondo = True
         stesp2.UsaBordo = True

@@ -36,9 +36,9 @@ Partial Module Disegni
         Dim st_te_valpos As MideVan.CadStileTesto
         ' rel selects global size parameter 18 instead of 17 for the value labels.
         If rel = True Then
-            st_te_valpos = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(18), "Arial", True)
+            st_te_valpos = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLung), "Arial", True)
         Else
-            st_te_valpos = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(17), "Arial", True)
+            st_te_valpos = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLarg), "Arial", True)
         End If
         st_te_valpos.UsaSfondo = True
         st_te_valpos.UsaBordo = True
@@ -50,9 +50,9 @@ Partial Module Disegni
 
         Dim st_te_valneg As MideVan.CadStileTesto
         If rel = True Then
-            st_te_valneg = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(18), "Arial", True)
+            st_te_valneg = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLung), "Arial", True)
         Else
-            st_te_valneg = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(17), "Arial", True)
+            st_te_valneg = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLarg), "Arial", True)
         End If
         st_te_valneg.UsaSfondo = True
         st_te_valneg.UsaBordo = True
@@ -65,9 +65,9 @@ Partial Module Disegni
         Dim st_te_txtval As MideVan.CadStileTesto
         st_te_txtval = New MideVan.CadStileTesto
         If rel = True Then
-            st_te_txtval = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(18), "Arial", True)
+            st_te_txtval = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLung), "Arial", True)
         Else
-            st_te_txtval = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(17), "Arial", True)
+            st_te_txtval = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLarg), "Arial", True)
         End If
         st_te_txtval.UsaSfondo = True
         st_te_txtval.UsaBordo = True

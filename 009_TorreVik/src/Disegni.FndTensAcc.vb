@@ -65,11 +65,11 @@ Partial Module Disegni
 
         If rel = True Then
 
-            sty_testo_r = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(18), "Arial", True)
+            sty_testo_r = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLung), "Arial", True)
 
         Else
 
-            sty_testo_r = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(17), "Arial", True)
+            sty_testo_r = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLarg), "Arial", True)
 
         End If
 
@@ -83,11 +83,11 @@ Partial Module Disegni
 
         If rel = True Then
 
-            sty_testo_gr_r = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(18), "Arial", True)
+            sty_testo_gr_r = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLung), "Arial", True)
 
         Else
 
-            sty_testo_gr_r = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(17), "Arial", True)
+            sty_testo_gr_r = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLarg), "Arial", True)
 
         End If
 
@@ -103,11 +103,11 @@ Partial Module Disegni
 
         If rel = True Then
 
-            sty_testo_nc_r = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(18), "Arial", True)
+            sty_testo_nc_r = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLung), "Arial", True)
 
         Else
 
-            sty_testo_nc_r = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(17), "Arial", True)
+            sty_testo_nc_r = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLarg), "Arial", True)
 
         End If
 

@@ -39,9 +39,9 @@ Partial Module Disegni
         Dim ss_tt_yel_sf, ss_tt_yel_bo As MideVan.CadStileTesto
 
         If rel Then
-            ss_tt_yel_sf = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(18), "Arial", True)
+            ss_tt_yel_sf = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLung), "Arial", True)
         Else
-            ss_tt_yel_sf = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(17), "Arial", True)
+            ss_tt_yel_sf = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLarg), "Arial", True)
         End If
         ss_tt_yel_sf.UsaSfondo = True
         ss_tt_yel_sf.UsaBordo = True
@@ -187,7 +187,7 @@ Partial Module Disegni
 
         ' This gives the same size choice as the value labels. The starting value of 4 is always
         ' replaced.
-        dimtxt = 4.0! : If rel Then dimtxt = g_dp.ParGlo(0).ParDouble(18) Else dimtxt = g_dp.ParGlo(0).ParDouble(17)
+        dimtxt = 4.0! : If rel Then dimtxt = g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLung) Else dimtxt = g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLarg)
 
         Dim ss_vt_rd_ot As MideVan.CadStileVettore
         Dim ss_qu_rd As MideVan.CadStileQuota
@@ -302,9 +302,9 @@ Partial Module Disegni
         Dim ss_tt_yel_sf, ss_tt_yel_bo As MideVan.CadStileTesto
 
         If rel Then
-            ss_tt_yel_sf = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(18), "Arial", True)
+            ss_tt_yel_sf = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLung), "Arial", True)
         Else
-            ss_tt_yel_sf = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(17), "Arial", True)
+            ss_tt_yel_sf = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLarg), "Arial", True)
         End If
         ss_tt_yel_sf.UsaSfondo = True
         ss_tt_yel_sf.UsaBordo = True
@@ -442,9 +442,9 @@ Partial Module Disegni
         Dim sh1 As MideVan.CadStileTesto
 
         If rel Then
-            sh1 = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(18), "Arial", True)
+            sh1 = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLung), "Arial", True)
         Else
-            sh1 = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(17), "Arial", True)
+            sh1 = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLarg), "Arial", True)
         End If
         sh1.UsaSfondo = True
         sh1.UsaBordo = True

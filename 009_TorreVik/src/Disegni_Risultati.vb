@@ -57,9 +57,9 @@ Partial Module Disegni
         ' rel picks the text height ParDouble(18) instead of ParDouble(17). The three value styles
         ' differ only in border and background colour.
         If rel Then
-            stfs = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(18), "Arial", True)
+            stfs = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLung), "Arial", True)
         Else
-            stfs = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(17), "Arial", True)
+            stfs = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLarg), "Arial", True)
         End If
 
         stfs.UsaSfondo = True
@@ -71,9 +71,9 @@ Partial Module Disegni
         stfs.RiempimentoSfondo.Colore = Color.LightGreen
 
         If rel Then
-            stfe = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(18), "Arial", True)
+            stfe = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLung), "Arial", True)
         Else
-            stfe = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(17), "Arial", True)
+            stfe = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLarg), "Arial", True)
         End If
 
         stfe.UsaSfondo = True
@@ -87,9 +87,9 @@ Partial Module Disegni
         Dim stfp As New MideVan.CadStileTesto
 
         If rel Then
-            stfp = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(18), "Arial", True)
+            stfp = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLung), "Arial", True)
         Else
-            stfp = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(17), "Arial", True)
+            stfp = dis.Stili.AggiungiStileTesto(g_dp.ParGlo(0).ParDouble(ParGloDouble.DisSfondoTestoLarg), "Arial", True)
         End If
 
         stfp.UsaSfondo = True
