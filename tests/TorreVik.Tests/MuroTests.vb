@@ -371,7 +371,7 @@ Public Class MuroTests
         End Using
     End Sub
 
-    ' Issue 34: la quota di valle scritta nella tabella (-350, piede interrato di 50 cm) stende il
+    ' La quota di valle scritta nella tabella (-350, piede interrato di 50 cm) stende il
     ' piano di valle quanto quello non scritto, 3 (H + fondazione) + 1000 cm oltre il paramento;
     ' la stabilità globale resta 1,15.
     <Fact>
