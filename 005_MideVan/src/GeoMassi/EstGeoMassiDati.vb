@@ -59,7 +59,7 @@ Namespace GeoMassi
             ' attribute.
             wrt.WriteAttributeString("versione", ns_uri, "1.0")
 
-            XmlConv.XmlTCollectionSalva(wrt, ns_uri, CType(Me.m_pt, ICollection(Of EstGeoMassiDatiPuntoProfilo2D)))
+            XmlConv.XmlTCollectionSalva(wrt, ns_uri, Me.m_pt)
 
             wrt.WriteEndElement()
         End Sub
@@ -97,7 +97,7 @@ Namespace GeoMassi
                     ' Emptied only once a child element is found; text, comments or whitespace
                     ' alone leave the current points in place.
                     Me.m_pt.Svuota()
-                    XmlConv.XmlTCollectionLeggi(rdr, ns_uri, CType(m_pt, ICollection(Of EstGeoMassiDatiPuntoProfilo2D)))
+                    XmlConv.XmlTCollectionLeggi(rdr, ns_uri, m_pt)
                     XmlConv.XmlEsciDaElemento(rdr, dpt_el)
                     Return
                 End If
@@ -260,7 +260,7 @@ Namespace GeoMassi
             wrt.WriteStartElement("EstGeoMassiDatiBarriere2D", ns_uri)
 
             wrt.WriteAttributeString("versione", ns_uri, "1.0")
-            XmlConv.XmlTCollectionSalva(wrt, ns_uri, CType(Me.m_bar, ICollection(Of EstGeoMassiDatiBarriera2D)))
+            XmlConv.XmlTCollectionSalva(wrt, ns_uri, Me.m_bar)
 
             wrt.WriteEndElement()
         End Sub
@@ -293,7 +293,7 @@ Namespace GeoMassi
                 If rdr.NodeType = XmlNodeType.Element Then
                     ' Cleared only when a child element is present.
                     Me.m_bar.Svuota()
-                    XmlConv.XmlTCollectionLeggi(rdr, ns_uri, CType(m_bar, ICollection(Of EstGeoMassiDatiBarriera2D)))
+                    XmlConv.XmlTCollectionLeggi(rdr, ns_uri, m_bar)
                     XmlConv.XmlEsciDaElemento(rdr, dpt_el)
                     Return
                 End If

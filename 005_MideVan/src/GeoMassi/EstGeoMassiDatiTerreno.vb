@@ -159,7 +159,7 @@ Namespace GeoMassi
         Public Sub ConvertiInXml(ByVal wrt As XmlWriter, ByVal ns_uri As String) Implements IXmlConvertibile.ConvertiInXml
             wrt.WriteStartElement("EstGeoMassiDatiTipiTerreno", ns_uri)
             wrt.WriteAttributeString("versione", ns_uri, "1.0")
-            XmlConv.XmlTCollectionSalva(wrt, ns_uri, CType(Me.m_tt, ICollection(Of EstGeoMassiDatiTipoTerreno)))
+            XmlConv.XmlTCollectionSalva(wrt, ns_uri, Me.m_tt)
             wrt.WriteEndElement()
         End Sub
 
@@ -179,7 +179,7 @@ Namespace GeoMassi
             Do
                 If rdr.NodeType = XmlNodeType.Element Then
                     Me.m_tt.Svuota()
-                    XmlConv.XmlTCollectionLeggi(rdr, ns_uri, CType(m_tt, ICollection(Of EstGeoMassiDatiTipoTerreno)))
+                    XmlConv.XmlTCollectionLeggi(rdr, ns_uri, m_tt)
                     XmlConv.XmlEsciDaElemento(rdr, dpt_el)
                     Return
                 End If
