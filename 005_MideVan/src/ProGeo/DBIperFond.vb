@@ -2542,7 +2542,7 @@ errore:
     ''' A Nothing left operand equals only a Nothing right operand.
     ''' </summary>
     Public Shared Operator =(ByVal a As DBIperFond, ByVal b As DBIperFond) As Boolean
-      If CObj(a) Is Nothing Then Return CObj(b) Is Nothing
+      If a Is Nothing Then Return b Is Nothing
       Return a.Equals(b)
     End Operator
     Public Shared Operator <>(ByVal a As DBIperFond, ByVal b As DBIperFond) As Boolean
