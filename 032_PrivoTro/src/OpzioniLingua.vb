@@ -50,7 +50,7 @@ Module OpzioniLingua
         ' The broadcast reaches every top-level window. SMTO_ABORTIFHUNG with a 2000 ms timeout
         ' stops a hung program from blocking this call. A zero result means the broadcast failed
         ' or timed out.
-        If SendMessageTimeout(HWND_BROADCAST, WM_SETTINGCHANGE, CType(0, Int32), Nothing, SMTO_ABORTIFHUNG, 2000, lpdwResult) = 0 Then Return "Failed WM_SETTINGCHANGE"
+        If SendMessageTimeout(HWND_BROADCAST, WM_SETTINGCHANGE, 0, Nothing, SMTO_ABORTIFHUNG, 2000, lpdwResult) = 0 Then Return "Failed WM_SETTINGCHANGE"
         Return String.Empty
     End Function
 
