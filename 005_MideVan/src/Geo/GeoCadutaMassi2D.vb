@@ -559,21 +559,21 @@ Public Class GeoCadutaMassi2D
         ' Un masso dopo l'altro, ciascuno con il proprio generatore, così i risultati non
         ' dipendono dall'ordine del calcolo parallelo.
         Dim elenco As New List(Of Object())
-        Dim num As Integer = 0
+        Dim nmas As Integer = 0
         For Each pd As DatiPuntoDisgaggio In m_dis
             For k As Integer = 0 To pd.NumeroMassi - 1
-                elenco.Add(New Object() {pd, k, num})
-                num += 1
+                elenco.Add(New Object() {pd, k, nmas})
+                nmas += 1
             Next k
         Next pd
-        Dim trs(num - 1) As DatiTraiettoria
+        Dim trs(nmas - 1) As DatiTraiettoria
         Dim calc As Action(Of Integer) = Sub(i As Integer)
                                              trs(i) = CalcolaMasso(DirectCast(elenco(i)(0), DatiPuntoDisgaggio), CInt(elenco(i)(1)), CInt(elenco(i)(2)))
                                          End Sub
         If m_opz.CalcoloParallelo Then
-            Parallel.For(0, num, calc)
+            Parallel.For(0, nmas, calc)
         Else
-            For i As Integer = 0 To num - 1
+            For i As Integer = 0 To nmas - 1
                 calc(i)
             Next i
         End If
