@@ -603,24 +603,24 @@ Partial Public Class CtrGriStringhe
     ' o Nothing se il testo non è valido o è rifiutato.
     Private Function Proponi(ByVal r As Integer, ByVal c As Integer, ByVal testo As String) As Object
         Dim tc As TabColonna = m_col(c)
-        Dim num As Double
+        Dim numero As Double
         Dim ind As Integer = -1
         Dim nuovo As Object = testo
         Select Case tc.TipoDato
             Case TabTipoDato.Numero, TabTipoDato.TestoNumero
-                If Not CtrTesto.LeggiNumero(testo, num) OrElse Not tc.TipoDatoOpzioniDecimale.Ammesso(num) Then
+                If Not CtrTesto.LeggiNumero(testo, numero) OrElse Not tc.TipoDatoOpzioniDecimale.Ammesso(numero) Then
                     Segnala(r, c, "Il testo non è un numero valido")
                     Return Nothing
                 End If
-                num = Programma(c, num)
-                If tc.TipoDato = TabTipoDato.Numero Then nuovo = num
+                numero = Programma(c, numero)
+                If tc.TipoDato = TabTipoDato.Numero Then nuovo = numero
             Case TabTipoDato.ElencoStringhe
                 ind = Array.IndexOf(tc.TipoDatoElenco, testo)
                 If ind < 0 Then Return Nothing
             Case Else
-                CtrTesto.LeggiNumero(testo, num)
+                CtrTesto.LeggiNumero(testo, numero)
         End Select
-        Dim e As New ISGriTextChangingEventArgs(r, c, testo, num, ind, False, Color.Empty)
+        Dim e As New ISGriTextChangingEventArgs(r, c, testo, numero, ind, False, Color.Empty)
         Return Consenti(e, nuovo)
     End Function
 
