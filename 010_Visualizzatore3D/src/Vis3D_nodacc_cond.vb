@@ -141,7 +141,7 @@ Friend Module Vis3d_nodacc_cond
         ' Only punse_tes is tested, so reused pointers must come as a full set of head, shank and
         ' nut made for the same dianom.
         If punse_tes = -1 Then
-            Call Vis3d_database_cond.VIS3D_DB_50_SEZIONE_INSERISCI_POLIGONO(VIS3D_DB_31_SEZIONI_NUMERO, vis3d_na_51_bul_diametrodado_(dianom), 6, ritorno, , "|oggetto=" & descrzionebullone & "|estruso=testa|")
+            Call Vis3d_database_cond.VIS3D_DB_50_SEZIONE_INSERISCI_POLIGONO(VIS3D_DB_31_SEZIONI_NUMERO, vis3d_na_51_bul_diametrodado_(dianom), NROLATTES, ritorno, , "|oggetto=" & descrzionebullone & "|estruso=testa|")
             If ritorno = 0 Then Exit Sub
             punse_tes = vis3d_db_50_sezione_puntatore_(ritorno)
             If ritorno = 0 Then Exit Sub
