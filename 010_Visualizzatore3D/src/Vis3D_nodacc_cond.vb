@@ -217,7 +217,7 @@ Friend Module Vis3d_nodacc_cond
     Private Sub vis3d_na_51_sezione_inserisci_profilo(ByVal punsez As Integer, ByVal datPro As profili.datiProfilo, ByRef ritorno As Integer, Optional ByVal descrizione As String = "non_presente", Optional ByVal origine As Integer = -1)
         ' CreaProfilo writes into these fixed arrays, so a profile must fit 11 entries by 201
         ' points.
-        Dim numver, tippun(10) As Integer, coopun(10, 200), coocen(10, 200), orifin(10, 200) As Double
+        Dim numver, tippun(VIS3D_DB_30_MAXCONTORNI) As Integer, coopun(VIS3D_DB_30_MAXCONTORNI, VIS3D_DB_30_MAXVERTICI), coocen(VIS3D_DB_30_MAXCONTORNI, VIS3D_DB_30_MAXVERTICI), orifin(VIS3D_DB_30_MAXCONTORNI, VIS3D_DB_30_MAXVERTICI) As Double
         ' This is set to 1 up front and never cleared here, so the caller's check right after this
         ' call cannot stop it. Only the pointer lookup can.
         ritorno = 1
