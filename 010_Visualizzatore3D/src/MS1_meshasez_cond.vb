@@ -1836,7 +1836,7 @@ Public Class MS1_meshasez_cond
             Call scio.datiArco(se2_zver(puncon, cont1), se2_yver(puncon, cont1), _
                             se2_zver(puncon, cont1 + 1), _
                             se2_yver(puncon, cont1 + 1), se2_rver(puncon, cont1), zcentro, ycentro, tetaA, tetaB, _
-                            1, tetax, dteta, npti, 1, SUDDMAXARCHI, SUDDMINARCHI)
+                            1, tetax, dteta, npti, DISTANZAMAXARCHI, SUDDMAXARCHI, SUDDMINARCHI)
             ' npti = 0 marks a straight edge. Only its start vertex is stored, since its end is
             ' the start of the next edge.
             If npti = 0 Then
@@ -2048,7 +2048,7 @@ Public Class MS1_meshasez_cond
             Pestremo = 0
         End If
 
-        Call scio.datiArco(x1, y1, x2, y2, raggio, x1arco, y1arco, tetA, tetB, 0, 0, 0, 0, 1, SUDDMAXARCHI, SUDDMINARCHI)
+        Call scio.datiArco(x1, y1, x2, y2, raggio, x1arco, y1arco, tetA, tetB, 0, 0, 0, 0, DISTANZAMAXARCHI, SUDDMAXARCHI, SUDDMINARCHI)
 
         ' verifica se il punto proiettato coincide con il centro dell'arco
         If lunghezza_segmento_piano_(x1arco, y1arco, xp, yp) < toll Then GoTo esterno01
@@ -2172,7 +2172,7 @@ fine_puntoprojart:
         End If
 
         '.....individua la geometria dell'arco
-        Call scio.datiArco(x1, y1, x2, y2, raggio, x1arco, y1arco, tetA, tetB, 0, 0, 0, 0, 1, SUDDMAXARCHI, SUDDMINARCHI)
+        Call scio.datiArco(x1, y1, x2, y2, raggio, x1arco, y1arco, tetA, tetB, 0, 0, 0, 0, DISTANZAMAXARCHI, SUDDMAXARCHI, SUDDMINARCHI)
 
         '.......controlla se l'angolo del vettore fra il centro dell'arco ed il punto è interno all'arco
         Call v2.vettore_da_segmento(x1arco, y1arco, xp, yp, vett)
@@ -2208,7 +2208,7 @@ fine_puntoprojart:
         If Abs(raggio) < NULLOLOC_generico Then
             Return v2.intersezione_segmenti_(xs1, ys1, xs2, ys2, zl1, yl1, zl2, yl2, xi, yi, 0, 0, NULLOLOC_geometria)
         Else
-            Call scio.datiArco(zl1, yl1, zl2, yl2, raggio, xc, yc, tetaA, tetaB, 0, 0, 0, 0, 1, SUDDMAXARCHI, SUDDMINARCHI)
+            Call scio.datiArco(zl1, yl1, zl2, yl2, raggio, xc, yc, tetaA, tetaB, 0, 0, 0, 0, DISTANZAMAXARCHI, SUDDMAXARCHI, SUDDMINARCHI)
             ' The radius is the distance from the arc's first end to the centre. Tangent contacts
             ' are ignored (solDoppie 0), and only crossings inside the segment are kept
             ' (intInterne 1). The second solution goes to throwaway literals, so only x1i, y1i is
