@@ -209,15 +209,13 @@ Public Class materiali08_dati
     'resist design
     Public Function m82_fyd_() As Double
         If m82_gsacc_() > NULLOLOC_generico Then
-            Dim rsp As Double = m82_fyk_() / m82_gsacc_()
-            Return rsp
+            Return m82_fyk_() / m82_gsacc_()
         End If
         Return 1
     End Function
     Public Function m82_ftd_() As Double
         If m82_gsacc_() > NULLOLOC_generico Then
-            Dim rsp As Double = m82_ftk_() / m82_gsacc_()
-            Return rsp
+            Return m82_ftk_() / m82_gsacc_()
         End If
         Return 1
     End Function
@@ -235,8 +233,7 @@ Public Class materiali08_dati
     Public Function m82_kacc_() As Double
         ' Indexed by steel type, so a type outside 0..2 throws. m83_impostaMateriale sets 1.05 for
         ' type 0, 1.15 for type 1 and AcAK for the other steel.
-        Dim rsp As Double = m81_AccK(m81_TipAcc)
-        Return rsp
+        Return m81_AccK(m81_TipAcc)
     End Function
     'others 
     Public Function m82_gsacc_() As Double
