@@ -1318,8 +1318,7 @@ Public NotInheritable Class DBCedoGran
         End If
         m_mod.Dati.SolNumero = 0
         For i As Integer = 0 To indcas.Count - 1
-            Dim val As Double = valsol(i)
-            m_mod.Dati.SolAggiungi(val)
+            m_mod.Dati.SolAggiungi(valsol(i))
             If EstPLeggi3D.Dol3dCasoTipo(indcas(i), "rara", cas) Then
                 m_mod.Dati.SolDurata(i) = ModCedoGran.DurataCarico.Rara
             ElseIf EstPLeggi3D.Dol3dCasoTipo(indcas(i), "qperm", cas) Then
