@@ -339,8 +339,7 @@ Namespace Global.MideVan.ProGeo
 
 
             ''''''''''''''''''''''''''''''''''
-            Dim punt As MideVan.G2dPunto = m_mod.Dati.PalP0
-            d_punmat_z = punt.y
+            d_punmat_z = m_mod.Dati.PalP0.y
             d_diap = m_mod.Dati.PalDiametro
             d_lung = m_mod.Dati.PalLunghezza
             ''''''''''''''''''''''''''''''''''
