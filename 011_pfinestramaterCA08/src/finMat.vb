@@ -34,11 +34,11 @@ Public Class finMat
 
         ElseIf Tb Is Ec2_c Then
             ' Strains are shown in percent and stored as plain ratios: typing 0.35 stores 0.0035.
-            dt.m81_ClAec2 = LeggiNumero(Ec2_c.Text) / 100.0
+            dt.m81_ClAec2 = LeggiNumero(Ec2_c.Text) / m81_MOLEPS
             aggiorna_pannello_08()
 
         ElseIf Tb Is Ecu_c Then
-            dt.m81_ClAecu = LeggiNumero(Ecu_c.Text) / 100.0
+            dt.m81_ClAecu = LeggiNumero(Ecu_c.Text) / m81_MOLEPS
             aggiorna_pannello_08()
 
         ElseIf Tb Is gammac_c Then
@@ -60,7 +60,7 @@ Public Class finMat
             aggiorna_pannello_08()
 
         ElseIf Tb Is Euk_c Then
-            dt.m81_AcAEuk = LeggiNumero(Euk_c.Text) / 100.0
+            dt.m81_AcAEuk = LeggiNumero(Euk_c.Text) / m81_MOLEPS
             aggiorna_pannello_08()
 
         ElseIf Tb Is kacc_c Then
@@ -166,9 +166,9 @@ Public Class finMat
         fck_c.Text = TestoArr_(dt.m82_fck_(-1), 3)
         bloccacontrolloCls(dt.m81_puncla, fck_c)
         ' Display side of the percent convention: a stored 0.0035 shows as 0.35.
-        Ec2_c.Text = TestoArr_(dt.m82_ec2_() * 100, 3)
+        Ec2_c.Text = TestoArr_(dt.m82_ec2_() * m81_MOLEPS, 3)
         bloccacontrolloCls(dt.m81_puncla, Ec2_c)
-        Ecu_c.Text = TestoArr_(dt.m82_ecu_() * 100, 3)
+        Ecu_c.Text = TestoArr_(dt.m82_ecu_() * m81_MOLEPS, 3)
         bloccacontrolloCls(dt.m81_puncla, Ecu_c)
         gammac_c.Text = TestoArr_(dt.m82_gammac_(), 3)
         bloccacontrolloCls(dt.m81_puncla, gammac_c)
@@ -228,7 +228,7 @@ Public Class finMat
         ftk_c.Text = TestoArr_(dt.m82_ftk_(), 2)
 
         ' Unlike the neighbouring fields, this value is shown without rounding.
-        Euk_c.Text = dt.m82_eukacc_() * 100
+        Euk_c.Text = dt.m82_eukacc_() * m81_MOLEPS
         bloccacontrolloAcc(dt.m81_TipAcc, Euk_c)
 
         gammas_c.Text = dt.m82_gsacc_()
@@ -240,8 +240,8 @@ Public Class finMat
         Es_c.Text = dt.m82_esacc_()
         bloccacontrolloAcc(dt.m81_TipAcc, Es_c)
 
-        Epsud_c.Text = dt.m82_eudacc_() * 100
-        Epsyd_c.Text = TestoArr_(dt.m82_eydacc_() * 100, 3)
+        Epsud_c.Text = dt.m82_eudacc_() * m81_MOLEPS
+        Epsyd_c.Text = TestoArr_(dt.m82_eydacc_() * m81_MOLEPS, 3)
 
         SammAccRara_c.Text = TestoArr_(dt.m82_SammAccRara_(), 3)
         omog_c.Text = dt.m82_omog_()
