@@ -303,20 +303,20 @@ Public Class materiali08_dati
     End Function
     Public Function m82_WdFrequenteMax_() As Double
         If m82_Ambiente_() = 0 Then
-            Return 0.4
+            Return m81_fessura_w3
         ElseIf m82_Ambiente_() = 1 Then
-            Return 0.3
+            Return m81_fessura_w2
         End If
-        Return 0.2
+        Return m81_fessura_w1
     End Function
     Public Function m82_WdQPMax_() As Double
         If m82_Ambiente_() = 0 Then
-            Return 0.3
+            Return m81_fessura_w2
         ElseIf m82_Ambiente_() = 1 Then
-            Return 0.2
+            Return m81_fessura_w1
         End If
         ' Aggressive and very aggressive share the same quasi-permanent limit of 0.2.
-        Return 0.2
+        Return m81_fessura_w1
     End Function
     '===========================================
     Public Function m82_fcm_() As Double
