@@ -426,7 +426,7 @@ Namespace Global.p_calsez.pfd_classePrincipale
             Dim gu As Double = a(2), gv As Double = -a(1)
             Dim gm As Double = Math.Sqrt(gu * gu + gv * gv)
             Dim nu, nw As Double
-            If iniziale OrElse gm * m_Lref < 0.000000000001 Then
+            If iniziale OrElse gm * m_Lref < NULLOLOC_generico Then
                 gm = 0 : nu = 0 : nw = 1
             Else
                 nu = gu / gm : nw = gv / gm
