@@ -1588,7 +1588,7 @@ Public Class MS1_meshasez_cond
                                         z2 As Double, _
                                         y2 As Double, _
                                         raggio As Double, _
-                                        Optional toll As Double = 0.0001) As Integer
+                                        Optional toll As Double = NULLOLOC_geometria) As Integer
         Dim pres As Integer
         ' Radii under NULLOLOC_generico mean a straight side.
         If Abs(raggio) < NULLOLOC_generico Then
