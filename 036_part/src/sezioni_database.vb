@@ -13,29 +13,29 @@ Friend Class sezioni_database
     ''' <summary>
     ''' Up to 11 outlines (0 to 10), each with up to 101 vertices (0 to 100).
     ''' </summary>
-    Public se2_NroVer(10) As Integer
+    Public se2_NroVer(SE1002) As Integer
 
-    Public se2_Zver(10, 100) As Double
-    Public se2_Yver(10, 100) As Double
+    Public se2_Zver(SE1002, SE1003) As Double
+    Public se2_Yver(SE1002, SE1003) As Double
     ''' <summary>
     ''' Radius of the edge that starts at this vertex; zero means a straight edge.
     ''' </summary>
-    Public se2_Rver(10, 100) As Double
+    Public se2_Rver(SE1002, SE1003) As Double
 
-    Public seC_zmin(10) As Double
-    Public seC_ymin(10) As Double
-    Public seC_zmax(10) As Double
-    Public seC_ymax(10) As Double
-    Public seC_zbar(10) As Double
-    Public seC_ybar(10) As Double
+    Public seC_zmin(SE1002) As Double
+    Public seC_ymin(SE1002) As Double
+    Public seC_zmax(SE1002) As Double
+    Public seC_ymax(SE1002) As Double
+    Public seC_zbar(SE1002) As Double
+    Public seC_ybar(SE1002) As Double
 
-    Public seC_Acls(10) As Double
-    Public seC_pcls(10) As Double
-    Public seC_jzgcls(10) As Double
-    Public seC_jygcls(10) As Double
+    Public seC_Acls(SE1002) As Double
+    Public seC_pcls(SE1002) As Double
+    Public seC_jzgcls(SE1002) As Double
+    Public seC_jygcls(SE1002) As Double
 
-    Public seC_archi(10) As Integer
-    Public seC_vuoto(10) As Integer
+    Public seC_archi(SE1002) As Integer
+    Public seC_vuoto(SE1002) As Integer
 
     Public seS_zmin As Double
     Public seS_ymin As Double
