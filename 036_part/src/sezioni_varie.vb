@@ -609,7 +609,7 @@ Module sezioni_varie
 
     Public Function se3_punto_dentro_sezione_(ByVal ds1 As sezioni_database, ByVal zpun As Double, ByVal ypun As Double) As Integer
         Dim n, ritorno As Integer
-        Dim zpo(300), ypo(300) As Double
+        Dim zpo(SE1004), ypo(SE1004) As Double
 
         se3_creaSezioneEsplosa(ds1, ritorno)
         ' If the explosion fails, the function returns its default 0, the same as outside.
