@@ -442,10 +442,9 @@ Public Class Form6
     Private Sub bt_elim_giac_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles bt_elim_giac.Click
         If g_numgia = 0 Then Exit Sub
         Dim ind As Integer
-        ' The last row is removed by default. A selected first row (GriSelRig = 0) also falls back
-        ' to the last row.
+        ' The selected row is removed, or the last row when none is selected.
         ind = g_numgia - 1
-        If CtrGri_Giaciture.GriSelRig > 0 Then
+        If CtrGri_Giaciture.GriSelRig >= 0 Then
             ind = CtrGri_Giaciture.GriSelRig
         End If
         EliminaGiacitura(ind)

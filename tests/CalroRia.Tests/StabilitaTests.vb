@@ -87,6 +87,21 @@ Public Class StabilitaTests
     End Sub
 
     <Fact>
+    Public Sub Giaciture_SiEliminaLaRigaSelezionata()
+        AvviaConChiave()
+        g_numgia = 3
+        g_nome(0) = "K1" : g_nome(1) = "K2" : g_nome(2) = "K3"
+        Using f As New Form6
+            f.Show()
+            f.CtrGri_Giaciture.GriAttivaRiga(0)
+            f.bt_elim_giac.PerformClick()
+        End Using
+        Assert.Equal(2, g_numgia)
+        Assert.Equal("K2", g_nome(0))
+        Assert.Equal("K3", g_nome(1))
+    End Sub
+
+    <Fact>
     Public Sub FranaPlanare_FattoreDiSicurezza_LacquaLoRiduce()
         AvviaConChiave()
         Using f As New Stab_2D
