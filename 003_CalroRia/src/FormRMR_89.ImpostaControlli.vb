@@ -68,8 +68,8 @@ Partial Public Class FormRMR_89
         If rmr89_p4_calc Then
             CheckBox4.Checked = True
             m_cb_4 = True
-            ' Each weight maps to exactly one button of its group. A weight not listed leaves the
-            ' group unchanged. ColoriRb assigns the same weight to each button, so both tables
+            ' Each weight maps to one button of its group; v5's weight 2, shared by two buttons,
+            ' is told apart by its stored text. A weight not listed leaves the group unchanged. ColoriRb assigns the same weight to each button, so both tables
             ' must be edited together.
             Select Case rmr89_p4_v1_val
                 Case 6
@@ -125,7 +125,11 @@ Partial Public Class FormRMR_89
                 Case 4
                     rb_p4_v5_2.Checked = True
                 Case 2
-                    rb_p4_v5_3.Checked = True
+                    If rmr89_p4_v5_txt = "- riempimento : Soffice (< 5 mm)" Then
+                        rb_p4_v5_4.Checked = True
+                    Else
+                        rb_p4_v5_3.Checked = True
+                    End If
                 ' Values 1, 3 and 5 check no v5 button, so the group keeps whatever selection it
                 ' already had.
                 Case 1, 3, 5

@@ -28,6 +28,19 @@ Public Class ClassificazioniTests
     End Sub
 
     <Fact>
+    Public Sub RMR89_IlRiempimentoSofficeRestaScelto()
+        AvviaConChiave()
+        rmr89_p4_calc = True
+        rmr89_p4_v5_val = 2
+        rmr89_p4_v5_txt = "- riempimento : Soffice (< 5 mm)"
+        Using f As New FormRMR_89
+            f.Show()
+            Assert.True(f.rb_p4_v5_4.Checked)
+        End Using
+        Assert.Equal("- riempimento : Soffice (< 5 mm)", rmr89_p4_v5_txt)
+    End Sub
+
+    <Fact>
     Public Sub GSI_InVersioneDimostrativa_IndiceEClasseNelRiepilogo()
         AvviaDemo()
         Using f As New Form5
