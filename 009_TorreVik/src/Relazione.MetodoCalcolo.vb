@@ -106,7 +106,7 @@ Partial Module Relazione
         p.ACapo()
         p.Inserisci(lin_txt_("- Attrito terreno terreno / Ø' = ", "- soil-soil friction / Ø' = ", lc) + FEM_temp_AttrTT.ToString)
         p.ACapo()
-        p.Inserisci(lin_txt_("- Aderenza terreno terreno / c' = ", "- soil-soil adhesion / c' = ", lc) + FEM_temp_AdeMT.ToString)
+        p.Inserisci(lin_txt_("- Aderenza terreno terreno / c' = ", "- soil-soil adhesion / c' = ", lc) + FEM_temp_AdeTT.ToString)
 
         ' The warning is printed only when the worst sliding surface was not searched. When it was
         ' searched, the text above already states that the procedure looks for the maximum thrust.

@@ -178,6 +178,7 @@ Public Class MuroTests
     <Fact>
     Public Sub Relazione_RiportaIFattoriDiSicurezza()
         MuroSemplice(400, 40, 250, 0)
+        FEM_temp_AdeTT = 0.25
         Using f As Principale = Calcola()
             Dim nf As String = Path.Combine(Path.GetTempPath(), "muro_" & Guid.NewGuid.ToString("N") & ".htm")
             CreaRelazione().Esegui(New RelScrittoreHtml(nf))
@@ -189,6 +190,7 @@ Public Class MuroTests
             RisultatiPerCaso(TipoVerificaMuro.GeoScorrimentoDrenato, icg, -1, fmin, fmax)
             Assert.Contains("fs = " & Math.Round(fmin, 2).ToString, testo)
             Assert.Contains(". fs = " & Math.Round(RIS_Sp_FsCen(icg, RIS_Sp_Ic(icg)), 2).ToString, testo)
+            Assert.Contains("Aderenza terreno terreno / c&#39; = " & (0.25).ToString, testo)
         End Using
     End Sub
 
