@@ -258,7 +258,7 @@ Public Class MuriPortanti
             murP_nrlati = 1
             txt_rminuti.Text = ""
             txt_smin_a.Text = ""
-            If pilA_calcol = 1 Then Carica_smin_a(murP_muutil)
+            If murP_calcol = 1 Then Carica_smin_a(murP_muutil)
         End If
     End Sub
 
@@ -267,7 +267,7 @@ Public Class MuriPortanti
             murP_nrlati = 2
             txt_rminuti.Text = ""
             txt_smin_a.Text = ""
-            If pilA_calcol = 1 Then Carica_smin_a(murP_muutil)
+            If murP_calcol = 1 Then Carica_smin_a(murP_muutil)
         End If
     End Sub
 

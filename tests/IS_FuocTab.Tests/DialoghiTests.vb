@@ -42,6 +42,10 @@ Public Class DialoghiTests
             f.Show()
             f.Calcola_fattore.PerformClick()
             Assert.Equal(0.35, murP_muutil)
+            ' Due lati esposti: la lista passa alla tabella a due lati, e torna a un lato.
+            f.rb_duelati.Checked = True
+            Assert.Equal(5, f.cb_smin_a.Items.Count)
+            f.rb_solounlato.Checked = True
             f.cb_smin_a.SelectedIndex = 2
             f.bt_calcola1.PerformClick()
             Assert.Equal("REI 90 minuti", f.txt_rminuti.Text)
