@@ -342,6 +342,7 @@ Partial Public Class PilastriA
             gb_calcola_dimensioni.Enabled = False
 
             Dim mu As Double = CalcolaMuPilA()
+            If pilA_nrlati = 1 Then mu = 0.7
 
             Carica_bmin_a(mu)
 
@@ -435,6 +436,7 @@ Partial Public Class PilastriA
         End If
 
         Dim mu As Double = CalcolaMuPilA()
+        If pilA_nrlati = 1 Then mu = 0.7
 
         If mu = 0.2 Then
             pilA_ba_02 = cb_bmin_a.SelectedIndex
@@ -550,6 +552,7 @@ Partial Public Class PilastriA
     ''' </summary>
     Sub CalcolaDimensioni()
         Dim mu As Double = CalcolaMuPilA()
+        If pilA_nrlati = 1 Then mu = 0.7
         cb_bmin_a_ricav.Items.Clear()
 
 

@@ -140,6 +140,23 @@ Public Class DialoghiTests
             Assert.Contains("300", t)
             Assert.Contains("90", t)
         End Using
+        ' Un lato esposto con mu 0,5: vale la tabella a un lato, dove 230/55 dà R 180, anche
+        ' riaprendo la finestra e cercando le dimensioni.
+        Using f As New PilastriA
+            f.Show()
+            f.rb_solounlato.Checked = True
+            f.cb_bmin_a.SelectedIndex = 2
+            f.bt_calcola1.PerformClick()
+            Assert.Equal("180 min", f.txt_rminuti_1.Text)
+            f.Conferma.PerformClick()
+        End Using
+        Using f As New PilastriA
+            f.Show()
+            Assert.Equal("230/55", f.cb_bmin_a.Text)
+            f.rb_calcola_dimensioni.Checked = True
+            f.bt_calcola2.PerformClick()
+            Assert.Equal("230/55", f.cb_bmin_a_ricav.Text)
+        End Using
     End Sub
 
     <Fact>
