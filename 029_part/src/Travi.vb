@@ -321,6 +321,7 @@ Public Class Travi
             ' Reloading reselects the stored row of the current support in the freshly filled
             ' list.
             CaricaDimensioni()
+            cb_dimens_ricav.Items.Clear()
         End If
 
 

@@ -59,6 +59,16 @@ Public Class DialoghiTests
 
     <Fact>
     Public Sub Travi_ContinuaDaDimensioniAResistenza()
+        ' Righe trovate nel modo 2, poi il modo 1 senza Calcola: nessun risultato da confermare.
+        Using f As New Travi
+            f.Show()
+            f.rb_calcola_dimensioni.Checked = True
+            f.bt_calcola2.PerformClick()
+            Assert.NotEqual("", f.cb_dimens_ricav.Text)
+            f.rb_calcola_resist.Checked = True
+            f.Conferma.PerformClick()
+        End Using
+        Assert.False(trav_fatto)
         Using f As New Travi
             f.Show()
             f.cb_dimensioni.SelectedIndex = 4
