@@ -397,8 +397,10 @@ namespace MideVan
 					if (rdr.Depth <= depth)
 						return;
 					}
-				// This reads into the existing m_len and m_pen objects, so they must already exist
-				// when the flags say they are present.
+				// An element made by the parameterless constructor has no curve yet: it is created
+				// here before being read, as is the position below.
+				if (m_len is null)
+					m_len = new MatFunLineaSpezzata();
 				m_len.ConvertiDaXml(rdr, ns_uri);
 				}
 			if (!pennull)
@@ -409,6 +411,8 @@ namespace MideVan
 					if (rdr.Depth <= depth)
 						return;
 					}
+				if (m_pen is null)
+					m_pen = new MatFunLineaSpezzata.Posizione();
 				m_pen.ConvertiDaXml(rdr, ns_uri);
 				}
 			// Esci dall'elemento

@@ -98,4 +98,23 @@ public class FsTests
 		t.CalcolaRigidezza(k);
 		Assert.Equal(G * JX / L, k[3, 3], 6);
 	}
+
+	// Un'asta non lineare salvata in XML e riletta con il costruttore senza parametri, come fa
+	// XmlTCollectionLeggi, ritrova la sua curva deformazione - sforzo normale.
+	[Fact]
+	public void AstaNonLineare_RiletturaXml()
+	{
+		var f = new MatFunLineaSpezzata();
+		f.PuntoAggiungi(-0.01, -200);
+		f.PuntoAggiungi(0.01, 200);
+		var sb = new System.Text.StringBuilder();
+		using (var w = System.Xml.XmlWriter.Create(sb))
+			XmlConv.XmlTCollectionSalva(w, "", new[] { new Fs2EleAstaNonLin(f, E, A, "A1") });
+		using (var r = System.Xml.XmlReader.Create(new System.IO.StringReader(sb.ToString())))
+		{
+			r.MoveToContent();
+			Fs2EleAstaNonLin[] lette = XmlConv.XmlTCollectionLeggi<Fs2EleAstaNonLin>(r, "");
+			Assert.Equal(100.0, lette[0].LeggeEpsNor.Valore(0.005, 0, true), 9);
+		}
+	}
 }
