@@ -85,8 +85,8 @@ public class FsTests
 		Assert.Equal(1.0, r / (-2.0 * P * beta * beta / K), 6);
 	}
 
-	// Il momento torcente della trave spaziale è G·Jx per la rotazione relativa sulla lunghezza,
-	// come la rigidezza torsionale dell'elemento.
+	// Il momento torcente della trave spaziale, anche su suolo elastico, è G·Jx per la rotazione
+	// relativa sulla lunghezza, come la rigidezza torsionale dell'elemento.
 	[Fact]
 	public void TraveSpaziale_MomentoTorcente()
 	{
@@ -97,6 +97,10 @@ public class FsTests
 		var k = new MatMatrice(12, 12);
 		t.CalcolaRigidezza(k);
 		Assert.Equal(G * JX / L, k[3, 3], 6);
+
+		var w = new Fs3EleTraveWinkler(E, G, A, J, J, JX, 0, 0, 0, "W", new Fs3Nodo(new G3dPunto(0, 0, 0)), new Fs3Nodo(new G3dPunto(L, 0, 0)));
+		((Fs3Elemento)w)[1].RotazioneX = 0.003;
+		Assert.Equal(G * JX * 0.003 / L, w.Sollecitazioni(0.5 * L).MomX, 6);
 	}
 
 	// Un'asta non lineare salvata in XML e riletta con il costruttore senza parametri, come fa
