@@ -102,7 +102,7 @@ Public Class CadStileMaglia
     <DesignerSerializationVisibility(DesignerSerializationVisibility.Hidden)> _
     Friend Overrides ReadOnly Property StileTipo() As CadStile.TipologiaStile
         Get
-            Return CadStile.TipologiaStile.Immagine
+            Return CadStile.TipologiaStile.Maglia
         End Get
     End Property
 

@@ -140,4 +140,14 @@ Public Class CadTests
         Assert.Equal(3.0, r.Punto.x, 9)
     End Sub
 
+    ' Uno stile maglia aggiunto agli stili del disegno va nella sua tipologia, non fra le immagini.
+    <Fact>
+    Public Sub Stili_MagliaNellaSuaTipologia()
+        Dim d As New CadDisegno
+        Dim m As New CadStileMaglia()
+        d.Stili.Aggiungi(m, True)
+        Assert.Same(m, d.Stili.Stile(CadStile.TipologiaStile.Maglia, 0))
+        Assert.Null(d.Stili.Stile(CadStile.TipologiaStile.Immagine, 0))
+    End Sub
+
 End Class

@@ -7,8 +7,8 @@ namespace MideVan {
     /// tipologia. Ogni tipologia gestita qui contiene sempre lo stile predefinito di indice 0.
     /// </summary>
     /// <remarks>
-    /// Gli stili delle tipologie Vettore e Immagine sono classi del progetto Visual Basic: sono
-    /// creati là e inseriti con <see cref="Aggiungi"/>.
+    /// Gli stili delle tipologie Vettore, Immagine e Maglia sono classi del progetto Visual
+    /// Basic: sono creati là e inseriti con <see cref="Aggiungi"/>.
     /// </remarks>
     [Serializable()]
     public sealed class CadInsStili {

@@ -20,7 +20,8 @@ namespace MideVan {
             QuotaConnessa,
             Vettore,
             ScalaGraduata,
-            Immagine
+            Immagine,
+            Maglia
         }
 
         #region Membri
