@@ -279,9 +279,9 @@ public struct G3dPunto : ICloneable,
 #endregion
 
 public override string ToString(){
-  // Uses the current culture, so the decimal separator may itself be a comma and collide with the
-  // separator between coordinates.
-  return m_x.ToString() + "," + m_y.ToString() + "," + m_z.ToString();
+  // Uses the invariant culture, as Parse does, so the decimal point never collides with the comma
+  // between coordinates.
+  return m_x.ToString(CultureInfo.InvariantCulture) + "," + m_y.ToString(CultureInfo.InvariantCulture) + "," + m_z.ToString(CultureInfo.InvariantCulture);
 }
 
 public string ToString(string format, IFormatProvider formatProvider){
@@ -296,7 +296,7 @@ public string ToString(string format, IFormatProvider formatProvider){
 
 public static G3dPunto Parse(string s){
   double u = 0, v = 0, w = 0;
-  Util.ParseTernaDouble(s, ",", ref u, ref v, ref w);
+  Util.ParseTernaDouble(s, NumberStyles.Float, CultureInfo.InvariantCulture, ref u, ref v, ref w);
   return new G3dPunto(u,v,w);
 } // fine Parse()
 

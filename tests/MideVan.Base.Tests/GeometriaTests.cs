@@ -124,4 +124,21 @@ public class GeometriaTests
 		G2dPoligono nessuno = null;
 		Assert.True(nessuno == null);
 	}
+
+	// Un punto scritto come testo su un sistema con la virgola decimale si rilegge uguale.
+	[Fact]
+	public void Punto3d_TestoERiletturaConVirgolaDecimale()
+	{
+		var cultura = System.Threading.Thread.CurrentThread.CurrentCulture;
+		System.Threading.Thread.CurrentThread.CurrentCulture = new System.Globalization.CultureInfo("it-IT");
+		try
+		{
+			var p = new G3dPunto(1.5, -2.25, 3);
+			Assert.Equal(p, G3dPunto.Parse(p.ToString()));
+		}
+		finally
+		{
+			System.Threading.Thread.CurrentThread.CurrentCulture = cultura;
+		}
+	}
 }
