@@ -134,8 +134,6 @@ Public NotInheritable Class GeoDatiPaloValori
         m_fl_id = New String() {}
         m_fl_i0 = New Integer() {}
         m_fl_i1 = New Integer() {}
-        ' CalcolaValori never changes m_cgf, so this 1, or the value read from XML, is what
-        ' DatiQuotaZ receives.
         m_cgt = 1
         m_cgf = 1
         m_qc = New List(Of MatCoordLim)
@@ -1956,14 +1954,14 @@ Public NotInheritable Class GeoDatiPaloValori
                                    ByVal opzc As GeoPalo.OpzCalcolo) As Boolean
         'coefficienti moltiplicativi
         m_cgt = 1
-        m_cgt = 1
+        m_cgf = 1
         If opzc.UsaFsAzioni Then
             m_cgt *= opzc.FsAzioni.GammaG1Fav
-            m_cgt *= opzc.FsAzioni.GammaG1Fav
+            m_cgf *= opzc.FsAzioni.GammaG1Fav
         End If
         If opzc.UsaFsTerreno Then
             m_cgt /= opzc.FsTerreno.GammaGt
-            m_cgt /= opzc.FsTerreno.GammaGt
+            m_cgf /= opzc.FsTerreno.GammaGt
         End If
         'attivazione
         If m_qc_sv.Length <> m_qc.Count Then ReDim m_qc_sv(m_qc.Count - 1)

@@ -6,10 +6,12 @@ Imports Xunit
 ''' </summary>
 Public Class PaloTests
 
-    Private Shared Function DatiPalo(ByVal pa As IGeoPalo) As GeoDatiPalo
+    Private Shared Function DatiPalo(ByVal pa As IGeoPalo, Optional ByVal falda As Boolean = False) As GeoDatiPalo
         Dim s As New GeoStrPiana2d()
         s.FalSvuota()
         s.HUltimo = 30
+        ' falda dal piano campagna al letto dello strato (γw = 9,81 kN/m³)
+        If falda Then s.FalAggiungi(30)
         Dim t As GeoTerreno = s(0).Terra
         t.Tipo = Geo.TipoTerreno.Terreno
         t.ClasseTerreno = GeoClasseTerreno.ClasseArgillaMedia
@@ -42,6 +44,17 @@ Public Class PaloTests
         Dim qs As Double = integ * Math.PI * 0.6
         Assert.InRange(dp.Portate.QscParz(0), 0.985 * qs, qs)
         Assert.Equal(dp.Portate.QscParz(0) * opz.QsCoeffTraz, dp.Portate.QstParz(0), 6)
+
+        ' Con il coefficiente delle azioni γG1 = 1,3 e la falda dal piano campagna, alla base
+        ' σv = 1,3 · 190 e u = 1,3 · 98,1: ciascuno moltiplicato una volta.
+        opz.UsaFsAzioni = True
+        opz.FsAzioni.GammaG1Fav = 1.3
+        dp = DatiPalo(New PaloVerticale(0, -10, 0.6), True)
+        Assert.True(dp.Calcola(opz))
+        Assert.Equal(1.3 * 98.1, dp.QcTensPressNeut(dp.PaQc1), 6)
+        Assert.Equal(1.3 * (190.0 - 98.1), dp.QcTensSigma1v(dp.PaQc1), 6)
+        Assert.True(mb.CalcolaQb(dp, opz, Nothing))
+        Assert.Equal((450.0 + 1.3 * 190.0) * Math.PI * 0.09, dp.Portate.Qbc, 6)
     End Sub
 
     ' Coefficiente alfa: rami per ψ ≤ 1 e ψ > 1, limite 1 e valore nullo senza dati.
