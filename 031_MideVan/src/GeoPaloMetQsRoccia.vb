@@ -730,12 +730,12 @@ Partial Public NotInheritable Class GeoPaloMetQsRoccia
         Not m_mrf = MetodoFsRocFra.ComeRocciaNormale Then
         urif = CalcolaQsConSommaFs1( _
                         dp, ist, _
-                        Ge.MCalPaloQs.Roccia, 5, _
+                        Ge.MCalPaloQs.Roccia, 0, _
                         fsic, orel, eer)
       Else
         urif = CalcolaQsConSommaFs1( _
                         dp, ist, _
-                        Ge.MCalPaloQs.Roccia, 0, _
+                        Ge.MCalPaloQs.Roccia, 5, _
                         fsic, orel, eer)
       End If
     End If
