@@ -275,10 +275,12 @@ Partial Module ModuloRelazione
             Paragrafo = New MideVan.RelEParagrafo(rl)
             Paragrafo.Inserisci("Descr. : " & PL2_cascar_tamp_desc)
 
-            Paragrafo = New MideVan.RelEParagrafo(rl)
-            If PL2_cascar_tipo(sic) = tipo_cas.SLU Then
-                Paragrafo.Inserisci("coeff. moltiplicatore peso proprio Plinti, Magrone, Rinterro = " & PL2_coeffMolt(sic).ToString)
-            End If
+            For sic = 0 To PL2_cascar_num - 1
+                If PL2_cascar_tipo(sic) = tipo_cas.SLU Then
+                    Paragrafo = New MideVan.RelEParagrafo(rl)
+                    Paragrafo.Inserisci("Caso " & CStr(sic + 1) & " : coeff. moltiplicatore peso proprio Plinti, Magrone, Rinterro = " & PL2_coeffMolt(sic).ToString)
+                End If
+            Next
 
             Paragrafo = New MideVan.RelEParagrafo(rl)
             Paragrafo.Inserisci("")

@@ -202,6 +202,15 @@ Public Class PlintoTests
             ' alla base del magrone anche i pesi, per lo stesso coefficiente
             SollTotali(1, 0, 0, 3, n, mx, my, tx, ty)
             Assert.Equal(75000.0 + 1.3 * (1000.0 + 6000.0 + 1210.0 + 2764.8), n, 6)
+
+            ' tolto il secondo caso, la relazione delle tamponature dà il coefficiente dell'unico
+            ' caso rimasto, non quello (1,3) del caso tolto
+            EliminaCasoCarico(1)
+            Dim rl As New RelRelazione
+            ModuloRelazione.Capitolo_6(rl)
+            Dim t As String = Testo(rl)
+            Assert.DoesNotContain("Rinterro = " & (1.3).ToString, t)
+            Assert.Contains("Caso 1 : coeff. moltiplicatore peso proprio Plinti, Magrone, Rinterro = 1", t)
         End Using
     End Sub
 
