@@ -38,19 +38,21 @@ Partial Module VerificheStrGeo
         Dim vet_Pcr As SDaInsVettore(Of G2dPunto)
 
         'imposta colori in base ai risultati
-        If PL5_DM_ok = True Then
-            If PL9_ver(i).punz_dm_fs < 1.0! Then
-                colore = Color.Red
-            End If
-        ElseIf PL5_EC_ok = True Or PL5_NTC_ok = True Then
-            Dim pEC As Double = PL9_ver(i).punz_ec_beta * PL9_ver(i).punz_ec_Vpd
-            Dim rew As Double = PL9_ver(i).punz_ec_Vpu / pEC
-            If rew >= 0 Then
-                If PL9_ver(i).punz_ec_ok = False Then
+        For i = 0 To PL1_n_plinti - 1
+            If PL5_DM_ok = True Then
+                If PL9_ver(i).punz_dm_fs < 1.0! Then
                     colore = Color.Red
                 End If
+            ElseIf PL5_EC_ok = True Or PL5_NTC_ok = True Then
+                Dim pEC As Double = PL9_ver(i).punz_ec_beta * PL9_ver(i).punz_ec_Vpd
+                Dim rew As Double = PL9_ver(i).punz_ec_Vpu / pEC
+                If rew >= 0 Then
+                    If PL9_ver(i).punz_ec_ok = False Then
+                        colore = Color.Red
+                    End If
+                End If
             End If
-        End If
+        Next i
 
         If MetaAltPunz = True Then
             ' rapmeta is read only in the DM branches of the quadrant loop.
