@@ -307,7 +307,7 @@ Partial Public Class RiepilogoSpt
                     ' The cell spans every row of the layer. With h = 40 and layers of 3 and then
                     ' 2 rows, the first cell sits at offset 0 with height 120 and the second at
                     ' offset 120 with height 80.
-                    recf = New RectangleF(rmediastrato.Left, rmediastrato.Top + (tot_str - media(hd)) * h, rmediastrato.Width, h * media(hd))
+                    recf = New RectangleF(q_spt_mediastrato_dati.Left, q_spt_mediastrato_dati.Top + (tot_str - media(hd)) * h, q_spt_mediastrato_dati.Width, h * media(hd))
                     ' Shading follows the parity of the layer index, not the row, so adjacent
                     ' layers alternate.
                     If hd Mod 2 <> 0 Then
@@ -333,7 +333,7 @@ Partial Public Class RiepilogoSpt
             ' The last layer has no following change to trigger its cell, so it is drawn here.
             If i = gs_numris - 1 Then
                 tot_str = tot_str + media(hd)
-                recf = New RectangleF(rmediastrato.Left, rmediastrato.Top + (tot_str - media(hd)) * h, rmediastrato.Width, h * media(hd))
+                recf = New RectangleF(q_spt_mediastrato_dati.Left, q_spt_mediastrato_dati.Top + (tot_str - media(hd)) * h, q_spt_mediastrato_dati.Width, h * media(hd))
                 If hd Mod 2 <> 0 Then
                     g.FillRectangle(oldbrush, recf)
                 End If

@@ -164,24 +164,24 @@ Partial Public Class DalreZaTests
     End Sub
 
     ''' <summary>
-    ''' Shade of the first data row of the last column ("Media strato"), near its right border
-    ''' (found from the black frame of the title box).
+    ''' Shade of the first data row (or of row y) of the last column ("Media strato"), near its
+    ''' right border (found from the black frame of the title box).
     ''' </summary>
-    Private Shared Function SfondoMediaStrato(ByVal pn As Panel) As Color
+    Private Shared Function SfondoMediaStrato(ByVal pn As Panel, Optional ByVal y As Integer = 226) As Color
         Using b As New Bitmap(pn.Width, pn.Height)
             pn.DrawToBitmap(b, New Rectangle(0, 0, b.Width, b.Height))
             Dim xr As Integer = b.Width - 1
             While xr > 0 AndAlso b.GetPixel(xr, 60).GetBrightness() >= 0.2
                 xr -= 1
             End While
-            Return b.GetPixel(xr - 5, 226)
+            Return b.GetPixel(xr - 5, y)
         End Using
     End Function
 
     ''' <summary>
     ''' Results computed, then a 0.5 m layer added above the top: every result lies in layer 1, so
-    ''' the layer mean column of each S.P.T. sheet and of the D.P. summary is one shaded cell (odd
-    ''' layer), the first row included.
+    ''' the layer mean column of each S.P.T. sheet and of the D.P. summaries is one shaded cell (odd
+    ''' layer), the first row included, and on the D.P. relative density sheet the last row too.
     ''' </summary>
     <Fact>
     Public Sub RiepiloghiSptDp_PrimoRisultatoInStrato1_UnaSolaCella()
@@ -195,10 +195,10 @@ Partial Public Class DalreZaTests
                                     gs_OCR(1) = 1
                                 End Sub
         Dim divise As New List(Of String)
-        Dim ombra As Action(Of Panel) = Sub(pn)
-                                            Dim c As Color = SfondoMediaStrato(pn)
-                                            If c.R < 230 Or Math.Abs(c.G - 220) > 15 Or Math.Abs(c.B - 210) > 15 Then divise.Add(pn.Name)
-                                        End Sub
+        Dim ombra As Action(Of Panel, Integer) = Sub(pn, y)
+                                                     Dim c As Color = SfondoMediaStrato(pn, y)
+                                                     If c.R < 230 Or Math.Abs(c.G - 220) > 15 Or Math.Abs(c.B - 210) > 15 Then divise.Add(pn.Name)
+                                                 End Sub
         ProfiloSpt()
         Elabora()
         strato1()
@@ -208,7 +208,7 @@ Partial Public Class DalreZaTests
             For Each pn As Panel In {f.fogliodr, f.foglioe, f.foglioeu, f.fogliog, f.fogliom, f.foglioliq, f.fogliovs}
                 f.tabcontrol.SelectedTab = CType(pn.Parent, TabPage)
                 Application.DoEvents()
-                ombra(pn)
+                ombra(pn, 226)
             Next
         End Using
         ProfiloSpt()
@@ -225,7 +225,15 @@ Partial Public Class DalreZaTests
             f.Show()
             f.Size = New Size(1400, 900)
             Application.DoEvents()
-            ombra(f.foglio)
+            ombra(f.foglio, 226)
+        End Using
+        Using f As New RiepilogoSpt
+            f.Show()
+            f.Size = New Size(1400, 900)
+            f.tabcontrol.SelectedTab = CType(f.fogliodr.Parent, TabPage)
+            Application.DoEvents()
+            ' The sheet is 300 + 30 px a row high; its rows end just above the 10 px bottom margin.
+            ombra(f.fogliodr, 300 + 30 * gs_numris - 20)
         End Using
         Assert.Empty(divise)
     End Sub
