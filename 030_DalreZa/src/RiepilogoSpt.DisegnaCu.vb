@@ -58,18 +58,6 @@ Partial Public Class RiepilogoSpt
         ' 116 here.
         rterzaghi = New Rectangle(rskempt.Right, rn.Top, rquote.Right - rskempt.Right, rn.Height)
 
-        ' From here on the column rectangles start at the header bottom and reach rf.Bottom minus
-        ' the margin. rn keeps the header cell and rnspt holds its body column. The header labels
-        ' below are placed with these reassigned rectangles.
-        rnspt = New Rectangle(rn.X, rn.Bottom, rn.Width, ((rf.Bottom - intervallo)) - rn.Bottom)
-        rnscent = New Rectangle(rnscent.X, rnscent.Bottom, rnscent.Width, ((rf.Bottom - intervallo)) - rnscent.Bottom)
-        rk30 = New Rectangle(rk30.X, rk30.Bottom, rk30.Width, ((rf.Bottom - intervallo)) - rk30.Bottom)
-        rk50 = New Rectangle(rk50.X, rk50.Bottom, rk50.Width, ((rf.Bottom - intervallo)) - rk50.Bottom)
-        rz = New Rectangle(rz.X, rz.Bottom, rz.Width, ((rf.Bottom - intervallo)) - rz.Bottom)
-        rdm7 = New Rectangle(rdm7.X, rdm7.Bottom, rdm7.Width, ((rf.Bottom - intervallo)) - rdm7.Bottom)
-        rskempt = New Rectangle(rskempt.X, rskempt.Bottom, rskempt.Width, ((rf.Bottom - intervallo)) - rskempt.Bottom)
-        rterzaghi = New Rectangle(rterzaghi.X, rterzaghi.Bottom, rterzaghi.Width, ((rf.Bottom - intervallo)) - rterzaghi.Bottom)
-
         sf.Alignment = StringAlignment.Center
         sf.LineAlignment = StringAlignment.Center
         penNero = New Pen(Color.Black, 1)
@@ -148,6 +136,17 @@ Partial Public Class RiepilogoSpt
         drw = New RectangleF(rterzaghi.X, rterzaghi.Y, rterzaghi.Width, rterzaghi.Height)
         g.DrawString("Media strato", font, brush, drw, sf)
         g.DrawRectangle(penNero, rterzaghi)
+
+        ' From here on the column rectangles start at the header bottom and reach rf.Bottom minus
+        ' the margin. rn keeps the header cell and rnspt holds its body column.
+        rnspt = New Rectangle(rn.X, rn.Bottom, rn.Width, ((rf.Bottom - intervallo)) - rn.Bottom)
+        rnscent = New Rectangle(rnscent.X, rnscent.Bottom, rnscent.Width, ((rf.Bottom - intervallo)) - rnscent.Bottom)
+        rk30 = New Rectangle(rk30.X, rk30.Bottom, rk30.Width, ((rf.Bottom - intervallo)) - rk30.Bottom)
+        rk50 = New Rectangle(rk50.X, rk50.Bottom, rk50.Width, ((rf.Bottom - intervallo)) - rk50.Bottom)
+        rz = New Rectangle(rz.X, rz.Bottom, rz.Width, ((rf.Bottom - intervallo)) - rz.Bottom)
+        rdm7 = New Rectangle(rdm7.X, rdm7.Bottom, rdm7.Width, ((rf.Bottom - intervallo)) - rdm7.Bottom)
+        rskempt = New Rectangle(rskempt.X, rskempt.Bottom, rskempt.Width, ((rf.Bottom - intervallo)) - rskempt.Bottom)
+        rterzaghi = New Rectangle(rterzaghi.X, rterzaghi.Bottom, rterzaghi.Width, ((rf.Bottom - intervallo)) - rterzaghi.Bottom)
 
         ' With no results, the notice goes in a fixed 200-pixel box under the header and drawing
         ' stops.

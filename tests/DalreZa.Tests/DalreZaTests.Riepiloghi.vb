@@ -90,11 +90,11 @@ Partial Public Class DalreZaTests
     End Sub
 
     ''' <summary>
-    ''' DarkBlue text pixels in the data row of the last column ("Media strato") of a summary
-    ''' sheet with one result row: the column is found from the black frame of the title box
-    ''' and of the header row (100 px bands with 10 px gaps).
+    ''' DarkBlue text pixels in the data row (or, from y0 125, the header cell) of the last column
+    ''' ("Media strato") of a summary sheet with one result row: the column is found from the black
+    ''' frame of the title box and of the header row (100 px bands with 10 px gaps).
     ''' </summary>
-    Private Shared Function TestoMediaStrato(ByVal pn As Panel) As Integer
+    Private Shared Function TestoMediaStrato(ByVal pn As Panel, Optional ByVal y0 As Integer = 225) As Integer
         Using b As New Bitmap(pn.Width, pn.Height)
             pn.DrawToBitmap(b, New Rectangle(0, 0, b.Width, b.Height))
             Dim nero As Func(Of Integer, Integer, Boolean) = Function(x, y) b.GetPixel(x, y).GetBrightness() < 0.2 And b.GetPixel(x, y).B < 60
@@ -108,7 +108,7 @@ Partial Public Class DalreZaTests
             End While
             Dim n As Integer = 0
             For x As Integer = xl + 3 To xr - 3
-                For y As Integer = 225 To 315
+                For y As Integer = y0 To y0 + 90
                     Dim c As Color = b.GetPixel(x, y)
                     If c.B > 100 And c.R < 80 And c.G < 80 Then n += 1
                 Next
@@ -139,13 +139,12 @@ Partial Public Class DalreZaTests
         Using f As New RiepilogoSpt
             f.Show()
             f.Size = New Size(1400, 900)
-            ' The Cu sheet draws its header labels inside the body, so it has no header row to
-            ' find the column by.
-            For Each pn As Panel In {f.fogliodr, f.foglioe, f.foglioeu, f.fogliog, f.fogliom, f.foglioliq, f.fogliovs}
+            For Each pn As Panel In {f.fogliodr, f.foglioe, f.foglioeu, f.fogliog, f.fogliocu, f.fogliom, f.foglioliq, f.fogliovs}
                 f.tabcontrol.SelectedTab = CType(pn.Parent, TabPage)
                 Application.DoEvents()
                 Assert.True(TestoMediaStrato(pn) > 5, "media strato non disegnata in " & pn.Name)
             Next
+            Assert.True(TestoMediaStrato(f.fogliocu, 125) > 5, "intestazione media strato vuota in fogliocu")
         End Using
         gs_punpro = TipoProva.dp
         gs_pundp = TipoDP.dpl
