@@ -863,8 +863,9 @@ namespace MideVan {
     /// Stream di testo rappresentativo del punto.
     /// </summary>
     public override string ToString() {
-      // Uses the current culture for each number.
-      return m_x.ToString() + "," + m_y.ToString();
+      // Uses the invariant culture, as Parse does, so the decimal point never collides with the comma
+      // between coordinates.
+      return m_x.ToString(System.Globalization.CultureInfo.InvariantCulture) + "," + m_y.ToString(System.Globalization.CultureInfo.InvariantCulture);
     }
 
     /// <summary>
@@ -892,7 +893,7 @@ namespace MideVan {
 
       // The text is split on "," into the two values by Util.ParseCoppiaDouble.
       double x = 0, y = 0;
-      Util.ParseCoppiaDouble(s, ",", ref x, ref y);
+      Util.ParseCoppiaDouble(s, System.Globalization.NumberStyles.Float, System.Globalization.CultureInfo.InvariantCulture, ref x, ref y);
 
       return new G2dPunto(x, y);
 

@@ -127,7 +127,7 @@ public class GeometriaTests
 
 	// Un punto scritto come testo su un sistema con la virgola decimale si rilegge uguale.
 	[Fact]
-	public void Punto3d_TestoERiletturaConVirgolaDecimale()
+	public void Punti_TestoERiletturaConVirgolaDecimale()
 	{
 		var cultura = System.Threading.Thread.CurrentThread.CurrentCulture;
 		System.Threading.Thread.CurrentThread.CurrentCulture = new System.Globalization.CultureInfo("it-IT");
@@ -135,6 +135,8 @@ public class GeometriaTests
 		{
 			var p = new G3dPunto(1.5, -2.25, 3);
 			Assert.Equal(p, G3dPunto.Parse(p.ToString()));
+			var q = new G2dPunto(1.5, -2.25);
+			Assert.Equal(q, G2dPunto.Parse(q.ToString()));
 		}
 		finally
 		{
