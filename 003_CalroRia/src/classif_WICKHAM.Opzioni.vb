@@ -267,7 +267,7 @@ Partial Public Class classif_WICKHAM
         If Me.rb_B_4_3.Checked = True Then a = 36
         If Me.rb_B_4_4.Checked = True Then a = 25
         If Me.rb_B_4_5.Checked = True Then a = 28
-        If Me.rb_B_4_6.Checked = True Then a = 28
+        If Me.rb_B_4_6.Checked = True Then a = 30
         If Me.rb_B_4_7.Checked = True Then a = 28
         If Me.rb_B_5_1.Checked = True Then a = 36
         If Me.rb_B_5_2.Checked = True Then a = 38

@@ -1239,7 +1239,7 @@ Partial Class classif_WICKHAM
         Me.rb_B_4_6.Name = "rb_B_4_6"
         Me.rb_B_4_6.Size = New System.Drawing.Size(37, 18)
         Me.rb_B_4_6.TabIndex = 86
-        Me.rb_B_4_6.Text = "28"
+        Me.rb_B_4_6.Text = "30"
         '
         'rb_B_5_6
         '

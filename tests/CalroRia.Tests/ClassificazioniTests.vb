@@ -41,6 +41,20 @@ Public Class ClassificazioniTests
     End Sub
 
     <Fact>
+    Public Sub RSR_ParametroB_RocciaDebolmenteFratturataConGiuntiSuborizzontali()
+        AvviaConChiave()
+        Using f As New classif_WICKHAM
+            f.Show()
+            f.br_A2_1_3.Checked = True    ' 15
+            f.rb_B_4_6.Checked = True     ' 30, come nella prima colonna
+            f.TabControl1.SelectedIndex = 2
+            ' A + B = 45: le condizioni dei giunti del secondo gruppo
+            Assert.True(f.gb_C2.Enabled)
+        End Using
+        Assert.Equal(30.0, wick_B_valore)
+    End Sub
+
+    <Fact>
     Public Sub GSI_InVersioneDimostrativa_IndiceEClasseNelRiepilogo()
         AvviaDemo()
         Using f As New Form5
