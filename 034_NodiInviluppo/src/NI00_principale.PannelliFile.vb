@@ -86,15 +86,15 @@ Partial Public Class NI00_principale
         ni41_disattivaclick = 1
 
         ' The items are the counts 0 to 5, so the list index equals the member count and
-        ' ni31_numeroastebase must stay within 0 to 5. The selection is set only when the list is
-        ' rebuilt.
+        ' ni31_numeroastebase must stay within 0 to 5. The list is built once; the selection
+        ' follows the count on every refresh, also after a file is loaded.
         If c_nroastebase.Items.Count <> 6 Then
             c_nroastebase.Items.Clear()
             For i = 0 To 5
                 c_nroastebase.Items.Add(CStr(i))
             Next i
-            c_nroastebase.SelectedIndex = ni31_numeroastebase
         End If
+        c_nroastebase.SelectedIndex = ni31_numeroastebase
 
         If ni31_sel_tiposelezione = 0 Then
             selezPerNome_c.Checked = True

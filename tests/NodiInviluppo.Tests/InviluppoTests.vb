@@ -148,6 +148,13 @@ Public Class InviluppoTests
         Assert.False(g.c_selCas00.Checked)
         Assert.True(g.c_selCas01.Checked)
         Assert.True(g.c_rifris_globale.Checked)
+
+        ' Apri: un'impostazione salvata con tre aste sul pannello che ne mostra due
+        Scrivi("tre.nin", "ni31_numeroastebase = 3")
+        Dim r As Integer
+        g.ni10_fil_aprifile(IO.Path.Combine(m_dir, "tre.nin"), r)
+        g.ni10_pnn2_aggiorna_pannello_datinodi(1)
+        Assert.Equal(3, g.c_nroastebase.SelectedIndex)
     End Sub
 
     <Fact>
