@@ -275,6 +275,9 @@ Public Class PlintoTests
                 m.ck_sisma.Checked = True
                 m.bt_ok.PerformClick()
             End Using
+            ' un secondo sestetto della combinazione sismica, più carico, sul primo plinto
+            PL2_cascar_numQuint(1) = 2
+            PL2_cascar_N(1, 1, 0) = 60000
 
             VerificheStrGeo.EseguiAnalisi(New MsgEsecuzionePattumiera)
             Assert.True(RelazioneOk)
@@ -282,7 +285,7 @@ Public Class PlintoTests
             ' NTC 7.2.5, terreno B: N = 0,3 · Nmax · amax / g, amax = Ss · ag con
             ' Ss = 1,4 - 0,4 · Fo · ag / g; barre per N / fyd, staffe al passo min(0,8 · 40, 33)
             Dim ss As Double = 1.4 - 0.4 * 2.5 * 2.5 / 9.81
-            Dim n As Double = 0.3 * 50000 * ss * 2.5 / 9.81
+            Dim n As Double = 0.3 * 60000 * ss * 2.5 / 9.81
             Assert.Equal(n, PL9_tra(0).travi_NmaxNTC, 6)
             Assert.Equal(n / (4500 / 1.15), PL9_tra(0).travi_Afr, 6)
             Assert.Equal(32.0, PL9_tra(0).travi_passoS, 6)
