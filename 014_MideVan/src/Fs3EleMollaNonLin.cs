@@ -1297,6 +1297,21 @@ namespace MideVan
             if (!rdr.MoveToNextAttribute() || rdr.LocalName != "prznull")
                 throw new ErrXmlConvAttributoMancanteException("Fs2EleMollaNonLin", "prznull");
             bool prznull = XmlConvert.ToBoolean(rdr.Value);
+            // All twelve fields are cleared first, as in the copy constructor, so no curve or
+            // position that the file does not hold survives the load. Each one that the flags say
+            // was saved is created below before being read.
+            this.m_ltx = null;
+            this.m_lty = null;
+            this.m_ltz = null;
+            this.m_lrx = null;
+            this.m_lry = null;
+            this.m_lrz = null;
+            this.m_ptx = null;
+            this.m_pty = null;
+            this.m_ptz = null;
+            this.m_prx = null;
+            this.m_pry = null;
+            this.m_prz = null;
             // Back on the element, its depth is saved. Each later loop stops as soon as the reader
             // comes back to that depth, so an empty element or missing children end the read
             // instead of moving past it.
@@ -1324,6 +1339,7 @@ namespace MideVan
                     if (rdr.Depth <= d)
                         return;
                 }
+                m_ltx = new MatFunLineaSpezzata();
                 m_ltx.ConvertiDaXml(rdr, ns_uri);
             }
             if (!ltynull)
@@ -1334,6 +1350,7 @@ namespace MideVan
                     if (rdr.Depth <= d)
                         return;
                 }
+                m_lty = new MatFunLineaSpezzata();
                 m_lty.ConvertiDaXml(rdr, ns_uri);
             }
             if (!ltznull)
@@ -1344,6 +1361,7 @@ namespace MideVan
                     if (rdr.Depth <= d)
                         return;
                 }
+                m_ltz = new MatFunLineaSpezzata();
                 m_ltz.ConvertiDaXml(rdr, ns_uri);
             }
             if (!lrxnull)
@@ -1354,6 +1372,7 @@ namespace MideVan
                     if (rdr.Depth <= d)
                         return;
                 }
+                m_lrx = new MatFunLineaSpezzata();
                 m_lrx.ConvertiDaXml(rdr, ns_uri); 
             }
             if (!lrynull)
@@ -1364,6 +1383,7 @@ namespace MideVan
                     if (rdr.Depth <= d)
                         return;
                 }
+                m_lry = new MatFunLineaSpezzata();
                 m_lry.ConvertiDaXml(rdr, ns_uri); 
             }
             if (!lrznull)
@@ -1374,6 +1394,7 @@ namespace MideVan
                     if (rdr.Depth <= d)
                         return;
                 }
+                m_lrz = new MatFunLineaSpezzata();
                 m_lrz.ConvertiDaXml(rdr, ns_uri);
             }
             if (!ptxnull)
@@ -1384,6 +1405,7 @@ namespace MideVan
                     if (rdr.Depth <= d)
                         return;
                 }
+                m_ptx = new MatFunLineaSpezzata.Posizione();
                 m_ptx.ConvertiDaXml(rdr, ns_uri);
             }
             if (!ptynull)
@@ -1394,6 +1416,7 @@ namespace MideVan
                     if (rdr.Depth <= d)
                         return;
                 }
+                m_pty = new MatFunLineaSpezzata.Posizione();
                 m_pty.ConvertiDaXml(rdr, ns_uri);
             }
             if (!ptznull)
@@ -1404,6 +1427,7 @@ namespace MideVan
                     if (rdr.Depth <= d)
                         return;
                 }
+                m_ptz = new MatFunLineaSpezzata.Posizione();
                 m_ptz.ConvertiDaXml(rdr, ns_uri);
             }
             if (!prxnull)
@@ -1414,6 +1438,7 @@ namespace MideVan
                     if (rdr.Depth <= d)
                         return;
                 }
+                m_prx = new MatFunLineaSpezzata.Posizione();
                 m_prx.ConvertiDaXml(rdr, ns_uri);
             }
             if (!prynull)
@@ -1424,6 +1449,7 @@ namespace MideVan
                     if (rdr.Depth <= d)
                         return;
                 }
+                m_pry = new MatFunLineaSpezzata.Posizione();
                 m_pry.ConvertiDaXml(rdr, ns_uri);
             }
             if (!prznull)
@@ -1434,6 +1460,7 @@ namespace MideVan
                     if (rdr.Depth <= d)
                         return;
                 }
+                m_prz = new MatFunLineaSpezzata.Posizione();
                 m_prz.ConvertiDaXml(rdr, ns_uri); 
             }
             // Moves the reader past the end of this element, so whoever called this method

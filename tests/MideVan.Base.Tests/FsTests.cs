@@ -121,4 +121,25 @@ public class FsTests
 			Assert.Equal(100.0, lette[0].LeggeEpsNor.Valore(0.005, 0, true), 9);
 		}
 	}
+
+	// Una molla non lineare riletta ritrova la sua curva forza - spostamento, anche in un elemento
+	// fatto con il costruttore senza parametri, e non conserva una curva che il file non ha.
+	[Fact]
+	public void MollaNonLineare_RiletturaXml()
+	{
+		var f = new MatFunLineaSpezzata();
+		f.PuntoAggiungi(-0.01, -200);
+		f.PuntoAggiungi(0.01, 200);
+		var sb = new System.Text.StringBuilder();
+		using (var w = System.Xml.XmlWriter.Create(sb))
+			new Fs3EleMollaNonLin(f, 0, null, 0, null, 0, null, 0, null, 0, null, 0).ConvertiInXml(w, "");
+		foreach (var m in new[] { new Fs3EleMollaNonLin(), new Fs3EleMollaNonLin { LeggeKtY = f } })
+			using (var r = System.Xml.XmlReader.Create(new System.IO.StringReader(sb.ToString())))
+			{
+				r.MoveToContent();
+				m.ConvertiDaXml(r, "");
+				Assert.Equal(100.0, m.LeggeKtX.Valore(0.005, 0, true), 9);
+				Assert.Null(m.LeggeKtY);
+			}
+	}
 }
