@@ -167,7 +167,7 @@ namespace MideVan {
             OriginLocation lx=OriginLocation.Corner;
             if(ln.StartsWith("xllcenter")) lx=OriginLocation.Center;
             ln=ln.Substring(9).Trim();
-            if(!double.TryParse(ln,out _XllCorner)) {
+            if(!double.TryParse(ln,System.Globalization.NumberStyles.Float,System.Globalization.CultureInfo.InvariantCulture,out _XllCorner)) {
                 sr.Close();
                 sr.Dispose();
                 return false;
@@ -183,7 +183,7 @@ namespace MideVan {
             OriginLocation ly=OriginLocation.Corner;
             if(ln.StartsWith("yllcenter")) ly=OriginLocation.Center;
             ln=ln.Substring(9).Trim();
-            if(!double.TryParse(ln,out _YllCorner)) {
+            if(!double.TryParse(ln,System.Globalization.NumberStyles.Float,System.Globalization.CultureInfo.InvariantCulture,out _YllCorner)) {
                 sr.Close();
                 sr.Dispose();
                 return false;
@@ -197,7 +197,7 @@ namespace MideVan {
                 return false;
             }
             ln=ln.Substring(8).Trim();
-            if(!double.TryParse(ln,out _CellSize)) {
+            if(!double.TryParse(ln,System.Globalization.NumberStyles.Float,System.Globalization.CultureInfo.InvariantCulture,out _CellSize)) {
                 sr.Close();
                 sr.Dispose();
                 return false;
@@ -210,7 +210,7 @@ namespace MideVan {
             NODATA_value=-9999.0;
             if(ln.StartsWith("NODATA_value")) {
                 ln=ln.Substring(12).Trim();
-                if(!double.TryParse(ln,out _NODATA_value)) {
+                if(!double.TryParse(ln,System.Globalization.NumberStyles.Float,System.Globalization.CultureInfo.InvariantCulture,out _NODATA_value)) {
                     sr.Close();
                     sr.Dispose();
                     return false;
@@ -231,7 +231,7 @@ namespace MideVan {
                 ln=null;
                 foreach (string vl in vls) {
                     zz=0.0;
-                    if(!double.TryParse(vl,out zz)) {
+                    if(!double.TryParse(vl,System.Globalization.NumberStyles.Float,System.Globalization.CultureInfo.InvariantCulture,out zz)) {
                         return false;
                     }
                     // Aggiunge ai punti

@@ -100,4 +100,26 @@ public class DtmAscLettoreTests
 			File.Delete(nf);
 		}
 	}
+
+	// Il file con il punto decimale si legge uguale su un sistema con la virgola decimale.
+	[Fact]
+	public void Griglia_PuntoDecimaleConVirgolaDecimale()
+	{
+		var cultura = System.Threading.Thread.CurrentThread.CurrentCulture;
+		System.Threading.Thread.CurrentThread.CurrentCulture = new System.Globalization.CultureInfo("it-IT");
+		string nf = Scrivi("ncols 2", "nrows 1", "xllcorner 1000.5", "yllcorner 0", "cellsize 2.5", "NODATA_value -9999", "12.75 13");
+		try
+		{
+			var l = new Lettore();
+			Assert.True(l.ApriFileAsc(nf));
+			Assert.Equal(1000.5, l.X0);
+			Assert.Equal(2.5, l.Punto(0, 1).x);
+			Assert.Equal(12.75, l.Punto(0, 0).z);
+		}
+		finally
+		{
+			System.Threading.Thread.CurrentThread.CurrentCulture = cultura;
+			File.Delete(nf);
+		}
+	}
 }
