@@ -53,14 +53,26 @@ Public Module Fis
   ''' </summary>
   ''' <param name="s0">Posizione iniziale</param>
   ''' <param name="v0">Velocità iniziale</param>
-  ''' <param name="a">Accelerazione, non nulla</param>
+  ''' <param name="a">Accelerazione</param>
   ''' <param name="s">Posizione finale</param>
   ''' <param name="t0">Tempo minore</param>
   ''' <param name="t1">Tempo maggiore</param>
   ''' <returns>Numero di soluzioni trovate. Se è nullo non esiste soluzione reale.</returns>
   Public Function MotoUniAcceleratoPosizione(s0 As Double, v0 As Double, a As Double, s As Double, ByRef t0 As Double, ByRef t1 As Double) As Integer
+    ' With zero acceleration the motion is uniform and the equation linear. This comes first
+    ' because the roots below divide by a. A body at rest then gives no solution.
+    If a = 0 Then
+      If v0 = 0 Then
+        t0 = 0
+        t1 = 0
+        Return 0
+      End If
+      t0 = (s - s0) / v0
+      t1 = t0
+      Return 1
+    End If
     ' This is the discriminant of a·t²/2 + v0·t + (s0 - s) = 0. Example: s0 = 0, v0 = 0, a = 2, s
-    ' = 4 give delta = 16, t0 = -2 and t1 = 2. a must be nonzero, since both roots divide by it.
+    ' = 4 give delta = 16, t0 = -2 and t1 = 2.
     Dim delta As Double = v0 * v0 - 2 * a * (s0 - s)
     If delta < 0 Then
       t0 = 0
