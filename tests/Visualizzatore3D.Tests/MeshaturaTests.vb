@@ -167,4 +167,17 @@ Public Class MeshaturaTests
         Assert.Equal(24, Vis3d_mh_31_tri_numero)
         Assert.Equal(12, Vis3d_mh_31_nrocor)
     End Sub
+
+    <Fact>
+    Public Sub ProfiloElencato_LettoEDisegnato()
+        ' ogni nome elencato dall'archivio profili si rilegge e si disegna, anche un INP
+        IO.File.WriteAllLines(m_file, {"* archivio", "INP 200 33.4 2140 0 0 117 0 0 0 0 6.0 0 0 I 0 0 200 90 7.5 11.3 7.5", "*END*"})
+        Dim nomi(9) As String, n As Integer, r As Integer
+        profili.legProf_cond.leggiNomiProfili(m_file, n, nomi, "", 0, r)
+        Assert.Equal({1, 1}, {n, r})
+        Dim nVert(1) As Integer, xP(1, 20), yP(1, 20), rp(1, 20) As Double, nCont As Integer
+        Assert.Empty(Rispondi(Sub() profili.legProf_cond.importaProfilo(m_file, nomi(0), nCont, nVert, xP, yP, rp, r)))
+        Assert.Equal({1, 1, 16}, {r, nCont, nVert(0)})
+        Assert.Equal(20.0, yP(0, 7), 9)
+    End Sub
 End Class

@@ -264,8 +264,10 @@ Module legProf_cond
                                 nr = 1
 
                             Case "IPE", "IPEA", "IPER", "IPEO", "IPEV", "HEA", "HEAA", "HEB", "HEM", "HEC", "DIL", "HER", "HLAA", "HLA", "HLB", "HLM", "HLR" _
-                            , "HXAA", "HXA", "HXB", "HXM", "HXR", "HD", "HP", "M", "W"
+                            , "HXAA", "HXA", "HXB", "HXM", "HXR", "HD", "HP", "M", "W", "INP"
                                 'IPE qualunque tipo 
+                                ' INP, which leggiNomiProfili lists, is an I section too: it is read
+                                ' with these fields, the ones CreaI draws with, where CreaProfilo sends it.
                                 '" HEA-HEAA-HEB-HEM-HEC-DIL-HER-
                                 'legge le caratteristiche del profilo secondo la tipologia
                                 Stringa = Valore_(riga, " ")
