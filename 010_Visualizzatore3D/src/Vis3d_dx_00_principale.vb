@@ -148,6 +148,9 @@ Public Class Vis3d_dx_00_principale
         ' Depth buffer that Vis3d_dx_10_disegna clears every frame together with the target.
         D3dpp.AutoDepthStencilFormat = DepthFormat.D16
         '
+        ' A rebuild after a resize or reload first releases the buffer and device it replaces.
+        If Not (vbdati Is Nothing) Then vbdati.Dispose()
+        If Not (devic1 Is Nothing) Then devic1.Dispose()
         devic1 = New Device(0, DeviceType.Hardware, pb_visual, CreateFlags.HardwareVertexProcessing, D3dpp)
         '
         'creazione materiale prova test visual

@@ -83,7 +83,7 @@ namespace Microsoft.DirectX.Direct3D
         public bool Lighting { get; set; }
     }
 
-    public class Device
+    public class Device : IDisposable
     {
         public Transforms Transform { get; } = new Transforms();
         public RenderStates RenderState { get; } = new RenderStates();
@@ -98,9 +98,10 @@ namespace Microsoft.DirectX.Direct3D
         public void Present() { }
         public void SetStreamSource(int streamNumber, VertexBuffer streamData, int offsetInBytes) { }
         public void DrawPrimitives(PrimitiveType primitiveType, int startVertex, int primitiveCount) { }
+        public void Dispose() { }
     }
 
-    public class VertexBuffer
+    public class VertexBuffer : IDisposable
     {
         public Array Data { get; private set; }
 
@@ -109,6 +110,11 @@ namespace Microsoft.DirectX.Direct3D
         public void SetData(object data, int lockAtOffset, LockFlags flags)
         {
             Data = (Array)data;
+        }
+
+        public void Dispose()
+        {
+            Data = null;
         }
     }
 }
