@@ -12,9 +12,9 @@ Public Class Travi
         ' that write trav_tiptra, trav_calcol and trav_tipolo, so taking the copy first means it
         ' holds exactly the values the dialog was opened with, and that is what Annulla puts back.
         backup_crea()
-        ' Only txt_descri_TextChanged reads this flag. The CheckedChanged handlers still run for
-        ' every assignment below: they rewrite the globals with the same values, empty the result
-        ' boxes and may reload cb_dimensioni.
+        ' Only txt_descri_TextChanged and cb_trave_SelectedIndexChanged read this flag. The
+        ' CheckedChanged handlers still run for every assignment below: they rewrite the globals
+        ' with the same values, empty the result boxes and may reload cb_dimensioni.
         b_eventoff = True
         If trav_tiptra = 1 Then
             ' trav_tiptra 1 to 3 selects one of the three picture buttons. Any other value checks
@@ -69,8 +69,8 @@ Public Class Travi
         End If
 
         b_eventoff = False
-        ' This fills cb_trave last. Its SelectedIndex assignment runs
-        ' cb_trave_SelectedIndexChanged, so the form opens with both results empty.
+        ' This fills cb_trave last. Its SelectedIndex assignment is made with b_eventoff set, so
+        ' cb_trave_SelectedIndexChanged returns at once and the list loaded above stays.
         AggiornaControlli()
 
     End Sub
@@ -139,10 +139,9 @@ Public Class Travi
 
         ' Items.Clear above leaves the combo without a selection, so for trav_tipolo 0 or 1 this
         ' assignment always changes the index. That raises cb_trave_SelectedIndexChanged, which
-        ' does not test b_eventoff. Every call therefore empties txt_rminuti and cb_dimens_ricav
-        ' and, in mode 1, reloads cb_dimensioni; this includes the call from txt_descri_Leave, so
-        ' leaving the description box drops any shown result. Only -1, 0 and 1 are valid here,
-        ' since the list has two items; any other value throws ArgumentOutOfRangeException.
+        ' returns at once while b_eventoff is set, so leaving the description box keeps any shown
+        ' result. Only -1, 0 and 1 are valid here, since the list has two items; any other value
+        ' throws ArgumentOutOfRangeException.
         cb_trave.SelectedIndex = trav_tipolo
 
         cb_trave.EndUpdate()
@@ -246,6 +245,7 @@ Public Class Travi
     Private Sub cb_trave_SelectedIndexChanged(ByVal sender As System.Object, _
                                               ByVal e As System.EventArgs) Handles cb_trave.SelectedIndexChanged
 
+        If b_eventoff Then Exit Sub
         ' The index is the support: 0 is simply supported and 1 is continuous, following the item
         ' order in AggiornaControlli. CaricaDimensioni, both Calcola buttons and CreaRelazione
         ' branch on exactly these two values.
@@ -268,8 +268,7 @@ Public Class Travi
 
         ' AggiornaControlli writes trav_descri into this box while the flag is set. Without this
         ' return, loading an empty description would show "Testo non inserito!" at once, and the
-        ' write-back would run the check again. This handler is the only place that reads
-        ' b_eventoff.
+        ' write-back would run the check again.
         If b_eventoff = True Then
             Exit Sub
         End If

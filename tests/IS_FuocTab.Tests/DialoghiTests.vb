@@ -73,6 +73,12 @@ Public Class DialoghiTests
             f.Show()
             f.cb_dimensioni.SelectedIndex = 4
             f.bt_calcola1.PerformClick()
+            ' Si cambia la descrizione e si lascia la casella: il risultato resta.
+            f.txt_descri.Focus()
+            Application.DoEvents()
+            f.txt_descri.Text = "Trave 2"
+            f.Conferma.Focus()
+            Application.DoEvents()
             Assert.Equal("90 minuti", f.txt_rminuti.Text)
             f.Conferma.PerformClick()
         End Using
