@@ -127,8 +127,8 @@ Partial Public Class PilastriB
         End If
 
         Carica_bmin_a(pilB_nutili, pilB_omegau)
-        ' The list is rebuilt on every refresh, so the choice goes back to 30 min each time this
-        ' routine runs.
+        ' The list is rebuilt on every refresh and reselects the stored time. Item order is the
+        ' Resistenza value, so entry 0 is 30 min and entry 5 is 240 min.
         cb_rminuti.Items.Clear()
         cb_rminuti.BeginUpdate()
         cb_rminuti.Items.Add("30 min")
@@ -137,7 +137,7 @@ Partial Public Class PilastriB
         cb_rminuti.Items.Add("120 min")
         cb_rminuti.Items.Add("180 min")
         cb_rminuti.Items.Add("240 min")
-        cb_rminuti.SelectedIndex = 0
+        cb_rminuti.SelectedIndex = pilB_rminut
         cb_rminuti.EndUpdate()
 
 

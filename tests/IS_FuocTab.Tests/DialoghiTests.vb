@@ -249,6 +249,9 @@ Public Class DialoghiTests
         pilB_calcol = 2
         pilB_rminut = Resistenza.R180
         Using f As New PilastriB
+            ' La finestra si riapre sulla resistenza scelta.
+            f.Show()
+            Assert.Equal("180 min", f.cb_rminuti.Text)
             Dim t As String = Testo(f.CreaRelazioneTabella())
             Assert.Contains("> 600 mm", t)
             Assert.DoesNotContain("a = 75 mm", t)
