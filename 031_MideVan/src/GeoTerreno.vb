@@ -1195,6 +1195,7 @@ Imports System.Xml
 	''' reported.
 	''' </summary>
 	Public Function Controlla(ByVal aee As IErrAscoltatoreEsteso) As Integer Implements IErrAutoDiagnosi.Controlla
+		Dim nerr As Integer = aee.NumeroErrori
 		' A defined but empty name is only a warning (Avviso); all the other checks report at
 		' error level.
 		If m_nome_def AndAlso m_nome.Length <= 0 Then aee.Errore("Strato senza nome.", Err.LivelloErrore.Avviso)
@@ -1258,6 +1259,7 @@ Imports System.Xml
 		If m_k00k0_def AndAlso m_k00k0 < 0.0# Then aee.ErroreNumeroOltreLimiteInf("Coefficiente di spinta a riposo non valido.", m_k00k0, 0.0#, UMisGrandezza.Nessuna, Err.LivelloErrore.Errore)
 		If m_k01a_def AndAlso m_k01a < 0.0# Then aee.ErroreNumeroOltreLimiteInf("Esponente per spinta a riposo OCR non valido.", m_k01a, 0.0#, UMisGrandezza.Nessuna, Err.LivelloErrore.Errore)
 		If m_k02a_def AndAlso m_k02a < 0.0# Then aee.ErroreNumeroOltreLimiteInf("Esponente per spinta a riposo OCR non valido.", m_k02a, 0.0#, UMisGrandezza.Nessuna, Err.LivelloErrore.Errore)
+		Return aee.NumeroErrori - nerr
 	End Function
 #End Region
 

@@ -62,6 +62,10 @@ Public Class StratigrafiaTests
         Assert.Equal(-600.0, s.StrZ0(2))
         Assert.Equal(-900.0, s.StrZ1(2))
         Assert.Equal(0, s.Controlla())
+        ' Il controllo del terreno conta gli errori: un peso di volume secco negativo ne dà uno.
+        Assert.Equal(0, s(0).Terra.Controlla())
+        s(0).Terra.Gd = -1.0
+        Assert.Equal(1, s(0).Terra.Controlla())
         s.FalInserisci(0)
         Assert.Equal(-1000.0, s.Falda(1).z0)
         Assert.Equal(-1000.0, s.Falda(1).zp)
