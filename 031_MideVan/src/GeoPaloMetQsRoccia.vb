@@ -619,10 +619,10 @@ Partial Public NotInheritable Class GeoPaloMetQsRoccia
       Case MetodoFsRocFra.Utente
         fc = m_mrf1
       Case MetodoFsRocFra.Suggerito
-        ' With the coefficient kept in 0..1 by Controlla, fc runs from 0.75 to 1.25. For
-        ' example, the default 0.5 gives 0.75 + 0.25 = 1.0, in the same unit as the user value
-        ' m_mrf1.
-        fc = 0.75 + 0.5 * m_mrf2
+        ' With the coefficient kept in 0..1 by Controlla, fc runs from 0.75 to 1.5. For
+        ' example, the default 0.5 gives 0.75 + 0.375 = 1.125, in the same unit as the user
+        ' value m_mrf1.
+        fc = 0.75 + 0.75 * m_mrf2
     End Select
 
     '- Assegna al fs.
@@ -844,7 +844,7 @@ EndProc:
     If m_mrf1 < 0 Then _
               GeoPalo.SegnalaErroreRelMsg(Nome(True), "valore di fs specificato dall'utente negativo", _
                           Nothing, aee)
-    ' The 0..1 range is what keeps the suggested friction between 0.75 and 1.25.
+    ' The 0..1 range is what keeps the suggested friction between 0.75 and 1.5.
     If m_mrf2 < 0.0 OrElse m_mrf2 > 1.0 Then _
               GeoPalo.SegnalaErroreRelMsg(Nome(True), "valore di fs suggerito non valido", _
                           Nothing, aee)

@@ -46,7 +46,8 @@ Public Class PaloTests
         Assert.Equal(dp.Portate.QscParz(0) * opz.QsCoeffTraz, dp.Portate.QstParz(0), 6)
 
         ' Lo strato come roccia con qu = 50 e 100 kPa: intatta, fs = 0,05 qu per ciascun qu (vale
-        ' il minore, 2,5 kPa); completamente fratturata, il solo fs suggerito di 1 kPa.
+        ' il minore, 2,5 kPa); completamente fratturata, il solo fs suggerito, con il coefficiente
+        ' medio 0,5 tra 0,75 e 1,5: 1,125 kPa.
         Dim t As GeoTerreno = dp.StTerreno(0)
         t.Tipo = Geo.TipoTerreno.Roccia
         t.QuNumero = 2 : t.Qu(0) = 50 : t.Qu(1) = 100
@@ -57,7 +58,7 @@ Public Class PaloTests
         Assert.Equal(2.5 * Math.PI * 0.6 * 10, dp.Portate.QscParz(0), 6)
         t.ClasseRoccia = New GeoClasseRoccia(GeoClasseRoccia.CRClasseResistenza.Media, GeoClasseRoccia.CRClasseContinuita.CompletamenteFratturata)
         Assert.True(ms.CalcolaQs(dp, 0, opz, Nothing))
-        Assert.Equal(1.0 * Math.PI * 0.6 * 10, dp.Portate.QscParz(0), 6)
+        Assert.Equal(1.125 * Math.PI * 0.6 * 10, dp.Portate.QscParz(0), 6)
 
         ' Con il coefficiente delle azioni γG1 = 1,3 e la falda dal piano campagna, alla base
         ' σv = 1,3 · 190 e u = 1,3 · 98,1: ciascuno moltiplicato una volta.
