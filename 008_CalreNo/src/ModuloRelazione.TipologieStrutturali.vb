@@ -34,8 +34,8 @@ Partial Module ModuloRelazione
         cms_old = UMisConvenzioni.Predefinito
         Dim opt_old As UMis.OpzTesto = UMis.OpzTesto.Predefinito
 
-        ' An exception anywhere below stops the chapter at that point. The Catch does not rethrow,
-        ' so the caller gets no error and the report keeps whatever was written so far.
+        ' An exception anywhere below stops the chapter at that point. The Catch restores the
+        ' units and rethrows, so the caller reports the error.
         Try
 
             'thread sicuro            
@@ -833,6 +833,7 @@ Partial Module ModuloRelazione
 
             'ripristino unita,valori,sistemi decimali trattati dalla relazione
             UnVisRelSalva(cms_old, opt_old)
+            Throw
 
         End Try
 
