@@ -1029,14 +1029,14 @@ namespace MideVan
             double  d;
             if ( dir > 0 )         // moto in avanti o for- o back- ward (relativi ai punti del segmento).
             {
-                // The distance is unsigned, so with forward motion both roots of the 1d equation
-                // are returned unfiltered.
-                d = G2d.DistanzaPuntoPunto( p0, pi );
+                // The distance is signed along vseg, so a crossing behind the body or off its
+                // line is measured along the path, as mvt is.
+                d = new G2dVettore( p0, pi ) * vseg;
                 return MotoUniAcceleratoPosizione( 0.0, mvt, mat+maf, d, ref t0, ref t1 );
             }
-            // Backward motion is negative along vseg, so the target distance is negated to match
-            // the sign of mvt.
-            d = - G2d.DistanzaPuntoPunto( p0, pi );
+            // Backward motion is negative along vseg, as mvt is, and so is the distance to a
+            // crossing ahead.
+            d = new G2dVettore( p0, pi ) * vseg;
             return Fis.MotoUniAcceleratoPosizione( 0.0, mvt, mat+maf, d, ref t0, ref t1 );
         }
     }

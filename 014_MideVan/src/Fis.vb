@@ -708,12 +708,12 @@ Public Module Fis
       po = pr
       nf = 1
     End If
-    ' The travel distance is signed by dir: positive towards p1s, negative towards p0s.
+    ' The travel distance is signed along vs, as mvt is: positive towards p1s, negative towards p0s.
     If dir > 0 Then
-      Dim ds As Double = G2d.DistanzaPuntoPunto(p0, po)
+      Dim ds As Double = (New G2dVettore(p0, po)) * vs
       Return MotoUniAcceleratoPosizione(0, mvt, mat + maf, ds, t0, t1)
     Else
-      Dim ds0 As Double = -G2d.DistanzaPuntoPunto(p0, po)
+      Dim ds0 As Double = (New G2dVettore(p0, po)) * vs
       Return MotoUniAcceleratoPosizione(0, mvt, mat + maf, ds0, t0, t1)
     End If
   End Function

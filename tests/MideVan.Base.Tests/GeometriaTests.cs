@@ -125,6 +125,18 @@ public class GeometriaTests
 		Assert.True(nessuno == null);
 	}
 
+	// Un corpo che scorre verso p1s incontra una retta alle sue spalle in un tempo passato e una
+	// retta davanti in un tempo futuro.
+	[Fact]
+	public void Scorrimento_RettaAlleSpalleEDavanti()
+	{
+		double t0 = 0, t1 = 0;
+		Assert.Equal(1, Fis.MotoScorrimentoIntersecaRetta(new G2dPunto(5, 0), new G2dVettore(1, 0), new G2dVettore(0, 0), new G2dPunto(0, 0), new G2dPunto(10, 0), new G2dPunto(2, 5), new G2dVettore(0, 1), 0, ref t0, ref t1));
+		Assert.Equal(-3.0, t0, 9);
+		Fis.MotoScorrimentoIntersecaRetta(new G2dPunto(5, 0), new G2dVettore(1, 0), new G2dVettore(0, 0), new G2dPunto(0, 0), new G2dPunto(10, 0), new G2dPunto(8, 5), new G2dVettore(0, 1), 0, ref t0, ref t1);
+		Assert.Equal(3.0, t0, 9);
+	}
+
 	// Un punto scritto come testo su un sistema con la virgola decimale si rilegge uguale.
 	[Fact]
 	public void Punti_TestoERiletturaConVirgolaDecimale()
