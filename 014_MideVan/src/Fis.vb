@@ -84,7 +84,8 @@ Public Module Fis
       t1 = t0
       Return 1
     End If
-    delta = Math.Sqrt(delta)
+    ' The root takes the sign of a, so that t0 stays the earlier time when a is negative.
+    delta = Math.Sqrt(delta) * Math.Sign(a)
     t0 = (-v0 - delta) / a
     t1 = (-v0 + delta) / a
     Return 2
