@@ -171,14 +171,13 @@ namespace MideVan
       f[4] = new GenCoppiaStr<double, double>(x1p, y1p);
       f.OpzEstremoInferiore = oen;
       // With Parallelo the extension follows the outer segment. An extra point is added at
-      // distance 0.1 on x and 1 on y, so the outer segment has slope 10 on that side and the
-      // supplied point is no longer the end of the curve. This keeps the points in ascending order
-      // only if x1n is the smallest ascissa.
-      if (oen == OpzioniEstremo.Parallelo) f.PuntoInserisci(0, x1n - 0.1, y1n - 1);
+      // distance 0.1 on x, on the line of the outer segment, so the extension keeps its slope.
+      // This keeps the points in ascending order only if x1n is the smallest ascissa.
+      if (oen == OpzioniEstremo.Parallelo) f.PuntoInserisci(0, x1n - 0.1, y1n - 0.1 * (y0n - y1n) / (x0n - x1n));
       f.OpzEstremoSuperiore = oep;
-      // Mirror of the left side: a point is appended at (x1p + 0.1, y1p + 1), which gives an outer
-      // slope of 10.
-      if (oep == OpzioniEstremo.Parallelo) f.PuntoAggiungi(x1p + 0.1, y1p + 1);
+      // Mirror of the left side: a point is appended at x1p + 0.1 on the line of the outer
+      // segment.
+      if (oep == OpzioniEstremo.Parallelo) f.PuntoAggiungi(x1p + 0.1, y1p + 0.1 * (y1p - y0p) / (x1p - x0p));
       return f;
     }
 

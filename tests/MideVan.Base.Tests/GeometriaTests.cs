@@ -120,6 +120,10 @@ public class GeometriaTests
 		f.PuntoAggiungi(4, 30);
 		f.PuntoAggiungi(6, 40);
 		Assert.Equal(35.0, f.Valore(5.0, 2, true), 9);
+		// oltre gli estremi la funzione bilatera prosegue le rette date
+		var b = MatFunLineaSpezzata.BilateraDaPunti(0, 0, 1, 1, 2, 3, -1, -1, -2, -3, MatFunLineaSpezzata.OpzioniEstremo.Parallelo, MatFunLineaSpezzata.OpzioniEstremo.Parallelo);
+		Assert.Equal(5.0, b.Valore(3.0, 0, true), 9);
+		Assert.Equal(-5.0, b.Valore(-3.0, 0, true), 9);
 
 		G2dPoligono nessuno = null;
 		Assert.True(nessuno == null);
