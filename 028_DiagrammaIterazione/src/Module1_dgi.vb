@@ -122,7 +122,7 @@ Module Module1_dgi
             Exit Function
         End If
         'converte in notazione scientifica
-        es = Format(intervallo, "Scientific")
+        es = intervallo.ToString("0.00E+00", Globalization.CultureInfo.InvariantCulture)
         'e' il formato della notaz scientifica?
         pp = InStr(LCase(es), "e", CompareMethod.Binary)
         ' The "Scientific" format is d.ddE+xx, so the exponent letter at position 5 means the
@@ -147,7 +147,7 @@ Module Module1_dgi
         If k = 0 Then k = 1
         y = k * trecifre / 100
         'converte di nuovo in stringa e sostituisce approssimazione
-        es = CStr(y) & Microsoft.VisualBasic.Right(es, Len(es) - (pp - 1))
+        es = y.ToString(Globalization.CultureInfo.InvariantCulture) & Microsoft.VisualBasic.Right(es, Len(es) - (pp - 1))
         'riconverte in numero
         y = Val(es)
         'esce con il risultato nella variabile di funzione

@@ -150,6 +150,14 @@ Public Class DiagrammaTests
         Assert.Equal(0.0035, arrotondaintervallo_(0.00347, 25, rit), 12)
         Assert.Equal(-5.0, arrotondaintervallo_(-5, 25, rit))
         Assert.Equal(0, rit)
+        ' Con la virgola decimale la mantissa tiene i decimali.
+        Dim cultura As Globalization.CultureInfo = Threading.Thread.CurrentThread.CurrentCulture
+        Threading.Thread.CurrentThread.CurrentCulture = New Globalization.CultureInfo("it-IT")
+        Try
+            Assert.Equal(350.0, arrotondaintervallo_(347, 25, rit), 9)
+        Finally
+            Threading.Thread.CurrentThread.CurrentCulture = cultura
+        End Try
     End Sub
 
 End Class
