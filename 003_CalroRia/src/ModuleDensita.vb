@@ -677,47 +677,46 @@ Module ModuleDensita
         f1 = New Font("Arial", CInt(lq / 65), System.Drawing.FontStyle.Regular, GraphicsUnit.Pixel)
         f2 = New Font("Arial", CInt(lq / 40), System.Drawing.FontStyle.Underline, GraphicsUnit.Pixel)
 
-        ' The legend bands are tenths of max rounded up. For example, max 7.3 gives lim 8, a
-        ' top label "7.2 - 8 %" and a bottom label "0.0 - 0.8 %". The contour levels in
-        ' DisegnaReticolo are tenths of max - min, so the two line up only when max is a whole
-        ' number.
-        lim = Math.Ceiling(s_gden01_max)
+        ' The legend bands are tenths of max, as the contour levels in DisegnaReticolo are
+        ' tenths of max - min with min 0, written with one decimal as the max is. For example,
+        ' max 7.3 gives a top label "6.6 - 7.3 %" and a bottom label "0.0 - 0.7 %".
+        lim = s_gden01_max
 
         With g
             .DrawString("% di Densità", f2, Brushes.Red, CInt(cellrecOrg.X + (cellrecOrg.Width / 5.5)), CInt(cellrecOrg.Y - lq / 25)) 'f primo oggetto nella seconda tabella
         End With
 
         Dim cellRectF As RectangleF = New RectangleF(cellrec21.X, cellrec21.Y, cellrec21.Width, cellrec21.Height)
-        g.DrawString(" " & CStr(lim * 0.9) & " - " & CStr(lim) & " %", f1, Brushes.Blue, cellRectF)
+        g.DrawString(" " & Format(lim * 0.9, "0.0") & " - " & Format(lim, "0.0") & " %", f1, Brushes.Blue, cellRectF)
 
         cellRectF = New RectangleF(cellrec22.X, cellrec22.Y, cellrec22.Width, cellrec22.Height)
-        g.DrawString(" " & CStr(lim * 0.8) & " - " & CStr(lim * 0.9) & " %", f1, Brushes.Blue, cellRectF)
+        g.DrawString(" " & Format(lim * 0.8, "0.0") & " - " & Format(lim * 0.9, "0.0") & " %", f1, Brushes.Blue, cellRectF)
 
         cellRectF = New RectangleF(cellrec23.X, cellrec23.Y, cellrec23.Width, cellrec23.Height)
-        g.DrawString(" " & CStr(lim * 0.7) & " - " & CStr(lim * 0.8) & " %", f1, Brushes.Blue, cellRectF)
+        g.DrawString(" " & Format(lim * 0.7, "0.0") & " - " & Format(lim * 0.8, "0.0") & " %", f1, Brushes.Blue, cellRectF)
 
         cellRectF = New RectangleF(cellrec24.X, cellrec24.Y, cellrec24.Width, cellrec24.Height)
-        g.DrawString(" " & CStr(lim * 0.6) & " - " & CStr(lim * 0.7) & " %", f1, Brushes.Blue, cellRectF)
+        g.DrawString(" " & Format(lim * 0.6, "0.0") & " - " & Format(lim * 0.7, "0.0") & " %", f1, Brushes.Blue, cellRectF)
 
         cellRectF = New RectangleF(cellrec25.X, cellrec25.Y, cellrec25.Width, cellrec25.Height)
-        g.DrawString(" " & CStr(lim * 0.5) & " - " & CStr(lim * 0.6) & " %", f1, Brushes.Blue, cellRectF)
+        g.DrawString(" " & Format(lim * 0.5, "0.0") & " - " & Format(lim * 0.6, "0.0") & " %", f1, Brushes.Blue, cellRectF)
 
 
 
         cellRectF = New RectangleF(cellrec26.X, cellrec26.Y, cellrec26.Width, cellrec26.Height)
-        g.DrawString(" " & CStr(lim * 0.4) & " - " & CStr(lim * 0.5) & " %", f1, Brushes.Blue, cellRectF)
+        g.DrawString(" " & Format(lim * 0.4, "0.0") & " - " & Format(lim * 0.5, "0.0") & " %", f1, Brushes.Blue, cellRectF)
 
         cellRectF = New RectangleF(cellrec27.X, cellrec27.Y, cellrec27.Width, cellrec27.Height)
-        g.DrawString(" " & CStr(lim * 0.3) & " - " & CStr(lim * 0.4) & " %", f1, Brushes.Blue, cellRectF)
+        g.DrawString(" " & Format(lim * 0.3, "0.0") & " - " & Format(lim * 0.4, "0.0") & " %", f1, Brushes.Blue, cellRectF)
 
         cellRectF = New RectangleF(cellrec28.X, cellrec28.Y, cellrec28.Width, cellrec28.Height)
-        g.DrawString(" " & CStr(lim * 0.2) & " - " & CStr(lim * 0.3) & " %", f1, Brushes.Blue, cellRectF)
+        g.DrawString(" " & Format(lim * 0.2, "0.0") & " - " & Format(lim * 0.3, "0.0") & " %", f1, Brushes.Blue, cellRectF)
 
         cellRectF = New RectangleF(cellrec29.X, cellrec29.Y, cellrec29.Width, cellrec29.Height)
-        g.DrawString(" " & CStr(lim * 0.1) & " - " & CStr(lim * 0.2) & " %", f1, Brushes.Blue, cellRectF)
+        g.DrawString(" " & Format(lim * 0.1, "0.0") & " - " & Format(lim * 0.2, "0.0") & " %", f1, Brushes.Blue, cellRectF)
 
         cellRectF = New RectangleF(cellrec30.X, cellrec30.Y, cellrec30.Width, cellrec30.Height)
-        g.DrawString(" 0.0 - " & CStr(lim * 0.1) & " %", f1, Brushes.Blue, cellRectF)
+        g.DrawString(" 0.0 - " & Format(lim * 0.1, "0.0") & " %", f1, Brushes.Blue, cellRectF)
 
 
         slpen.Dispose()
