@@ -2160,7 +2160,7 @@ Public Sub CreaRelazioneCpt(ByVal scr As IScrittore)
         Testo.Resetta()
         Testo.Colore = Color.Red
         Testo.Stile = IScrittore.StileTesto.Grassetto
-        scr.InserisciTesto("COEFFICIENTE DI SPINTA A RIPOSO [MPa]", Testo)
+        scr.InserisciTesto("COEFFICIENTE DI SPINTA A RIPOSO [-]", Testo)
         scr.TabellaChiudiCella()
 
         scr.TabellaApriRiga()
@@ -2194,7 +2194,7 @@ Public Sub CreaRelazioneCpt(ByVal scr As IScrittore)
 
             If gs_cpt_k0_kulmay Then
                 scr.TabellaApriCella(IScrittore.Allineamento.Centrato)
-                scr.InserisciTesto(String.Format("{0:N0}", gs_riscpt_k0_kulmay(i)))
+                scr.InserisciTesto(String.Format("{0:N2}", gs_riscpt_k0_kulmay(i)))
                 scr.TabellaChiudiCella()
             End If
 

@@ -272,6 +272,34 @@ Public Class DalreZaTests
         Assert.True(IO.File.Exists(IO.Path.Combine(m_dir, "relazione_intestazione.jpg")))
     End Sub
 
+    ''' <summary>
+    ''' The Kulhawy-Mayne k0, a coefficient with decimals, is written with two of them and no unit.
+    ''' </summary>
+    <Fact>
+    Public Sub Relazione_ProvaCpt_K0ConDueDecimali()
+        Dim nf As String = IO.Path.Combine(m_dir, "relazione.htm")
+        Using p As New Principale
+            p.Show()
+            ProfiloSpt()
+            gs_punpro = TipoProva.cpt
+            gs_punstru = TipoPenetrometroCPT.meccan
+            gs_numcpt = 20
+            For i As Integer = 0 To gs_numcpt - 1
+                gs_zcpt(i) = -0.2 * i
+                gs_qc(i) = 1.3
+                gs_fs(i) = 0.05
+            Next
+            gs_cpt_k0_kulmay = True
+            Elabora()
+            Rispondi(Sub() p.CreaRelazioneToolStripMenuItem.PerformClick(), nf)
+        End Using
+        Dim k0 As Double = gs_riscpt_k0_kulmay(IndiceQuota(-2))
+        Assert.NotEqual(Math.Round(k0), Math.Round(k0, 2))
+        Dim testo As String = IO.File.ReadAllText(nf)
+        Assert.Contains(String.Format("{0:N2}", k0), testo)
+        Assert.Contains("COEFFICIENTE DI SPINTA A RIPOSO [-]", testo)
+    End Sub
+
     <Fact>
     Public Sub GraficoDensitaRelativa_DisegnaLeBarre()
         ProfiloSpt()
